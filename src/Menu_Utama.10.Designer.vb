@@ -1,0 +1,52 @@
+Partial Class Menu_Utama
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ButtonItem175 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem176 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem177 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem152 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem143 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem144 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem106 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem98 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem113 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem124 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem132 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem137 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem142 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem153 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem154 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem155 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem156 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem157 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem158 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem159 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem165 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem166 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents RibbonBar42 As DevComponents.DotNetBar.RibbonBar
+    Friend WithEvents ButtonItem190 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem191 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents RibbonBar43 As DevComponents.DotNetBar.RibbonBar
+    Friend WithEvents ButtonItem192 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem193 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem194 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents RibbonBar44 As DevComponents.DotNetBar.RibbonBar
+    Friend WithEvents ButtonItem195 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents RibbonBar53 As DevComponents.DotNetBar.RibbonBar
+    Friend WithEvents ButtonItem236 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem239 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem237 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem238 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem240 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents RibbonBar54 As DevComponents.DotNetBar.RibbonBar
+    Friend WithEvents ButtonItem247 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem248 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents RibbonBar55 As DevComponents.DotNetBar.RibbonBar
+    Friend WithEvents ButtonItem249 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem250 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents RibbonBar57 As DevComponents.DotNetBar.RibbonBar
+    Friend WithEvents ButtonItem252 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents RibbonBar56 As DevComponents.DotNetBar.RibbonBar
+    Friend WithEvents ButtonItem251 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem253 As DevComponents.DotNetBar.ButtonItem
+End Class

@@ -1,0 +1,56 @@
+Partial Class Menu_Utama
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ButtonItem26 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem27 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem37 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem40 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem41 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem49 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents RibbonPanel8 As DevComponents.DotNetBar.RibbonPanel
+    Friend WithEvents RibbonTabItem6 As DevComponents.DotNetBar.RibbonTabItem
+    Friend WithEvents RibbonBar4 As DevComponents.DotNetBar.RibbonBar
+    Friend WithEvents ButtonItem50 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem51 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents RibbonPanel9 As DevComponents.DotNetBar.RibbonPanel
+    Friend WithEvents RibbonBar5 As DevComponents.DotNetBar.RibbonBar
+    Friend WithEvents ButtonItem53 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents RibbonTabItem7 As DevComponents.DotNetBar.RibbonTabItem
+    Friend WithEvents ButtonItem52 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ToolStripStatusLabel5 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents TextBoxItem1 As DevComponents.DotNetBar.TextBoxItem
+    Friend WithEvents RibbonBar9 As DevComponents.DotNetBar.RibbonBar
+    Friend WithEvents ButtonItem54 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem55 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents RibbonBar10 As DevComponents.DotNetBar.RibbonBar
+    Friend WithEvents ButtonItem57 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents RibbonBar16 As DevComponents.DotNetBar.RibbonBar
+    Friend WithEvents ButtonItem78 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents RibbonBar20 As DevComponents.DotNetBar.RibbonBar
+    Friend WithEvents ButtonItem82 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents RibbonBar22 As DevComponents.DotNetBar.RibbonBar
+    Friend WithEvents ButtonItem14 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem15 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Cachedwarehouse_cetak1 As ZalneLia.Cachedwarehouse_cetak
+    Friend WithEvents RibbonPanel4 As DevComponents.DotNetBar.RibbonPanel
+    Friend WithEvents RibbonPanel10 As DevComponents.DotNetBar.RibbonPanel
+    Friend WithEvents RibbonTabItem8 As DevComponents.DotNetBar.RibbonTabItem
+    Friend WithEvents RibbonBar21 As DevComponents.DotNetBar.RibbonBar
+    Friend WithEvents ButtonItem84 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem83 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents RibbonBar12 As DevComponents.DotNetBar.RibbonBar
+    Friend WithEvents ButtonItem76 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem77 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem79 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents RibbonBar11 As DevComponents.DotNetBar.RibbonBar
+    Friend WithEvents ButtonItem58 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem64 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem71 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem72 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem73 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem74 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem75 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents Cachedprospect_cetak1 As ZalneLia.Cachedprospect_cetak
+    Friend WithEvents RibbonBar2 As DevComponents.DotNetBar.RibbonBar
+End Class

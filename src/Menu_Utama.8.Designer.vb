@@ -1,0 +1,51 @@
+Partial Class Menu_Utama
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ButtonItem42 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem4 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem3 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem2 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem6 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem61 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem62 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem59 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem60 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents RibbonBar3 As DevComponents.DotNetBar.RibbonBar
+    Friend WithEvents ButtonItem29 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem7 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem8 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem9 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem10 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem11 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem30 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem12 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem63 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem65 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem68 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem31 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem67 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem28 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents RibbonBar19 As DevComponents.DotNetBar.RibbonBar
+    Friend WithEvents ButtonItem69 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem80 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem81 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem70 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents RibbonBar18 As DevComponents.DotNetBar.RibbonBar
+    Friend WithEvents ButtonItem47 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem66 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents RibbonBar23 As DevComponents.DotNetBar.RibbonBar
+    Friend WithEvents ButtonItem85 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem86 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents RibbonBar24 As DevComponents.DotNetBar.RibbonBar
+    Friend WithEvents ButtonItem87 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ButtonItem88 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents RibbonBar25 As DevComponents.DotNetBar.RibbonBar
+    Friend WithEvents ButtonItem89 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents RibbonBar26 As DevComponents.DotNetBar.RibbonBar
+    Friend WithEvents ButtonItem90 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents RibbonBar27 As DevComponents.DotNetBar.RibbonBar
+    Friend WithEvents ButtonItem91 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents RibbonBar28 As DevComponents.DotNetBar.RibbonBar
+    Friend WithEvents ButtonItem92 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents RibbonBar29 As DevComponents.DotNetBar.RibbonBar
+End Class

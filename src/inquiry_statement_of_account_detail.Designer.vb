@@ -1,0 +1,330 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class inquiry_statement_of_account_detail
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(inquiry_statement_of_account_detail))
+        Me.ListView1 = New System.Windows.Forms.ListView()
+        Me.Panel5 = New System.Windows.Forms.Panel()
+        Me.Panel4 = New System.Windows.Forms.Panel()
+        Me.Label155 = New System.Windows.Forms.Label()
+        Me.ToolStrip3 = New System.Windows.Forms.ToolStrip()
+        Me.ToolStripLabel2 = New System.Windows.Forms.ToolStripLabel()
+        Me.ToolStripSeparator4 = New System.Windows.Forms.ToolStripSeparator()
+        Me.first1 = New System.Windows.Forms.ToolStripButton()
+        Me.previous1 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripLabel4 = New System.Windows.Forms.ToolStripLabel()
+        Me.ToolStripSeparator3 = New System.Windows.Forms.ToolStripSeparator()
+        Me.next1 = New System.Windows.Forms.ToolStripButton()
+        Me.last1 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripLabel1 = New System.Windows.Forms.ToolStripLabel()
+        Me.ToolStripLabel5 = New System.Windows.Forms.ToolStripLabel()
+        Me.ToolStripLabel3 = New System.Windows.Forms.ToolStripLabel()
+        Me.Panel2 = New System.Windows.Forms.Panel()
+        Me.ButtonX2 = New DevComponents.DotNetBar.ButtonX()
+        Me.TextBox1 = New System.Windows.Forms.TextBox()
+        Me.ButtonX1 = New DevComponents.DotNetBar.ButtonX()
+        Me.refresh1 = New DevComponents.DotNetBar.ButtonX()
+        Me.keluar = New DevComponents.DotNetBar.ButtonX()
+        Me.ButtonX3 = New DevComponents.DotNetBar.ButtonX()
+        Me.Panel5.SuspendLayout()
+        Me.Panel4.SuspendLayout()
+        Me.ToolStrip3.SuspendLayout()
+        Me.Panel2.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'ListView1
+        '
+        Me.ListView1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ListView1.ForeColor = System.Drawing.Color.Black
+        Me.ListView1.FullRowSelect = True
+        Me.ListView1.Location = New System.Drawing.Point(0, 23)
+        Me.ListView1.MultiSelect = False
+        Me.ListView1.Name = "ListView1"
+        Me.ListView1.Size = New System.Drawing.Size(946, 409)
+        Me.ListView1.TabIndex = 0
+        Me.ListView1.UseCompatibleStateImageBehavior = False
+        Me.ListView1.View = System.Windows.Forms.View.Details
+        '
+        'Panel5
+        '
+        Me.Panel5.Controls.Add(Me.Panel4)
+        Me.Panel5.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel5.Location = New System.Drawing.Point(0, 0)
+        Me.Panel5.Name = "Panel5"
+        Me.Panel5.Size = New System.Drawing.Size(946, 23)
+        Me.Panel5.TabIndex = 307
+        '
+        'Panel4
+        '
+        Me.Panel4.BackgroundImage = CType(resources.GetObject("Panel4.BackgroundImage"), System.Drawing.Image)
+        Me.Panel4.Controls.Add(Me.Label155)
+        Me.Panel4.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel4.Location = New System.Drawing.Point(0, 0)
+        Me.Panel4.Name = "Panel4"
+        Me.Panel4.Size = New System.Drawing.Size(946, 23)
+        Me.Panel4.TabIndex = 73
+        '
+        'Label155
+        '
+        Me.Label155.BackColor = System.Drawing.Color.Transparent
+        Me.Label155.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Label155.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label155.ForeColor = System.Drawing.SystemColors.HotTrack
+        Me.Label155.Location = New System.Drawing.Point(0, 0)
+        Me.Label155.Name = "Label155"
+        Me.Label155.Size = New System.Drawing.Size(946, 19)
+        Me.Label155.TabIndex = 7
+        Me.Label155.Text = "Billing Detail"
+        Me.Label155.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'ToolStrip3
+        '
+        Me.ToolStrip3.AutoSize = False
+        Me.ToolStrip3.BackgroundImage = CType(resources.GetObject("ToolStrip3.BackgroundImage"), System.Drawing.Image)
+        Me.ToolStrip3.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.ToolStrip3.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripLabel2, Me.ToolStripSeparator4, Me.first1, Me.previous1, Me.ToolStripSeparator2, Me.ToolStripLabel4, Me.ToolStripSeparator3, Me.next1, Me.last1, Me.ToolStripSeparator1, Me.ToolStripLabel1, Me.ToolStripLabel5, Me.ToolStripLabel3})
+        Me.ToolStrip3.LayoutStyle = System.Windows.Forms.ToolStripLayoutStyle.Flow
+        Me.ToolStrip3.Location = New System.Drawing.Point(0, 432)
+        Me.ToolStrip3.Name = "ToolStrip3"
+        Me.ToolStrip3.Size = New System.Drawing.Size(946, 23)
+        Me.ToolStrip3.TabIndex = 1
+        Me.ToolStrip3.Text = "ToolStrip3"
+        '
+        'ToolStripLabel2
+        '
+        Me.ToolStripLabel2.ForeColor = System.Drawing.SystemColors.HotTrack
+        Me.ToolStripLabel2.Name = "ToolStripLabel2"
+        Me.ToolStripLabel2.Size = New System.Drawing.Size(50, 15)
+        Me.ToolStripLabel2.Text = "Record :"
+        '
+        'ToolStripSeparator4
+        '
+        Me.ToolStripSeparator4.Name = "ToolStripSeparator4"
+        Me.ToolStripSeparator4.Size = New System.Drawing.Size(6, 23)
+        '
+        'first1
+        '
+        Me.first1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.first1.Image = CType(resources.GetObject("first1.Image"), System.Drawing.Image)
+        Me.first1.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.first1.Name = "first1"
+        Me.first1.Size = New System.Drawing.Size(23, 20)
+        Me.first1.Text = "Awal"
+        '
+        'previous1
+        '
+        Me.previous1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.previous1.Image = CType(resources.GetObject("previous1.Image"), System.Drawing.Image)
+        Me.previous1.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.previous1.Name = "previous1"
+        Me.previous1.Size = New System.Drawing.Size(23, 20)
+        Me.previous1.Text = "Sebelumnya"
+        '
+        'ToolStripSeparator2
+        '
+        Me.ToolStripSeparator2.Name = "ToolStripSeparator2"
+        Me.ToolStripSeparator2.Size = New System.Drawing.Size(6, 23)
+        '
+        'ToolStripLabel4
+        '
+        Me.ToolStripLabel4.Font = New System.Drawing.Font("Segoe UI Symbol", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ToolStripLabel4.ForeColor = System.Drawing.SystemColors.HotTrack
+        Me.ToolStripLabel4.Name = "ToolStripLabel4"
+        Me.ToolStripLabel4.Size = New System.Drawing.Size(89, 15)
+        Me.ToolStripLabel4.Text = "ToolStripLabel4"
+        '
+        'ToolStripSeparator3
+        '
+        Me.ToolStripSeparator3.Name = "ToolStripSeparator3"
+        Me.ToolStripSeparator3.Size = New System.Drawing.Size(6, 23)
+        '
+        'next1
+        '
+        Me.next1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.next1.Image = CType(resources.GetObject("next1.Image"), System.Drawing.Image)
+        Me.next1.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.next1.Name = "next1"
+        Me.next1.Size = New System.Drawing.Size(23, 20)
+        Me.next1.Text = "Selanjutnya"
+        '
+        'last1
+        '
+        Me.last1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.last1.Image = CType(resources.GetObject("last1.Image"), System.Drawing.Image)
+        Me.last1.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.last1.Name = "last1"
+        Me.last1.Size = New System.Drawing.Size(23, 20)
+        Me.last1.Text = "Akhir"
+        '
+        'ToolStripSeparator1
+        '
+        Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
+        Me.ToolStripSeparator1.Size = New System.Drawing.Size(6, 23)
+        '
+        'ToolStripLabel1
+        '
+        Me.ToolStripLabel1.Name = "ToolStripLabel1"
+        Me.ToolStripLabel1.Size = New System.Drawing.Size(0, 0)
+        '
+        'ToolStripLabel5
+        '
+        Me.ToolStripLabel5.Name = "ToolStripLabel5"
+        Me.ToolStripLabel5.Size = New System.Drawing.Size(84, 15)
+        Me.ToolStripLabel5.Text = "Total Tagihan :"
+        '
+        'ToolStripLabel3
+        '
+        Me.ToolStripLabel3.Name = "ToolStripLabel3"
+        Me.ToolStripLabel3.Size = New System.Drawing.Size(88, 15)
+        Me.ToolStripLabel3.Text = "ToolStripLabel3"
+        '
+        'Panel2
+        '
+        Me.Panel2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Panel2.Controls.Add(Me.ButtonX3)
+        Me.Panel2.Controls.Add(Me.ButtonX2)
+        Me.Panel2.Controls.Add(Me.TextBox1)
+        Me.Panel2.Controls.Add(Me.ButtonX1)
+        Me.Panel2.Controls.Add(Me.refresh1)
+        Me.Panel2.Controls.Add(Me.keluar)
+        Me.Panel2.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel2.Location = New System.Drawing.Point(0, 455)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(946, 32)
+        Me.Panel2.TabIndex = 309
+        '
+        'ButtonX2
+        '
+        Me.ButtonX2.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.ButtonX2.ColorTable = DevComponents.DotNetBar.eButtonColor.OrangeWithBackground
+        Me.ButtonX2.Image = CType(resources.GetObject("ButtonX2.Image"), System.Drawing.Image)
+        Me.ButtonX2.Location = New System.Drawing.Point(207, 3)
+        Me.ButtonX2.Name = "ButtonX2"
+        Me.ButtonX2.Size = New System.Drawing.Size(157, 24)
+        Me.ButtonX2.TabIndex = 6
+        Me.ButtonX2.Text = "<div align=""center"">Print Of Next Bill Kwitansi</div>"
+        '
+        'TextBox1
+        '
+        Me.TextBox1.Location = New System.Drawing.Point(601, 2)
+        Me.TextBox1.Name = "TextBox1"
+        Me.TextBox1.Size = New System.Drawing.Size(100, 20)
+        Me.TextBox1.TabIndex = 5
+        Me.TextBox1.Visible = False
+        '
+        'ButtonX1
+        '
+        Me.ButtonX1.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.ButtonX1.ColorTable = DevComponents.DotNetBar.eButtonColor.OrangeWithBackground
+        Me.ButtonX1.Image = CType(resources.GetObject("ButtonX1.Image"), System.Drawing.Image)
+        Me.ButtonX1.Location = New System.Drawing.Point(89, 3)
+        Me.ButtonX1.Name = "ButtonX1"
+        Me.ButtonX1.Size = New System.Drawing.Size(112, 24)
+        Me.ButtonX1.TabIndex = 4
+        Me.ButtonX1.Text = "<div align=""center"">Print Of Kwitansi</div>"
+        '
+        'refresh1
+        '
+        Me.refresh1.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.refresh1.ColorTable = DevComponents.DotNetBar.eButtonColor.OrangeWithBackground
+        Me.refresh1.Image = CType(resources.GetObject("refresh1.Image"), System.Drawing.Image)
+        Me.refresh1.Location = New System.Drawing.Point(11, 3)
+        Me.refresh1.Name = "refresh1"
+        Me.refresh1.Size = New System.Drawing.Size(72, 24)
+        Me.refresh1.TabIndex = 2
+        Me.refresh1.Text = "<div align=""center"">Refresh</div>"
+        '
+        'keluar
+        '
+        Me.keluar.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.keluar.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.keluar.ColorTable = DevComponents.DotNetBar.eButtonColor.OrangeWithBackground
+        Me.keluar.Image = CType(resources.GetObject("keluar.Image"), System.Drawing.Image)
+        Me.keluar.ImageFixedSize = New System.Drawing.Size(20, 20)
+        Me.keluar.Location = New System.Drawing.Point(837, 2)
+        Me.keluar.Name = "keluar"
+        Me.keluar.Size = New System.Drawing.Size(96, 24)
+        Me.keluar.TabIndex = 3
+        Me.keluar.Text = "<div align=""center"">Exit (Esc)</div>"
+        '
+        'ButtonX3
+        '
+        Me.ButtonX3.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.ButtonX3.ColorTable = DevComponents.DotNetBar.eButtonColor.OrangeWithBackground
+        Me.ButtonX3.Location = New System.Drawing.Point(370, 3)
+        Me.ButtonX3.Name = "ButtonX3"
+        Me.ButtonX3.Size = New System.Drawing.Size(72, 24)
+        Me.ButtonX3.TabIndex = 7
+        Me.ButtonX3.Text = "<div align=""center"">Detail</div>"
+        '
+        'inquiry_statement_of_account_detail
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(946, 487)
+        Me.Controls.Add(Me.ListView1)
+        Me.Controls.Add(Me.Panel5)
+        Me.Controls.Add(Me.ToolStrip3)
+        Me.Controls.Add(Me.Panel2)
+        Me.Name = "inquiry_statement_of_account_detail"
+        Me.ShowIcon = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = ".: Statement Of Account Detail :."
+        Me.Panel5.ResumeLayout(False)
+        Me.Panel4.ResumeLayout(False)
+        Me.ToolStrip3.ResumeLayout(False)
+        Me.ToolStrip3.PerformLayout()
+        Me.Panel2.ResumeLayout(False)
+        Me.Panel2.PerformLayout()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents ListView1 As System.Windows.Forms.ListView
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents Label155 As System.Windows.Forms.Label
+    Friend WithEvents ToolStrip3 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripLabel2 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents first1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents previous1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripLabel4 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents next1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents last1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents keluar As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents refresh1 As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ButtonX1 As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents ToolStripLabel1 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripLabel3 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripLabel5 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ButtonX2 As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents ButtonX3 As DevComponents.DotNetBar.ButtonX
+End Class

@@ -1,0 +1,943 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class sales_twoinone_new
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(sales_twoinone_new))
+        Me.ComboBox14 = New System.Windows.Forms.ComboBox()
+        Me.TextBox33 = New System.Windows.Forms.TextBox()
+        Me.ListView1 = New System.Windows.Forms.ListView()
+        Me.Panel5 = New System.Windows.Forms.Panel()
+        Me.Panel4 = New System.Windows.Forms.Panel()
+        Me.Label155 = New System.Windows.Forms.Label()
+        Me.Panel1 = New System.Windows.Forms.Panel()
+        Me.tabControl1 = New DevComponents.DotNetBar.TabControl()
+        Me.tabControlPanel1 = New DevComponents.DotNetBar.TabControlPanel()
+        Me.Label13 = New System.Windows.Forms.Label()
+        Me.DateTimePicker2 = New System.Windows.Forms.DateTimePicker()
+        Me.simpan_gambar1 = New DevComponents.DotNetBar.ButtonX()
+        Me.ambil_foto = New System.Windows.Forms.Button()
+        Me.PictureBox1 = New System.Windows.Forms.PictureBox()
+        Me.TextBox7 = New System.Windows.Forms.TextBox()
+        Me.ComboBox5 = New System.Windows.Forms.ComboBox()
+        Me.TextBox6 = New System.Windows.Forms.TextBox()
+        Me.Label12 = New System.Windows.Forms.Label()
+        Me.Button5 = New System.Windows.Forms.Button()
+        Me.Button4 = New System.Windows.Forms.Button()
+        Me.Button3 = New System.Windows.Forms.Button()
+        Me.Button2 = New System.Windows.Forms.Button()
+        Me.ComboBox4 = New System.Windows.Forms.ComboBox()
+        Me.ComboBox3 = New System.Windows.Forms.ComboBox()
+        Me.ComboBox2 = New System.Windows.Forms.ComboBox()
+        Me.ComboBox1 = New System.Windows.Forms.ComboBox()
+        Me.TextBox5 = New System.Windows.Forms.TextBox()
+        Me.DateTimePicker1 = New System.Windows.Forms.DateTimePicker()
+        Me.TextBox4 = New System.Windows.Forms.TextBox()
+        Me.TextBox3 = New System.Windows.Forms.TextBox()
+        Me.Label11 = New System.Windows.Forms.Label()
+        Me.Label10 = New System.Windows.Forms.Label()
+        Me.Label9 = New System.Windows.Forms.Label()
+        Me.Label8 = New System.Windows.Forms.Label()
+        Me.Label6 = New System.Windows.Forms.Label()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.Label7 = New System.Windows.Forms.Label()
+        Me.TextBox2 = New System.Windows.Forms.TextBox()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.TextBox1 = New System.Windows.Forms.TextBox()
+        Me.tabItem1 = New DevComponents.DotNetBar.TabItem(Me.components)
+        Me.simpan = New DevComponents.DotNetBar.ButtonX()
+        Me.batal = New DevComponents.DotNetBar.ButtonX()
+        Me.ToolStrip3 = New System.Windows.Forms.ToolStrip()
+        Me.ToolStripLabel2 = New System.Windows.Forms.ToolStripLabel()
+        Me.ToolStripSeparator4 = New System.Windows.Forms.ToolStripSeparator()
+        Me.first1 = New System.Windows.Forms.ToolStripButton()
+        Me.previous1 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripLabel4 = New System.Windows.Forms.ToolStripLabel()
+        Me.ToolStripSeparator3 = New System.Windows.Forms.ToolStripSeparator()
+        Me.next1 = New System.Windows.Forms.ToolStripButton()
+        Me.last1 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripButton2 = New System.Windows.Forms.ToolStripButton()
+        Me.Panel2 = New System.Windows.Forms.Panel()
+        Me.ButtonX1 = New DevComponents.DotNetBar.ButtonX()
+        Me.cetak = New DevComponents.DotNetBar.ButtonX()
+        Me.refresh1 = New DevComponents.DotNetBar.ButtonX()
+        Me.keluar = New DevComponents.DotNetBar.ButtonX()
+        Me.hapus = New DevComponents.DotNetBar.ButtonX()
+        Me.ubah = New DevComponents.DotNetBar.ButtonX()
+        Me.tambah = New DevComponents.DotNetBar.ButtonX()
+        Me.Cari = New DevComponents.DotNetBar.ButtonX()
+        Me.Panel3 = New System.Windows.Forms.Panel()
+        Me.Button1 = New System.Windows.Forms.Button()
+        Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog()
+        Me.SaveFileDialog1 = New System.Windows.Forms.SaveFileDialog()
+        Me.Panel5.SuspendLayout()
+        Me.Panel4.SuspendLayout()
+        Me.Panel1.SuspendLayout()
+        CType(Me.tabControl1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.tabControl1.SuspendLayout()
+        Me.tabControlPanel1.SuspendLayout()
+        CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.ToolStrip3.SuspendLayout()
+        Me.Panel2.SuspendLayout()
+        Me.Panel3.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'ComboBox14
+        '
+        Me.ComboBox14.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBox14.FormattingEnabled = True
+        Me.ComboBox14.Items.AddRange(New Object() {"2 in 1 code", "2 in 1 name"})
+        Me.ComboBox14.Location = New System.Drawing.Point(28, 7)
+        Me.ComboBox14.Name = "ComboBox14"
+        Me.ComboBox14.Size = New System.Drawing.Size(137, 21)
+        Me.ComboBox14.TabIndex = 24
+        '
+        'TextBox33
+        '
+        Me.TextBox33.Location = New System.Drawing.Point(173, 7)
+        Me.TextBox33.MaxLength = 30
+        Me.TextBox33.Name = "TextBox33"
+        Me.TextBox33.Size = New System.Drawing.Size(181, 20)
+        Me.TextBox33.TabIndex = 25
+        '
+        'ListView1
+        '
+        Me.ListView1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ListView1.ForeColor = System.Drawing.Color.Black
+        Me.ListView1.FullRowSelect = True
+        Me.ListView1.Location = New System.Drawing.Point(0, 434)
+        Me.ListView1.MultiSelect = False
+        Me.ListView1.Name = "ListView1"
+        Me.ListView1.Size = New System.Drawing.Size(946, 6)
+        Me.ListView1.TabIndex = 14
+        Me.ListView1.UseCompatibleStateImageBehavior = False
+        Me.ListView1.View = System.Windows.Forms.View.Details
+        '
+        'Panel5
+        '
+        Me.Panel5.Controls.Add(Me.Panel4)
+        Me.Panel5.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel5.Location = New System.Drawing.Point(0, 411)
+        Me.Panel5.Name = "Panel5"
+        Me.Panel5.Size = New System.Drawing.Size(946, 23)
+        Me.Panel5.TabIndex = 307
+        '
+        'Panel4
+        '
+        Me.Panel4.BackgroundImage = CType(resources.GetObject("Panel4.BackgroundImage"), System.Drawing.Image)
+        Me.Panel4.Controls.Add(Me.Label155)
+        Me.Panel4.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel4.Location = New System.Drawing.Point(0, 0)
+        Me.Panel4.Name = "Panel4"
+        Me.Panel4.Size = New System.Drawing.Size(946, 23)
+        Me.Panel4.TabIndex = 73
+        '
+        'Label155
+        '
+        Me.Label155.BackColor = System.Drawing.Color.Transparent
+        Me.Label155.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Label155.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label155.ForeColor = System.Drawing.SystemColors.HotTrack
+        Me.Label155.Location = New System.Drawing.Point(0, 0)
+        Me.Label155.Name = "Label155"
+        Me.Label155.Size = New System.Drawing.Size(946, 23)
+        Me.Label155.TabIndex = 7
+        Me.Label155.Text = "List Of Data [2 in 1]"
+        Me.Label155.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'Panel1
+        '
+        Me.Panel1.AutoScroll = True
+        Me.Panel1.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
+        Me.Panel1.BackColor = System.Drawing.Color.LightCyan
+        Me.Panel1.BackgroundImage = CType(resources.GetObject("Panel1.BackgroundImage"), System.Drawing.Image)
+        Me.Panel1.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.Panel1.Controls.Add(Me.tabControl1)
+        Me.Panel1.Controls.Add(Me.simpan)
+        Me.Panel1.Controls.Add(Me.batal)
+        Me.Panel1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Panel1.Location = New System.Drawing.Point(0, 0)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(946, 411)
+        Me.Panel1.TabIndex = 305
+        '
+        'tabControl1
+        '
+        Me.tabControl1.BackColor = System.Drawing.Color.White
+        Me.tabControl1.CanReorderTabs = True
+        Me.tabControl1.Controls.Add(Me.tabControlPanel1)
+        Me.tabControl1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.tabControl1.ForeColor = System.Drawing.Color.Black
+        Me.tabControl1.Location = New System.Drawing.Point(0, 0)
+        Me.tabControl1.Name = "tabControl1"
+        Me.tabControl1.SelectedTabFont = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold)
+        Me.tabControl1.SelectedTabIndex = 0
+        Me.tabControl1.Size = New System.Drawing.Size(946, 375)
+        Me.tabControl1.TabIndex = 335
+        Me.tabControl1.TabLayoutType = DevComponents.DotNetBar.eTabLayoutType.FixedWithNavigationBox
+        Me.tabControl1.Tabs.Add(Me.tabItem1)
+        '
+        'tabControlPanel1
+        '
+        Me.tabControlPanel1.Controls.Add(Me.Label13)
+        Me.tabControlPanel1.Controls.Add(Me.DateTimePicker2)
+        Me.tabControlPanel1.Controls.Add(Me.simpan_gambar1)
+        Me.tabControlPanel1.Controls.Add(Me.ambil_foto)
+        Me.tabControlPanel1.Controls.Add(Me.PictureBox1)
+        Me.tabControlPanel1.Controls.Add(Me.TextBox7)
+        Me.tabControlPanel1.Controls.Add(Me.ComboBox5)
+        Me.tabControlPanel1.Controls.Add(Me.TextBox6)
+        Me.tabControlPanel1.Controls.Add(Me.Label12)
+        Me.tabControlPanel1.Controls.Add(Me.Button5)
+        Me.tabControlPanel1.Controls.Add(Me.Button4)
+        Me.tabControlPanel1.Controls.Add(Me.Button3)
+        Me.tabControlPanel1.Controls.Add(Me.Button2)
+        Me.tabControlPanel1.Controls.Add(Me.ComboBox4)
+        Me.tabControlPanel1.Controls.Add(Me.ComboBox3)
+        Me.tabControlPanel1.Controls.Add(Me.ComboBox2)
+        Me.tabControlPanel1.Controls.Add(Me.ComboBox1)
+        Me.tabControlPanel1.Controls.Add(Me.TextBox5)
+        Me.tabControlPanel1.Controls.Add(Me.DateTimePicker1)
+        Me.tabControlPanel1.Controls.Add(Me.TextBox4)
+        Me.tabControlPanel1.Controls.Add(Me.TextBox3)
+        Me.tabControlPanel1.Controls.Add(Me.Label11)
+        Me.tabControlPanel1.Controls.Add(Me.Label10)
+        Me.tabControlPanel1.Controls.Add(Me.Label9)
+        Me.tabControlPanel1.Controls.Add(Me.Label8)
+        Me.tabControlPanel1.Controls.Add(Me.Label6)
+        Me.tabControlPanel1.Controls.Add(Me.Label5)
+        Me.tabControlPanel1.Controls.Add(Me.Label4)
+        Me.tabControlPanel1.Controls.Add(Me.Label3)
+        Me.tabControlPanel1.Controls.Add(Me.Label1)
+        Me.tabControlPanel1.Controls.Add(Me.Label7)
+        Me.tabControlPanel1.Controls.Add(Me.TextBox2)
+        Me.tabControlPanel1.Controls.Add(Me.Label2)
+        Me.tabControlPanel1.Controls.Add(Me.TextBox1)
+        Me.tabControlPanel1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.tabControlPanel1.Location = New System.Drawing.Point(0, 26)
+        Me.tabControlPanel1.Name = "tabControlPanel1"
+        Me.tabControlPanel1.Padding = New System.Windows.Forms.Padding(1)
+        Me.tabControlPanel1.Size = New System.Drawing.Size(946, 349)
+        Me.tabControlPanel1.Style.BackColor1.Color = System.Drawing.Color.FromArgb(CType(CType(142, Byte), Integer), CType(CType(179, Byte), Integer), CType(CType(231, Byte), Integer))
+        Me.tabControlPanel1.Style.BackColor2.Color = System.Drawing.Color.FromArgb(CType(CType(223, Byte), Integer), CType(CType(237, Byte), Integer), CType(CType(254, Byte), Integer))
+        Me.tabControlPanel1.Style.Border = DevComponents.DotNetBar.eBorderType.SingleLine
+        Me.tabControlPanel1.Style.BorderColor.Color = System.Drawing.Color.FromArgb(CType(CType(59, Byte), Integer), CType(CType(97, Byte), Integer), CType(CType(156, Byte), Integer))
+        Me.tabControlPanel1.Style.BorderSide = CType(((DevComponents.DotNetBar.eBorderSide.Left Or DevComponents.DotNetBar.eBorderSide.Right) _
+                    Or DevComponents.DotNetBar.eBorderSide.Bottom), DevComponents.DotNetBar.eBorderSide)
+        Me.tabControlPanel1.Style.GradientAngle = 90
+        Me.tabControlPanel1.TabIndex = 1
+        Me.tabControlPanel1.TabItem = Me.tabItem1
+        '
+        'Label13
+        '
+        Me.Label13.AutoSize = True
+        Me.Label13.BackColor = System.Drawing.Color.Transparent
+        Me.Label13.ForeColor = System.Drawing.Color.Black
+        Me.Label13.Location = New System.Drawing.Point(28, 322)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Size = New System.Drawing.Size(89, 13)
+        Me.Label13.TabIndex = 372
+        Me.Label13.Text = "Registration Date"
+        '
+        'DateTimePicker2
+        '
+        Me.DateTimePicker2.Location = New System.Drawing.Point(131, 322)
+        Me.DateTimePicker2.Name = "DateTimePicker2"
+        Me.DateTimePicker2.Size = New System.Drawing.Size(121, 20)
+        Me.DateTimePicker2.TabIndex = 371
+        '
+        'simpan_gambar1
+        '
+        Me.simpan_gambar1.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.simpan_gambar1.ColorTable = DevComponents.DotNetBar.eButtonColor.BlueOrb
+        Me.simpan_gambar1.Image = CType(resources.GetObject("simpan_gambar1.Image"), System.Drawing.Image)
+        Me.simpan_gambar1.Location = New System.Drawing.Point(771, 5)
+        Me.simpan_gambar1.Name = "simpan_gambar1"
+        Me.simpan_gambar1.Size = New System.Drawing.Size(24, 24)
+        Me.simpan_gambar1.TabIndex = 370
+        Me.simpan_gambar1.Text = "<div align=""center""></div>"
+        '
+        'ambil_foto
+        '
+        Me.ambil_foto.Image = CType(resources.GetObject("ambil_foto.Image"), System.Drawing.Image)
+        Me.ambil_foto.Location = New System.Drawing.Point(453, 4)
+        Me.ambil_foto.Name = "ambil_foto"
+        Me.ambil_foto.Size = New System.Drawing.Size(26, 25)
+        Me.ambil_foto.TabIndex = 369
+        Me.ambil_foto.UseVisualStyleBackColor = True
+        '
+        'PictureBox1
+        '
+        Me.PictureBox1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.PictureBox1.Location = New System.Drawing.Point(453, 4)
+        Me.PictureBox1.Name = "PictureBox1"
+        Me.PictureBox1.Size = New System.Drawing.Size(342, 195)
+        Me.PictureBox1.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
+        Me.PictureBox1.TabIndex = 368
+        Me.PictureBox1.TabStop = False
+        '
+        'TextBox7
+        '
+        Me.TextBox7.Location = New System.Drawing.Point(131, 296)
+        Me.TextBox7.MaxLength = 100
+        Me.TextBox7.Name = "TextBox7"
+        Me.TextBox7.Size = New System.Drawing.Size(386, 20)
+        Me.TextBox7.TabIndex = 367
+        '
+        'ComboBox5
+        '
+        Me.ComboBox5.FormattingEnabled = True
+        Me.ComboBox5.Items.AddRange(New Object() {"Kawin", "Belum Kawin"})
+        Me.ComboBox5.Location = New System.Drawing.Point(131, 267)
+        Me.ComboBox5.MaxLength = 50
+        Me.ComboBox5.Name = "ComboBox5"
+        Me.ComboBox5.Size = New System.Drawing.Size(121, 21)
+        Me.ComboBox5.TabIndex = 366
+        Me.ComboBox5.Text = "Kawin"
+        '
+        'TextBox6
+        '
+        Me.TextBox6.Location = New System.Drawing.Point(131, 241)
+        Me.TextBox6.MaxLength = 50
+        Me.TextBox6.Name = "TextBox6"
+        Me.TextBox6.Size = New System.Drawing.Size(240, 20)
+        Me.TextBox6.TabIndex = 365
+        '
+        'Label12
+        '
+        Me.Label12.AutoSize = True
+        Me.Label12.BackColor = System.Drawing.Color.Transparent
+        Me.Label12.ForeColor = System.Drawing.Color.Black
+        Me.Label12.Location = New System.Drawing.Point(71, 133)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(44, 13)
+        Me.Label12.TabIndex = 364
+        Me.Label12.Text = "Provinsi"
+        '
+        'Button5
+        '
+        Me.Button5.Location = New System.Drawing.Point(332, 214)
+        Me.Button5.Name = "Button5"
+        Me.Button5.Size = New System.Drawing.Size(21, 21)
+        Me.Button5.TabIndex = 363
+        Me.Button5.Text = "..."
+        Me.Button5.UseVisualStyleBackColor = True
+        '
+        'Button4
+        '
+        Me.Button4.Location = New System.Drawing.Point(332, 187)
+        Me.Button4.Name = "Button4"
+        Me.Button4.Size = New System.Drawing.Size(21, 21)
+        Me.Button4.TabIndex = 361
+        Me.Button4.Text = "..."
+        Me.Button4.UseVisualStyleBackColor = True
+        '
+        'Button3
+        '
+        Me.Button3.Location = New System.Drawing.Point(332, 160)
+        Me.Button3.Name = "Button3"
+        Me.Button3.Size = New System.Drawing.Size(21, 21)
+        Me.Button3.TabIndex = 359
+        Me.Button3.Text = "..."
+        Me.Button3.UseVisualStyleBackColor = True
+        '
+        'Button2
+        '
+        Me.Button2.Location = New System.Drawing.Point(332, 133)
+        Me.Button2.Name = "Button2"
+        Me.Button2.Size = New System.Drawing.Size(21, 21)
+        Me.Button2.TabIndex = 357
+        Me.Button2.Text = "..."
+        Me.Button2.UseVisualStyleBackColor = True
+        '
+        'ComboBox4
+        '
+        Me.ComboBox4.FormattingEnabled = True
+        Me.ComboBox4.Location = New System.Drawing.Point(131, 214)
+        Me.ComboBox4.MaxLength = 50
+        Me.ComboBox4.Name = "ComboBox4"
+        Me.ComboBox4.Size = New System.Drawing.Size(195, 21)
+        Me.ComboBox4.TabIndex = 362
+        '
+        'ComboBox3
+        '
+        Me.ComboBox3.FormattingEnabled = True
+        Me.ComboBox3.Location = New System.Drawing.Point(131, 187)
+        Me.ComboBox3.MaxLength = 50
+        Me.ComboBox3.Name = "ComboBox3"
+        Me.ComboBox3.Size = New System.Drawing.Size(195, 21)
+        Me.ComboBox3.TabIndex = 360
+        '
+        'ComboBox2
+        '
+        Me.ComboBox2.FormattingEnabled = True
+        Me.ComboBox2.Location = New System.Drawing.Point(131, 160)
+        Me.ComboBox2.MaxLength = 50
+        Me.ComboBox2.Name = "ComboBox2"
+        Me.ComboBox2.Size = New System.Drawing.Size(195, 21)
+        Me.ComboBox2.TabIndex = 358
+        '
+        'ComboBox1
+        '
+        Me.ComboBox1.FormattingEnabled = True
+        Me.ComboBox1.Location = New System.Drawing.Point(131, 133)
+        Me.ComboBox1.MaxLength = 50
+        Me.ComboBox1.Name = "ComboBox1"
+        Me.ComboBox1.Size = New System.Drawing.Size(195, 21)
+        Me.ComboBox1.TabIndex = 356
+        '
+        'TextBox5
+        '
+        Me.TextBox5.Location = New System.Drawing.Point(131, 108)
+        Me.TextBox5.MaxLength = 50
+        Me.TextBox5.Name = "TextBox5"
+        Me.TextBox5.Size = New System.Drawing.Size(240, 20)
+        Me.TextBox5.TabIndex = 355
+        '
+        'DateTimePicker1
+        '
+        Me.DateTimePicker1.Location = New System.Drawing.Point(258, 82)
+        Me.DateTimePicker1.Name = "DateTimePicker1"
+        Me.DateTimePicker1.Size = New System.Drawing.Size(113, 20)
+        Me.DateTimePicker1.TabIndex = 354
+        '
+        'TextBox4
+        '
+        Me.TextBox4.Location = New System.Drawing.Point(131, 82)
+        Me.TextBox4.MaxLength = 30
+        Me.TextBox4.Name = "TextBox4"
+        Me.TextBox4.Size = New System.Drawing.Size(121, 20)
+        Me.TextBox4.TabIndex = 353
+        '
+        'TextBox3
+        '
+        Me.TextBox3.Location = New System.Drawing.Point(131, 56)
+        Me.TextBox3.MaxLength = 30
+        Me.TextBox3.Name = "TextBox3"
+        Me.TextBox3.Size = New System.Drawing.Size(195, 20)
+        Me.TextBox3.TabIndex = 352
+        '
+        'Label11
+        '
+        Me.Label11.AutoSize = True
+        Me.Label11.BackColor = System.Drawing.Color.Transparent
+        Me.Label11.ForeColor = System.Drawing.Color.Black
+        Me.Label11.Location = New System.Drawing.Point(55, 296)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(62, 13)
+        Me.Label11.TabIndex = 351
+        Me.Label11.Text = "Keterangan"
+        '
+        'Label10
+        '
+        Me.Label10.AutoSize = True
+        Me.Label10.BackColor = System.Drawing.Color.Transparent
+        Me.Label10.ForeColor = System.Drawing.Color.Black
+        Me.Label10.Location = New System.Drawing.Point(22, 267)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(95, 13)
+        Me.Label10.TabIndex = 350
+        Me.Label10.Text = "Status perkawinan"
+        '
+        'Label9
+        '
+        Me.Label9.AutoSize = True
+        Me.Label9.BackColor = System.Drawing.Color.Transparent
+        Me.Label9.ForeColor = System.Drawing.Color.Black
+        Me.Label9.Location = New System.Drawing.Point(56, 239)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(59, 13)
+        Me.Label9.TabIndex = 349
+        Me.Label9.Text = "No Tlp/HP"
+        '
+        'Label8
+        '
+        Me.Label8.AutoSize = True
+        Me.Label8.BackColor = System.Drawing.Color.Transparent
+        Me.Label8.ForeColor = System.Drawing.Color.Black
+        Me.Label8.Location = New System.Drawing.Point(83, 212)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(32, 13)
+        Me.Label8.TabIndex = 348
+        Me.Label8.Text = "Desa"
+        '
+        'Label6
+        '
+        Me.Label6.AutoSize = True
+        Me.Label6.BackColor = System.Drawing.Color.Transparent
+        Me.Label6.ForeColor = System.Drawing.Color.Black
+        Me.Label6.Location = New System.Drawing.Point(54, 187)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(61, 13)
+        Me.Label6.TabIndex = 347
+        Me.Label6.Text = "Kecamatan"
+        '
+        'Label5
+        '
+        Me.Label5.AutoSize = True
+        Me.Label5.BackColor = System.Drawing.Color.Transparent
+        Me.Label5.ForeColor = System.Drawing.Color.Black
+        Me.Label5.Location = New System.Drawing.Point(56, 160)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(59, 13)
+        Me.Label5.TabIndex = 346
+        Me.Label5.Text = "Kabupaten"
+        '
+        'Label4
+        '
+        Me.Label4.AutoSize = True
+        Me.Label4.BackColor = System.Drawing.Color.Transparent
+        Me.Label4.ForeColor = System.Drawing.Color.Black
+        Me.Label4.Location = New System.Drawing.Point(78, 107)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(39, 13)
+        Me.Label4.TabIndex = 345
+        Me.Label4.Text = "Alamat"
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.BackColor = System.Drawing.Color.Transparent
+        Me.Label3.ForeColor = System.Drawing.Color.Black
+        Me.Label3.Location = New System.Drawing.Point(4, 82)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(113, 13)
+        Me.Label3.TabIndex = 344
+        Me.Label3.Text = "Tempat/Tanggal Lahir"
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.BackColor = System.Drawing.Color.Transparent
+        Me.Label1.ForeColor = System.Drawing.Color.Black
+        Me.Label1.Location = New System.Drawing.Point(84, 56)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(31, 13)
+        Me.Label1.TabIndex = 343
+        Me.Label1.Text = "N I K"
+        '
+        'Label7
+        '
+        Me.Label7.AutoSize = True
+        Me.Label7.BackColor = System.Drawing.Color.Transparent
+        Me.Label7.ForeColor = System.Drawing.Color.Black
+        Me.Label7.Location = New System.Drawing.Point(56, 4)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(61, 13)
+        Me.Label7.TabIndex = 342
+        Me.Label7.Text = "2 in 1 Code"
+        '
+        'TextBox2
+        '
+        Me.TextBox2.Location = New System.Drawing.Point(131, 30)
+        Me.TextBox2.MaxLength = 50
+        Me.TextBox2.Name = "TextBox2"
+        Me.TextBox2.Size = New System.Drawing.Size(240, 20)
+        Me.TextBox2.TabIndex = 11
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.BackColor = System.Drawing.Color.Transparent
+        Me.Label2.ForeColor = System.Drawing.Color.Black
+        Me.Label2.Location = New System.Drawing.Point(53, 30)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(64, 13)
+        Me.Label2.TabIndex = 335
+        Me.Label2.Text = "2 in 1 Name"
+        '
+        'TextBox1
+        '
+        Me.TextBox1.Location = New System.Drawing.Point(131, 4)
+        Me.TextBox1.MaxLength = 5
+        Me.TextBox1.Name = "TextBox1"
+        Me.TextBox1.Size = New System.Drawing.Size(74, 20)
+        Me.TextBox1.TabIndex = 10
+        '
+        'tabItem1
+        '
+        Me.tabItem1.AttachedControl = Me.tabControlPanel1
+        Me.tabItem1.Name = "tabItem1"
+        Me.tabItem1.Text = "2 in 1"
+        '
+        'simpan
+        '
+        Me.simpan.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.simpan.ColorTable = DevComponents.DotNetBar.eButtonColor.BlueOrb
+        Me.simpan.Image = CType(resources.GetObject("simpan.Image"), System.Drawing.Image)
+        Me.simpan.Location = New System.Drawing.Point(13, 381)
+        Me.simpan.Name = "simpan"
+        Me.simpan.Size = New System.Drawing.Size(72, 24)
+        Me.simpan.TabIndex = 12
+        Me.simpan.Text = "<div align=""center"">Save</div>"
+        '
+        'batal
+        '
+        Me.batal.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.batal.ColorTable = DevComponents.DotNetBar.eButtonColor.BlueOrb
+        Me.batal.Image = CType(resources.GetObject("batal.Image"), System.Drawing.Image)
+        Me.batal.ImageFixedSize = New System.Drawing.Size(20, 20)
+        Me.batal.Location = New System.Drawing.Point(91, 381)
+        Me.batal.Name = "batal"
+        Me.batal.Size = New System.Drawing.Size(72, 24)
+        Me.batal.TabIndex = 13
+        Me.batal.Text = "<div align=""center"">Cancel</div>"
+        '
+        'ToolStrip3
+        '
+        Me.ToolStrip3.AutoSize = False
+        Me.ToolStrip3.BackgroundImage = CType(resources.GetObject("ToolStrip3.BackgroundImage"), System.Drawing.Image)
+        Me.ToolStrip3.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.ToolStrip3.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripLabel2, Me.ToolStripSeparator4, Me.first1, Me.previous1, Me.ToolStripSeparator2, Me.ToolStripLabel4, Me.ToolStripSeparator3, Me.next1, Me.last1, Me.ToolStripSeparator1, Me.ToolStripButton2})
+        Me.ToolStrip3.LayoutStyle = System.Windows.Forms.ToolStripLayoutStyle.Flow
+        Me.ToolStrip3.Location = New System.Drawing.Point(0, 440)
+        Me.ToolStrip3.Name = "ToolStrip3"
+        Me.ToolStrip3.Size = New System.Drawing.Size(946, 23)
+        Me.ToolStrip3.TabIndex = 15
+        Me.ToolStrip3.Text = "ToolStrip3"
+        '
+        'ToolStripLabel2
+        '
+        Me.ToolStripLabel2.ForeColor = System.Drawing.SystemColors.HotTrack
+        Me.ToolStripLabel2.Name = "ToolStripLabel2"
+        Me.ToolStripLabel2.Size = New System.Drawing.Size(50, 15)
+        Me.ToolStripLabel2.Text = "Record :"
+        '
+        'ToolStripSeparator4
+        '
+        Me.ToolStripSeparator4.Name = "ToolStripSeparator4"
+        Me.ToolStripSeparator4.Size = New System.Drawing.Size(6, 23)
+        '
+        'first1
+        '
+        Me.first1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.first1.Image = CType(resources.GetObject("first1.Image"), System.Drawing.Image)
+        Me.first1.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.first1.Name = "first1"
+        Me.first1.Size = New System.Drawing.Size(23, 20)
+        Me.first1.Text = "Awal"
+        '
+        'previous1
+        '
+        Me.previous1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.previous1.Image = CType(resources.GetObject("previous1.Image"), System.Drawing.Image)
+        Me.previous1.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.previous1.Name = "previous1"
+        Me.previous1.Size = New System.Drawing.Size(23, 20)
+        Me.previous1.Text = "Sebelumnya"
+        '
+        'ToolStripSeparator2
+        '
+        Me.ToolStripSeparator2.Name = "ToolStripSeparator2"
+        Me.ToolStripSeparator2.Size = New System.Drawing.Size(6, 23)
+        '
+        'ToolStripLabel4
+        '
+        Me.ToolStripLabel4.Font = New System.Drawing.Font("Segoe UI Symbol", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ToolStripLabel4.ForeColor = System.Drawing.SystemColors.HotTrack
+        Me.ToolStripLabel4.Name = "ToolStripLabel4"
+        Me.ToolStripLabel4.Size = New System.Drawing.Size(89, 15)
+        Me.ToolStripLabel4.Text = "ToolStripLabel4"
+        '
+        'ToolStripSeparator3
+        '
+        Me.ToolStripSeparator3.Name = "ToolStripSeparator3"
+        Me.ToolStripSeparator3.Size = New System.Drawing.Size(6, 23)
+        '
+        'next1
+        '
+        Me.next1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.next1.Image = CType(resources.GetObject("next1.Image"), System.Drawing.Image)
+        Me.next1.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.next1.Name = "next1"
+        Me.next1.Size = New System.Drawing.Size(23, 20)
+        Me.next1.Text = "Selanjutnya"
+        '
+        'last1
+        '
+        Me.last1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.last1.Image = CType(resources.GetObject("last1.Image"), System.Drawing.Image)
+        Me.last1.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.last1.Name = "last1"
+        Me.last1.Size = New System.Drawing.Size(23, 20)
+        Me.last1.Text = "Akhir"
+        '
+        'ToolStripSeparator1
+        '
+        Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
+        Me.ToolStripSeparator1.Size = New System.Drawing.Size(6, 23)
+        '
+        'ToolStripButton2
+        '
+        Me.ToolStripButton2.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.ToolStripButton2.Image = CType(resources.GetObject("ToolStripButton2.Image"), System.Drawing.Image)
+        Me.ToolStripButton2.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.ToolStripButton2.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolStripButton2.Name = "ToolStripButton2"
+        Me.ToolStripButton2.Size = New System.Drawing.Size(23, 20)
+        Me.ToolStripButton2.Text = "Detail Product"
+        '
+        'Panel2
+        '
+        Me.Panel2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Panel2.Controls.Add(Me.ButtonX1)
+        Me.Panel2.Controls.Add(Me.cetak)
+        Me.Panel2.Controls.Add(Me.refresh1)
+        Me.Panel2.Controls.Add(Me.keluar)
+        Me.Panel2.Controls.Add(Me.hapus)
+        Me.Panel2.Controls.Add(Me.ubah)
+        Me.Panel2.Controls.Add(Me.tambah)
+        Me.Panel2.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel2.Location = New System.Drawing.Point(0, 463)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(946, 41)
+        Me.Panel2.TabIndex = 309
+        '
+        'ButtonX1
+        '
+        Me.ButtonX1.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.ButtonX1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ButtonX1.ColorTable = DevComponents.DotNetBar.eButtonColor.BlueOrb
+        Me.ButtonX1.Image = CType(resources.GetObject("ButtonX1.Image"), System.Drawing.Image)
+        Me.ButtonX1.Location = New System.Drawing.Point(782, 7)
+        Me.ButtonX1.Name = "ButtonX1"
+        Me.ButtonX1.Size = New System.Drawing.Size(72, 24)
+        Me.ButtonX1.TabIndex = 21
+        Me.ButtonX1.Text = "<div align=""center"">Search</div>"
+        '
+        'cetak
+        '
+        Me.cetak.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.cetak.ColorTable = DevComponents.DotNetBar.eButtonColor.BlueOrb
+        Me.cetak.Image = CType(resources.GetObject("cetak.Image"), System.Drawing.Image)
+        Me.cetak.Location = New System.Drawing.Point(246, 7)
+        Me.cetak.Name = "cetak"
+        Me.cetak.Size = New System.Drawing.Size(72, 24)
+        Me.cetak.TabIndex = 19
+        Me.cetak.Text = "<div align=""center"">Print </div>"
+        '
+        'refresh1
+        '
+        Me.refresh1.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.refresh1.ColorTable = DevComponents.DotNetBar.eButtonColor.BlueOrb
+        Me.refresh1.Image = CType(resources.GetObject("refresh1.Image"), System.Drawing.Image)
+        Me.refresh1.Location = New System.Drawing.Point(324, 7)
+        Me.refresh1.Name = "refresh1"
+        Me.refresh1.Size = New System.Drawing.Size(72, 24)
+        Me.refresh1.TabIndex = 20
+        Me.refresh1.Text = "<div align=""center"">Refresh</div>"
+        '
+        'keluar
+        '
+        Me.keluar.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.keluar.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.keluar.ColorTable = DevComponents.DotNetBar.eButtonColor.BlueOrb
+        Me.keluar.Image = CType(resources.GetObject("keluar.Image"), System.Drawing.Image)
+        Me.keluar.ImageFixedSize = New System.Drawing.Size(20, 20)
+        Me.keluar.Location = New System.Drawing.Point(860, 7)
+        Me.keluar.Name = "keluar"
+        Me.keluar.Size = New System.Drawing.Size(72, 24)
+        Me.keluar.TabIndex = 22
+        Me.keluar.Text = "<div align=""center"">Exit</div>"
+        '
+        'hapus
+        '
+        Me.hapus.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.hapus.ColorTable = DevComponents.DotNetBar.eButtonColor.BlueOrb
+        Me.hapus.Image = CType(resources.GetObject("hapus.Image"), System.Drawing.Image)
+        Me.hapus.Location = New System.Drawing.Point(168, 7)
+        Me.hapus.Name = "hapus"
+        Me.hapus.Size = New System.Drawing.Size(72, 24)
+        Me.hapus.TabIndex = 18
+        Me.hapus.Text = "<div align=""center"">Delete</div>"
+        '
+        'ubah
+        '
+        Me.ubah.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.ubah.ColorTable = DevComponents.DotNetBar.eButtonColor.BlueOrb
+        Me.ubah.Image = CType(resources.GetObject("ubah.Image"), System.Drawing.Image)
+        Me.ubah.Location = New System.Drawing.Point(90, 7)
+        Me.ubah.Name = "ubah"
+        Me.ubah.Size = New System.Drawing.Size(72, 24)
+        Me.ubah.TabIndex = 17
+        Me.ubah.Text = "<div align=""center"">Edit</div>"
+        '
+        'tambah
+        '
+        Me.tambah.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.tambah.ColorTable = DevComponents.DotNetBar.eButtonColor.BlueOrb
+        Me.tambah.Image = CType(resources.GetObject("tambah.Image"), System.Drawing.Image)
+        Me.tambah.Location = New System.Drawing.Point(12, 7)
+        Me.tambah.Name = "tambah"
+        Me.tambah.Size = New System.Drawing.Size(72, 24)
+        Me.tambah.TabIndex = 16
+        Me.tambah.Text = "<div align=""center"">Add</div>"
+        '
+        'Cari
+        '
+        Me.Cari.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.Cari.ColorTable = DevComponents.DotNetBar.eButtonColor.BlueOrb
+        Me.Cari.Image = CType(resources.GetObject("Cari.Image"), System.Drawing.Image)
+        Me.Cari.Location = New System.Drawing.Point(360, 8)
+        Me.Cari.Name = "Cari"
+        Me.Cari.Size = New System.Drawing.Size(68, 20)
+        Me.Cari.TabIndex = 26
+        Me.Cari.Text = "Search"
+        '
+        'Panel3
+        '
+        Me.Panel3.Controls.Add(Me.Cari)
+        Me.Panel3.Controls.Add(Me.Button1)
+        Me.Panel3.Controls.Add(Me.TextBox33)
+        Me.Panel3.Controls.Add(Me.ComboBox14)
+        Me.Panel3.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel3.Location = New System.Drawing.Point(0, 504)
+        Me.Panel3.Name = "Panel3"
+        Me.Panel3.Size = New System.Drawing.Size(946, 35)
+        Me.Panel3.TabIndex = 310
+        '
+        'Button1
+        '
+        Me.Button1.Image = CType(resources.GetObject("Button1.Image"), System.Drawing.Image)
+        Me.Button1.Location = New System.Drawing.Point(5, 7)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Size = New System.Drawing.Size(19, 19)
+        Me.Button1.TabIndex = 23
+        Me.Button1.TextAlign = System.Drawing.ContentAlignment.TopLeft
+        Me.Button1.UseVisualStyleBackColor = True
+        '
+        'OpenFileDialog1
+        '
+        Me.OpenFileDialog1.FileName = "OpenFileDialog1"
+        '
+        'sales_twoinone_new
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
+        Me.ClientSize = New System.Drawing.Size(946, 539)
+        Me.Controls.Add(Me.ListView1)
+        Me.Controls.Add(Me.Panel5)
+        Me.Controls.Add(Me.Panel1)
+        Me.Controls.Add(Me.ToolStrip3)
+        Me.Controls.Add(Me.Panel2)
+        Me.Controls.Add(Me.Panel3)
+        Me.Name = "sales_twoinone_new"
+        Me.ShowIcon = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = ".: Master 2 in 1 :."
+        Me.Panel5.ResumeLayout(False)
+        Me.Panel4.ResumeLayout(False)
+        Me.Panel1.ResumeLayout(False)
+        CType(Me.tabControl1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.tabControl1.ResumeLayout(False)
+        Me.tabControlPanel1.ResumeLayout(False)
+        Me.tabControlPanel1.PerformLayout()
+        CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ToolStrip3.ResumeLayout(False)
+        Me.ToolStrip3.PerformLayout()
+        Me.Panel2.ResumeLayout(False)
+        Me.Panel3.ResumeLayout(False)
+        Me.Panel3.PerformLayout()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents ComboBox14 As System.Windows.Forms.ComboBox
+    Friend WithEvents TextBox33 As System.Windows.Forms.TextBox
+    Friend WithEvents ListView1 As System.Windows.Forms.ListView
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents Label155 As System.Windows.Forms.Label
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents ToolStrip3 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripLabel2 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents first1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents previous1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripLabel4 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents next1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents last1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents simpan As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents batal As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents Cari As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents tabControl1 As DevComponents.DotNetBar.TabControl
+    Friend WithEvents tabControlPanel1 As DevComponents.DotNetBar.TabControlPanel
+    Friend WithEvents tabItem1 As DevComponents.DotNetBar.TabItem
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents ButtonX1 As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents cetak As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents refresh1 As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents keluar As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents hapus As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents ubah As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents tambah As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents TextBox4 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents TextBox5 As System.Windows.Forms.TextBox
+    Friend WithEvents DateTimePicker1 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Button5 As System.Windows.Forms.Button
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents ComboBox4 As System.Windows.Forms.ComboBox
+    Friend WithEvents ComboBox3 As System.Windows.Forms.ComboBox
+    Friend WithEvents ComboBox2 As System.Windows.Forms.ComboBox
+    Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
+    Friend WithEvents TextBox7 As System.Windows.Forms.TextBox
+    Friend WithEvents ComboBox5 As System.Windows.Forms.ComboBox
+    Friend WithEvents TextBox6 As System.Windows.Forms.TextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents ambil_foto As System.Windows.Forms.Button
+    Friend WithEvents simpan_gambar1 As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButton2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents DateTimePicker2 As System.Windows.Forms.DateTimePicker
+End Class

@@ -1,0 +1,565 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class scheme_incentive_canvas_extra_target
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(scheme_incentive_canvas_extra_target))
+        Me.ComboBox14 = New System.Windows.Forms.ComboBox
+        Me.TextBox33 = New System.Windows.Forms.TextBox
+        Me.ListView1 = New System.Windows.Forms.ListView
+        Me.Panel5 = New System.Windows.Forms.Panel
+        Me.Panel4 = New System.Windows.Forms.Panel
+        Me.Label155 = New System.Windows.Forms.Label
+        Me.Panel1 = New System.Windows.Forms.Panel
+        Me.tabControl1 = New DevComponents.DotNetBar.TabControl
+        Me.tabControlPanel1 = New DevComponents.DotNetBar.TabControlPanel
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.Label4 = New System.Windows.Forms.Label
+        Me.TextBox4 = New System.Windows.Forms.TextBox
+        Me.Button3 = New System.Windows.Forms.Button
+        Me.ComboBox2 = New System.Windows.Forms.ComboBox
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.tabItem1 = New DevComponents.DotNetBar.TabItem(Me.components)
+        Me.simpan = New DevComponents.DotNetBar.ButtonX
+        Me.batal = New DevComponents.DotNetBar.ButtonX
+        Me.ToolStrip3 = New System.Windows.Forms.ToolStrip
+        Me.ToolStripLabel2 = New System.Windows.Forms.ToolStripLabel
+        Me.ToolStripSeparator4 = New System.Windows.Forms.ToolStripSeparator
+        Me.first1 = New System.Windows.Forms.ToolStripButton
+        Me.previous1 = New System.Windows.Forms.ToolStripButton
+        Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator
+        Me.ToolStripLabel4 = New System.Windows.Forms.ToolStripLabel
+        Me.ToolStripSeparator3 = New System.Windows.Forms.ToolStripSeparator
+        Me.next1 = New System.Windows.Forms.ToolStripButton
+        Me.last1 = New System.Windows.Forms.ToolStripButton
+        Me.Panel2 = New System.Windows.Forms.Panel
+        Me.ButtonX1 = New DevComponents.DotNetBar.ButtonX
+        Me.cetak = New DevComponents.DotNetBar.ButtonX
+        Me.refresh1 = New DevComponents.DotNetBar.ButtonX
+        Me.keluar = New DevComponents.DotNetBar.ButtonX
+        Me.hapus = New DevComponents.DotNetBar.ButtonX
+        Me.ubah = New DevComponents.DotNetBar.ButtonX
+        Me.tambah = New DevComponents.DotNetBar.ButtonX
+        Me.Cari = New DevComponents.DotNetBar.ButtonX
+        Me.Panel3 = New System.Windows.Forms.Panel
+        Me.Button1 = New System.Windows.Forms.Button
+        Me.Panel5.SuspendLayout()
+        Me.Panel4.SuspendLayout()
+        Me.Panel1.SuspendLayout()
+        CType(Me.tabControl1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.tabControl1.SuspendLayout()
+        Me.tabControlPanel1.SuspendLayout()
+        Me.ToolStrip3.SuspendLayout()
+        Me.Panel2.SuspendLayout()
+        Me.Panel3.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'ComboBox14
+        '
+        Me.ComboBox14.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBox14.FormattingEnabled = True
+        Me.ComboBox14.Items.AddRange(New Object() {"Incentive Number #"})
+        Me.ComboBox14.Location = New System.Drawing.Point(28, 7)
+        Me.ComboBox14.Name = "ComboBox14"
+        Me.ComboBox14.Size = New System.Drawing.Size(137, 21)
+        Me.ComboBox14.TabIndex = 17
+        '
+        'TextBox33
+        '
+        Me.TextBox33.Location = New System.Drawing.Point(173, 7)
+        Me.TextBox33.MaxLength = 30
+        Me.TextBox33.Name = "TextBox33"
+        Me.TextBox33.Size = New System.Drawing.Size(181, 20)
+        Me.TextBox33.TabIndex = 18
+        '
+        'ListView1
+        '
+        Me.ListView1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ListView1.ForeColor = System.Drawing.Color.Black
+        Me.ListView1.FullRowSelect = True
+        Me.ListView1.Location = New System.Drawing.Point(0, 156)
+        Me.ListView1.MultiSelect = False
+        Me.ListView1.Name = "ListView1"
+        Me.ListView1.Size = New System.Drawing.Size(946, 232)
+        Me.ListView1.TabIndex = 9
+        Me.ListView1.UseCompatibleStateImageBehavior = False
+        Me.ListView1.View = System.Windows.Forms.View.Details
+        '
+        'Panel5
+        '
+        Me.Panel5.Controls.Add(Me.Panel4)
+        Me.Panel5.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel5.Location = New System.Drawing.Point(0, 133)
+        Me.Panel5.Name = "Panel5"
+        Me.Panel5.Size = New System.Drawing.Size(946, 23)
+        Me.Panel5.TabIndex = 307
+        '
+        'Panel4
+        '
+        Me.Panel4.BackgroundImage = CType(resources.GetObject("Panel4.BackgroundImage"), System.Drawing.Image)
+        Me.Panel4.Controls.Add(Me.Label155)
+        Me.Panel4.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel4.Location = New System.Drawing.Point(0, 0)
+        Me.Panel4.Name = "Panel4"
+        Me.Panel4.Size = New System.Drawing.Size(946, 23)
+        Me.Panel4.TabIndex = 73
+        '
+        'Label155
+        '
+        Me.Label155.BackColor = System.Drawing.Color.Transparent
+        Me.Label155.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Label155.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label155.ForeColor = System.Drawing.SystemColors.HotTrack
+        Me.Label155.Location = New System.Drawing.Point(0, 0)
+        Me.Label155.Name = "Label155"
+        Me.Label155.Size = New System.Drawing.Size(946, 19)
+        Me.Label155.TabIndex = 7
+        Me.Label155.Text = "List Of Data [Schema Target Of Incentive Extra]"
+        Me.Label155.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'Panel1
+        '
+        Me.Panel1.AutoScroll = True
+        Me.Panel1.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
+        Me.Panel1.BackColor = System.Drawing.Color.LightCyan
+        Me.Panel1.BackgroundImage = CType(resources.GetObject("Panel1.BackgroundImage"), System.Drawing.Image)
+        Me.Panel1.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.Panel1.Controls.Add(Me.tabControl1)
+        Me.Panel1.Controls.Add(Me.simpan)
+        Me.Panel1.Controls.Add(Me.batal)
+        Me.Panel1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Panel1.Location = New System.Drawing.Point(0, 0)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(946, 133)
+        Me.Panel1.TabIndex = 305
+        '
+        'tabControl1
+        '
+        Me.tabControl1.BackColor = System.Drawing.Color.White
+        Me.tabControl1.CanReorderTabs = True
+        Me.tabControl1.Controls.Add(Me.tabControlPanel1)
+        Me.tabControl1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.tabControl1.ForeColor = System.Drawing.Color.Black
+        Me.tabControl1.Location = New System.Drawing.Point(0, 0)
+        Me.tabControl1.Name = "tabControl1"
+        Me.tabControl1.SelectedTabFont = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold)
+        Me.tabControl1.SelectedTabIndex = 0
+        Me.tabControl1.Size = New System.Drawing.Size(946, 96)
+        Me.tabControl1.TabIndex = 335
+        Me.tabControl1.TabLayoutType = DevComponents.DotNetBar.eTabLayoutType.FixedWithNavigationBox
+        Me.tabControl1.Tabs.Add(Me.tabItem1)
+        '
+        'tabControlPanel1
+        '
+        Me.tabControlPanel1.Controls.Add(Me.Label1)
+        Me.tabControlPanel1.Controls.Add(Me.Label4)
+        Me.tabControlPanel1.Controls.Add(Me.TextBox4)
+        Me.tabControlPanel1.Controls.Add(Me.Button3)
+        Me.tabControlPanel1.Controls.Add(Me.ComboBox2)
+        Me.tabControlPanel1.Controls.Add(Me.Label2)
+        Me.tabControlPanel1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.tabControlPanel1.Location = New System.Drawing.Point(0, 26)
+        Me.tabControlPanel1.Name = "tabControlPanel1"
+        Me.tabControlPanel1.Padding = New System.Windows.Forms.Padding(1)
+        Me.tabControlPanel1.Size = New System.Drawing.Size(946, 70)
+        Me.tabControlPanel1.Style.BackColor1.Color = System.Drawing.Color.FromArgb(CType(CType(142, Byte), Integer), CType(CType(179, Byte), Integer), CType(CType(231, Byte), Integer))
+        Me.tabControlPanel1.Style.BackColor2.Color = System.Drawing.Color.FromArgb(CType(CType(223, Byte), Integer), CType(CType(237, Byte), Integer), CType(CType(254, Byte), Integer))
+        Me.tabControlPanel1.Style.Border = DevComponents.DotNetBar.eBorderType.SingleLine
+        Me.tabControlPanel1.Style.BorderColor.Color = System.Drawing.Color.FromArgb(CType(CType(59, Byte), Integer), CType(CType(97, Byte), Integer), CType(CType(156, Byte), Integer))
+        Me.tabControlPanel1.Style.BorderSide = CType(((DevComponents.DotNetBar.eBorderSide.Left Or DevComponents.DotNetBar.eBorderSide.Right) _
+                    Or DevComponents.DotNetBar.eBorderSide.Bottom), DevComponents.DotNetBar.eBorderSide)
+        Me.tabControlPanel1.Style.GradientAngle = 90
+        Me.tabControlPanel1.TabIndex = 1
+        Me.tabControlPanel1.TabItem = Me.tabItem1
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.BackColor = System.Drawing.Color.Transparent
+        Me.Label1.ForeColor = System.Drawing.Color.Black
+        Me.Label1.Location = New System.Drawing.Point(26, 42)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(107, 13)
+        Me.Label1.TabIndex = 349
+        Me.Label1.Text = "Minimal Achievement"
+        '
+        'Label4
+        '
+        Me.Label4.AutoSize = True
+        Me.Label4.BackColor = System.Drawing.Color.Transparent
+        Me.Label4.ForeColor = System.Drawing.Color.Black
+        Me.Label4.Location = New System.Drawing.Point(139, 42)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(24, 13)
+        Me.Label4.TabIndex = 348
+        Me.Label4.Text = "Rp."
+        '
+        'TextBox4
+        '
+        Me.TextBox4.Location = New System.Drawing.Point(173, 42)
+        Me.TextBox4.MaxLength = 15
+        Me.TextBox4.Name = "TextBox4"
+        Me.TextBox4.Size = New System.Drawing.Size(134, 20)
+        Me.TextBox4.TabIndex = 6
+        Me.TextBox4.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        '
+        'Button3
+        '
+        Me.Button3.Location = New System.Drawing.Point(313, 15)
+        Me.Button3.Name = "Button3"
+        Me.Button3.Size = New System.Drawing.Size(21, 21)
+        Me.Button3.TabIndex = 2
+        Me.Button3.Text = "..."
+        Me.Button3.UseVisualStyleBackColor = True
+        '
+        'ComboBox2
+        '
+        Me.ComboBox2.FormattingEnabled = True
+        Me.ComboBox2.Location = New System.Drawing.Point(173, 15)
+        Me.ComboBox2.MaxLength = 15
+        Me.ComboBox2.Name = "ComboBox2"
+        Me.ComboBox2.Size = New System.Drawing.Size(134, 21)
+        Me.ComboBox2.TabIndex = 1
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.BackColor = System.Drawing.Color.Transparent
+        Me.Label2.ForeColor = System.Drawing.Color.Black
+        Me.Label2.Location = New System.Drawing.Point(70, 15)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(93, 13)
+        Me.Label2.TabIndex = 335
+        Me.Label2.Text = "Scheme Incentive"
+        '
+        'tabItem1
+        '
+        Me.tabItem1.AttachedControl = Me.tabControlPanel1
+        Me.tabItem1.Name = "tabItem1"
+        Me.tabItem1.Text = "Schema Target Of Incentive Extra"
+        '
+        'simpan
+        '
+        Me.simpan.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.simpan.ColorTable = DevComponents.DotNetBar.eButtonColor.BlueOrb
+        Me.simpan.Image = CType(resources.GetObject("simpan.Image"), System.Drawing.Image)
+        Me.simpan.Location = New System.Drawing.Point(13, 102)
+        Me.simpan.Name = "simpan"
+        Me.simpan.Size = New System.Drawing.Size(72, 24)
+        Me.simpan.TabIndex = 7
+        Me.simpan.Text = "<div align=""center"">Save</div>"
+        '
+        'batal
+        '
+        Me.batal.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.batal.ColorTable = DevComponents.DotNetBar.eButtonColor.BlueOrb
+        Me.batal.Image = CType(resources.GetObject("batal.Image"), System.Drawing.Image)
+        Me.batal.ImageFixedSize = New System.Drawing.Size(20, 20)
+        Me.batal.Location = New System.Drawing.Point(91, 102)
+        Me.batal.Name = "batal"
+        Me.batal.Size = New System.Drawing.Size(72, 24)
+        Me.batal.TabIndex = 8
+        Me.batal.Text = "<div align=""center"">Cancel</div>"
+        '
+        'ToolStrip3
+        '
+        Me.ToolStrip3.AutoSize = False
+        Me.ToolStrip3.BackgroundImage = CType(resources.GetObject("ToolStrip3.BackgroundImage"), System.Drawing.Image)
+        Me.ToolStrip3.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.ToolStrip3.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripLabel2, Me.ToolStripSeparator4, Me.first1, Me.previous1, Me.ToolStripSeparator2, Me.ToolStripLabel4, Me.ToolStripSeparator3, Me.next1, Me.last1})
+        Me.ToolStrip3.LayoutStyle = System.Windows.Forms.ToolStripLayoutStyle.Flow
+        Me.ToolStrip3.Location = New System.Drawing.Point(0, 388)
+        Me.ToolStrip3.Name = "ToolStrip3"
+        Me.ToolStrip3.Size = New System.Drawing.Size(946, 23)
+        Me.ToolStrip3.TabIndex = 21
+        Me.ToolStrip3.Text = "ToolStrip3"
+        '
+        'ToolStripLabel2
+        '
+        Me.ToolStripLabel2.ForeColor = System.Drawing.SystemColors.HotTrack
+        Me.ToolStripLabel2.Name = "ToolStripLabel2"
+        Me.ToolStripLabel2.Size = New System.Drawing.Size(50, 15)
+        Me.ToolStripLabel2.Text = "Record :"
+        '
+        'ToolStripSeparator4
+        '
+        Me.ToolStripSeparator4.Name = "ToolStripSeparator4"
+        Me.ToolStripSeparator4.Size = New System.Drawing.Size(6, 23)
+        '
+        'first1
+        '
+        Me.first1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.first1.Image = CType(resources.GetObject("first1.Image"), System.Drawing.Image)
+        Me.first1.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.first1.Name = "first1"
+        Me.first1.Size = New System.Drawing.Size(23, 20)
+        Me.first1.Text = "Awal"
+        '
+        'previous1
+        '
+        Me.previous1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.previous1.Image = CType(resources.GetObject("previous1.Image"), System.Drawing.Image)
+        Me.previous1.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.previous1.Name = "previous1"
+        Me.previous1.Size = New System.Drawing.Size(23, 20)
+        Me.previous1.Text = "Sebelumnya"
+        '
+        'ToolStripSeparator2
+        '
+        Me.ToolStripSeparator2.Name = "ToolStripSeparator2"
+        Me.ToolStripSeparator2.Size = New System.Drawing.Size(6, 23)
+        '
+        'ToolStripLabel4
+        '
+        Me.ToolStripLabel4.Font = New System.Drawing.Font("Segoe UI Symbol", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ToolStripLabel4.ForeColor = System.Drawing.SystemColors.HotTrack
+        Me.ToolStripLabel4.Name = "ToolStripLabel4"
+        Me.ToolStripLabel4.Size = New System.Drawing.Size(89, 15)
+        Me.ToolStripLabel4.Text = "ToolStripLabel4"
+        '
+        'ToolStripSeparator3
+        '
+        Me.ToolStripSeparator3.Name = "ToolStripSeparator3"
+        Me.ToolStripSeparator3.Size = New System.Drawing.Size(6, 23)
+        '
+        'next1
+        '
+        Me.next1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.next1.Image = CType(resources.GetObject("next1.Image"), System.Drawing.Image)
+        Me.next1.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.next1.Name = "next1"
+        Me.next1.Size = New System.Drawing.Size(23, 20)
+        Me.next1.Text = "Selanjutnya"
+        '
+        'last1
+        '
+        Me.last1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.last1.Image = CType(resources.GetObject("last1.Image"), System.Drawing.Image)
+        Me.last1.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.last1.Name = "last1"
+        Me.last1.Size = New System.Drawing.Size(23, 20)
+        Me.last1.Text = "Akhir"
+        '
+        'Panel2
+        '
+        Me.Panel2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Panel2.Controls.Add(Me.ButtonX1)
+        Me.Panel2.Controls.Add(Me.cetak)
+        Me.Panel2.Controls.Add(Me.refresh1)
+        Me.Panel2.Controls.Add(Me.keluar)
+        Me.Panel2.Controls.Add(Me.hapus)
+        Me.Panel2.Controls.Add(Me.ubah)
+        Me.Panel2.Controls.Add(Me.tambah)
+        Me.Panel2.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel2.Location = New System.Drawing.Point(0, 411)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(946, 41)
+        Me.Panel2.TabIndex = 309
+        '
+        'ButtonX1
+        '
+        Me.ButtonX1.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.ButtonX1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ButtonX1.ColorTable = DevComponents.DotNetBar.eButtonColor.BlueOrb
+        Me.ButtonX1.Image = CType(resources.GetObject("ButtonX1.Image"), System.Drawing.Image)
+        Me.ButtonX1.Location = New System.Drawing.Point(782, 9)
+        Me.ButtonX1.Name = "ButtonX1"
+        Me.ButtonX1.Size = New System.Drawing.Size(72, 24)
+        Me.ButtonX1.TabIndex = 14
+        Me.ButtonX1.Text = "<div align=""center"">Search</div>"
+        '
+        'cetak
+        '
+        Me.cetak.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.cetak.ColorTable = DevComponents.DotNetBar.eButtonColor.BlueOrb
+        Me.cetak.Image = CType(resources.GetObject("cetak.Image"), System.Drawing.Image)
+        Me.cetak.Location = New System.Drawing.Point(246, 9)
+        Me.cetak.Name = "cetak"
+        Me.cetak.Size = New System.Drawing.Size(72, 24)
+        Me.cetak.TabIndex = 12
+        Me.cetak.Text = "<div align=""center"">Print</div>"
+        '
+        'refresh1
+        '
+        Me.refresh1.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.refresh1.ColorTable = DevComponents.DotNetBar.eButtonColor.BlueOrb
+        Me.refresh1.Image = CType(resources.GetObject("refresh1.Image"), System.Drawing.Image)
+        Me.refresh1.Location = New System.Drawing.Point(324, 9)
+        Me.refresh1.Name = "refresh1"
+        Me.refresh1.Size = New System.Drawing.Size(72, 24)
+        Me.refresh1.TabIndex = 13
+        Me.refresh1.Text = "<div align=""center"">Refresh</div>"
+        '
+        'keluar
+        '
+        Me.keluar.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.keluar.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.keluar.ColorTable = DevComponents.DotNetBar.eButtonColor.BlueOrb
+        Me.keluar.Image = CType(resources.GetObject("keluar.Image"), System.Drawing.Image)
+        Me.keluar.ImageFixedSize = New System.Drawing.Size(20, 20)
+        Me.keluar.Location = New System.Drawing.Point(860, 9)
+        Me.keluar.Name = "keluar"
+        Me.keluar.Size = New System.Drawing.Size(72, 24)
+        Me.keluar.TabIndex = 15
+        Me.keluar.Text = "<div align=""center"">Exit</div>"
+        '
+        'hapus
+        '
+        Me.hapus.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.hapus.ColorTable = DevComponents.DotNetBar.eButtonColor.BlueOrb
+        Me.hapus.Image = CType(resources.GetObject("hapus.Image"), System.Drawing.Image)
+        Me.hapus.Location = New System.Drawing.Point(168, 9)
+        Me.hapus.Name = "hapus"
+        Me.hapus.Size = New System.Drawing.Size(72, 24)
+        Me.hapus.TabIndex = 11
+        Me.hapus.Text = "<div align=""center"">Delete</div>"
+        '
+        'ubah
+        '
+        Me.ubah.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.ubah.ColorTable = DevComponents.DotNetBar.eButtonColor.BlueOrb
+        Me.ubah.Image = CType(resources.GetObject("ubah.Image"), System.Drawing.Image)
+        Me.ubah.Location = New System.Drawing.Point(90, 9)
+        Me.ubah.Name = "ubah"
+        Me.ubah.Size = New System.Drawing.Size(72, 24)
+        Me.ubah.TabIndex = 10
+        Me.ubah.Text = "<div align=""center"">Edit</div>"
+        '
+        'tambah
+        '
+        Me.tambah.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.tambah.ColorTable = DevComponents.DotNetBar.eButtonColor.BlueOrb
+        Me.tambah.Image = CType(resources.GetObject("tambah.Image"), System.Drawing.Image)
+        Me.tambah.Location = New System.Drawing.Point(12, 9)
+        Me.tambah.Name = "tambah"
+        Me.tambah.Size = New System.Drawing.Size(72, 24)
+        Me.tambah.TabIndex = 9
+        Me.tambah.Text = "<div align=""center"">Add</div>"
+        '
+        'Cari
+        '
+        Me.Cari.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.Cari.ColorTable = DevComponents.DotNetBar.eButtonColor.BlueOrb
+        Me.Cari.Image = CType(resources.GetObject("Cari.Image"), System.Drawing.Image)
+        Me.Cari.Location = New System.Drawing.Point(360, 7)
+        Me.Cari.Name = "Cari"
+        Me.Cari.Size = New System.Drawing.Size(64, 20)
+        Me.Cari.TabIndex = 19
+        Me.Cari.Text = "<div align=""center"">Search</div>"
+        '
+        'Panel3
+        '
+        Me.Panel3.Controls.Add(Me.Cari)
+        Me.Panel3.Controls.Add(Me.Button1)
+        Me.Panel3.Controls.Add(Me.TextBox33)
+        Me.Panel3.Controls.Add(Me.ComboBox14)
+        Me.Panel3.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel3.Location = New System.Drawing.Point(0, 452)
+        Me.Panel3.Name = "Panel3"
+        Me.Panel3.Size = New System.Drawing.Size(946, 35)
+        Me.Panel3.TabIndex = 310
+        '
+        'Button1
+        '
+        Me.Button1.Image = CType(resources.GetObject("Button1.Image"), System.Drawing.Image)
+        Me.Button1.Location = New System.Drawing.Point(5, 7)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Size = New System.Drawing.Size(19, 19)
+        Me.Button1.TabIndex = 16
+        Me.Button1.TextAlign = System.Drawing.ContentAlignment.TopLeft
+        Me.Button1.UseVisualStyleBackColor = True
+        '
+        'scheme_incentive_canvas_extra_target
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
+        Me.ClientSize = New System.Drawing.Size(946, 487)
+        Me.Controls.Add(Me.ListView1)
+        Me.Controls.Add(Me.Panel5)
+        Me.Controls.Add(Me.Panel1)
+        Me.Controls.Add(Me.ToolStrip3)
+        Me.Controls.Add(Me.Panel2)
+        Me.Controls.Add(Me.Panel3)
+        Me.Name = "scheme_incentive_canvas_extra_target"
+        Me.ShowIcon = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Tag = "1|1|1|1|1"
+        Me.Text = ".: Schema Target Of Incentive Extra :."
+        Me.Panel5.ResumeLayout(False)
+        Me.Panel4.ResumeLayout(False)
+        Me.Panel1.ResumeLayout(False)
+        CType(Me.tabControl1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.tabControl1.ResumeLayout(False)
+        Me.tabControlPanel1.ResumeLayout(False)
+        Me.tabControlPanel1.PerformLayout()
+        Me.ToolStrip3.ResumeLayout(False)
+        Me.ToolStrip3.PerformLayout()
+        Me.Panel2.ResumeLayout(False)
+        Me.Panel3.ResumeLayout(False)
+        Me.Panel3.PerformLayout()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents ComboBox14 As System.Windows.Forms.ComboBox
+    Friend WithEvents TextBox33 As System.Windows.Forms.TextBox
+    Friend WithEvents ListView1 As System.Windows.Forms.ListView
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents Label155 As System.Windows.Forms.Label
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents ToolStrip3 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripLabel2 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents first1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents previous1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripLabel4 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents next1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents last1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents tambah As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents ubah As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents hapus As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents keluar As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents refresh1 As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents simpan As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents batal As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents Cari As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents cetak As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents tabControl1 As DevComponents.DotNetBar.TabControl
+    Friend WithEvents tabControlPanel1 As DevComponents.DotNetBar.TabControlPanel
+    Friend WithEvents tabItem1 As DevComponents.DotNetBar.TabItem
+    Friend WithEvents ButtonX1 As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents ComboBox2 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents TextBox4 As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+End Class
