@@ -1,0 +1,57 @@
+' Shared test plumbing: the CI database (.ci/run loads db/ and seeds it), the settings file the program reads
+' (vndlnx.dll, fields 0 unused | host | user | password | port), and answering MsgBoxes the code shows.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Module TestDb
+    Public ReadOnly Host As String = If(Environment.GetEnvironmentVariable("ZL_DB_HOST"), "127.0.0.1")
+    Public ReadOnly Port As String = If(Environment.GetEnvironmentVariable("ZL_DB_PORT"), "3306")
+    Public ReadOnly User As String = If(Environment.GetEnvironmentVariable("ZL_DB_USER"), "zl")
+    Public ReadOnly Pass As String = If(Environment.GetEnvironmentVariable("ZL_DB_PASS"), "zlpass")
+
+    ' writes the settings file where the program looks for it, and connects the program's module
+    Public Sub Connect()
+        For Each d In {AppDomain.CurrentDomain.BaseDirectory, Application.StartupPath}
+            IO.File.WriteAllText(IO.Path.Combine(d, "vndlnx.dll"), "x|" & Host & "|" & User & "|" & Pass & "|" & Port)
+        Next
+        ZalneLia.connect.connect_database1(Host, User, Pass, Port)
+    End Sub
+
+    Public Function Scalar(sql As String, ParamArray args() As Object) As Object
+        Using c As New MySqlConnection("server=" & Host & ";port=" & Port & ";user id=" & User & ";password=" & Pass & ";database=direct_selling;Allow Zero Datetime=True")
+            c.Open()
+            Using cmd As New MySqlCommand(sql, c)
+                For i = 0 To args.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, args(i))
+                Next
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+    Public Sub Exec(sql As String, ParamArray args() As Object)
+        Scalar(sql, args)
+    End Sub
+End Module
+
+' Answers every MessageBox the code under test shows (Mono's MessageBoxForm), and keeps their texts.
+Public NotInheritable Class MsgBoxCatcher : Implements IDisposable
+    Public ReadOnly Seen As New List(Of String)
+    Private ReadOnly _answer As DialogResult
+    Private ReadOnly _timer As New Timer() With {.Interval = 50}
+    Public Sub New(Optional answer As DialogResult = DialogResult.Yes)
+        _answer = answer : AddHandler _timer.Tick, AddressOf Tick : _timer.Start()
+    End Sub
+    Private Sub Tick(sender As Object, e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If f.GetType().FullName = "System.Windows.Forms.MessageBox+MessageBoxForm" Then
+                Dim bf = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                Seen.Add(CStr(f.GetType().GetField("msgbox_text", bf).GetValue(f)))
+                Dim btns = CType(f.GetType().GetField("msgbox_buttons", bf).GetValue(f), MessageBoxButtons)
+                f.DialogResult = If(btns = MessageBoxButtons.OK, DialogResult.OK, _answer) : f.Close()
+            End If
+        Next
+    End Sub
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _timer.Stop() : _timer.Dispose()
+    End Sub
+End Class
