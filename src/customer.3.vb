@@ -380,7 +380,7 @@ Partial Public Class customer
         Dim yearStr, dayStr, monthStr, hourStr, minStr, secStr As String
         yearStr = Year(dateInput)
         monthStr = Month(dateInput)
-        dayStr = Day(dateInput)
+        dayStr = Microsoft.VisualBasic.Day(dateInput)
         hourStr = Hour(dateInput)
         minStr = Minute(dateInput)
         secStr = Second(dateInput)

@@ -26,7 +26,7 @@ Loop1:
                     ' Day and Month are not zero-padded, and Str puts a leading space before a
                     ' non-negative number, so the space is part of the stored nomor. This nomor is
                     ' the key that links the header to its item rows.
-                    Dim nomor As String = kode_branc & "-" & Str(kode) & Day(Now) & Month(Now) & Year(Now) & TextBox1.Text
+                    Dim nomor As String = kode_branc & "-" & Str(kode) & Microsoft.VisualBasic.Day(Now) & Month(Now) & Year(Now) & TextBox1.Text
 
                     Dim command As String
                     command = "select *from entry_credit_notes where nomor = '" & MySqlHelper.EscapeString(nomor) & "' limit 1"
@@ -275,7 +275,7 @@ Val(Replace(TextBox3.Text, ".", "")) & ",nomor_sales_order = '" & MySqlHelper.Es
 
         ' This loop adds 6 minus the digit count zeros, so values below 100000 come out as six
         ' digits. The scan above reads back only the last five.
-        For x = nilai_nomor_urut To 5
+        For x As Integer = nilai_nomor_urut To 5
             temp_nomor = temp_nomor & "0"
         Next
 
@@ -309,7 +309,7 @@ Val(Replace(TextBox3.Text, ".", "")) & ",nomor_sales_order = '" & MySqlHelper.Es
         Dim detik As String
 
         bulan = Month(dateInput)
-        hari = Day(dateInput)
+        hari = Microsoft.VisualBasic.Day(dateInput)
 
         jam = Hour(dateInput)
         menit = Minute(dateInput)
@@ -377,7 +377,7 @@ Val(Replace(TextBox3.Text, ".", "")) & ",nomor_sales_order = '" & MySqlHelper.Es
     Public Function cekcredit_note_number(ByVal nilai As String) As String
         Dim temp_nilai As Integer = Len(nilai)
 
-        For x = temp_nilai To 6
+        For x As Integer = temp_nilai To 6
             nilai = "0" & nilai
         Next
 

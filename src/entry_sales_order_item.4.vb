@@ -35,7 +35,7 @@ Partial Public Class entry_sales_order_item
                     ' Str puts a leading space before a non-negative number. The date and time
                     ' parts are not zero-padded. The loop draws a new random number until no
                     ' entry_sales_order row has this nomor.
-                    nomor = kode_branc & "-" & Str(bilR) & Day(Now) & Month(Now) & Year(Now) & Hour(Now) & Minute(Now) & Second(Now) & TextBox1.Text
+                    nomor = kode_branc & "-" & Str(bilR) & Microsoft.VisualBasic.Day(Now) & Month(Now) & Year(Now) & Hour(Now) & Minute(Now) & Second(Now) & TextBox1.Text
                     sql = "select *from entry_sales_order where nomor = '" & MySqlHelper.EscapeString(nomor) & "' limit 1"
                 Loop Until execute_commandsql(sql, "count", "") = 0
 

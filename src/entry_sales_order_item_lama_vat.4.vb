@@ -25,13 +25,13 @@ generate_nomor:
                     ' starts with a space. Day and month are not padded, so day 1 of month 12 and
                     ' day 11 of month 2 both give "112". A new random number is drawn until no
                     ' header row has the key.
-                    Dim query As String = "select *from entry_sales_order where nomor = '" & Str(nomor) & Day(Now) & Month(Now) & Year(Now) & MySqlHelper.EscapeString(TextBox1.Text) & "' limit 1"
+                    Dim query As String = "select *from entry_sales_order where nomor = '" & Str(nomor) & Microsoft.VisualBasic.Day(Now) & Month(Now) & Year(Now) & MySqlHelper.EscapeString(TextBox1.Text) & "' limit 1"
                     If execute_commandsql(query, "count", "") <> 0 Then
                         GoTo generate_nomor
                     End If
                     ' diskon takes the percentage box. The dots are stripped from the net total
                     ' before Val, so "1.250.000" is stored as 1250000.
-                    Dim sql As String = "insert into entry_sales_order (nomor,no_order,deli_date,order_date,customer_code,asm_code,province_code,kabupaten_code,tm_code,db_code,twoinone_code,pd_code,status_sales_order,diskon,total) values ('" & Str(nomor) & Day(Now) & Month(Now) & Year(Now) & MySqlHelper.EscapeString(TextBox1.Text) & "','" & MySqlHelper.EscapeString(TextBox1.Text) & "','" & toSQLDate(DateTimePicker1.Value.Date) & "','" & toSQLDate(DateTimePicker2.Value.Date) & "','" & MySqlHelper.EscapeString(ComboBox1.Text) & "','" & MySqlHelper.EscapeString(ComboBox2.Text) & "','" & MySqlHelper.EscapeString(Convert.ToString(ComboBox3.Tag)) & "','" & MySqlHelper.EscapeString(Convert.ToString(ComboBox5.Tag)) & "','" & MySqlHelper.EscapeString(ComboBox6.Text) & "','" & MySqlHelper.EscapeString(ComboBox7.Text) & "','" & MySqlHelper.EscapeString(ComboBox9.Text) & "','" & MySqlHelper.EscapeString(ComboBox8.Text) & "','0'," & Val(TextBox4.Text) & "," & Val(Replace(TextBox8.Text, ".", "")) & ")"
+                    Dim sql As String = "insert into entry_sales_order (nomor,no_order,deli_date,order_date,customer_code,asm_code,province_code,kabupaten_code,tm_code,db_code,twoinone_code,pd_code,status_sales_order,diskon,total) values ('" & Str(nomor) & Microsoft.VisualBasic.Day(Now) & Month(Now) & Year(Now) & MySqlHelper.EscapeString(TextBox1.Text) & "','" & MySqlHelper.EscapeString(TextBox1.Text) & "','" & toSQLDate(DateTimePicker1.Value.Date) & "','" & toSQLDate(DateTimePicker2.Value.Date) & "','" & MySqlHelper.EscapeString(ComboBox1.Text) & "','" & MySqlHelper.EscapeString(ComboBox2.Text) & "','" & MySqlHelper.EscapeString(Convert.ToString(ComboBox3.Tag)) & "','" & MySqlHelper.EscapeString(Convert.ToString(ComboBox5.Tag)) & "','" & MySqlHelper.EscapeString(ComboBox6.Text) & "','" & MySqlHelper.EscapeString(ComboBox7.Text) & "','" & MySqlHelper.EscapeString(ComboBox9.Text) & "','" & MySqlHelper.EscapeString(ComboBox8.Text) & "','0'," & Val(TextBox4.Text) & "," & Val(Replace(TextBox8.Text, ".", "")) & ")"
                     execute_commandsql(sql, "insert", "")
 
 
@@ -52,7 +52,7 @@ generate_nomor:
                             Dim sqlCmd1 As New MySqlCommand("INSERT INTO entry_sales_order_item (nomor,no_urut,product_code,product_name,vat,quantity,unit,taxable,code_term,unit_price,total,category) VALUES (@nomor,@no_urut,@product_code,@product_name,@vat,@quantity,@unit,@taxable,@code_term,@unit_price,@total,@category)", conn)
                             ' This must build the same key as the header insert above, or the
                             ' items end up under a nomor with no header.
-                            sqlCmd1.Parameters.Add("@nomor", MySqlDbType.VarChar, 50).Value = Str(nomor) & Day(Now) & Month(Now) & Year(Now) & TextBox1.Text
+                            sqlCmd1.Parameters.Add("@nomor", MySqlDbType.VarChar, 50).Value = Str(nomor) & Microsoft.VisualBasic.Day(Now) & Month(Now) & Year(Now) & TextBox1.Text
                             ' no_urut is the list index plus one, so rows skipped above leave gaps
                             ' in the numbering.
                             sqlCmd1.Parameters.Add("@no_urut", MySqlDbType.Int16, 11).Value = i + 1
@@ -206,7 +206,7 @@ generate_nomor:
 
         Dim strYear As String = Year(dateInput)
         Dim strMonth As String = Month(dateInput)
-        Dim strDay As String = Day(dateInput)
+        Dim strDay As String = Microsoft.VisualBasic.Day(dateInput)
         Dim strHour As String = Hour(dateInput)
         Dim strMinute As String = Minute(dateInput)
         Dim strSecond As String = Second(dateInput)

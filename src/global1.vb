@@ -1959,7 +1959,7 @@ Module global1
         Dim s As String = ""
         ' x starts at the digit count and stops at 5. The loop therefore runs 6 minus the digit
         ' count times for up to five digits, and not at all for six or more.
-        For x = Len(Convert.ToString(nomor_urt)) To 5
+        For x As Integer = Len(Convert.ToString(nomor_urt)) To 5
             s = s & "0"
         Next
         Return (s & Convert.ToString(nomor_urt))

@@ -202,7 +202,7 @@ Partial Public Class incentive_bonus_2in1
     Function toSQLDate(ByVal dateInput) As Object
         Dim tahun As String = Year(CDate(dateInput))
         Dim bulan As String = Month(CDate(dateInput))
-        Dim tanggal As String = Day(CDate(dateInput))
+        Dim tanggal As String = Microsoft.VisualBasic.Day(CDate(dateInput))
         Dim jam As String = Hour(CDate(dateInput))
         Dim menit As String = Minute(CDate(dateInput))
         Dim detik As String = Second(CDate(dateInput))
@@ -252,7 +252,7 @@ Partial Public Class incentive_bonus_2in1
     Function toSQLDate2(ByVal dateInput) As Object
         Dim tahun As String = Year(CDate(dateInput))
         Dim bulan As String = Month(CDate(dateInput))
-        Dim tanggal As String = Day(CDate(dateInput))
+        Dim tanggal As String = Microsoft.VisualBasic.Day(CDate(dateInput))
         Dim jam As String = Hour(CDate(dateInput))
         Dim menit As String = Minute(CDate(dateInput))
         Dim detik As String = Second(CDate(dateInput))

@@ -188,7 +188,7 @@ Partial Public Class incentive_bonus_collector_back
         Dim myMonth, myDay, myYear As String
         myYear = Year(dateInput)
         myMonth = Month(dateInput)
-        myDay = Day(dateInput)
+        myDay = Microsoft.VisualBasic.Day(dateInput)
         myTime = Hour(dateInput)
         Dim myMinute As String = Minute(dateInput)
         Dim mySecond As String = Second(dateInput)
@@ -231,7 +231,7 @@ Partial Public Class incentive_bonus_collector_back
         Dim myMonth, myDay, myYear As String
         myYear = Year(dateInput)
         myMonth = Month(dateInput)
-        myDay = Day(dateInput)
+        myDay = Microsoft.VisualBasic.Day(dateInput)
         myTime = Hour(dateInput)
         Dim myMinute As String = Minute(dateInput)
         Dim mySecond As String = Second(dateInput)

@@ -1642,7 +1642,7 @@ Public Class incentive_bonus_coordinator
 
         y = Year(CDate(dateInput))
         m = Month(CDate(dateInput))
-        d = Day(CDate(dateInput))
+        d = Microsoft.VisualBasic.Day(CDate(dateInput))
 
         h = Hour(CDate(dateInput))
         n = Minute(CDate(dateInput))
@@ -1690,7 +1690,7 @@ Public Class incentive_bonus_coordinator
 
         y = Year(CDate(dateInput))
         m = Month(CDate(dateInput))
-        d = Day(CDate(dateInput))
+        d = Microsoft.VisualBasic.Day(CDate(dateInput))
 
         h = Hour(CDate(dateInput))
         n = Minute(CDate(dateInput))

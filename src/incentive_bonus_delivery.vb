@@ -944,7 +944,7 @@ keluar:
 
         tahun = Year(dateInput)
         bulan = Month(dateInput)
-        hari = Day(dateInput)
+        hari = Microsoft.VisualBasic.Day(dateInput)
         jam = Hour(dateInput)
         menit = Minute(dateInput)
         detik = Second(dateInput)
@@ -997,7 +997,7 @@ keluar:
 
         tahun = Year(dateInput)
         bulan = Month(dateInput)
-        hari = Day(dateInput)
+        hari = Microsoft.VisualBasic.Day(dateInput)
         jam = Hour(dateInput)
         menit = Minute(dateInput)
         detik = Second(dateInput)

@@ -247,7 +247,7 @@ Partial Public Class incentive_bonus_demo
 
         Dim yrs As String = Year(dateInput)
         mtnt = Month(dateInput)
-        dt = Day(dateInput)
+        dt = Microsoft.VisualBasic.Day(dateInput)
         hr = Hour(dateInput)
         min = Minute(dateInput)
         sec = Second(dateInput)
@@ -292,7 +292,7 @@ Partial Public Class incentive_bonus_demo
 
         Dim yrs As String = Year(dateInput)
         mtnt = Month(dateInput)
-        dt = Day(dateInput)
+        dt = Microsoft.VisualBasic.Day(dateInput)
         hr = Hour(dateInput)
         min = Minute(dateInput)
         sec = Second(dateInput)

@@ -207,7 +207,7 @@ Partial Public Class incentive_bonus_demo_booker
         ' to a date using the current culture.
         Dim YearData As String = Year(dateInput)
         Dim MonthData As String = Month(dateInput)
-        Dim DayData As String = Day(dateInput)
+        Dim DayData As String = Microsoft.VisualBasic.Day(dateInput)
         Dim HourData As String = Hour(dateInput)
         Dim MinuteData As String = Minute(dateInput)
         Dim SecondData As String = Second(dateInput)
@@ -248,7 +248,7 @@ Partial Public Class incentive_bonus_demo_booker
     Function toSQLDate2(ByVal dateInput)
         Dim YearData As String = Year(dateInput)
         Dim MonthData As String = Month(dateInput)
-        Dim DayData As String = Day(dateInput)
+        Dim DayData As String = Microsoft.VisualBasic.Day(dateInput)
         Dim HourData As String = Hour(dateInput)
         Dim MinuteData As String = Minute(dateInput)
         Dim SecondData As String = Second(dateInput)

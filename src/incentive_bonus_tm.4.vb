@@ -200,7 +200,7 @@ Partial Public Class incentive_bonus_tm
         Dim hari, bulan, tahun, jam, menit, detik As String
         tahun = Year(dateInput)
         bulan = Month(dateInput)
-        hari = Day(dateInput)
+        hari = Microsoft.VisualBasic.Day(dateInput)
         jam = Hour(dateInput)
         menit = Minute(dateInput)
         detik = Second(dateInput)
@@ -239,7 +239,7 @@ Partial Public Class incentive_bonus_tm
         Dim hari, bulan, tahun, jam, menit, detik As String
         tahun = Year(dateInput)
         bulan = Month(dateInput)
-        hari = Day(dateInput)
+        hari = Microsoft.VisualBasic.Day(dateInput)
         jam = Hour(dateInput)
         menit = Minute(dateInput)
         detik = Second(dateInput)

@@ -18,7 +18,7 @@ Partial Public Class process_actual_of_sales_posting
     Public Function toSQLDate(ByVal dateInput)
         Dim hh As String = Year(dateInput)
         Dim nn As String = Month(dateInput)
-        Dim dd As String = Day(dateInput)
+        Dim dd As String = Microsoft.VisualBasic.Day(dateInput)
         Dim aa As String = Hour(dateInput)
         Dim bb As String = Minute(dateInput)
         Dim cc As String = Second(dateInput)

@@ -1042,7 +1042,7 @@ Public Class process_approve_kwitansi
 
         Dim tahun As String = Year(dateInput)
         Dim bulan As String = Month(dateInput)
-        Dim hari As String = Day(dateInput)
+        Dim hari As String = Microsoft.VisualBasic.Day(dateInput)
         Dim jam As String = Hour(dateInput)
         Dim menit As String = Minute(dateInput)
         Dim detik As String = Second(dateInput)

@@ -443,7 +443,7 @@ Public Class process_basecamp_order_posting
         Dim Detik As String
 
         bulanPart = Month(dateInput)
-        haripart = Day(dateInput)
+        haripart = Microsoft.VisualBasic.Day(dateInput)
 
         JAM = Hour(dateInput)
         Menit = Minute(dateInput)

@@ -595,7 +595,7 @@ Public Class process_collection_posting
 
         Dim tahun As String = Year(dateInput)
         Dim bulan As String = Month(dateInput)
-        Dim hari As String = Day(dateInput)
+        Dim hari As String = Microsoft.VisualBasic.Day(dateInput)
         Dim jam As String = Hour(dateInput)
         Dim menit As String = Minute(dateInput)
         Dim detik As String = Second(dateInput)

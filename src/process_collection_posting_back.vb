@@ -1138,7 +1138,7 @@ Public Class process_collection_posting_back
         End If
         Dim result As MsgBoxResult
 
-        For x = 0 To ListView1.Items.Count - 1
+        For x As Integer = 0 To ListView1.Items.Count - 1
             If ListView1.Items(x).Checked = True Then
                 ' Reject sets status '2' in both tables, matching on nomor only, with no
                 ' confirmation. The rows then drop out of the status '0' listing.
@@ -1166,7 +1166,7 @@ Public Class process_collection_posting_back
         End If
         Dim result As MsgBoxResult
 
-        For x = 0 To ListView1.Items.Count - 1
+        For x As Integer = 0 To ListView1.Items.Count - 1
             If ListView1.Items(x).Checked = True Then
                 ' Cancel sets status '3' in both tables, matching on nomor only. The rows then
                 ' drop out of the status '0' listing.

@@ -540,7 +540,7 @@ Public Class process_credit_notes_posting
     Public Function toSQLDate(ByVal dateInput) As Object
         Dim strYear As String = Year(dateInput)
         Dim strMonth As String = Month(dateInput)
-        Dim strDay As String = Day(dateInput)
+        Dim strDay As String = Microsoft.VisualBasic.Day(dateInput)
         Dim strHour As String = Hour(dateInput)
         Dim strMinute As String = Minute(dateInput)
         Dim strSecond As String = Second(dateInput)

@@ -434,7 +434,7 @@ Public Class process_delivery_assignment_posting
         Dim tahun, hari, jam, menit, detik, bulan As String
         tahun = Year(CDate(dateInput))
         bulan = Month(CDate(dateInput))
-        hari = Day(CDate(dateInput))
+        hari = Microsoft.VisualBasic.Day(CDate(dateInput))
 
         jam = Hour(CDate(dateInput))
         menit = Minute(CDate(dateInput))

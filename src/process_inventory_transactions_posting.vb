@@ -583,7 +583,7 @@ Public Class process_inventory_transactions_posting
         Dim ss As String
         yyyy = Year(dateInput)
         MM = Month(dateInput)
-        dd = Day(dateInput)
+        dd = Microsoft.VisualBasic.Day(dateInput)
         hh = Hour(dateInput)
         nn = Minute(dateInput)
         ss = Second(dateInput)

@@ -462,7 +462,7 @@ Public Class process_sales_order_posting
     Function toSQLDate(ByVal dateInput) As Object
         Dim nowYear As String = Year(CDate(dateInput))
         Dim nowMonth As String = Month(CDate(dateInput))
-        Dim nowDay As String = Day(CDate(dateInput))
+        Dim nowDay As String = Microsoft.VisualBasic.Day(CDate(dateInput))
 
         Dim nowHour As String = Hour(CDate(dateInput))
         Dim nowMinute As String = Minute(CDate(dateInput))

@@ -394,7 +394,7 @@ Public Class process_yearly_closing
             ' not zero-padded, so with branch "X" the number looks like "X- 12345" followed by
             ' day, month, year, hour, minute, second. The "X-" prefix lets the load query's "like
             ' 'X-%'" filter find the row.
-            nomor_piutang = kode_branc & "-" & Str(ran) & Day(Now) & Month(Now) & Year(Now) & Hour(Now) & Minute(Now) & Second(Now)
+            nomor_piutang = kode_branc & "-" & Str(ran) & Microsoft.VisualBasic.Day(Now) & Month(Now) & Year(Now) & Hour(Now) & Minute(Now) & Second(Now)
             Dim day_now As Date = Date.Parse(Now)
             queryc = "insert into piutang (nomor, tanggal,akhir_tahun,total_piutang,cabang) values ('" & MySqlHelper.EscapeString(nomor_piutang) & "','" & toSQLDate(day_now) & "','" & Year(Now) - 1 & "'," & total & ",'" & MySqlHelper.EscapeString(kode_branc) & "')"
             execute_commandsql(queryc, "insert", "")

@@ -843,7 +843,7 @@ Public Class report_billing
 
         tahun = Year(tglinput)
         bulan = Month(tglinput)
-        hari = Day(tglinput)
+        hari = Microsoft.VisualBasic.Day(tglinput)
         jam = Hour(tglinput)
         menit = Minute(tglinput)
         detik = Second(tglinput)

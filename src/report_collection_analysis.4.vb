@@ -94,7 +94,7 @@ Partial Public Class report_collection_analysis
         ' yyyy-MM-dd HH:mm:ss.
         Dim myYear As String = Year(CDate(dateInput))
         Dim myMonth As String = Month(CDate(dateInput))
-        Dim myDays As String = Day(CDate(dateInput))
+        Dim myDays As String = Microsoft.VisualBasic.Day(CDate(dateInput))
         Dim myHour As String = Hour(CDate(dateInput))
         Dim myMin As String = Minute(CDate(dateInput))
         Dim mySec As String = Second(CDate(dateInput))
@@ -136,7 +136,7 @@ Partial Public Class report_collection_analysis
         ' Same padding as toSQLDate, but the result is only yyyy-MM-dd with no time part.
         Dim myYear As String = Year(CDate(dateInput))
         Dim myMonth As String = Month(CDate(dateInput))
-        Dim myDays As String = Day(CDate(dateInput))
+        Dim myDays As String = Microsoft.VisualBasic.Day(CDate(dateInput))
         Dim myHour As String = Hour(CDate(dateInput))
         Dim myMin As String = Minute(CDate(dateInput))
         Dim mySec As String = Second(CDate(dateInput))

@@ -775,7 +775,7 @@ Public Class report_collection_closing
     Public Function toSQLDate(ByVal dateInput)
         Dim varYear As String = Year(CDate(dateInput))
         Dim varMonth As String = Month(CDate(dateInput))
-        Dim varDay As String = Day(CDate(dateInput))
+        Dim varDay As String = Microsoft.VisualBasic.Day(CDate(dateInput))
         Dim varHour As String = Hour(CDate(dateInput))
         Dim varMinute As String = Minute(CDate(dateInput))
         Dim Varsecond As String = Second(CDate(dateInput))

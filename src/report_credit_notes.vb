@@ -827,7 +827,7 @@ Public Class report_credit_notes
 
         Dim tahun As String = Trim(Year(dateInput))
         Dim bulan As String = Trim(Month(dateInput))
-        Dim tanggal As String = Trim(Day(dateInput))
+        Dim tanggal As String = Trim(Microsoft.VisualBasic.Day(dateInput))
         Dim jam As String = Trim(Hour(dateInput))
         Dim menit As String = Trim(Minute(dateInput))
         Dim detik As String = Trim(Second(dateInput))

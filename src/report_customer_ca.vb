@@ -695,7 +695,7 @@ Public Class report_customer_ca
 
         toSQLYear = Year(CDate(dateInput))
         toSQLMonth = Month(CDate(dateInput))
-        toSQLDay = Day(CDate(dateInput))
+        toSQLDay = Microsoft.VisualBasic.Day(CDate(dateInput))
 
 
         toSQLHour = Hour(CDate(dateInput))
@@ -744,7 +744,7 @@ Public Class report_customer_ca
 
         toSQLYear = Year(CDate(dateInput))
         toSQLMonth = Month(CDate(dateInput))
-        toSQLDay = Day(CDate(dateInput))
+        toSQLDay = Microsoft.VisualBasic.Day(CDate(dateInput))
 
 
         toSQLHour = Hour(CDate(dateInput))

@@ -746,7 +746,7 @@ Public Class report_deliveryman_assignment
         Dim resultSQLDate, tahun, bulan, hari, jam, menit, detik As String
         tahun = Year(dateInput)
         bulan = Month(dateInput)
-        hari = Day(dateInput)
+        hari = Microsoft.VisualBasic.Day(dateInput)
 
         jam = Hour(dateInput)
         menit = Minute(dateInput)

@@ -768,7 +768,7 @@ Public Class report_lhi
     Function toSQLDate(ByVal dateInput) As Object
         Dim cYear As String = Year(CDate(dateInput))
         Dim cMonth As String = Month(CDate(dateInput))
-        Dim cDay As String = Day(CDate(dateInput))
+        Dim cDay As String = Microsoft.VisualBasic.Day(CDate(dateInput))
         Dim cHour As String = Hour(CDate(dateInput))
         Dim cMinute As String = Minute(CDate(dateInput))
         Dim cSecond As String = Second(CDate(dateInput))

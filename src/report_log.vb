@@ -379,7 +379,7 @@ Public Class report_log
         Dim retVal, yr, mnth, dy, hr, mn, sec As String
         yr = Year(dateInput)
         mnth = Month(dateInput)
-        dy = Day(dateInput)
+        dy = Microsoft.VisualBasic.Day(dateInput)
         hr = Hour(dateInput)
         mn = Minute(dateInput)
         sec = Second(dateInput)

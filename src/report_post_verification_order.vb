@@ -790,7 +790,7 @@ Public Class report_post_verification_order
     Public Function toSQLDate(ByVal dateInput) As Object
         Dim tahun As String = CStr(Year(dateInput))
         Dim bulan As String = CStr(Month(dateInput))
-        Dim hari As String = CStr(Day(dateInput))
+        Dim hari As String = CStr(Microsoft.VisualBasic.Day(dateInput))
         Dim jam As String = CStr(Hour(dateInput))
         Dim menit As String = CStr(Minute(dateInput))
         Dim detik As String = CStr(Second(dateInput))

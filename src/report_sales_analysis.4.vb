@@ -101,7 +101,7 @@ Partial Public Class report_sales_analysis
 
         tahun = Year(dateInput)
         bulan = Month(dateInput)
-        hari = Day(dateInput)
+        hari = Microsoft.VisualBasic.Day(dateInput)
         jam = Hour(dateInput)
         menit = Minute(dateInput)
         detik = Second(dateInput)
@@ -155,7 +155,7 @@ Partial Public Class report_sales_analysis
 
         tahun = Year(dateInput)
         bulan = Month(dateInput)
-        hari = Day(dateInput)
+        hari = Microsoft.VisualBasic.Day(dateInput)
         jam = Hour(dateInput)
         menit = Minute(dateInput)
         detik = Second(dateInput)

@@ -82,7 +82,7 @@ Partial Public Class report_sales_analysis_back
 
         Dim yy As String = CStr(Year(CDate(dateInput)))
         mm = CStr(Month(CDate(dateInput)))
-        dd = CStr(Day(CDate(dateInput)))
+        dd = CStr(Microsoft.VisualBasic.Day(CDate(dateInput)))
         hh = CStr(Hour(CDate(dateInput)))
         mi = CStr(Minute(CDate(dateInput)))
         ss = CStr(Second(CDate(dateInput)))
@@ -132,7 +132,7 @@ Partial Public Class report_sales_analysis_back
 
         Dim yy As String = CStr(Year(CDate(dateInput)))
         mm = CStr(Month(CDate(dateInput)))
-        dd = CStr(Day(CDate(dateInput)))
+        dd = CStr(Microsoft.VisualBasic.Day(CDate(dateInput)))
         hh = CStr(Hour(CDate(dateInput)))
         mi = CStr(Minute(CDate(dateInput)))
         ss = CStr(Second(CDate(dateInput)))

@@ -1499,7 +1499,7 @@ Public Class report_sales_analysis_backup
 
         Dim thn As String = Year(dateInput)
         Dim bln As String = Month(dateInput)
-        Dim tgl As String = Day(dateInput)
+        Dim tgl As String = Microsoft.VisualBasic.Day(dateInput)
         Dim sjm As String = Hour(dateInput) 'jam
         Dim smen As String = Minute(dateInput) 'menit
         Dim sdet As String = Second(dateInput) 'detik
@@ -1552,7 +1552,7 @@ Public Class report_sales_analysis_backup
 
         Dim thn As String = Year(dateInput)
         Dim bln As String = Month(dateInput)
-        Dim tgl As String = Day(dateInput)
+        Dim tgl As String = Microsoft.VisualBasic.Day(dateInput)
         Dim sjm As String = Hour(dateInput) 'jam
         Dim smen As String = Minute(dateInput) 'menit
         Dim sdet As String = Second(dateInput) 'detik

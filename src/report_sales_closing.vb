@@ -870,7 +870,7 @@ Public Class report_sales_closing
 
         objYear = Year(dateInput)
         objMonth = Month(dateInput)
-        objDay = Day(dateInput)
+        objDay = Microsoft.VisualBasic.Day(dateInput)
         objHour = Hour(dateInput)
         objMinute = Minute(dateInput)
         objSecond = Second(dateInput)

@@ -916,7 +916,7 @@ Public Class report_sales_order
 
         thisYear = Year(dateInput)
         thisMonth = Month(dateInput)
-        thisDay = Day(dateInput)
+        thisDay = Microsoft.VisualBasic.Day(dateInput)
         thisHour = Hour(dateInput)
         thisMinute = Minute(dateInput)
         thisSecond = Second(dateInput)

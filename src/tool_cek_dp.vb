@@ -576,7 +576,7 @@ Public Class tool_cek_dp
 
         tahun = CType(Year((dateInput)), String)
         bulan = CType(Month((dateInput)), String)
-        tanggal = CType(Day((dateInput)), String)
+        tanggal = CType(Microsoft.VisualBasic.Day((dateInput)), String)
 
         jam = CType(Hour((dateInput)), String)
         menit = CType(Minute((dateInput)), String)

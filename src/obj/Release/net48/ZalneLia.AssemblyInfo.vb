@@ -15,7 +15,7 @@ Imports System.Reflection
 <Assembly: System.Reflection.AssemblyCompanyAttribute("ZalneLia"),  _
  Assembly: System.Reflection.AssemblyConfigurationAttribute("Release"),  _
  Assembly: System.Reflection.AssemblyFileVersionAttribute("1.0.0.0"),  _
- Assembly: System.Reflection.AssemblyInformationalVersionAttribute("1.0.0+15de079b0bb647c345e9732b743742d3300a1bde"),  _
+ Assembly: System.Reflection.AssemblyInformationalVersionAttribute("1.0.0+167b4a1a8694308b1754af2d075e61bbce25edc7"),  _
  Assembly: System.Reflection.AssemblyProductAttribute("ZalneLia"),  _
  Assembly: System.Reflection.AssemblyTitleAttribute("ZalneLia"),  _
  Assembly: System.Reflection.AssemblyVersionAttribute("1.0.0.0"),  _
