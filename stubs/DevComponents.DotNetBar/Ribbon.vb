@@ -56,7 +56,7 @@ Public Class RibbonControl
             If t Is Nothing OrElse Not t.Visible OrElse t.Panel Is Nothing Then Continue For
             Dim w = TextRenderer.MeasureText(Plain(t.Text), Font).Width + 20
             boxes.Add(New KeyValuePair(Of RibbonTabItem, Rectangle)(t, New Rectangle(x, 3, w, StripHeight - 3)))
-            x += w + 2
+            x += w + 1
         Next
         Return boxes
     End Function
@@ -182,11 +182,11 @@ Public Class RibbonBar
         Dim x = 3
         For Each it In Items
             If Not it.Visible Then Continue For
-            Dim w = TextWidth(Plain(it.Text)) + 10
-            If TypeOf it Is ButtonItem Then w = Math.Max(w, 44)
+            Dim w = TextWidth(Plain(it.Text)) + 6
+            If TypeOf it Is ButtonItem Then w = Math.Max(w, 36)
             shown.Add(it)
             boxes.Add(New Rectangle(x, 2, w, Math.Max(0, Height - CaptionHeight - 4)))
-            x += w + 2
+            x += w + 1
         Next
         Dim want = Math.Max(x + 1, TextRenderer.MeasureText(Text, Font).Width + 10)
         If Width <> want Then Width = want
@@ -233,12 +233,20 @@ Public Class RibbonBar
         If i = hot Then Return
         hot = i
         Invalidate()
-        If tips Is Nothing Then tips = New ToolTip
-        tips.SetToolTip(Me, If(i >= 0 AndAlso shown(i).Tip IsNot Nothing, shown(i).Tip.Shown, Nothing))
+        HideTip()
+        If i >= 0 AndAlso shown(i).Tip IsNot Nothing Then
+            If tips Is Nothing Then tips = New ToolTip
+            tips.Show(shown(i).Tip.Shown, Me, boxes(i).Left, Height + 2, 3000)
+        End If
+    End Sub
+
+    Private Sub HideTip()
+        If tips IsNot Nothing Then tips.Hide(Me)
     End Sub
 
     Protected Overrides Sub OnMouseLeave(e As EventArgs)
         MyBase.OnMouseLeave(e)
+        HideTip()
         hot = -1
         Invalidate()
     End Sub
@@ -248,8 +256,9 @@ Public Class RibbonBar
         Dim i = boxes.FindIndex(Function(r) r.Contains(e.Location))
         Dim b = If(i >= 0, TryCast(shown(i), ButtonItem), Nothing)
         If b Is Nothing OrElse e.Button <> MouseButtons.Left Then Return
+        HideTip()
         If HasSubItems(b) Then
-            Open(b.SubItems, Me, New Point(boxes(i).Left, boxes(i).Bottom))
+            Open(b.SubItems, Me, New Point(boxes(i).Left, Height))
         Else
             b.PerformClick()
         End If
