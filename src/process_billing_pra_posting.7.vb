@@ -2,26 +2,6 @@ Imports MySql.Data.MySqlClient
 Partial Public Class process_billing_pra_posting
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Runs one parameterized non-query on conn.
-    ''' </summary>
-    Private Sub execute_parameterized(ByVal sql As String, ByVal ParamArray values() As Object)
-        ' conn is always closed on return, even if it was open on entry. Do not call this while a
-        ' reader is open on conn.
-        If Not conn.State = ConnectionState.Open Then
-            conn.Open()
-        End If
-        Using cmd As New MySqlCommand(sql, conn)
-            For n As Integer = 0 To values.Length - 1
-                ' Values bind to @p0, @p1 and so on in argument order, so the SQL placeholders
-                ' must follow the same numbering.
-                cmd.Parameters.AddWithValue("@p" & n, values(n))
-            Next
-            cmd.ExecuteNonQuery()
-        End Using
-        conn.Close()
-    End Sub
-
    ''' <summary>
    ''' Posts every listed order in turn: status, stock, billing header, then installment rows. One
    ''' log entry covers the whole batch.
