@@ -8,6 +8,7 @@ Partial Public Class incentive_bonus_2in1
     Private jumlah_record As Integer
     Private interval As Integer
     Private item As ListViewItem
+    Private Item2 As ListViewItem
 
     Private Sub laporan_Load(ByVal sender As System.Object, ByVal e As EventArgs) Handles MyBase.Load
         limit_awal = 0

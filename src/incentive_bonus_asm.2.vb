@@ -4,6 +4,7 @@ Partial Public Class incentive_bonus_asm
 
     Dim jumlah_record As Integer
     Dim item As ListViewItem
+    Dim item2 As ListViewItem
     ''' <summary>
     ''' Runs commandsql by jenis_query: "select" refills ListView1, "count" returns the total,
     ''' "navigasi" updates the pager, any other value just executes. Returns "fail" when

@@ -4,6 +4,8 @@ Partial Public Class incentive_bonus_collector
 
     Dim jumlah_record As Integer
     Dim item As ListViewItem
+    Dim item2 As ListViewItem
+    Dim item4 As ListViewItem
 
     ''' <summary>
     ''' Runs commandsql and acts by jenis_query: "select" fills ListView4, "count" returns the

@@ -4,6 +4,8 @@ Partial Public Class incentive_bonus_collector_back
 
     Dim jumlah_record As Integer
     Dim item As ListViewItem
+    Dim item2 As ListViewItem
+    Dim item4 As ListViewItem
 
     ''' <summary>
     ''' Runs commandsql and handles it by jenis_query: "select" refills ListView4, "count" stores

@@ -3,9 +3,10 @@ Partial Public Class incentive_bonus_tm
 
     Dim limit_awal, limit_akhir, jumlah_record, interval As Integer
     Dim item As ListViewItem
+    Dim item2 As ListViewItem
 
 
-    Private Sub laporan_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub laporan_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The first page starts at offset 0 and ends at interval, whatever page size interval
         ' holds when the form loads.
         limit_awal = 0

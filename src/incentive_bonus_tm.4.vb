@@ -273,7 +273,7 @@ Partial Public Class incentive_bonus_tm
     End Function
 
 
-    Private Sub report_actual_of_sales_SizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub report_actual_of_sales_SizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
         DataGrid_datafield()
     End Sub
 

@@ -19,6 +19,7 @@ Partial Public Class report_sales_analysis
     Dim limit_awal As Integer
     Dim limit_akhir As Integer
     Dim interval As Integer
+    Dim item As ListViewItem
 
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ComboBox1.SelectedIndexChanged
         TextBox1.Text = ""
