@@ -22,7 +22,7 @@ Partial Public Class scheme_bonus_triwulan_demo
     ''' Only digits, backspace (8) and Enter (13) get through; any other key beeps and is swallowed
     ''' by setting KeyChar to Chr(0). Enter moves focus on to CheckBox1.
     ''' </summary>
-    Private Sub TextBox2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox2.KeyPress
         If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) And e.KeyChar <> Chr(13) Then
             Beep()
             e.KeyChar = Chr(0)
@@ -82,7 +82,7 @@ Partial Public Class scheme_bonus_triwulan_demo
         ' 25 gives 200.
         Return Int(list_data.ListView1.Width * persen / 100)
     End Function
-    Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
         If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) And e.KeyChar <> Chr(13) Then
             Beep()
             e.KeyChar = Chr(0)
@@ -95,7 +95,7 @@ Partial Public Class scheme_bonus_triwulan_demo
 
     End Sub
 
-    Private Sub TextBox4_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox4_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox4.KeyPress
         If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) And e.KeyChar <> Chr(13) Then
             Beep()
             e.KeyChar = Chr(0)
@@ -108,7 +108,7 @@ Partial Public Class scheme_bonus_triwulan_demo
 
     End Sub
 
-    Private Sub TextBox5_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox5_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox5.KeyPress
         If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) And e.KeyChar <> Chr(13) Then
             Beep()
             e.KeyChar = Chr(0)
@@ -121,7 +121,7 @@ Partial Public Class scheme_bonus_triwulan_demo
 
     End Sub
 
-    Private Sub TextBox6_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox6_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox6.KeyPress
         If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) And e.KeyChar <> Chr(13) Then
             Beep()
             e.KeyChar = Chr(0)
@@ -134,7 +134,7 @@ Partial Public Class scheme_bonus_triwulan_demo
 
     End Sub
 
-    Private Sub TextBox8_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox8_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox8.KeyPress
         If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) And e.KeyChar <> Chr(13) Then
             Beep()
             e.KeyChar = Chr(0)
@@ -147,7 +147,7 @@ Partial Public Class scheme_bonus_triwulan_demo
 
     End Sub
 
-    Private Sub TextBox9_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox9_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox9.KeyPress
         If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) And e.KeyChar <> Chr(13) Then
             Beep()
             e.KeyChar = Chr(0)
@@ -160,7 +160,7 @@ Partial Public Class scheme_bonus_triwulan_demo
 
     End Sub
 
-    Private Sub TextBox10_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox10_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox10.KeyPress
         If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) And e.KeyChar <> Chr(13) Then
             Beep()
             e.KeyChar = Chr(0)
@@ -173,7 +173,7 @@ Partial Public Class scheme_bonus_triwulan_demo
 
     End Sub
 
-    Private Sub TextBox11_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox11_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox11.KeyPress
         If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) And e.KeyChar <> Chr(13) Then
             Beep()
             e.KeyChar = Chr(0)
@@ -189,7 +189,7 @@ Partial Public Class scheme_bonus_triwulan_demo
     ''' <summary>
     ''' TextBox3 is the last field in the Enter chain, so Enter moves focus to the save button.
     ''' </summary>
-    Private Sub TextBox3_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox3_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox3.KeyPress
         If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) And e.KeyChar <> Chr(13) Then
             Beep()
             e.KeyChar = Chr(0)
@@ -206,7 +206,7 @@ Partial Public Class scheme_bonus_triwulan_demo
     ''' Assigning Text here raises TextChanged again. The second pass finds the text equal to its
     ''' formatted form and stops, so the equality check must stay in place.
     ''' </summary>
-    Private Sub TextBox3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox3.TextChanged
         If Len(TextBox3.Text) > 0 Then
             If TextBox3.Text.Substring(0, 1) = "." Then
                 TextBox3.Text = Replace(TextBox3.Text, ".", "")
@@ -235,7 +235,7 @@ Partial Public Class scheme_bonus_triwulan_demo
 
     End Sub
 
-    Private Sub TextBox2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox2.TextChanged
         If Len(TextBox2.Text) > 0 Then
             If TextBox2.Text.Substring(0, 1) = "." Then
                 TextBox2.Text = Replace(TextBox2.Text, ".", "")
@@ -266,7 +266,7 @@ Partial Public Class scheme_bonus_triwulan_demo
     ''' <summary>
     ''' TextBox7 accepts any key except the apostrophe. Enter starts the chain at TextBox1.
     ''' </summary>
-    Private Sub TextBox7_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox7_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox7.KeyPress
         If e.KeyChar = Chr(13) Then
             TextBox1.Focus()
         ElseIf e.KeyChar = "'" Then
@@ -275,11 +275,11 @@ Partial Public Class scheme_bonus_triwulan_demo
         End If
 
     End Sub
-    Private Sub TextBox7_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox7_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox7.TextChanged
 
     End Sub
 
-    Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
 
     End Sub
 End Class

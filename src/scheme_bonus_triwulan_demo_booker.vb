@@ -22,7 +22,7 @@ Partial Public Class scheme_bonus_triwulan_demo_booker
     ''' Runs the search chosen in ComboBox14 and shows the first page of matches. Paging always
     ''' restarts at row 0.
     ''' </summary>
-    Private Sub cari_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub cari_Click(sender As System.Object, e As System.EventArgs) Handles Cari.Click
         limit_awal = 0
         limit_akhir = interval
         conn.Close()
@@ -82,7 +82,7 @@ Partial Public Class scheme_bonus_triwulan_demo_booker
     ''' Refreshes the list the same way as the search, then opens the report with a matching filter.
     ''' The report filter has no page limit.
     ''' </summary>
-    Private Sub cetak_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub cetak_Click(sender As System.Object, e As System.EventArgs) Handles cetak.Click
         Dim commandsql, kriteria_cetak As String
         kriteria_cetak = ""
         limit_awal = 0
@@ -140,7 +140,7 @@ Partial Public Class scheme_bonus_triwulan_demo_booker
     ''' <summary>
     ''' Shows the search panel and hides the button that opened it.
     ''' </summary>
-    Private Sub ButtonX1_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ButtonX1_Click(sender As System.Object, e As System.EventArgs) Handles ButtonX1.Click
         Panel3.Visible = True
         ButtonX1.Visible = False
     End Sub
@@ -148,17 +148,146 @@ Partial Public Class scheme_bonus_triwulan_demo_booker
     ''' <summary>
     ''' Hiding the panel also clears the search text.
     ''' </summary>
-    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
         Panel3.Visible = False
         ButtonX1.Visible = True
         TextBox33.Text = ""
     End Sub
 
-    Private Sub product_SizeChanged(sender As Object, e As System.EventArgs)
+    Private Sub product_SizeChanged(sender As Object, e As System.EventArgs) Handles Me.SizeChanged
         ' Rebuilds the list columns whenever the form is resized.
         DataGrid_datafield()
 
 
     End Sub
 
+    Dim item As ListViewItem
+    Dim jumlah_record As Integer
+
+    Function konek_database() As Boolean
+        If cek_file_koneksi("vndlnx.dll") Then
+            If baca_file_koneksi("vndlnx.dll") = "rusak" Then
+                Return False
+            Else
+                If connect_database1(Split(baca_file_koneksi("vndlnx.dll"), "|")(1), Split(baca_file_koneksi("vndlnx.dll"), "|")(2), Split(baca_file_koneksi("vndlnx.dll"), "|")(3), Split(baca_file_koneksi("vndlnx.dll"), "|")(4)) Then
+                    Return True
+                Else
+                    Return False
+                End If
+            End If
+        Else
+            Return False
+        End If
+    End Function
+
+    ''' <summary>
+    ''' Fields 0 to 3 of the menu item's Tag drive Add, Edit, Delete and Print; "0" disables.
+    ''' </summary>
+    Public Function autorisasi_user() As Boolean
+        tambah.Enabled = Split(Menu_Utama.ButtonItem123.Tag, "|")(0) <> "0"
+        ubah.Enabled = Split(Menu_Utama.ButtonItem123.Tag, "|")(1) <> "0"
+        hapus.Enabled = Split(Menu_Utama.ButtonItem123.Tag, "|")(2) <> "0"
+        cetak.Enabled = Split(Menu_Utama.ButtonItem123.Tag, "|")(3) <> "0"
+        Return True
+    End Function
+
+    Function DataGrid_datafield() As Boolean
+        ListView1.Columns.Clear()
+        ListView1.View = View.Details
+        ListView1.GridLines = True
+        ListView1.Scrollable = True
+        ListView1.FullRowSelect = True
+        ListView1.Columns.Add("Nomor Bonus", pengaturan(5), HorizontalAlignment.Center)
+        For Each triwulan As String In New String() {"I", "II", "III", "IV"}
+            ListView1.Columns.Add("Triwulan " & triwulan & " starting Year", pengaturan(5), HorizontalAlignment.Center)
+            ListView1.Columns.Add("Triwulan " & triwulan & " starting Month", pengaturan(5), HorizontalAlignment.Center)
+            ListView1.Columns.Add("Triwulan " & triwulan & " Ending Year", pengaturan(5), HorizontalAlignment.Center)
+            ListView1.Columns.Add("Triwulan " & triwulan & " Ending Month", pengaturan(5), HorizontalAlignment.Center)
+        Next
+        ListView1.Columns.Add("Target (100%)", pengaturan(5), HorizontalAlignment.Right)
+        ListView1.Columns.Add("Value Cummulative", pengaturan(5), HorizontalAlignment.Center)
+        ListView1.Columns.Add("Bonus", pengaturan(5), HorizontalAlignment.Right)
+        ListView1.HeaderStyle = ColumnHeaderStyle.Clickable
+        Return Nothing
+    End Function
+
+    Function pengaturan(ByVal persen As Integer) As Integer
+        Return Int(ListView1.Width * persen / 100)
+    End Function
+
+    ''' <summary>
+    ''' Returns "done", "fail" (no connection) or, for "count", the count as text. "select" fills
+    ''' ListView1 and "navigasi" sets the paging label and buttons.
+    ''' </summary>
+    Function execute_commandsql(ByVal commandsql As String, ByVal jenis_query As String, ByVal nama_tabel As String) As String
+        Dim command As MySqlCommand
+        Dim dataread As MySqlDataReader
+        Dim pesan As String = ""
+        conn.Close()
+        If konek_database() = True Then
+            conn.Open()
+            command = New MySqlCommand(commandsql, conn)
+            Select Case jenis_query
+                Case "select"
+                    ListView1.Items.Clear()
+                    dataread = command.ExecuteReader
+                    Dim baris As Integer = 0
+                    While dataread.Read = True
+                        item = ListView1.Items.Add(dataread.GetString("bonus_number"))
+                        For triwulan As Integer = 1 To 4
+                            item.SubItems.Add(dataread.GetString("year_awal_triwulan" & triwulan))
+                            item.SubItems.Add(dataread.GetString("bulan_awal_triwulan" & triwulan))
+                            item.SubItems.Add(dataread.GetString("year_akhir_triwulan" & triwulan))
+                            item.SubItems.Add(dataread.GetString("bulan_akhir_triwulan" & triwulan))
+                        Next
+                        item.SubItems.Add(format_currency(dataread.GetString("target_per_bulan")))
+                        If dataread.GetString("value_cummulative") = "1" Then
+                            item.SubItems.Add("Yes")
+                        Else
+                            item.SubItems.Add("No")
+                        End If
+                        item.SubItems.Add(format_currency(dataread.GetString("bonus")))
+                        item.Tag = dataread.GetString("nomor")
+                        If baris Mod 2 = 0 Then
+                            item.BackColor = Color.FromArgb(223, 237, 254)
+                        Else
+                            item.BackColor = Color.White
+                        End If
+                        baris = baris + 1
+                    End While
+                    dataread.Close()
+                    command.Dispose()
+                    pesan = "done"
+                Case "count"
+                    jumlah_record = command.ExecuteScalar
+                    pesan = Str(jumlah_record)
+                    command.Dispose()
+                Case "navigasi"
+                    jumlah_record = command.ExecuteScalar
+                    If jumlah_record <= limit_awal Then
+                        ToolStripLabel4.Text = jumlah_record & " - " & jumlah_record & " dari " & jumlah_record
+                    ElseIf jumlah_record <= limit_akhir Then
+                        ToolStripLabel4.Text = limit_awal + 1 & " - " & jumlah_record & " dari " & jumlah_record
+                    Else
+                        ToolStripLabel4.Text = limit_awal + 1 & " - " & limit_akhir & " dari " & jumlah_record
+                    End If
+                    first1.Enabled = limit_awal > 0
+                    previous1.Enabled = limit_awal > 0
+                    next1.Enabled = jumlah_record > limit_akhir
+                    last1.Enabled = jumlah_record > limit_akhir
+                    command.Dispose()
+                    pesan = "done"
+                Case Else
+                    dataread = command.ExecuteReader
+                    dataread.Close()
+                    command.Dispose()
+                    pesan = "done"
+            End Select
+            conn.Close()
+            conn2.Close()
+        Else
+            pesan = "fail"
+        End If
+        Return pesan
+    End Function
 End Class

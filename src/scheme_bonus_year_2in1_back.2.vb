@@ -1,7 +1,7 @@
 Partial Public Class scheme_bonus_year_2in1_back
     Inherits System.Windows.Forms.Form
 
-    Private Sub cetak_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cetak_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cetak.Click
         Dim where_clause As String = ""
         limit_awal = 0
         limit_akhir = interval
@@ -39,19 +39,19 @@ Partial Public Class scheme_bonus_year_2in1_back
         form_cetak.Tag = "Print Of Month Target 2 in 1" & "|" & App_Path() & "scheme_bonus_year_2in1_cetak.rpt" & "|" & where_clause & "|1"
         form_cetak.ShowDialog()
     End Sub
-    Private Sub ButtonX1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ButtonX1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonX1.Click
         Panel3.Visible = True
         ButtonX1.Visible = False
     End Sub
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Panel3.Visible = False
         ButtonX1.Visible = True
         TextBox33.Text = ""
     End Sub
-    Private Sub product_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub product_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
         DataGrid_datafield()
     End Sub
-    Private Sub ListView1_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs)
+    Private Sub ListView1_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles ListView1.ColumnClick
         Dim new_sorting_column As ColumnHeader = ListView1.Columns(e.Column)
         Dim sort_order As System.Windows.Forms.SortOrder
 
@@ -91,12 +91,12 @@ Partial Public Class scheme_bonus_year_2in1_back
             End If
         Next
     End Sub
-    Private Sub TextBox33_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox33_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox33.KeyPress
         If e.KeyChar = ChrW(13) Then
             Call cari_Click(Nothing, Nothing)
         End If
     End Sub
-    Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
         If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
             Beep()
             e.KeyChar = Chr(0)
@@ -107,7 +107,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             e.KeyChar = Chr(0)
         End If
     End Sub
-    Private Sub TextBox4_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox4_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox4.KeyPress
         If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
             Beep()
             e.KeyChar = Chr(0)
@@ -118,7 +118,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             e.KeyChar = Chr(0)
         End If
     End Sub
-    Private Sub TextBox2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox2.KeyPress
         If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
             Beep()
             e.KeyChar = Chr(0)
@@ -129,7 +129,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             e.KeyChar = Chr(0)
         End If
     End Sub
-    Private Sub TextBox5_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox5_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox5.KeyPress
         If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
             Beep()
             e.KeyChar = Chr(0)
@@ -140,7 +140,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             e.KeyChar = Chr(0)
         End If
     End Sub
-    Private Sub TextBox6_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox6_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox6.KeyPress
         If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
             Beep()
             e.KeyChar = Chr(0)
@@ -151,7 +151,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             e.KeyChar = Chr(0)
         End If
     End Sub
-    Private Sub TextBox7_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox7_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox7.KeyPress
         If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
             Beep()
             e.KeyChar = Chr(0)
@@ -162,7 +162,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             e.KeyChar = Chr(0)
         End If
     End Sub
-    Private Sub TextBox3_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox3_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox3.KeyPress
         If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
             Beep()
             e.KeyChar = Chr(0)
@@ -173,7 +173,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             e.KeyChar = Chr(0)
         End If
     End Sub
-    Private Sub TextBox10_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox10_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox10.KeyPress
         If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
             Beep()
             e.KeyChar = Chr(0)
@@ -184,7 +184,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             e.KeyChar = Chr(0)
         End If
     End Sub
-    Private Sub TextBox8_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox8_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox8.KeyPress
         If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
             Beep()
             e.KeyChar = Chr(0)
@@ -195,7 +195,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             e.KeyChar = Chr(0)
         End If
     End Sub
-    Private Sub TextBox11_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox11_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox11.KeyPress
         If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
             Beep()
             e.KeyChar = Chr(0)
@@ -206,7 +206,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             e.KeyChar = Chr(0)
         End If
     End Sub
-    Private Sub TextBox9_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox9_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox9.KeyPress
         If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
             Beep()
             e.KeyChar = Chr(0)
@@ -217,7 +217,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             e.KeyChar = Chr(0)
         End If
     End Sub
-    Private Sub TextBox12_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox12_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox12.KeyPress
         If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
             Beep()
             e.KeyChar = Chr(0)
@@ -228,7 +228,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             e.KeyChar = Chr(0)
         End If
     End Sub
-    Private Sub TextBox13_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox13_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox13.KeyPress
         If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
             Beep()
             e.KeyChar = Chr(0)
@@ -239,7 +239,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             e.KeyChar = Chr(0)
         End If
     End Sub
-    Private Sub TextBox14_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox14_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox14.KeyPress
         If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
             Beep()
             e.KeyChar = Chr(0)
@@ -250,7 +250,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             e.KeyChar = Chr(0)
         End If
     End Sub
-    Private Sub TextBox15_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox15_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox15.KeyPress
         If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
             Beep()
             e.KeyChar = Chr(0)
@@ -261,7 +261,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             e.KeyChar = Chr(0)
         End If
     End Sub
-    Private Sub TextBox16_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox16_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox16.KeyPress
         If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
             Beep()
             e.KeyChar = Chr(0)
@@ -272,7 +272,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             e.KeyChar = Chr(0)
         End If
     End Sub
-    Private Sub TextBox17_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox17_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox17.KeyPress
         If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
             Beep()
             e.KeyChar = Chr(0)

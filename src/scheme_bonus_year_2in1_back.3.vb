@@ -9,7 +9,7 @@ Partial Public Class scheme_bonus_year_2in1_back
     ''' Only digits and backspace pass the first test. Any other key beeps and has its character
     ''' replaced with an empty one.
     ''' </summary>
-    Private Sub TextBox18_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox18_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox18.KeyPress
 
         If (e.KeyChar < "0" Or e.KeyChar > "9") And (e.KeyChar <> Chr(8)) Then
             Beep() : e.KeyChar = ""
@@ -73,7 +73,7 @@ Partial Public Class scheme_bonus_year_2in1_back
     ''' <summary>
     ''' Formats TextBox2 in place by the same rules as format_currency.
     ''' </summary>
-    Private Sub TextBox2_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TextBox2_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox2.TextChanged
         If Len(TextBox2.Text) > 0 Then
             Dim strTemp As String
             Dim curTemp As Double
@@ -112,7 +112,7 @@ Partial Public Class scheme_bonus_year_2in1_back
     ''' <summary>
     ''' Formats TextBox7 in place by the same rules as TextBox2.
     ''' </summary>
-    Private Sub TextBox7_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox7_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox7.TextChanged
         If Len(TextBox7.Text) > 0 Then
             Dim strTemp As String
             Dim curTemp As Double
@@ -143,7 +143,7 @@ Partial Public Class scheme_bonus_year_2in1_back
     ''' <summary>
     ''' Formats TextBox3 in place by the same rules as TextBox2.
     ''' </summary>
-    Private Sub TextBox3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox3.TextChanged
         If Len(TextBox3.Text) > 0 Then
             Dim strTemp As String
             Dim curTemp As Double
@@ -174,7 +174,7 @@ Partial Public Class scheme_bonus_year_2in1_back
     ''' <summary>
     ''' Formats TextBox10, the custom amount box shown by ComboBox5, by the same rules as TextBox2.
     ''' </summary>
-    Private Sub TextBox10_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox10_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox10.TextChanged
         If Len(TextBox10.Text) > 0 Then
             Dim strTemp As String
             Dim curTemp As Double
@@ -205,7 +205,7 @@ Partial Public Class scheme_bonus_year_2in1_back
     ''' <summary>
     ''' Formats TextBox8 in place by the same rules as TextBox2.
     ''' </summary>
-    Private Sub TextBox8_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox8_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox8.TextChanged
         If Len(TextBox8.Text) > 0 Then
             Dim strTemp As String
             Dim curTemp As Double
@@ -236,7 +236,7 @@ Partial Public Class scheme_bonus_year_2in1_back
     ''' <summary>
     ''' Formats TextBox11, the custom amount box shown by ComboBox6, by the same rules as TextBox2.
     ''' </summary>
-    Private Sub TextBox11_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox11_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox11.TextChanged
         If Len(TextBox11.Text) > 0 Then
             Dim strTemp As String
             Dim curTemp As Double
@@ -268,7 +268,7 @@ Partial Public Class scheme_bonus_year_2in1_back
     ''' <summary>
     ''' Formats TextBox9 in place by the same rules as TextBox2.
     ''' </summary>
-    Private Sub TextBox9_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox9_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox9.TextChanged
         If Len(TextBox9.Text) > 0 Then
             Dim strTemp As String
             Dim curTemp As Double
@@ -300,7 +300,7 @@ Partial Public Class scheme_bonus_year_2in1_back
     ''' <summary>
     ''' Formats TextBox12, the custom amount box shown by ComboBox7, by the same rules as TextBox2.
     ''' </summary>
-    Private Sub TextBox12_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox12_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox12.TextChanged
         If Len(TextBox12.Text) > 0 Then
             Dim strTemp As String
             Dim curTemp As Double
@@ -331,7 +331,7 @@ Partial Public Class scheme_bonus_year_2in1_back
     ''' <summary>
     ''' Formats TextBox13 in place by the same rules as TextBox2.
     ''' </summary>
-    Private Sub TextBox13_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox13_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox13.TextChanged
         If Len(TextBox13.Text) > 0 Then
             Dim strTemp As String
             Dim curTemp As Double
@@ -362,7 +362,7 @@ Partial Public Class scheme_bonus_year_2in1_back
     ''' <summary>
     ''' Formats TextBox14, the custom amount box shown by ComboBox8, by the same rules as TextBox2.
     ''' </summary>
-    Private Sub TextBox14_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox14_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox14.TextChanged
         If Len(TextBox14.Text) > 0 Then
             Dim strTemp As String
             Dim curTemp As Double
@@ -394,7 +394,7 @@ Partial Public Class scheme_bonus_year_2in1_back
     ''' <summary>
     ''' Formats TextBox15 in place by the same rules as TextBox2.
     ''' </summary>
-    Private Sub TextBox15_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox15_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox15.TextChanged
         If Len(TextBox15.Text) > 0 Then
             Dim strTemp As String
             Dim curTemp As Double
@@ -426,7 +426,7 @@ Partial Public Class scheme_bonus_year_2in1_back
     ''' <summary>
     ''' Formats TextBox16, the custom amount box shown by ComboBox9, by the same rules as TextBox2.
     ''' </summary>
-    Private Sub TextBox16_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox16_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox16.TextChanged
         If Len(TextBox16.Text) > 0 Then
             Dim strTemp As String
             Dim curTemp As Double
@@ -457,7 +457,7 @@ Partial Public Class scheme_bonus_year_2in1_back
     ''' <summary>
     ''' Formats TextBox17 in place by the same rules as TextBox2.
     ''' </summary>
-    Private Sub TextBox17_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox17_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox17.TextChanged
         If Len(TextBox17.Text) > 0 Then
             Dim strTemp As String
             Dim curTemp As Double
@@ -488,7 +488,7 @@ Partial Public Class scheme_bonus_year_2in1_back
     ''' <summary>
     ''' Formats TextBox18, the custom amount box shown by ComboBox10, by the same rules as TextBox2.
     ''' </summary>
-    Private Sub TextBox18_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox18_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox18.TextChanged
         If Len(TextBox18.Text) > 0 Then
             Dim strTemp As String
             Dim curTemp As Double
@@ -520,7 +520,7 @@ Partial Public Class scheme_bonus_year_2in1_back
     ''' TextBox10 is reset to "0" on every change, so a hidden box never keeps an earlier custom
     ''' amount. The test matches the displayed text "Other" exactly.
     ''' </summary>
-    Private Sub ComboBox5_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox5_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox5.SelectedIndexChanged
         If ComboBox5.Text = "Other" Then
             TextBox10.Text = "0"
             TextBox10.SelectedText = True
@@ -534,7 +534,7 @@ Partial Public Class scheme_bonus_year_2in1_back
     ''' <summary>
     ''' Shows TextBox11 only for "Other" and resets it to "0" on every change.
     ''' </summary>
-    Private Sub ComboBox6_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox6_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox6.SelectedIndexChanged
         If ComboBox6.Text = "Other" Then
             TextBox11.Text = "0"
             TextBox11.SelectedText = True
@@ -548,7 +548,7 @@ Partial Public Class scheme_bonus_year_2in1_back
     ''' <summary>
     ''' Shows TextBox12 only for "Other" and resets it to "0" on every change.
     ''' </summary>
-    Private Sub ComboBox7_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox7_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox7.SelectedIndexChanged
         If ComboBox7.Text = "Other" Then
             TextBox12.Text = "0"
             TextBox12.SelectedText = True
@@ -562,7 +562,7 @@ Partial Public Class scheme_bonus_year_2in1_back
     ''' <summary>
     ''' Shows TextBox14 only for "Other" and resets it to "0" on every change.
     ''' </summary>
-    Private Sub ComboBox8_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox8_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox8.SelectedIndexChanged
         If ComboBox8.Text = "Other" Then
             TextBox14.Visible = True
             TextBox14.Text = "0"
@@ -577,7 +577,7 @@ Partial Public Class scheme_bonus_year_2in1_back
     ''' <summary>
     ''' Shows TextBox16 only for "Other" and resets it to "0" on every change.
     ''' </summary>
-    Private Sub ComboBox9_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox9_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox9.SelectedIndexChanged
         If ComboBox9.Text = "Other" Then
             TextBox16.Visible = True
             TextBox16.Text = "0"
@@ -591,7 +591,7 @@ Partial Public Class scheme_bonus_year_2in1_back
     ''' <summary>
     ''' Shows TextBox18 only for "Other" and resets it to "0" on every change.
     ''' </summary>
-    Private Sub ComboBox10_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox10_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox10.SelectedIndexChanged
         If ComboBox10.Text = "Other" Then
             TextBox18.Visible = True
             TextBox18.Text = "0"
@@ -607,7 +607,7 @@ Partial Public Class scheme_bonus_year_2in1_back
     ''' Enter moves focus to TextBox1 and an apostrophe beeps and is blanked. Every other key passes
     ''' through unchanged.
     ''' </summary>
-    Private Sub TextBox19_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox19_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox19.KeyPress
         If e.KeyChar = Chr(13) Then
             TextBox1.Focus()
         ElseIf e.KeyChar = "'" Then
@@ -615,7 +615,7 @@ Partial Public Class scheme_bonus_year_2in1_back
         End If
     End Sub
 
-    Private Sub TextBox19_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox19_TextChanged(sender As Object, e As EventArgs) Handles TextBox19.TextChanged
 
     End Sub
 End Class

@@ -15,7 +15,7 @@ Partial Public Class scheme_bonus_year_tm
 
 
 
-    Private Sub simpan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub simpan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles simpan.Click
         Dim commandsql As String
         Dim cumulativevalue As String = ""
         Dim df As String = "0"
@@ -125,7 +125,7 @@ Partial Public Class scheme_bonus_year_tm
         Exit Sub
     End Sub
 
-    Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
         Dim add_commadsql As String
 
         If jumlah_record - interval > 0 Then
@@ -142,7 +142,7 @@ Partial Public Class scheme_bonus_year_tm
         execute_commandsql(commandsql_umumqount, "navigasi", "")
     End Sub
 
-    Private Sub previous1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub previous1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles previous1.Click
         Dim add_commadsql As String
 
         ' This steps back one page without going below offset 0. From offset 20 it goes to 10, and
@@ -159,7 +159,7 @@ Partial Public Class scheme_bonus_year_tm
         execute_commandsql(commandsql_umumqount, "navigasi", "")
     End Sub
 
-    Private Sub next1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub next1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles next1.Click
         Dim add_commadsql As String
 
         ' This advances while a full page still fits. With 47 rows and a page ending at 40, 50 is
@@ -176,7 +176,7 @@ Partial Public Class scheme_bonus_year_tm
         execute_commandsql(commandsql_umumqount, "navigasi", "")
     End Sub
 
-    Private Sub cari_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cari_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cari.Click
         Dim add_commadsql As String
         ' A new search always starts from the first page.
         limit_awal = 0
@@ -228,7 +228,7 @@ Partial Public Class scheme_bonus_year_tm
     ''' This reloads the list exactly as cari_Click does, then opens the report with a matching
     ''' filter.
     ''' </summary>
-    Private Sub cetak_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cetak_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cetak.Click
         Dim add_commadsql As String
         Dim textfilter As String = ""
         limit_awal = 0
@@ -288,19 +288,19 @@ Partial Public Class scheme_bonus_year_tm
         form_cetak.ShowDialog()
     End Sub
 
-    Private Sub ButtonX1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ButtonX1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonX1.Click
         Panel3.Visible = True
         ButtonX1.Visible = False
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Panel3.Visible = False
         ButtonX1.Visible = True
         ' Hiding the search panel clears the search text, so the next search starts empty.
         TextBox33.Text = ""
     End Sub
 
-    Private Sub product_SizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub product_SizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
         DataGrid_datafield()
     End Sub
 
