@@ -17,7 +17,7 @@ Partial Public Class customer
     Friend WithEvents TextBox21 As System.Windows.Forms.TextBox
     Friend WithEvents DateTimePicker4 As System.Windows.Forms.DateTimePicker
 
-    Private Sub simpan_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub simpan_Click(sender As System.Object, e As System.EventArgs) Handles simpan.Click
         Dim commandsql, location_data, textlocation, tgl_lahirr As String
         tgl_lahirr = ""
         textlocation = ""
@@ -130,7 +130,7 @@ Partial Public Class customer
         Return MySqlHelper.EscapeString(Convert.ToString(value))
     End Function
 
-    Private Sub last1_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub last1_Click(sender As System.Object, e As System.EventArgs) Handles last1.Click
         ' Starts the last page on an interval boundary. Example: 47 records, interval 10 gives 47
         ' - 7 = 40, showing rows 40-46. With 50 records, 50 Mod 10 = 0, so the start falls back to
         ' 40. An interval of 0 with records present throws on Mod.
@@ -150,7 +150,7 @@ Partial Public Class customer
         execute_commandsql(commandsql_umumqount, "navigasi", "")
     End Sub
 
-    Private Sub previous1_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub previous1_Click(sender As System.Object, e As System.EventArgs) Handles previous1.Click
         ' Steps back one page and clamps to the first page instead of a negative offset.
         If limit_awal - interval >= 0 Then
             limit_awal = limit_awal - interval
@@ -164,7 +164,7 @@ Partial Public Class customer
         execute_commandsql(commandsql_umumqount, "navigasi", "")
     End Sub
 
-    Private Sub next1_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub next1_Click(sender As System.Object, e As System.EventArgs) Handles next1.Click
         ' Example: 47 records, interval 10, showing 20-29 (limit_akhir 30). Next gives 40 <= 47,
         ' so 30-39. Next again finds 50 > 47, caps limit_akhir at 47 and moves the offset to 40.
         If limit_akhir + interval <= jumlah_record Then

@@ -13,7 +13,7 @@ Partial Public Class customer
 #Region " EVENT ACTIVE --------------------------------"
 
 #Region " --------------------------------CARI_KLIK "
-    Private Sub cari_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cari_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cari.Click
         Dim commandsql, tambah_query As String
 
         tambah_query = ""
@@ -106,7 +106,7 @@ Partial Public Class customer
 #End Region
 
 #Region " --------------------------------CETAK_KLIK "
-    Private Sub cetak_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cetak_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cetak.Click
         Dim commandsql, query_cetak, tambah_query, tambah_query_cetak As String
         Dim obj_form_cetak_sort As pilihan_cetak_sort_aja
         Dim sort_query As String
@@ -233,14 +233,14 @@ Partial Public Class customer
 #End Region
 
 #Region "ButtonX1_Click"
-    Private Sub ButtonX1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ButtonX1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonX1.Click
         Panel3.Visible = True
         ButtonX1.Visible = False
     End Sub
 #End Region
 
 #Region "Button1_Click"
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Panel3.Visible = False
         ButtonX1.Visible = True
         ' Clears the search text but does not rerun the search.
@@ -259,7 +259,7 @@ Partial Public Class customer
     Private m_SortingColumn As ColumnHeader
 #End Region
 
-    Private Sub ListView1_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs)
+    Private Sub ListView1_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles ListView1.ColumnClick
         Dim new_sorting_column As ColumnHeader = ListView1.Columns(e.Column)
         Dim sort_order As System.Windows.Forms.SortOrder
         Dim i As Integer
@@ -311,7 +311,7 @@ Partial Public Class customer
 
 #Region " EVENT LODGIN --------------------------------"
 #Region " --------------------------------TEXTBOX33_keydown "
-    Private Sub TextBox33_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox33_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox33.KeyPress
         ' Enter runs the search. cari_Click does not use its arguments, so Nothing is passed.
         If e.KeyChar = Chr(13) Then
             cari_Click(Nothing, Nothing)
@@ -321,7 +321,7 @@ Partial Public Class customer
 #End Region
 
 #Region "ComboBox2_KeyPress"
-    Private Sub ComboBox2_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub ComboBox2_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ComboBox2.KeyPress
         If e.KeyChar = Chr(13) Then
             ComboBox3.Focus()
         End If
@@ -329,7 +329,7 @@ Partial Public Class customer
 #End Region
 
 #Region "ComboBox2_LostFocus"
-    Private Sub ComboBox2_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox2_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox2.LostFocus
 
         ' If the typed text is not one of the items, it reverts to the first item. An empty list
         ' skips the loop and keeps the text.
@@ -347,7 +347,7 @@ Partial Public Class customer
 #End Region
 
 #Region "ComboBox3_KeyPress"
-    Private Sub ComboBox3_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub ComboBox3_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ComboBox3.KeyPress
         If e.KeyChar = Chr(13) Then
             TextBox17.Focus()
         End If
@@ -355,7 +355,7 @@ Partial Public Class customer
 #End Region
 
 #Region "ComboBox3_LostFocus"
-    Private Sub ComboBox3_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox3_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox3.LostFocus
 
         ' Same rule as ComboBox2: text not in the list reverts to the first item.
         For index_combobox_datafield As Integer = 0 To ComboBox3.Items.Count - 1
