@@ -5,7 +5,7 @@ Partial Public Class entry_sales_order_item
     Friend WithEvents Button3 As System.Windows.Forms.Button
 
     Dim prubahan_combo As String
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         ' The shared connection is closed first because Open on an already open connection throws.
         conn.Close()
         Dim masuk_canvas As MySqlCommand
@@ -65,7 +65,7 @@ Partial Public Class entry_sales_order_item
             Label24.Text = Split(list_canvas.value, "|")(1)
         End If
     End Sub
-    Private Sub ComboBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub ComboBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ComboBox1.KeyPress
         If e.KeyChar = "?"c Then
 
             ' "?" opens the canvas list instead of being typed.
@@ -110,7 +110,7 @@ Partial Public Class entry_sales_order_item
         End If
     End Sub
 
-    Private Sub TextBox2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox2.KeyPress
         If e.KeyChar = "?"c Then
 
             Call Button11_Click(Nothing, Nothing)
@@ -124,7 +124,7 @@ Partial Public Class entry_sales_order_item
         End If
     End Sub
 
-    Private Sub TextBox2_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TextBox2_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox2.LostFocus
         Dim ff As String
         ff = customer_detail(TextBox2.Text)
         ' customer_detail returns a "|"-separated record whose field 0 is "1" on a match. On a
@@ -177,7 +177,7 @@ Partial Public Class entry_sales_order_item
 
     End Sub
 
-    Private Sub ComboBox1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox1.LostFocus
         Dim ff As String
 
         ff = canvas_detail(ComboBox1.Text)
@@ -190,7 +190,7 @@ Partial Public Class entry_sales_order_item
         End If
     End Sub
 
-    Private Sub ComboBox1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ComboBox1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ComboBox1.MouseDown
         Dim create_vc As String
         prubahan_combo = ComboBox9.Text
 
@@ -222,7 +222,7 @@ Partial Public Class entry_sales_order_item
         End If
     End Sub
 
-    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         Dim seleksi_cabang As New pilihan_cabang
         seleksi_cabang.ShowDialog()
         If seleksi_cabang.value_branc <> "" Then
@@ -234,7 +234,7 @@ Partial Public Class entry_sales_order_item
         End If
     End Sub
 
-    Private Sub TextBox2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox2.TextChanged
 
     End Sub
 
