@@ -15,7 +15,7 @@ Partial Public Class entry_sales_order_item_lama_vat
         End If
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         'manggil data di database
         Call conn.Close()
         Dim listdata As New list_data
@@ -97,7 +97,7 @@ Partial Public Class entry_sales_order_item_lama_vat
         End If
     End Sub
 
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         'manggil data di database
         Call conn.Close()
         Dim listdata As New list_data
@@ -162,7 +162,7 @@ Partial Public Class entry_sales_order_item_lama_vat
         End If
     End Sub
 
-    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         'manggil data di database
         Call conn.Close()
         Dim listdata As New list_data
@@ -227,7 +227,7 @@ Partial Public Class entry_sales_order_item_lama_vat
         End If
     End Sub
 
-    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         'manggil data di database
         Call conn.Close()
         Dim listdata As New list_data
@@ -291,7 +291,7 @@ Partial Public Class entry_sales_order_item_lama_vat
         End If
     End Sub
 
-    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
         ' The Tag is set before ShowDialog so customer_list can read it while it is open.
         customer_list.Tag = "entry_sales_order"
         customer_list.ShowDialog()
@@ -316,7 +316,7 @@ Partial Public Class entry_sales_order_item_lama_vat
         cekno_order = nilai
     End Function
 
-    Private Sub Button10_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub Button10_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Button10.KeyPress
         ' Chr(9) is Tab, which moves focus to Button3.
         If e.KeyChar = Chr(9) Then
             Me.Button3.Focus()
