@@ -151,7 +151,7 @@ Partial Public Class entry_actual_of_sales_item
     ''' <summary>
     ''' Same steps as Button6_Click, for sales_canvas, filling ComboBox3 and Label24.
     ''' </summary>
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         conn.Close()
         Dim dr As MySqlDataReader
         Dim listForm As New list_data
@@ -207,7 +207,7 @@ Partial Public Class entry_actual_of_sales_item
     ''' <summary>
     ''' "?" opens the canvas pick list. Enter moves to TextBox42.
     ''' </summary>
-    Private Sub ComboBox3_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub ComboBox3_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ComboBox3.KeyPress
         If e.KeyChar = "?" Then
             Button7_Click(Nothing, Nothing)
             e.KeyChar = Chr(0)
@@ -219,7 +219,7 @@ Partial Public Class entry_actual_of_sales_item
     ''' <summary>
     ''' Same steps as Button6_Click, for sales_twoinone, filling ComboBox9 and Label29.
     ''' </summary>
-    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         conn.Close()
         Dim dr As MySqlDataReader
         Dim listForm As New list_data
