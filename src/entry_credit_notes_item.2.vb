@@ -6,7 +6,7 @@ Partial Public Class entry_credit_notes_item
     ''' button chooses the action: 1 inserts a new credit note with its items, 2 updates the one
     ''' named in Me.Tag.
     ''' </summary>
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
 
 
         Select Case button
@@ -56,7 +56,7 @@ Loop1:
 
                     '' proses isi data detail credit note
 
-                    For x = 0 To ListView1.Items.Count - 1
+                    For x As Integer = 0 To ListView1.Items.Count - 1
 
                         ' Rows with an empty Tag (the category) or an empty last column are not
                         ' saved.
@@ -162,7 +162,7 @@ Val(Replace(TextBox3.Text, ".", "")) & ",nomor_sales_order = '" & MySqlHelper.Es
                         Exit Select
                     End If
 
-                    For x = 0 To ListView1.Items.Count - 1
+                    For x As Integer = 0 To ListView1.Items.Count - 1
 
                         If ListView1.Items(x).Tag = "" Then
                         Else
@@ -282,7 +282,7 @@ Val(Replace(TextBox3.Text, ".", "")) & ",nomor_sales_order = '" & MySqlHelper.Es
         Return ComboBox2.Text & "-" & temp_nomor & Convert.ToString(temp_nomor_integer)
     End Function
 
-    Private Sub TextBox5_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox5_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox5.KeyPress
 
         ' Only digits and backspace (Chr(8)) pass. Any other key beeps and is replaced.
         If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
@@ -351,7 +351,7 @@ Val(Replace(TextBox3.Text, ".", "")) & ",nomor_sales_order = '" & MySqlHelper.Es
 
     End Function
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         Me.Close()
     End Sub
 
@@ -385,13 +385,13 @@ Val(Replace(TextBox3.Text, ".", "")) & ",nomor_sales_order = '" & MySqlHelper.Es
         Return nilai
     End Function
 
-    Private Sub Button5_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub Button5_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Button5.KeyPress
         If e.KeyChar = ControlChars.Tab Then
             Me.TextBox2.Focus()
         End If
     End Sub
 
-    Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
         ' Enter moves along TextBox1, ComboBox9, DateTimePicker1, TextBox2 and then TextBox4.
         If e.KeyChar = Chr(13) Then
             Me.ComboBox9.Focus()
@@ -401,23 +401,23 @@ Val(Replace(TextBox3.Text, ".", "")) & ",nomor_sales_order = '" & MySqlHelper.Es
         End If
     End Sub
 
-    Private Sub ComboBox9_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub ComboBox9_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ComboBox9.KeyPress
         If e.KeyChar = Chr(13) Then
             Me.DateTimePicker1.Focus()
         End If
     End Sub
 
-    Private Sub DateTimePicker1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub DateTimePicker1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles DateTimePicker1.KeyPress
         If e.KeyChar = Chr(13) Then
             Me.TextBox2.Focus()
         End If
     End Sub
 
-    Private Sub TextBox2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TextBox2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox2.KeyDown
 
     End Sub
 
-    Private Sub TextBox2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox2.KeyPress
         If e.KeyChar = Chr(13) Then
             Me.TextBox4.Focus()
         ElseIf e.KeyChar = "'" Then

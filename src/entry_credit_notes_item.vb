@@ -16,7 +16,7 @@ Partial Public Class entry_credit_notes_item
     Dim selCol As Integer
     Dim selIndex As Integer
     Dim lvItem As ListViewItem
-    Private Sub TextBox42_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TextBox42_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox42.KeyDown
 
         If e.KeyCode = Keys.Down Then
             selIndex = ListView1.SelectedItems(0).Index
@@ -204,7 +204,7 @@ Partial Public Class entry_credit_notes_item
 
 
     End Sub
-    Private Sub TextBox42_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox42_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox42.KeyPress
 
         If ListView1.SelectedItems.Count = 0 Then Exit Sub
 
