@@ -15,6 +15,7 @@ Partial Public Class entry_post_verification_order
     Friend WithEvents ComboBox4 As System.Windows.Forms.ComboBox
     Friend WithEvents ComboBox3 As System.Windows.Forms.ComboBox
 
+    Dim item As ListViewItem
     Dim button, button_awal As Byte
     Dim cek_valid As Boolean
     Dim limit_awal, limit_akhir As Integer

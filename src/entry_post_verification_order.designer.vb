@@ -1,5 +1,21 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class entry_post_verification_order
     Inherits System.Windows.Forms.Form
+
+    'Form menimpa dispose untuk membersihkan daftar komponen.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Diperlukan oleh Windows Form Designer
+    Private components As System.ComponentModel.IContainer
 
     'NOTE: Prosedur berikut diperlukan oleh Windows Form Designer
     'Dapat dimodifikasi menggunakan Windows Form Designer.  
@@ -815,4 +831,49 @@ Partial Class entry_post_verification_order
         Me.ResumeLayout(False)
 
     End Sub
+    Friend WithEvents TextBox33 As System.Windows.Forms.TextBox
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents Label155 As System.Windows.Forms.Label
+    Friend WithEvents tabControl1 As DevComponents.DotNetBar.TabControl
+    Friend WithEvents tabControlPanel1 As DevComponents.DotNetBar.TabControlPanel
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Button8 As System.Windows.Forms.Button
+    Friend WithEvents Button6 As System.Windows.Forms.Button
+    Friend WithEvents Button5 As System.Windows.Forms.Button
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents tabItem1 As DevComponents.DotNetBar.TabItem
+    Friend WithEvents simpan As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents batal As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents ToolStrip3 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripLabel2 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents first1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents previous1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripLabel4 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents next1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents last1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripLabel1 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents ButtonX1 As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents cetak As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents refresh1 As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents keluar As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents Cari As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents Button1 As System.Windows.Forms.Button
 End Class
