@@ -1183,7 +1183,7 @@ Public Class process_collection_posting_back
     Public Function total_all()
         Dim total As Double = 0
         If ListView1.Items.Count <> 0 Then
-            For x = 0 To ListView1.Items.Count - 1
+            For x As Integer = 0 To ListView1.Items.Count - 1
                 ' Dots are stripped before Val, so "1.250.000" becomes 1250000. Val stops at the
                 ' first other character, so a "," group separator would cut the number short.
                 total = total + Val(Replace(ListView1.Items(x).SubItems(10).Text, ".", ""))
