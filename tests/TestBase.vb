@@ -31,11 +31,31 @@ Public Module TestDb
     Public Sub Exec(sql As String, ParamArray args() As Object)
         Scalar(sql, args)
     End Sub
+
+    ' clicks a ribbon ButtonItem the way the ribbon does (the stand-in raises Click from PerformClick)
+    Public Sub ClickItem(item As Object)
+        item.GetType().GetMethod("PerformClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(item, Nothing)
+    End Sub
+
+    ' signs in through the program's own LoginForm, as a user does
+    Public Sub SignIn(user As String, password As String, mb As MsgBoxCatcher)
+        Connect()
+        mb.CloseForms.Add("early_kwitansi_list")
+        Dim login = ZalneLia.My.Forms.LoginForm
+        If Not login.Visible Then login.Show()
+        Application.DoEvents()
+        login.UsernameTextBox.Text = user
+        login.PasswordTextBox.Text = password
+        login.OK.PerformClick()
+        Application.DoEvents()
+    End Sub
 End Module
 
-' Answers every MessageBox the code under test shows (Mono's MessageBoxForm), and keeps their texts.
+' Answers every MessageBox the code under test shows (Mono's MessageBoxForm), and keeps their texts;
+' closes the modal forms named in CloseForms (e.g. the early-warning list Menu_Utama shows at every sign-in).
 Public NotInheritable Class MsgBoxCatcher : Implements IDisposable
     Public ReadOnly Seen As New List(Of String)
+    Public ReadOnly CloseForms As New List(Of String)
     Private ReadOnly _answer As DialogResult
     Private ReadOnly _timer As New Timer() With {.Interval = 50}
     Public Sub New(Optional answer As DialogResult = DialogResult.Yes)
@@ -48,6 +68,8 @@ Public NotInheritable Class MsgBoxCatcher : Implements IDisposable
                 Seen.Add(CStr(f.GetType().GetField("msgbox_text", bf).GetValue(f)))
                 Dim btns = CType(f.GetType().GetField("msgbox_buttons", bf).GetValue(f), MessageBoxButtons)
                 f.DialogResult = If(btns = MessageBoxButtons.OK, DialogResult.OK, _answer) : f.Close()
+            ElseIf CloseForms.Contains(f.Name) AndAlso f.Modal Then
+                f.Close()
             End If
         Next
     End Sub
