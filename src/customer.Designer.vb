@@ -250,13 +250,13 @@ Partial Class customer
         '
         Me.Label1.AutoSize = True
         Me.Label1.BackColor = System.Drawing.Color.Transparent
-        Me.Label1.Location = New System.Drawing.Point(12, 9)
+        Me.Label1.Location = New System.Drawing.Point(10, 9)
         Me.Label1.Name = "Label1"
         Me.Label1.Text = "Area Code"
         '
         'TextBox15
         '
-        Me.TextBox15.Location = New System.Drawing.Point(110, 6)
+        Me.TextBox15.Location = New System.Drawing.Point(100, 6)
         Me.TextBox15.MaxLength = 10
         Me.TextBox15.Name = "TextBox15"
         Me.TextBox15.Size = New System.Drawing.Size(90, 20)
@@ -266,13 +266,13 @@ Partial Class customer
         '
         Me.Label2.AutoSize = True
         Me.Label2.BackColor = System.Drawing.Color.Transparent
-        Me.Label2.Location = New System.Drawing.Point(12, 35)
+        Me.Label2.Location = New System.Drawing.Point(10, 35)
         Me.Label2.Name = "Label2"
         Me.Label2.Text = "RT / RW"
         '
         'TextBox5
         '
-        Me.TextBox5.Location = New System.Drawing.Point(110, 32)
+        Me.TextBox5.Location = New System.Drawing.Point(100, 32)
         Me.TextBox5.MaxLength = 3
         Me.TextBox5.Name = "TextBox5"
         Me.TextBox5.Size = New System.Drawing.Size(45, 20)
@@ -280,7 +280,7 @@ Partial Class customer
         '
         'TextBox6
         '
-        Me.TextBox6.Location = New System.Drawing.Point(161, 32)
+        Me.TextBox6.Location = New System.Drawing.Point(151, 32)
         Me.TextBox6.MaxLength = 3
         Me.TextBox6.Name = "TextBox6"
         Me.TextBox6.Size = New System.Drawing.Size(45, 20)
@@ -290,14 +290,14 @@ Partial Class customer
         '
         Me.Label3.AutoSize = True
         Me.Label3.BackColor = System.Drawing.Color.Transparent
-        Me.Label3.Location = New System.Drawing.Point(12, 61)
+        Me.Label3.Location = New System.Drawing.Point(10, 61)
         Me.Label3.Name = "Label3"
         Me.Label3.Text = "Customer Code"
         '
         'TextBox1
         '
         Me.TextBox1.BackColor = System.Drawing.SystemColors.InactiveCaption
-        Me.TextBox1.Location = New System.Drawing.Point(110, 58)
+        Me.TextBox1.Location = New System.Drawing.Point(100, 58)
         Me.TextBox1.MaxLength = 50
         Me.TextBox1.Name = "TextBox1"
         Me.TextBox1.ReadOnly = True
@@ -306,7 +306,7 @@ Partial Class customer
         '
         'TextBox19
         '
-        Me.TextBox19.Location = New System.Drawing.Point(286, 58)
+        Me.TextBox19.Location = New System.Drawing.Point(276, 58)
         Me.TextBox19.MaxLength = 5
         Me.TextBox19.Name = "TextBox19"
         Me.TextBox19.Size = New System.Drawing.Size(30, 20)
@@ -317,71 +317,71 @@ Partial Class customer
         '
         Me.Label4.AutoSize = True
         Me.Label4.BackColor = System.Drawing.Color.Transparent
-        Me.Label4.Location = New System.Drawing.Point(12, 87)
+        Me.Label4.Location = New System.Drawing.Point(10, 87)
         Me.Label4.Name = "Label4"
         Me.Label4.Text = "Name (Mr)"
         '
         'TextBox2
         '
-        Me.TextBox2.Location = New System.Drawing.Point(110, 84)
+        Me.TextBox2.Location = New System.Drawing.Point(100, 84)
         Me.TextBox2.MaxLength = 100
         Me.TextBox2.Name = "TextBox2"
-        Me.TextBox2.Size = New System.Drawing.Size(206, 20)
+        Me.TextBox2.Size = New System.Drawing.Size(180, 20)
         Me.TextBox2.TabIndex = 6
         '
         'Label5
         '
         Me.Label5.AutoSize = True
         Me.Label5.BackColor = System.Drawing.Color.Transparent
-        Me.Label5.Location = New System.Drawing.Point(12, 113)
+        Me.Label5.Location = New System.Drawing.Point(10, 113)
         Me.Label5.Name = "Label5"
         Me.Label5.Text = "Name (Mrs)"
         '
         'TextBox13
         '
-        Me.TextBox13.Location = New System.Drawing.Point(110, 110)
+        Me.TextBox13.Location = New System.Drawing.Point(100, 110)
         Me.TextBox13.MaxLength = 100
         Me.TextBox13.Name = "TextBox13"
-        Me.TextBox13.Size = New System.Drawing.Size(206, 20)
+        Me.TextBox13.Size = New System.Drawing.Size(180, 20)
         Me.TextBox13.TabIndex = 7
         '
         'Label6
         '
         Me.Label6.AutoSize = True
         Me.Label6.BackColor = System.Drawing.Color.Transparent
-        Me.Label6.Location = New System.Drawing.Point(12, 139)
+        Me.Label6.Location = New System.Drawing.Point(10, 139)
         Me.Label6.Name = "Label6"
         Me.Label6.Text = "NIK"
         '
         'TextBox21
         '
-        Me.TextBox21.Location = New System.Drawing.Point(110, 136)
+        Me.TextBox21.Location = New System.Drawing.Point(100, 136)
         Me.TextBox21.MaxLength = 100
         Me.TextBox21.Name = "TextBox21"
-        Me.TextBox21.Size = New System.Drawing.Size(206, 20)
+        Me.TextBox21.Size = New System.Drawing.Size(180, 20)
         Me.TextBox21.TabIndex = 8
         '
         'Label7
         '
         Me.Label7.AutoSize = True
         Me.Label7.BackColor = System.Drawing.Color.Transparent
-        Me.Label7.Location = New System.Drawing.Point(12, 165)
+        Me.Label7.Location = New System.Drawing.Point(10, 165)
         Me.Label7.Name = "Label7"
         Me.Label7.Text = "Place Of Birth"
         '
         'TextBox20
         '
-        Me.TextBox20.Location = New System.Drawing.Point(110, 162)
+        Me.TextBox20.Location = New System.Drawing.Point(100, 162)
         Me.TextBox20.MaxLength = 100
         Me.TextBox20.Name = "TextBox20"
-        Me.TextBox20.Size = New System.Drawing.Size(206, 20)
+        Me.TextBox20.Size = New System.Drawing.Size(180, 20)
         Me.TextBox20.TabIndex = 9
         '
         'Label8
         '
         Me.Label8.AutoSize = True
         Me.Label8.BackColor = System.Drawing.Color.Transparent
-        Me.Label8.Location = New System.Drawing.Point(12, 191)
+        Me.Label8.Location = New System.Drawing.Point(10, 191)
         Me.Label8.Name = "Label8"
         Me.Label8.Text = "Date Of Birth"
         '
@@ -389,55 +389,55 @@ Partial Class customer
         '
         Me.DateTimePicker4.CustomFormat = "dd/MM/yyyy"
         Me.DateTimePicker4.Format = System.Windows.Forms.DateTimePickerFormat.Custom
-        Me.DateTimePicker4.Location = New System.Drawing.Point(110, 188)
+        Me.DateTimePicker4.Location = New System.Drawing.Point(100, 188)
         Me.DateTimePicker4.Name = "DateTimePicker4"
         Me.DateTimePicker4.ShowCheckBox = True
-        Me.DateTimePicker4.Size = New System.Drawing.Size(110, 20)
+        Me.DateTimePicker4.Size = New System.Drawing.Size(100, 20)
         Me.DateTimePicker4.TabIndex = 10
         '
         'Label9
         '
         Me.Label9.AutoSize = True
         Me.Label9.BackColor = System.Drawing.Color.Transparent
-        Me.Label9.Location = New System.Drawing.Point(336, 9)
+        Me.Label9.Location = New System.Drawing.Point(296, 9)
         Me.Label9.Name = "Label9"
         Me.Label9.Text = "Address 1"
         '
         'TextBox3
         '
-        Me.TextBox3.Location = New System.Drawing.Point(434, 6)
+        Me.TextBox3.Location = New System.Drawing.Point(366, 6)
         Me.TextBox3.MaxLength = 255
         Me.TextBox3.Name = "TextBox3"
-        Me.TextBox3.Size = New System.Drawing.Size(230, 20)
+        Me.TextBox3.Size = New System.Drawing.Size(180, 20)
         Me.TextBox3.TabIndex = 11
         '
         'Label10
         '
         Me.Label10.AutoSize = True
         Me.Label10.BackColor = System.Drawing.Color.Transparent
-        Me.Label10.Location = New System.Drawing.Point(336, 35)
+        Me.Label10.Location = New System.Drawing.Point(296, 35)
         Me.Label10.Name = "Label10"
         Me.Label10.Text = "Address 2"
         '
         'TextBox14
         '
-        Me.TextBox14.Location = New System.Drawing.Point(434, 32)
+        Me.TextBox14.Location = New System.Drawing.Point(366, 32)
         Me.TextBox14.MaxLength = 255
         Me.TextBox14.Name = "TextBox14"
-        Me.TextBox14.Size = New System.Drawing.Size(230, 20)
+        Me.TextBox14.Size = New System.Drawing.Size(180, 20)
         Me.TextBox14.TabIndex = 12
         '
         'Label11
         '
         Me.Label11.AutoSize = True
         Me.Label11.BackColor = System.Drawing.Color.Transparent
-        Me.Label11.Location = New System.Drawing.Point(336, 61)
+        Me.Label11.Location = New System.Drawing.Point(296, 61)
         Me.Label11.Name = "Label11"
         Me.Label11.Text = "Post Code"
         '
         'TextBox4
         '
-        Me.TextBox4.Location = New System.Drawing.Point(434, 58)
+        Me.TextBox4.Location = New System.Drawing.Point(366, 58)
         Me.TextBox4.MaxLength = 50
         Me.TextBox4.Name = "TextBox4"
         Me.TextBox4.Size = New System.Drawing.Size(90, 20)
@@ -447,13 +447,13 @@ Partial Class customer
         '
         Me.Label12.AutoSize = True
         Me.Label12.BackColor = System.Drawing.Color.Transparent
-        Me.Label12.Location = New System.Drawing.Point(336, 87)
+        Me.Label12.Location = New System.Drawing.Point(296, 87)
         Me.Label12.Name = "Label12"
         Me.Label12.Text = "Phone"
         '
         'TextBox11
         '
-        Me.TextBox11.Location = New System.Drawing.Point(434, 84)
+        Me.TextBox11.Location = New System.Drawing.Point(366, 84)
         Me.TextBox11.MaxLength = 100
         Me.TextBox11.Name = "TextBox11"
         Me.TextBox11.Size = New System.Drawing.Size(160, 20)
@@ -463,13 +463,13 @@ Partial Class customer
         '
         Me.Label13.AutoSize = True
         Me.Label13.BackColor = System.Drawing.Color.Transparent
-        Me.Label13.Location = New System.Drawing.Point(336, 113)
+        Me.Label13.Location = New System.Drawing.Point(296, 113)
         Me.Label13.Name = "Label13"
         Me.Label13.Text = "NPWP"
         '
         'TextBox12
         '
-        Me.TextBox12.Location = New System.Drawing.Point(434, 110)
+        Me.TextBox12.Location = New System.Drawing.Point(366, 110)
         Me.TextBox12.MaxLength = 100
         Me.TextBox12.Name = "TextBox12"
         Me.TextBox12.Size = New System.Drawing.Size(160, 20)
@@ -479,7 +479,7 @@ Partial Class customer
         '
         Me.Label14.AutoSize = True
         Me.Label14.BackColor = System.Drawing.Color.Transparent
-        Me.Label14.Location = New System.Drawing.Point(336, 139)
+        Me.Label14.Location = New System.Drawing.Point(296, 139)
         Me.Label14.Name = "Label14"
         Me.Label14.Text = "PKP"
         '
@@ -487,7 +487,7 @@ Partial Class customer
         '
         Me.ComboBox2.FormattingEnabled = True
         Me.ComboBox2.Items.AddRange(New Object() {"Y", "N"})
-        Me.ComboBox2.Location = New System.Drawing.Point(434, 136)
+        Me.ComboBox2.Location = New System.Drawing.Point(366, 136)
         Me.ComboBox2.Name = "ComboBox2"
         Me.ComboBox2.Size = New System.Drawing.Size(90, 21)
         Me.ComboBox2.TabIndex = 16
@@ -496,7 +496,7 @@ Partial Class customer
         '
         Me.Label15.AutoSize = True
         Me.Label15.BackColor = System.Drawing.Color.Transparent
-        Me.Label15.Location = New System.Drawing.Point(336, 165)
+        Me.Label15.Location = New System.Drawing.Point(296, 165)
         Me.Label15.Name = "Label15"
         Me.Label15.Text = "Class"
         '
@@ -504,7 +504,7 @@ Partial Class customer
         '
         Me.ComboBox3.FormattingEnabled = True
         Me.ComboBox3.Items.AddRange(New Object() {"A", "B", "C", "D"})
-        Me.ComboBox3.Location = New System.Drawing.Point(434, 162)
+        Me.ComboBox3.Location = New System.Drawing.Point(366, 162)
         Me.ComboBox3.Name = "ComboBox3"
         Me.ComboBox3.Size = New System.Drawing.Size(90, 21)
         Me.ComboBox3.TabIndex = 17
@@ -513,39 +513,39 @@ Partial Class customer
         '
         Me.Label16.AutoSize = True
         Me.Label16.BackColor = System.Drawing.Color.Transparent
-        Me.Label16.Location = New System.Drawing.Point(336, 191)
+        Me.Label16.Location = New System.Drawing.Point(296, 191)
         Me.Label16.Name = "Label16"
         Me.Label16.Text = "Email"
         '
         'TextBox17
         '
-        Me.TextBox17.Location = New System.Drawing.Point(434, 188)
+        Me.TextBox17.Location = New System.Drawing.Point(366, 188)
         Me.TextBox17.MaxLength = 100
         Me.TextBox17.Name = "TextBox17"
-        Me.TextBox17.Size = New System.Drawing.Size(230, 20)
+        Me.TextBox17.Size = New System.Drawing.Size(180, 20)
         Me.TextBox17.TabIndex = 18
         '
         'Label17
         '
         Me.Label17.AutoSize = True
         Me.Label17.BackColor = System.Drawing.Color.Transparent
-        Me.Label17.Location = New System.Drawing.Point(684, 9)
+        Me.Label17.Location = New System.Drawing.Point(566, 9)
         Me.Label17.Name = "Label17"
         Me.Label17.Text = "Facebook"
         '
         'TextBox18
         '
-        Me.TextBox18.Location = New System.Drawing.Point(800, 6)
+        Me.TextBox18.Location = New System.Drawing.Point(676, 6)
         Me.TextBox18.MaxLength = 100
         Me.TextBox18.Name = "TextBox18"
-        Me.TextBox18.Size = New System.Drawing.Size(130, 20)
+        Me.TextBox18.Size = New System.Drawing.Size(110, 20)
         Me.TextBox18.TabIndex = 19
         '
         'Label18
         '
         Me.Label18.AutoSize = True
         Me.Label18.BackColor = System.Drawing.Color.Transparent
-        Me.Label18.Location = New System.Drawing.Point(684, 35)
+        Me.Label18.Location = New System.Drawing.Point(566, 35)
         Me.Label18.Name = "Label18"
         Me.Label18.Text = "Registration Date"
         '
@@ -553,16 +553,16 @@ Partial Class customer
         '
         Me.DateTimePicker1.CustomFormat = "dd/MM/yyyy"
         Me.DateTimePicker1.Format = System.Windows.Forms.DateTimePickerFormat.Custom
-        Me.DateTimePicker1.Location = New System.Drawing.Point(800, 32)
+        Me.DateTimePicker1.Location = New System.Drawing.Point(676, 32)
         Me.DateTimePicker1.Name = "DateTimePicker1"
-        Me.DateTimePicker1.Size = New System.Drawing.Size(110, 20)
+        Me.DateTimePicker1.Size = New System.Drawing.Size(100, 20)
         Me.DateTimePicker1.TabIndex = 20
         '
         'Label19
         '
         Me.Label19.AutoSize = True
         Me.Label19.BackColor = System.Drawing.Color.Transparent
-        Me.Label19.Location = New System.Drawing.Point(684, 61)
+        Me.Label19.Location = New System.Drawing.Point(566, 61)
         Me.Label19.Name = "Label19"
         Me.Label19.Text = "Last Sales Date"
         '
@@ -570,16 +570,16 @@ Partial Class customer
         '
         Me.DateTimePicker2.CustomFormat = "dd/MM/yyyy"
         Me.DateTimePicker2.Format = System.Windows.Forms.DateTimePickerFormat.Custom
-        Me.DateTimePicker2.Location = New System.Drawing.Point(800, 58)
+        Me.DateTimePicker2.Location = New System.Drawing.Point(676, 58)
         Me.DateTimePicker2.Name = "DateTimePicker2"
-        Me.DateTimePicker2.Size = New System.Drawing.Size(110, 20)
+        Me.DateTimePicker2.Size = New System.Drawing.Size(100, 20)
         Me.DateTimePicker2.TabIndex = 21
         '
         'Label20
         '
         Me.Label20.AutoSize = True
         Me.Label20.BackColor = System.Drawing.Color.Transparent
-        Me.Label20.Location = New System.Drawing.Point(684, 87)
+        Me.Label20.Location = New System.Drawing.Point(566, 87)
         Me.Label20.Name = "Label20"
         Me.Label20.Text = "Last Payment Date"
         '
@@ -587,16 +587,16 @@ Partial Class customer
         '
         Me.DateTimePicker3.CustomFormat = "dd/MM/yyyy"
         Me.DateTimePicker3.Format = System.Windows.Forms.DateTimePickerFormat.Custom
-        Me.DateTimePicker3.Location = New System.Drawing.Point(800, 84)
+        Me.DateTimePicker3.Location = New System.Drawing.Point(676, 84)
         Me.DateTimePicker3.Name = "DateTimePicker3"
-        Me.DateTimePicker3.Size = New System.Drawing.Size(110, 20)
+        Me.DateTimePicker3.Size = New System.Drawing.Size(100, 20)
         Me.DateTimePicker3.TabIndex = 22
         '
         'TextBox16
         '
-        Me.TextBox16.Location = New System.Drawing.Point(684, 188)
+        Me.TextBox16.Location = New System.Drawing.Point(566, 188)
         Me.TextBox16.Name = "TextBox16"
-        Me.TextBox16.Size = New System.Drawing.Size(246, 20)
+        Me.TextBox16.Size = New System.Drawing.Size(220, 20)
         Me.TextBox16.TabIndex = 23
         Me.TextBox16.Visible = False
         '
