@@ -153,7 +153,7 @@ Partial Public Class entry_credit_notes_item
         ListView1.FullRowSelect = True
         With ListView1.Columns
             .Add("Product Code", pengaturan(14))
-            .Add("Product Name", pengaturan(30))
+            .Add("Product Name", pengaturan(27))
             .Add("VAT", pengaturan(8))
             .Add("Quantity", pengaturan(10))
             .Add("Unit", pengaturan(10))

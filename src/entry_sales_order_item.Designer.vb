@@ -24,38 +24,38 @@ Partial Class entry_sales_order_item
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Me.Label155 = New System.Windows.Forms.Label
-        Me.Label26 = New System.Windows.Forms.Label
+        Me.Label1 = New System.Windows.Forms.Label
         Me.TextBox1 = New System.Windows.Forms.TextBox
-        Me.Label28 = New System.Windows.Forms.Label
+        Me.Label2 = New System.Windows.Forms.Label
         Me.DateTimePicker1 = New System.Windows.Forms.DateTimePicker
-        Me.Label30 = New System.Windows.Forms.Label
+        Me.Label4 = New System.Windows.Forms.Label
         Me.DateTimePicker2 = New System.Windows.Forms.DateTimePicker
-        Me.Label31 = New System.Windows.Forms.Label
+        Me.Label5 = New System.Windows.Forms.Label
         Me.TextBox2 = New System.Windows.Forms.TextBox
         Me.Button11 = New System.Windows.Forms.Button
         Me.Label17 = New System.Windows.Forms.Label
         Me.Label18 = New System.Windows.Forms.Label
-        Me.Label32 = New System.Windows.Forms.Label
+        Me.Label6 = New System.Windows.Forms.Label
         Me.ComboBox2 = New System.Windows.Forms.ComboBox
         Me.Label3 = New System.Windows.Forms.Label
-        Me.Label33 = New System.Windows.Forms.Label
+        Me.Label7 = New System.Windows.Forms.Label
         Me.ComboBox6 = New System.Windows.Forms.ComboBox
         Me.Label14 = New System.Windows.Forms.Label
-        Me.Label34 = New System.Windows.Forms.Label
+        Me.Label8 = New System.Windows.Forms.Label
         Me.ComboBox7 = New System.Windows.Forms.ComboBox
         Me.Label22 = New System.Windows.Forms.Label
-        Me.Label35 = New System.Windows.Forms.Label
+        Me.Label9 = New System.Windows.Forms.Label
         Me.ComboBox8 = New System.Windows.Forms.ComboBox
         Me.Button10 = New System.Windows.Forms.Button
         Me.Label23 = New System.Windows.Forms.Label
-        Me.Label36 = New System.Windows.Forms.Label
+        Me.Label10 = New System.Windows.Forms.Label
         Me.ComboBox9 = New System.Windows.Forms.ComboBox
         Me.Label29 = New System.Windows.Forms.Label
-        Me.Label37 = New System.Windows.Forms.Label
+        Me.Label11 = New System.Windows.Forms.Label
         Me.ComboBox1 = New System.Windows.Forms.ComboBox
         Me.Button7 = New System.Windows.Forms.Button
         Me.Label24 = New System.Windows.Forms.Label
-        Me.Label38 = New System.Windows.Forms.Label
+        Me.Label15 = New System.Windows.Forms.Label
         Me.Label27 = New System.Windows.Forms.Label
         Me.Button8 = New System.Windows.Forms.Button
         Me.TextBox42 = New System.Windows.Forms.TextBox
@@ -63,15 +63,15 @@ Partial Class entry_sales_order_item
         Me.ListView1 = New System.Windows.Forms.ListView
         Me.Label13 = New System.Windows.Forms.Label
         Me.Label12 = New System.Windows.Forms.Label
-        Me.Label39 = New System.Windows.Forms.Label
+        Me.Label16 = New System.Windows.Forms.Label
         Me.TextBox3 = New System.Windows.Forms.TextBox
-        Me.Label40 = New System.Windows.Forms.Label
+        Me.Label19 = New System.Windows.Forms.Label
         Me.TextBox4 = New System.Windows.Forms.TextBox
-        Me.Label41 = New System.Windows.Forms.Label
+        Me.Label20 = New System.Windows.Forms.Label
         Me.TextBox5 = New System.Windows.Forms.TextBox
-        Me.Label42 = New System.Windows.Forms.Label
+        Me.Label21 = New System.Windows.Forms.Label
         Me.TextBox8 = New System.Windows.Forms.TextBox
-        Me.Label43 = New System.Windows.Forms.Label
+        Me.Label25 = New System.Windows.Forms.Label
         Me.TextBox6 = New System.Windows.Forms.TextBox
         Me.Button3 = New System.Windows.Forms.Button
         Me.Button4 = New System.Windows.Forms.Button
@@ -86,74 +86,74 @@ Partial Class entry_sales_order_item
         Me.Label155.ForeColor = System.Drawing.SystemColors.HotTrack
         Me.Label155.Location = New System.Drawing.Point(0, 0)
         Me.Label155.Name = "Label155"
-        Me.Label155.Size = New System.Drawing.Size(944, 23)
+        Me.Label155.Size = New System.Drawing.Size(860, 23)
         Me.Label155.Text = "Entry Sales Order"
         Me.Label155.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'Label26
+        'Label1
         '
-        Me.Label26.AutoSize = True
-        Me.Label26.Location = New System.Drawing.Point(12, 35)
-        Me.Label26.Name = "Label26"
-        Me.Label26.Text = "No. Order"
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(10, 35)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Text = "No. Order"
         '
         'TextBox1
         '
-        Me.TextBox1.Location = New System.Drawing.Point(110, 32)
+        Me.TextBox1.Location = New System.Drawing.Point(95, 32)
         Me.TextBox1.MaxLength = 30
         Me.TextBox1.Name = "TextBox1"
         Me.TextBox1.Size = New System.Drawing.Size(150, 20)
         Me.TextBox1.TabIndex = 1
         '
-        'Label28
+        'Label2
         '
-        Me.Label28.AutoSize = True
-        Me.Label28.Location = New System.Drawing.Point(12, 61)
-        Me.Label28.Name = "Label28"
-        Me.Label28.Text = "Delivery Date"
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(10, 61)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Text = "Delivery Date"
         '
         'DateTimePicker1
         '
         Me.DateTimePicker1.CustomFormat = "dd/MM/yyyy"
         Me.DateTimePicker1.Format = System.Windows.Forms.DateTimePickerFormat.Custom
-        Me.DateTimePicker1.Location = New System.Drawing.Point(110, 58)
+        Me.DateTimePicker1.Location = New System.Drawing.Point(95, 58)
         Me.DateTimePicker1.Name = "DateTimePicker1"
         Me.DateTimePicker1.Size = New System.Drawing.Size(110, 20)
         Me.DateTimePicker1.TabIndex = 2
         '
-        'Label30
+        'Label4
         '
-        Me.Label30.AutoSize = True
-        Me.Label30.Location = New System.Drawing.Point(12, 87)
-        Me.Label30.Name = "Label30"
-        Me.Label30.Text = "Order Date"
+        Me.Label4.AutoSize = True
+        Me.Label4.Location = New System.Drawing.Point(10, 87)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Text = "Order Date"
         '
         'DateTimePicker2
         '
         Me.DateTimePicker2.CustomFormat = "dd/MM/yyyy"
         Me.DateTimePicker2.Format = System.Windows.Forms.DateTimePickerFormat.Custom
-        Me.DateTimePicker2.Location = New System.Drawing.Point(110, 84)
+        Me.DateTimePicker2.Location = New System.Drawing.Point(95, 84)
         Me.DateTimePicker2.Name = "DateTimePicker2"
         Me.DateTimePicker2.Size = New System.Drawing.Size(110, 20)
         Me.DateTimePicker2.TabIndex = 3
         '
-        'Label31
+        'Label5
         '
-        Me.Label31.AutoSize = True
-        Me.Label31.Location = New System.Drawing.Point(12, 113)
-        Me.Label31.Name = "Label31"
-        Me.Label31.Text = "Customer"
+        Me.Label5.AutoSize = True
+        Me.Label5.Location = New System.Drawing.Point(10, 113)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Text = "Customer"
         '
         'TextBox2
         '
-        Me.TextBox2.Location = New System.Drawing.Point(110, 110)
+        Me.TextBox2.Location = New System.Drawing.Point(95, 110)
         Me.TextBox2.Name = "TextBox2"
         Me.TextBox2.Size = New System.Drawing.Size(120, 20)
         Me.TextBox2.TabIndex = 4
         '
         'Button11
         '
-        Me.Button11.Location = New System.Drawing.Point(234, 110)
+        Me.Button11.Location = New System.Drawing.Point(219, 110)
         Me.Button11.Name = "Button11"
         Me.Button11.Size = New System.Drawing.Size(21, 21)
         Me.Button11.TabIndex = 5
@@ -163,27 +163,27 @@ Partial Class entry_sales_order_item
         'Label17
         '
         Me.Label17.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.Label17.Location = New System.Drawing.Point(260, 110)
+        Me.Label17.Location = New System.Drawing.Point(245, 110)
         Me.Label17.Name = "Label17"
-        Me.Label17.Size = New System.Drawing.Size(200, 20)
+        Me.Label17.Size = New System.Drawing.Size(170, 20)
         '
         'Label18
         '
         Me.Label18.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.Label18.Location = New System.Drawing.Point(110, 136)
+        Me.Label18.Location = New System.Drawing.Point(95, 136)
         Me.Label18.Name = "Label18"
-        Me.Label18.Size = New System.Drawing.Size(340, 20)
+        Me.Label18.Size = New System.Drawing.Size(320, 20)
         '
-        'Label32
+        'Label6
         '
-        Me.Label32.AutoSize = True
-        Me.Label32.Location = New System.Drawing.Point(480, 35)
-        Me.Label32.Name = "Label32"
-        Me.Label32.Text = "ASM"
+        Me.Label6.AutoSize = True
+        Me.Label6.Location = New System.Drawing.Point(430, 35)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Text = "ASM"
         '
         'ComboBox2
         '
-        Me.ComboBox2.Location = New System.Drawing.Point(570, 32)
+        Me.ComboBox2.Location = New System.Drawing.Point(500, 32)
         Me.ComboBox2.Name = "ComboBox2"
         Me.ComboBox2.Size = New System.Drawing.Size(100, 21)
         Me.ComboBox2.TabIndex = 6
@@ -191,20 +191,20 @@ Partial Class entry_sales_order_item
         'Label3
         '
         Me.Label3.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.Label3.Location = New System.Drawing.Point(700, 32)
+        Me.Label3.Location = New System.Drawing.Point(630, 32)
         Me.Label3.Name = "Label3"
-        Me.Label3.Size = New System.Drawing.Size(220, 20)
+        Me.Label3.Size = New System.Drawing.Size(200, 20)
         '
-        'Label33
+        'Label7
         '
-        Me.Label33.AutoSize = True
-        Me.Label33.Location = New System.Drawing.Point(480, 61)
-        Me.Label33.Name = "Label33"
-        Me.Label33.Text = "TM"
+        Me.Label7.AutoSize = True
+        Me.Label7.Location = New System.Drawing.Point(430, 61)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Text = "TM"
         '
         'ComboBox6
         '
-        Me.ComboBox6.Location = New System.Drawing.Point(570, 58)
+        Me.ComboBox6.Location = New System.Drawing.Point(500, 58)
         Me.ComboBox6.Name = "ComboBox6"
         Me.ComboBox6.Size = New System.Drawing.Size(100, 21)
         Me.ComboBox6.TabIndex = 7
@@ -212,20 +212,20 @@ Partial Class entry_sales_order_item
         'Label14
         '
         Me.Label14.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.Label14.Location = New System.Drawing.Point(700, 58)
+        Me.Label14.Location = New System.Drawing.Point(630, 58)
         Me.Label14.Name = "Label14"
-        Me.Label14.Size = New System.Drawing.Size(220, 20)
+        Me.Label14.Size = New System.Drawing.Size(200, 20)
         '
-        'Label34
+        'Label8
         '
-        Me.Label34.AutoSize = True
-        Me.Label34.Location = New System.Drawing.Point(480, 87)
-        Me.Label34.Name = "Label34"
-        Me.Label34.Text = "DB"
+        Me.Label8.AutoSize = True
+        Me.Label8.Location = New System.Drawing.Point(430, 87)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Text = "DB"
         '
         'ComboBox7
         '
-        Me.ComboBox7.Location = New System.Drawing.Point(570, 84)
+        Me.ComboBox7.Location = New System.Drawing.Point(500, 84)
         Me.ComboBox7.Name = "ComboBox7"
         Me.ComboBox7.Size = New System.Drawing.Size(100, 21)
         Me.ComboBox7.TabIndex = 8
@@ -233,27 +233,27 @@ Partial Class entry_sales_order_item
         'Label22
         '
         Me.Label22.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.Label22.Location = New System.Drawing.Point(700, 84)
+        Me.Label22.Location = New System.Drawing.Point(630, 84)
         Me.Label22.Name = "Label22"
-        Me.Label22.Size = New System.Drawing.Size(220, 20)
+        Me.Label22.Size = New System.Drawing.Size(200, 20)
         '
-        'Label35
+        'Label9
         '
-        Me.Label35.AutoSize = True
-        Me.Label35.Location = New System.Drawing.Point(480, 113)
-        Me.Label35.Name = "Label35"
-        Me.Label35.Text = "PD"
+        Me.Label9.AutoSize = True
+        Me.Label9.Location = New System.Drawing.Point(430, 113)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Text = "PD"
         '
         'ComboBox8
         '
-        Me.ComboBox8.Location = New System.Drawing.Point(570, 110)
+        Me.ComboBox8.Location = New System.Drawing.Point(500, 110)
         Me.ComboBox8.Name = "ComboBox8"
         Me.ComboBox8.Size = New System.Drawing.Size(100, 21)
         Me.ComboBox8.TabIndex = 9
         '
         'Button10
         '
-        Me.Button10.Location = New System.Drawing.Point(674, 110)
+        Me.Button10.Location = New System.Drawing.Point(604, 110)
         Me.Button10.Name = "Button10"
         Me.Button10.Size = New System.Drawing.Size(21, 21)
         Me.Button10.TabIndex = 10
@@ -263,20 +263,20 @@ Partial Class entry_sales_order_item
         'Label23
         '
         Me.Label23.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.Label23.Location = New System.Drawing.Point(700, 110)
+        Me.Label23.Location = New System.Drawing.Point(630, 110)
         Me.Label23.Name = "Label23"
-        Me.Label23.Size = New System.Drawing.Size(220, 20)
+        Me.Label23.Size = New System.Drawing.Size(200, 20)
         '
-        'Label36
+        'Label10
         '
-        Me.Label36.AutoSize = True
-        Me.Label36.Location = New System.Drawing.Point(480, 139)
-        Me.Label36.Name = "Label36"
-        Me.Label36.Text = "Two In One"
+        Me.Label10.AutoSize = True
+        Me.Label10.Location = New System.Drawing.Point(430, 139)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Text = "Two In One"
         '
         'ComboBox9
         '
-        Me.ComboBox9.Location = New System.Drawing.Point(570, 136)
+        Me.ComboBox9.Location = New System.Drawing.Point(500, 136)
         Me.ComboBox9.Name = "ComboBox9"
         Me.ComboBox9.Size = New System.Drawing.Size(100, 21)
         Me.ComboBox9.TabIndex = 11
@@ -284,27 +284,27 @@ Partial Class entry_sales_order_item
         'Label29
         '
         Me.Label29.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.Label29.Location = New System.Drawing.Point(700, 136)
+        Me.Label29.Location = New System.Drawing.Point(630, 136)
         Me.Label29.Name = "Label29"
-        Me.Label29.Size = New System.Drawing.Size(220, 20)
+        Me.Label29.Size = New System.Drawing.Size(200, 20)
         '
-        'Label37
+        'Label11
         '
-        Me.Label37.AutoSize = True
-        Me.Label37.Location = New System.Drawing.Point(480, 165)
-        Me.Label37.Name = "Label37"
-        Me.Label37.Text = "Canvas"
+        Me.Label11.AutoSize = True
+        Me.Label11.Location = New System.Drawing.Point(430, 165)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Text = "Canvas"
         '
         'ComboBox1
         '
-        Me.ComboBox1.Location = New System.Drawing.Point(570, 162)
+        Me.ComboBox1.Location = New System.Drawing.Point(500, 162)
         Me.ComboBox1.Name = "ComboBox1"
         Me.ComboBox1.Size = New System.Drawing.Size(100, 21)
         Me.ComboBox1.TabIndex = 12
         '
         'Button7
         '
-        Me.Button7.Location = New System.Drawing.Point(674, 162)
+        Me.Button7.Location = New System.Drawing.Point(604, 162)
         Me.Button7.Name = "Button7"
         Me.Button7.Size = New System.Drawing.Size(21, 21)
         Me.Button7.TabIndex = 13
@@ -314,27 +314,27 @@ Partial Class entry_sales_order_item
         'Label24
         '
         Me.Label24.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.Label24.Location = New System.Drawing.Point(700, 162)
+        Me.Label24.Location = New System.Drawing.Point(630, 162)
         Me.Label24.Name = "Label24"
-        Me.Label24.Size = New System.Drawing.Size(220, 20)
+        Me.Label24.Size = New System.Drawing.Size(200, 20)
         '
-        'Label38
+        'Label15
         '
-        Me.Label38.AutoSize = True
-        Me.Label38.Location = New System.Drawing.Point(12, 165)
-        Me.Label38.Name = "Label38"
-        Me.Label38.Text = "Branch"
+        Me.Label15.AutoSize = True
+        Me.Label15.Location = New System.Drawing.Point(10, 165)
+        Me.Label15.Name = "Label15"
+        Me.Label15.Text = "Branch"
         '
         'Label27
         '
         Me.Label27.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.Label27.Location = New System.Drawing.Point(110, 162)
+        Me.Label27.Location = New System.Drawing.Point(95, 162)
         Me.Label27.Name = "Label27"
         Me.Label27.Size = New System.Drawing.Size(120, 20)
         '
         'Button8
         '
-        Me.Button8.Location = New System.Drawing.Point(234, 162)
+        Me.Button8.Location = New System.Drawing.Point(219, 162)
         Me.Button8.Name = "Button8"
         Me.Button8.Size = New System.Drawing.Size(21, 21)
         Me.Button8.TabIndex = 14
@@ -367,7 +367,7 @@ Partial Class entry_sales_order_item
         Me.ListView1.Location = New System.Drawing.Point(0, 196)
         Me.ListView1.MultiSelect = False
         Me.ListView1.Name = "ListView1"
-        Me.ListView1.Size = New System.Drawing.Size(944, 262)
+        Me.ListView1.Size = New System.Drawing.Size(860, 230)
         Me.ListView1.TabIndex = 17
         Me.ListView1.UseCompatibleStateImageBehavior = False
         Me.ListView1.View = System.Windows.Forms.View.Details
@@ -376,102 +376,102 @@ Partial Class entry_sales_order_item
         '
         Me.Label13.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.Label13.AutoSize = True
-        Me.Label13.Location = New System.Drawing.Point(12, 469)
+        Me.Label13.Location = New System.Drawing.Point(12, 437)
         Me.Label13.Name = "Label13"
         Me.Label13.Text = "Label13"
         '
         'Label12
         '
         Me.Label12.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.Label12.AutoSize = True
         Me.Label12.Font = New System.Drawing.Font("Microsoft Sans Serif", 20.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label12.ForeColor = System.Drawing.SystemColors.HotTrack
-        Me.Label12.Location = New System.Drawing.Point(12, 488)
+        Me.Label12.Location = New System.Drawing.Point(12, 456)
         Me.Label12.Name = "Label12"
-        Me.Label12.Size = New System.Drawing.Size(420, 36)
         Me.Label12.Text = "0"
         '
-        'Label39
+        'Label16
         '
-        Me.Label39.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Label39.AutoSize = True
-        Me.Label39.Location = New System.Drawing.Point(624, 469)
-        Me.Label39.Name = "Label39"
-        Me.Label39.Text = "Sub Total"
+        Me.Label16.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label16.AutoSize = True
+        Me.Label16.Location = New System.Drawing.Point(540, 437)
+        Me.Label16.Name = "Label16"
+        Me.Label16.Text = "Sub Total"
         '
         'TextBox3
         '
         Me.TextBox3.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.TextBox3.Location = New System.Drawing.Point(744, 466)
+        Me.TextBox3.Location = New System.Drawing.Point(660, 434)
         Me.TextBox3.Name = "TextBox3"
         Me.TextBox3.ReadOnly = True
         Me.TextBox3.Size = New System.Drawing.Size(176, 20)
         Me.TextBox3.TabIndex = 18
         Me.TextBox3.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'Label40
+        'Label19
         '
-        Me.Label40.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Label40.AutoSize = True
-        Me.Label40.Location = New System.Drawing.Point(624, 493)
-        Me.Label40.Name = "Label40"
-        Me.Label40.Text = "Discount (%)"
+        Me.Label19.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label19.AutoSize = True
+        Me.Label19.Location = New System.Drawing.Point(540, 461)
+        Me.Label19.Name = "Label19"
+        Me.Label19.Text = "Discount (%)"
         '
         'TextBox4
         '
         Me.TextBox4.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.TextBox4.Location = New System.Drawing.Point(744, 490)
+        Me.TextBox4.Location = New System.Drawing.Point(660, 458)
         Me.TextBox4.Name = "TextBox4"
         Me.TextBox4.Size = New System.Drawing.Size(176, 20)
         Me.TextBox4.TabIndex = 19
         Me.TextBox4.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'Label41
+        'Label20
         '
-        Me.Label41.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Label41.AutoSize = True
-        Me.Label41.Location = New System.Drawing.Point(624, 517)
-        Me.Label41.Name = "Label41"
-        Me.Label41.Text = "Discount"
+        Me.Label20.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label20.AutoSize = True
+        Me.Label20.Location = New System.Drawing.Point(540, 485)
+        Me.Label20.Name = "Label20"
+        Me.Label20.Text = "Discount"
         '
         'TextBox5
         '
         Me.TextBox5.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.TextBox5.Location = New System.Drawing.Point(744, 514)
+        Me.TextBox5.Location = New System.Drawing.Point(660, 482)
         Me.TextBox5.Name = "TextBox5"
         Me.TextBox5.Size = New System.Drawing.Size(176, 20)
         Me.TextBox5.TabIndex = 20
         Me.TextBox5.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'Label42
+        'Label21
         '
-        Me.Label42.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Label42.AutoSize = True
-        Me.Label42.Location = New System.Drawing.Point(624, 541)
-        Me.Label42.Name = "Label42"
-        Me.Label42.Text = "Total"
+        Me.Label21.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label21.AutoSize = True
+        Me.Label21.Location = New System.Drawing.Point(540, 509)
+        Me.Label21.Name = "Label21"
+        Me.Label21.Text = "Total"
         '
         'TextBox8
         '
         Me.TextBox8.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.TextBox8.Location = New System.Drawing.Point(744, 538)
+        Me.TextBox8.Location = New System.Drawing.Point(660, 506)
         Me.TextBox8.Name = "TextBox8"
         Me.TextBox8.ReadOnly = True
         Me.TextBox8.Size = New System.Drawing.Size(176, 20)
         Me.TextBox8.TabIndex = 21
         Me.TextBox8.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'Label43
+        'Label25
         '
-        Me.Label43.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Label43.AutoSize = True
-        Me.Label43.Location = New System.Drawing.Point(624, 565)
-        Me.Label43.Name = "Label43"
-        Me.Label43.Text = "Down Payment"
+        Me.Label25.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label25.AutoSize = True
+        Me.Label25.Location = New System.Drawing.Point(540, 533)
+        Me.Label25.Name = "Label25"
+        Me.Label25.Text = "Down Payment"
         '
         'TextBox6
         '
         Me.TextBox6.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.TextBox6.Location = New System.Drawing.Point(744, 562)
+        Me.TextBox6.Location = New System.Drawing.Point(660, 530)
         Me.TextBox6.Name = "TextBox6"
         Me.TextBox6.ReadOnly = True
         Me.TextBox6.Size = New System.Drawing.Size(176, 20)
@@ -481,7 +481,7 @@ Partial Class entry_sales_order_item
         'Button3
         '
         Me.Button3.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.Button3.Location = New System.Drawing.Point(12, 564)
+        Me.Button3.Location = New System.Drawing.Point(12, 524)
         Me.Button3.Name = "Button3"
         Me.Button3.Size = New System.Drawing.Size(78, 26)
         Me.Button3.TabIndex = 23
@@ -491,7 +491,7 @@ Partial Class entry_sales_order_item
         'Button4
         '
         Me.Button4.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.Button4.Location = New System.Drawing.Point(96, 564)
+        Me.Button4.Location = New System.Drawing.Point(96, 524)
         Me.Button4.Name = "Button4"
         Me.Button4.Size = New System.Drawing.Size(78, 26)
         Me.Button4.TabIndex = 24
@@ -501,7 +501,7 @@ Partial Class entry_sales_order_item
         'Button5
         '
         Me.Button5.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.Button5.Location = New System.Drawing.Point(180, 564)
+        Me.Button5.Location = New System.Drawing.Point(180, 524)
         Me.Button5.Name = "Button5"
         Me.Button5.Size = New System.Drawing.Size(78, 26)
         Me.Button5.TabIndex = 25
@@ -512,40 +512,40 @@ Partial Class entry_sales_order_item
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(944, 600)
+        Me.ClientSize = New System.Drawing.Size(860, 560)
         Me.Controls.Add(Me.Label155)
-        Me.Controls.Add(Me.Label26)
+        Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.TextBox1)
-        Me.Controls.Add(Me.Label28)
+        Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.DateTimePicker1)
-        Me.Controls.Add(Me.Label30)
+        Me.Controls.Add(Me.Label4)
         Me.Controls.Add(Me.DateTimePicker2)
-        Me.Controls.Add(Me.Label31)
+        Me.Controls.Add(Me.Label5)
         Me.Controls.Add(Me.TextBox2)
         Me.Controls.Add(Me.Button11)
         Me.Controls.Add(Me.Label17)
         Me.Controls.Add(Me.Label18)
-        Me.Controls.Add(Me.Label32)
+        Me.Controls.Add(Me.Label6)
         Me.Controls.Add(Me.ComboBox2)
         Me.Controls.Add(Me.Label3)
-        Me.Controls.Add(Me.Label33)
+        Me.Controls.Add(Me.Label7)
         Me.Controls.Add(Me.ComboBox6)
         Me.Controls.Add(Me.Label14)
-        Me.Controls.Add(Me.Label34)
+        Me.Controls.Add(Me.Label8)
         Me.Controls.Add(Me.ComboBox7)
         Me.Controls.Add(Me.Label22)
-        Me.Controls.Add(Me.Label35)
+        Me.Controls.Add(Me.Label9)
         Me.Controls.Add(Me.ComboBox8)
         Me.Controls.Add(Me.Button10)
         Me.Controls.Add(Me.Label23)
-        Me.Controls.Add(Me.Label36)
+        Me.Controls.Add(Me.Label10)
         Me.Controls.Add(Me.ComboBox9)
         Me.Controls.Add(Me.Label29)
-        Me.Controls.Add(Me.Label37)
+        Me.Controls.Add(Me.Label11)
         Me.Controls.Add(Me.ComboBox1)
         Me.Controls.Add(Me.Button7)
         Me.Controls.Add(Me.Label24)
-        Me.Controls.Add(Me.Label38)
+        Me.Controls.Add(Me.Label15)
         Me.Controls.Add(Me.Label27)
         Me.Controls.Add(Me.Button8)
         Me.Controls.Add(Me.TextBox42)
@@ -553,15 +553,15 @@ Partial Class entry_sales_order_item
         Me.Controls.Add(Me.ListView1)
         Me.Controls.Add(Me.Label13)
         Me.Controls.Add(Me.Label12)
-        Me.Controls.Add(Me.Label39)
+        Me.Controls.Add(Me.Label16)
         Me.Controls.Add(Me.TextBox3)
-        Me.Controls.Add(Me.Label40)
+        Me.Controls.Add(Me.Label19)
         Me.Controls.Add(Me.TextBox4)
-        Me.Controls.Add(Me.Label41)
+        Me.Controls.Add(Me.Label20)
         Me.Controls.Add(Me.TextBox5)
-        Me.Controls.Add(Me.Label42)
+        Me.Controls.Add(Me.Label21)
         Me.Controls.Add(Me.TextBox8)
-        Me.Controls.Add(Me.Label43)
+        Me.Controls.Add(Me.Label25)
         Me.Controls.Add(Me.TextBox6)
         Me.Controls.Add(Me.Button3)
         Me.Controls.Add(Me.Button4)
@@ -573,25 +573,25 @@ Partial Class entry_sales_order_item
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents Label26 As System.Windows.Forms.Label
-    Friend WithEvents Label28 As System.Windows.Forms.Label
-    Friend WithEvents Label30 As System.Windows.Forms.Label
-    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents Button11 As System.Windows.Forms.Button
-    Friend WithEvents Label32 As System.Windows.Forms.Label
-    Friend WithEvents Label33 As System.Windows.Forms.Label
-    Friend WithEvents Label34 As System.Windows.Forms.Label
-    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
     Friend WithEvents Button10 As System.Windows.Forms.Button
-    Friend WithEvents Label36 As System.Windows.Forms.Label
-    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
     Friend WithEvents Button7 As System.Windows.Forms.Button
-    Friend WithEvents Label38 As System.Windows.Forms.Label
-    Friend WithEvents Label39 As System.Windows.Forms.Label
-    Friend WithEvents Label40 As System.Windows.Forms.Label
-    Friend WithEvents Label41 As System.Windows.Forms.Label
-    Friend WithEvents Label42 As System.Windows.Forms.Label
-    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label25 As System.Windows.Forms.Label
     Friend WithEvents Button4 As System.Windows.Forms.Button
     Friend WithEvents Button5 As System.Windows.Forms.Button
 End Class

@@ -60,7 +60,7 @@ Partial Public Class entry_sales_order_item_lama_vat
         ListView1.FullRowSelect = True
         With ListView1.Columns
             .Add("Product Code", pengaturan(12))
-            .Add("Product Name", pengaturan(24))
+            .Add("Product Name", pengaturan(21))
             .Add("VAT", pengaturan(6))
             .Add("Quantity", pengaturan(8))
             .Add("Unit", pengaturan(8))

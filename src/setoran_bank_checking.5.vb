@@ -317,6 +317,7 @@ Partial Public Class setoran_bank_checking
         Me.Width = 962
 
         ComboBox14.Text = "Account Bank"
+        ToolStripComboBox1.Text = "Process"
         button = 10
         setoran_bank_checking_text_kosong()
         refreshall()
