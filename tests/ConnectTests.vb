@@ -78,7 +78,7 @@ Public Class ConnectTests
     <Fact>
     Public Sub GenerateActivate_AcceptsTheKeygenKeyOnly()
         TestDb.Connect()
-        Menu_Utama.Tag = "tester|x|h|p|k|g|ADM|0"
+        ZalneLia.My.Forms.Menu_Utama.Tag = "tester|x|h|p|k|g|ADM|0"
         Dim f As New generate_activate
         f.Show()
         Using m As New MsgBoxCatcher()
