@@ -17,7 +17,7 @@ Public Class entry_lembar_hasil_inkaso_item
     Sub New()
         Text = "Lembar Hasil Inkaso"
         Panel1.Visible = False
-        Panel3.Height = 92
+        Panel3.Height = 100
     End Sub
 
     Private Sub entry_lembar_hasil_inkaso_item_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

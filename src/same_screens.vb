@@ -7,8 +7,11 @@
 '   sales_twoinone               "2 / 1"                  (Menu_Utama.ButtonItem10)  = sales_twoinone_new
 '   nomor_invoice_kwitansi       "Nomor Inv Kwt"          (Menu_Utama.ButtonItem178) = nomor_invoice_kwitansi_admin
 '   setoran_bank_checking_branch "Deposit Bank Of Branch" (Menu_Utama.ButtonItem240) = setoran_bank_checking
-' The base forms choose their rows by Menu_Utama.ToolStripStatusLabel5.Tag (ADM or the branch),
-' so the branch user of the last two gets the rows of his own branch.
+' None of the base forms reads Me.Name or its own type name. They choose their rows by
+' Menu_Utama.ToolStripStatusLabel5.Tag (ADM or the branch). Their rights come from the menu Tags
+' they read: ButtonItem104, 10 and 178 are their own items; setoran_bank_checking reads
+' ButtonItem238 (Deposit Bank Of Center) and report_inventory_transaction_2 ButtonItem73 (report
+' Actual Of Sales), also when opened under the names below.
 
 Public Class maintenance_collection
     Inherits maintenance_collection_back
