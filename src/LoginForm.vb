@@ -377,7 +377,7 @@ connect:
                         FILE_NAME.Close()
                         FILE_NAME = Nothing
 
-                        LogoPictureBox.BackgroundImage = System.Drawing.Image.FromFile(path_temp + "\log" + CStr(r) + ".BMP")
+                        LogoPictureBox.BackgroundImage = System.Drawing.Image.FromFile(path_temp + "/log" + CStr(r) + ".BMP")
                         LogoPictureBox.Refresh()
                         gamas = False
                     End If

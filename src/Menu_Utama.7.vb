@@ -336,7 +336,7 @@ Partial Public Class Menu_Utama
                         'Close the file
                         mstream = Nothing
                         'Clean up
-                        Panel1.BackgroundImage = Image.FromFile(path_temp & "\ds" + i.ToString + ".BMP")
+                        Panel1.BackgroundImage = Image.FromFile(path_temp & "/ds" + i.ToString + ".BMP")
                         Panel1.Refresh()
                         a = False
                     End If
