@@ -68,7 +68,7 @@ Public NotInheritable Class MsgBoxCatcher : Implements IDisposable
                 Seen.Add(CStr(f.GetType().GetField("msgbox_text", bf).GetValue(f)))
                 Dim btns = CType(f.GetType().GetField("msgbox_buttons", bf).GetValue(f), MessageBoxButtons)
                 f.DialogResult = If(btns = MessageBoxButtons.OK, DialogResult.OK, _answer) : f.Close()
-            ElseIf CloseForms.Contains(f.Name) AndAlso f.Modal Then
+            ElseIf CloseForms.Contains(f.GetType().Name) AndAlso f.Modal Then
                 f.Close()
             End If
         Next

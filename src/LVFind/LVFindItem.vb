@@ -56,22 +56,12 @@ Public Class LVFindItem
 
 
     Public Function GetSubItemRect(ByRef lv As System.Windows.Forms.ListView, ByVal iItem As Integer, ByVal sItem As Integer, Optional ByVal flag As Integer = LVIR_BOUNDS) As System.Drawing.Rectangle
-        Dim rect As New RECT
-        ' LVM_GETSUBITEMRECT reads its inputs from the RECT: top carries the subitem index and
-        ' left carries the LVIR_* type. It then overwrites the RECT with the result, so both
-        ' fields must be set before the call.
-        rect.top = sItem 'StartingColumn
-        rect.left = flag 'Select_Flag
-        Dim Result As Integer = SendMessage(lv.Handle, LVM_GETSUBITEMRECT, iItem, rect)
-        ' A zero return means failure, which is reported as an all-zero Rectangle that callers can
-        ' test for.
-        If Result = 0 Then 'False
-            Dim Rc As New Rectangle(0, 0, 0, 0)
-            Return Rc
-        Else
-            ' Coordinates are relative to the list view's client area, not the screen.
-            GetSubItemRect = Rectangle.FromLTRB(rect.left, rect.top, rect.right, rect.bottom)
-        End If
+        ' user32's LVM_GETSUBITEMRECT is not there under Mono: the ListView gives the same rectangle, in
+        ' the list view's client coordinates (sub-item 0 with LVIR_LABEL is the item's label only). An
+        ' index out of range is reported as an all-zero Rectangle that callers can test for.
+        If iItem < 0 OrElse iItem >= lv.Items.Count OrElse sItem < 0 OrElse sItem >= lv.Items(iItem).SubItems.Count Then Return New Rectangle(0, 0, 0, 0)
+        If sItem = 0 And flag = LVIR_LABEL Then Return lv.Items(iItem).GetBounds(System.Windows.Forms.ItemBoundsPortion.Label)
+        Return lv.Items(iItem).SubItems(sItem).Bounds
     End Function
 
 End Class
