@@ -49,6 +49,27 @@ Public Module TestDb
         login.OK.PerformClick()
         Application.DoEvents()
     End Sub
+
+    ' the main menu signed in as the seeded admin (every permission), signing in once when needed
+    Public Function AdminMenu() As ZalneLia.Menu_Utama
+        Dim menu = ZalneLia.My.Forms.Menu_Utama
+        If Not menu.Visible OrElse Not CStr(menu.Tag).StartsWith("admin|") Then
+            If menu.Visible Then ClickItem(menu.ButtonItem38)
+            Using mb As New MsgBoxCatcher()
+                SignIn("admin", "admin", mb)
+            End Using
+            menu = ZalneLia.My.Forms.Menu_Utama
+        End If
+        Return menu
+    End Function
+
+    ' clicks a menu button as the user does and returns the screen it embedded in Panel1
+    Public Function OpenFromMenu(Of T As Form)(item As Object) As T
+        Dim menu = AdminMenu()
+        ClickItem(item)
+        Application.DoEvents()
+        Return menu.Panel1.Controls.OfType(Of T)().First()
+    End Function
 End Module
 
 ' Answers every MessageBox the code under test shows (Mono's MessageBoxForm), and keeps their texts;
