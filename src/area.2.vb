@@ -363,7 +363,7 @@ Partial Public Class area
         If nilai Is Nothing OrElse IsDBNull(nilai) Then Return ""
         Return MySqlHelper.EscapeString(CStr(nilai))
     End Function
-    Public Function execute_commandsql(ByVal commandsql As String, ByVal jenis_query As String, ByVal nama_tabel As String) As String
+    Public Function execute_commandsql(ByVal commandsql As String, ByVal jenis_query As String, ByVal nama_tabel As String, ByVal ParamArray nilai() As Object) As String
 
 
         'standart tiap prosedure jika ingin akses database
@@ -381,6 +381,11 @@ Partial Public Class area
         If konek_database() = True Then
             conn.Open()
             cmd = New MySqlCommand(commandsql, conn)
+            ' @cari is the search text of Cari, kept for the pager; @p0, @p1 ... the values given.
+            cmd.Parameters.AddWithValue("@cari", kata_cari)
+            For i = 0 To UBound(nilai)
+                cmd.Parameters.AddWithValue("@p" & i, nilai(i))
+            Next
             Select Case jenis_query
                 Case "select"
                     ' The list is cleared first, so i matches the index of the item just added.
