@@ -1395,7 +1395,7 @@ proses:
                 ds = Nothing
                 adapter = Nothing
                 conn.Close()
-                PictureBox1.Load(path_temp & "\gambar.BMP")
+                PictureBox1.Load(path_temp & "/gambar.BMP")
                 PictureBox1.SizeMode = PictureBoxSizeMode.StretchImage
             Else
                 PictureBox1.Image = Nothing
