@@ -31,6 +31,14 @@ Public Class MasterTests : Implements IClassFixture(Of SignOut)
         c.SelectedIndex = c.Items.IndexOf(text)
     End Sub
 
+    ' the area screen's search by area code
+    Private Shared Sub Search(f As ZalneLia.area, code As String)
+        f.ButtonX1.PerformClick()
+        f.ComboBox14.Text = "Area Code"
+        f.TextBox33.Text = code
+        f.Cari.PerformClick()
+    End Sub
+
     Private Shared Function Row(lv As ListView, text As String) As ListViewItem
         Return lv.Items.Cast(Of ListViewItem)().FirstOrDefault(Function(i) i.Text = text)
     End Function
@@ -49,6 +57,7 @@ Public Class MasterTests : Implements IClassFixture(Of SignOut)
             f.simpan.PerformClick()
             Assert.Empty(mb.Seen)
             Assert.Equal("T11|01|001|001|911", Scalar("select concat(kode_provinsi, '|', kode_kabupaten, '|', kode_kecamatan, '|', kode_desa, '|', price_list) from area where area_code = @p0", AREA))
+            Search(f, AREA)
             Assert.Equal("T11 DESA SATU", Row(f.ListView1, AREA).SubItems(8).Text)
         End Using
     End Sub
@@ -70,12 +79,14 @@ Public Class MasterTests : Implements IClassFixture(Of SignOut)
             Assert.Equal({"Please, Fill provinsi", "Invalid input"}, mb.Seen)
             Assert.Equal(1L, Scalar("select count(*) from area where kode_provinsi = 'T11'"))
             f.batal.PerformClick()
+            Search(f, AREA)
             Row(f.ListView1, AREA).Selected = True
             f.hapus.PerformClick()
             Assert.Equal(1L, Scalar("select count(*) from area where kode_provinsi = 'T11'"))
         End Using
         Using mb As New MsgBoxCatcher()
             Dim f = OpenFromMenu(Of ZalneLia.area)(AdminMenu().ButtonItem42)
+            Search(f, AREA)
             Row(f.ListView1, AREA).Selected = True
             f.hapus.PerformClick()
             Assert.Equal({"Are you sure this record will be deleted?", "Done"}, mb.Seen)
@@ -104,6 +115,7 @@ Public Class MasterTests : Implements IClassFixture(Of SignOut)
             f.Cari.PerformClick()
             Assert.Equal({"T1101001002"}, f.ListView1.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
         End Using
+        Exec("delete from area where kode_provinsi = 'T11'")
     End Sub
 
     ' the branch picker an ADM user gets on save: Cabang Jakarta
@@ -113,6 +125,13 @@ Public Class MasterTests : Implements IClassFixture(Of SignOut)
                                                                  d.ok.PerformClick()
                                                              End Sub)
     End Function
+
+    Private Shared Sub Search(f As ZalneLia.customer, code As String)
+        f.ButtonX1.PerformClick()
+        f.ComboBox14.Text = "Customer code"
+        f.TextBox33.Text = code
+        f.Cari.PerformClick()
+    End Sub
 
     <Fact> Public Sub Customer_SavedWithItsGeneratedCode()
         Wilayah()
@@ -131,6 +150,7 @@ Public Class MasterTests : Implements IClassFixture(Of SignOut)
             Dim code = AREA & "001002-000002"
             Assert.Equal("T11 BUDI|JKT|T11 DESA SATU, T11 KECAMATAN, T11 KABUPATEN, T11 PROVINSI|001", Scalar("select concat(customer_name_mr, '|', cabang, '|', location_text, '|', kode_desa) from customer where customer_code = @p0", code))
             Assert.Equal(1L, Scalar("select count(*) from prospect where prospect_code = @p0", AREA & "001002"))
+            Search(f, code)
             Assert.NotNull(Row(f.ListView1, code))
         End Using
     End Sub
@@ -154,12 +174,10 @@ Public Class MasterTests : Implements IClassFixture(Of SignOut)
         Exec("insert into customer (customer_code, customer_name_mr, location_code, cabang, registration_date) values ('T11-HARI', 'T11 HARI INI', @p0, 'JKT', CURDATE()), ('T11-LAMA', 'T11 DULU', @p0, 'JKT', '2020-01-01')", AREA & "009009")
         Using mb As New MsgBoxCatcher()
             Dim f = OpenFromMenu(Of ZalneLia.customer)(AdminMenu().ButtonItem2)
-            Assert.NotNull(Row(f.ListView1, "T11-HARI"))
-            Assert.Null(Row(f.ListView1, "T11-LAMA"))
+            Assert.NotEqual(0, f.ListView1.Items.Count)
+            Search(f, "T11-")
+            Assert.Equal({"T11-HARI"}, f.ListView1.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
             f.ToolStripComboBox1.SelectedItem = "All"
-            f.ButtonX1.PerformClick()
-            f.ComboBox14.Text = "Customer code"
-            f.TextBox33.Text = "T11-"
             f.Cari.PerformClick()
             Assert.Equal({"T11-HARI", "T11-LAMA"}, f.ListView1.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
         End Using
