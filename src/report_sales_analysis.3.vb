@@ -128,7 +128,7 @@ Partial Public Class report_sales_analysis
         ' The branch lookup and the order-number filters key on kode_branc. kode_branch, read
         ' above, only feeds the printed footer.
         If kode_branc <> "" Then
-            sql_cek_cabang = "select *from master_cabang where kode_cabang = '" & MySqlHelper.EscapeString(kode_branc) & "'"
+            sql_cek_cabang = "select count(*) from master_cabang where kode_cabang = '" & MySqlHelper.EscapeString(kode_branc) & "'"
             ' The row is read only when master_cabang has the branch. Otherwise rate_pcs keeps
             ' "0".
             If execute_commandsql(sql_cek_cabang, "count", "") <> 0 Then
@@ -249,8 +249,7 @@ Partial Public Class report_sales_analysis
                 If TextBox1.Text = "" Then
                     header_2 = " group by a.customer_code,b.product_code"
                 Else
-                    ' This grid condition keeps the a. prefix, unlike the other levels.
-                    where_clause_salesp = " a.customer_code = '" & MySqlHelper.EscapeString(TextBox1.Text) & "'"
+                    where_clause_salesp = " customer_code = '" & MySqlHelper.EscapeString(TextBox1.Text) & "'"
                     header_2 = " and a.customer_code = '" & MySqlHelper.EscapeString(TextBox1.Text) & "' group by a.customer_code,b.product_code"
                 End If
         End Select
