@@ -451,6 +451,8 @@ Public Class report_inventory_transaction_2
 
         displayformulaEntity = displayformula
         report = "4"
+        form_cetak.Tag = "Print Of Inventory Transaction|" & App_Path() & "report_inventory_transaction_cetak.rpt|" & displayformulaEntity & "|" & report & "|" & Menu_Utama.StatusStrip.Tag & " " & cabang
+        form_cetak.ShowDialog()
 
     End Sub
 
