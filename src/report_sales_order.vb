@@ -578,14 +578,14 @@ Public Class report_sales_order
             End If
         Else
 
-            commandsql_umum = "select * from entry_sales_order " & commandsql_cari & " order by order_date asc "
+            commandsql_umum = "select * from entry_sales_order_backup " & commandsql_cari & " order by order_date asc "
 
 
             commandsql_sementara = commandsql_umum & " limit " & limit_awal & "," & interval
             If execute_commandsql(commandsql_sementara, "select", "") = "done" Then
 
             End If
-            commandsql_umumqount = "select count(*) from entry_sales_order " & commandsql_cari & " order by order_date asc "
+            commandsql_umumqount = "select count(*) from entry_sales_order_backup " & commandsql_cari & " order by order_date asc "
             execute_commandsql(commandsql_umumqount, "navigasi", "")
 
             temp_cetak = commandsql_cari_cetak

@@ -383,11 +383,11 @@ Public Class report_verificator_assignment
             commandsql_umumqount = "select count(*) from entry_verificator_assignment " & filter_data & " order by no_order,veri_date asc "
             execute_commandsql(commandsql_umumqount, "navigasi", "")
         Else
-            commandsql_umum = "select * from entry_verificator_assignment " & filter_data & " order by no_order,veri_date asc "
+            commandsql_umum = "select * from entry_verificator_assignment_backup " & filter_data & " order by no_order,veri_date asc "
             commandsql = commandsql_umum & " limit " & limit_awal & "," & interval & ""
             If execute_commandsql(commandsql, "select", "") = "done" Then
             End If
-            commandsql_umumqount = "select count(*) from entry_verificator_assignment " & filter_data & " order by no_order,veri_date asc "
+            commandsql_umumqount = "select count(*) from entry_verificator_assignment_backup " & filter_data & " order by no_order,veri_date asc "
             execute_commandsql(commandsql_umumqount, "navigasi", "")
 
 
