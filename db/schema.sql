@@ -289,7 +289,7 @@ CREATE TABLE entry_collection_item (
   invoice_number varchar(50) NOT NULL DEFAULT '',
   kwitansi_number varchar(50) NOT NULL DEFAULT '',
   nomor varchar(50) NOT NULL DEFAULT '',
-  nomor_lhi int NOT NULL DEFAULT 0,
+  nomor_lhi varchar(50) NOT NULL DEFAULT '',
   outstanding double NOT NULL DEFAULT 0,
   pay double NOT NULL DEFAULT 0,
   product_code varchar(50) NOT NULL DEFAULT ''
@@ -404,7 +404,7 @@ CREATE TABLE entry_lembar_hasil_inkaso (
 );
 CREATE TABLE entry_lembar_hasil_inkaso_item (
   nomor varchar(50) NOT NULL DEFAULT '',
-  nomor_lhi int NOT NULL DEFAULT 0,
+  nomor_lhi varchar(50) NOT NULL DEFAULT '',
   outstanding double NOT NULL DEFAULT 0
 );
 CREATE TABLE entry_post_verification_order (

@@ -37,7 +37,7 @@ Public Class entry_collection_item
         rd.Close()
         cmd.Dispose()
         conn.Close()
-        isi_kwitansi(", ifnull((select sum(c.pay) from entry_collection_item c where c.nomor = @k1 and c.kwitansi_number = b.kuitansi_number and c.invoice_number = b.invoice_number and c.customer_code = b.customer_code), 0) as `Pay`, (select p.product_code from entry_actual_of_sales_item p where p.nomor = b.nomor_sales_order order by p.no_urut limit 1) as `Product`", nomor)
+        isi_kwitansi(", ifnull((select sum(c.pay) from entry_collection_item c where c.nomor = @k1 and c.kwitansi_number = b.kuitansi_number and c.invoice_number = b.invoice_number and c.customer_code = b.customer_code), 0) as `Pay`, ifnull((select p.product_code from entry_actual_of_sales_item p where p.nomor = b.nomor_sales_order order by p.no_urut limit 1), '') as `Product`", nomor)
     End Sub
 
     Private Sub ListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.SelectedIndexChanged
