@@ -7,11 +7,11 @@
 '   sales_twoinone               "2 / 1"                  (Menu_Utama.ButtonItem10)  = sales_twoinone_new
 '   nomor_invoice_kwitansi       "Nomor Inv Kwt"          (Menu_Utama.ButtonItem178) = nomor_invoice_kwitansi_admin
 '   setoran_bank_checking_branch "Deposit Bank Of Branch" (Menu_Utama.ButtonItem240) = setoran_bank_checking
-' None of the base forms reads Me.Name or its own type name. They choose their rows by
-' Menu_Utama.ToolStripStatusLabel5.Tag (ADM or the branch). Their rights come from the menu Tags
-' they read: ButtonItem104, 10 and 178 are their own items; setoran_bank_checking reads
-' ButtonItem238 (Deposit Bank Of Center) and report_inventory_transaction_2 ButtonItem73 (report
-' Actual Of Sales), also when opened under the names below.
+' They choose their rows by Menu_Utama.ToolStripStatusLabel5.Tag (ADM or the branch). Their rights
+' come from the menu Tags they read: ButtonItem104, 10 and 178 are their own items;
+' setoran_bank_checking reads ButtonItem238 (Deposit Bank Of Center), or ButtonItem240 when it is
+' setoran_bank_checking_branch; report_inventory_transaction_2 reads ButtonItem73 (report Actual Of
+' Sales), also when opened under the name below.
 
 Public Class maintenance_collection
     Inherits maintenance_collection_back

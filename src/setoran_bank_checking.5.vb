@@ -24,22 +24,24 @@ Partial Public Class setoran_bank_checking
     End Function
 
     Public Function autorisasi_user() As Boolean
-        If Split(Menu_Utama.ButtonItem238.Tag, "|")(0) = "0" Then
+        Dim hak As String = Menu_Utama.ButtonItem238.Tag
+        If TypeOf Me Is setoran_bank_checking_branch Then hak = Menu_Utama.ButtonItem240.Tag
+        If Split(hak, "|")(0) = "0" Then
             tambah.Enabled = False
         Else
             tambah.Enabled = True
         End If
-        If Split(Menu_Utama.ButtonItem238.Tag, "|")(1) = "0" Then
+        If Split(hak, "|")(1) = "0" Then
             ubah.Enabled = False
         Else
             ubah.Enabled = True
         End If
-        If Split(Menu_Utama.ButtonItem238.Tag, "|")(2) = "0" Then
+        If Split(hak, "|")(2) = "0" Then
             hapus.Enabled = False
         Else
             hapus.Enabled = True
         End If
-        If Split(Menu_Utama.ButtonItem238.Tag, "|")(3) = "0" Then
+        If Split(hak, "|")(3) = "0" Then
             cetak.Enabled = False
         Else
             cetak.Enabled = True
