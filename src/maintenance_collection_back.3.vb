@@ -342,18 +342,18 @@ Partial Public Class maintenance_collection_back
     End Sub
 
     ''' <summary>
-    ''' Clicking ComboBox3 refills ComboBox7 with every supervisor code, with no province or
-    ''' district filter.
+    ''' Clicking ComboBox3 refills it with every supervisor code, with no province or district
+    ''' filter.
     ''' </summary>
     Private Sub ComboBox3_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ComboBox3.MouseDown
         Dim cmd2 As MySqlCommand
         Dim rda As MySqlDataReader
         Dim query, pesan As String
-        ComboBox7.Items.Clear()
+        ComboBox3.Items.Clear()
         query = "select count(*) from operation_spv"
         pesan = execute_commandsql(query, "count", "")
         If pesan = 0 Then
-            ComboBox7.Items.Clear()
+            ComboBox3.Items.Clear()
         Else
             If conn.State = ConnectionState.Open = False Then
                 conn.Open()
@@ -364,7 +364,7 @@ Partial Public Class maintenance_collection_back
             cmd2 = New MySqlCommand(query, conn)
             rda = cmd2.ExecuteReader()
             Do While rda.Read
-                ComboBox7.Items.Add(rda.GetString("spv_code"))
+                ComboBox3.Items.Add(rda.GetString("spv_code"))
             Loop
             rda.Close()
             cmd2.Dispose()

@@ -20,7 +20,6 @@ Partial Public Class report_collection_analysis_back
         commandsql_umumqount = "select count(*) from (" & commandsql_umum & ") as t"
         execute_commandsql(commandsql_umum & " limit " & limit_awal & "," & interval, "select", "")
         execute_commandsql(commandsql_umumqount, "navigasi", "")
-        If ComboBox1.Text = "Collection Achievement" Or ComboBox1.Text = "Rekap Collection" Then total_all()
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
