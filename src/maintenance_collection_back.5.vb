@@ -8,6 +8,7 @@ Partial Public Class maintenance_collection_back
     Private Sub isi_daftar()
         Dim kolom As String = If(ComboBox14.Text = "Description", "note", "action")
         isi_listview(ListView1, "select tanggal as `Date`, admin_id as `User`, action as `Action Type`, note as `Description` from log_admin where action like 'collector assignment%' and " & kolom & " like @k0 order by tanggal desc", {"%" & TextBox33.Text & "%"})
+        ListView1.Columns(2).Width = 400
         ToolStripLabel4.Text = ListView1.Items.Count & " dari " & ListView1.Items.Count
     End Sub
 

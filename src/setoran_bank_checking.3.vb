@@ -296,7 +296,7 @@ Partial Public Class setoran_bank_checking
         Dim retInt As Int32
         If Len(nilaitxt) > 0 Then
             If nilaitxt.Substring(0, 1) = "." Then nilaitxt = Replace(nilaitxt, ".", "")
-            If Not IsNumeric(nilaitxt) Then
+            If Not IsNumeric(nilaitxt) Or nilaitxt = "0" Then
                 nilaitxt = "0"
             Else
                 retInt = Int(Replace(nilaitxt, ",", ""))

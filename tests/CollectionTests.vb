@@ -192,16 +192,22 @@ Public Class CollectionTests
 
     <Fact>
     Public Sub Deposit_WithAMargin_ClosesOnlyWithTheSupervisorKey_WhenDepositCheckIsOn()
+        Billing("T14E", "T14-COL")
+        Collection("T14E", "T14-COL", 250000)
+        Post("T14E-LHI")
         Try
             AdminMenu().LabelItem1.Text = "1"   ' what sign-in takes from master_login.deposit_check = '1'
             Using mb As New MsgBoxCatcher()
                 Dim dep = OpenDeposits(AdminMenu().ButtonItem238)
                 Dim no = Deposit(dep, "T14E")
                 Key(False)
-                ClickItem(dep.ButtonItem5)   ' Close
+                ClickItem(dep.ButtonItem5)   ' Close: the margin is the whole 250.000 until it is calculated
                 Assert.Contains("Sorry, Key Code is wrong", mb.Seen)
                 Assert.Equal("0", Scalar("select status from setoran_bank_checking where nomor_urut_setoran = @p0", no))
-                Key(True)
+                dep.ListView1.Items.Cast(Of ListViewItem).First(Function(it) it.Text = no).Selected = True
+                ClickItem(dep.ButtonItem4)   ' Calculate: 250.000 posted on its bank number, margin 0
+                dep.ListView1.Items.Cast(Of ListViewItem).First(Function(it) it.Text = no).Selected = True
+                mb.CloseForms.Add("generate_activate")   ' no key is asked now; were it asked, it would go unanswered
                 ClickItem(dep.ButtonItem5)
                 Assert.Equal("1", Scalar("select status from setoran_bank_checking where nomor_urut_setoran = @p0", no))
             End Using
