@@ -21,7 +21,7 @@ Partial Public Class incentive_bonus_demo_booker_backup
     Private limit_awal As Integer
     Private limit_akhir As Integer
     Private jumlah_record As Integer
-    Private interval As Integer
+    Private interval As Integer = 100
 
     Friend WithEvents ListView1 As System.Windows.Forms.ListView
     Friend WithEvents Label2 As System.Windows.Forms.Label

@@ -41,7 +41,7 @@ Partial Public Class incentive_bonus_collector_back
 
     Dim limit_awal As Integer
     Dim limit_akhir As Integer
-    Dim interval As Integer
+    Dim interval As Integer = 100
     Dim kode_branc As String
 
     ''' <summary>

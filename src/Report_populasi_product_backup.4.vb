@@ -3,7 +3,8 @@ Partial Public Class report_populasi_product_backup
     Inherits System.Windows.Forms.Form
 
     Dim commandsql_umum, commandsql_umumqount As String
-    Dim limit_awal, limit_akhir, jumlah_record, interval As Integer
+    Dim limit_awal, limit_akhir, jumlah_record As Integer
+    Dim interval As Integer = 100
     Dim kode_branc As String
     Dim item As ListViewItem
 

@@ -6,7 +6,7 @@ Partial Public Class incentive_bonus_2in1
     Private limit_awal As Integer
     Private limit_akhir As Integer
     Private jumlah_record As Integer
-    Private interval As Integer
+    Private interval As Integer = 100
     Private item As ListViewItem
     Private Item2 As ListViewItem
 

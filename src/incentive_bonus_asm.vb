@@ -40,7 +40,8 @@ Partial Public Class incentive_bonus_asm
     ''' Gets its connection settings from the "vndlnx.dll" file and returns False if the file is
     ''' missing, marked "rusak", or the connection fails.
     ''' </summary>
-    Private limit_awal, limit_akhir, interval As Integer
+    Private limit_awal, limit_akhir As Integer
+    Private interval As Integer = 100
     Function konek_database() As Boolean
         If cek_file_koneksi("vndlnx.dll") Then
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then

@@ -36,7 +36,8 @@ Partial Public Class incentive_bonus_collector
     Friend WithEvents ComboBox2 As System.Windows.Forms.ComboBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
 
-    Dim limit_awal, limit_akhir, interval As Integer
+    Dim limit_awal, limit_akhir As Integer
+    Dim interval As Integer = 100
     Dim kode_branc As String
     Public Function konek_database() As Boolean
         'koneksi ke dalam database

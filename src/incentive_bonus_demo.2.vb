@@ -16,7 +16,7 @@ Partial Public Class incentive_bonus_demo
     ''' jumlah_record is the total from the most recent count or navigasi query.
     ''' </summary>
     Dim jumlah_record As Integer
-    Dim interval As Integer
+    Dim interval As Integer = 100
     Dim item As ListViewItem
 
     Private Sub laporan_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

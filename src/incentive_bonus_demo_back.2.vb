@@ -3,7 +3,8 @@ Imports MySql.Data.MySqlClient
 Partial Public Class incentive_bonus_demo_back
     Inherits System.Windows.Forms.Form
 
-    Dim limit_awal, limit_akhir, jumlah_record, interval As Integer
+    Dim limit_awal, limit_akhir, jumlah_record As Integer
+    Dim interval As Integer = 100
     Dim item As ListViewItem
 
 

@@ -5,7 +5,7 @@ Partial Public Class incentive_bonus_demo_booker
     Dim limit_awal As Integer
     Dim limit_akhir As Integer
     Dim jumlah_record As Integer
-    Dim interval As Integer
+    Dim interval As Integer = 100
     Dim item As ListViewItem
 
     Private Sub laporan_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

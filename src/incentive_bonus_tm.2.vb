@@ -1,7 +1,8 @@
 Partial Public Class incentive_bonus_tm
     Inherits System.Windows.Forms.Form
 
-    Dim limit_awal, limit_akhir, jumlah_record, interval As Integer
+    Dim limit_awal, limit_akhir, jumlah_record As Integer
+    Dim interval As Integer = 100
     Dim item As ListViewItem
     Dim item2 As ListViewItem
 

@@ -15,7 +15,7 @@ Partial Public Class report_collection_analysis
     Dim limit_awal As Integer
     Dim limit_akhir As Integer
     Dim jumlah_record As Integer
-    Dim interval As Integer
+    Dim interval As Integer = 100
 
     Dim kode_branc As String
 

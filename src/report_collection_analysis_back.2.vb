@@ -8,7 +8,8 @@ Partial Public Class report_collection_analysis_back
     ''' is the one-based position of the last row, jumlah_record is the total row count and interval
     ''' is the page size. Example: the second page of 10 has limit_awal 10 and limit_akhir 20.
     ''' </summary>
-    Dim limit_awal, limit_akhir, jumlah_record, interval As Integer
+    Dim limit_awal, limit_akhir, jumlah_record As Integer
+    Dim interval As Integer = 100
     ''' <summary>
     ''' Holds the row most recently added to ListView1 by execute_commandsql.
     ''' </summary>

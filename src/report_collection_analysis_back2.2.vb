@@ -16,7 +16,7 @@ Partial Public Class report_collection_analysis_back2
     ''' <summary>
     ''' interval is the page size. A total at or below it means no paging is needed.
     ''' </summary>
-    Private interval As Integer
+    Private interval As Integer = 100
     Private item As ListViewItem
 
     ''' <summary>

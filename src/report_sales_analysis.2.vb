@@ -18,7 +18,7 @@ Partial Public Class report_sales_analysis
     Dim commandsql_umumqount As String
     Dim limit_awal As Integer
     Dim limit_akhir As Integer
-    Dim interval As Integer
+    Dim interval As Integer = 100
     Dim item As ListViewItem
 
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ComboBox1.SelectedIndexChanged

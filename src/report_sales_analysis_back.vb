@@ -27,7 +27,8 @@ Partial Public Class report_sales_analysis_back
     Friend WithEvents ComboBox4 As System.Windows.Forms.ComboBox
     Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
 
-    Dim limit_awal, limit_akhir, jumlah_record, interval As Integer
+    Dim limit_awal, limit_akhir, jumlah_record As Integer
+    Dim interval As Integer = 100
     ''' <summary>
     ''' Holds the most recently added row. It is reassigned on every read.
     ''' </summary>

@@ -11,7 +11,8 @@ Partial Public Class scheme_bonus_triwulan_demo_booker
     ''' Paging state: limit_awal is the row offset and interval the page size. With interval = 20,
     ''' the first page is "limit 0,20", which is rows 1 to 20.
     ''' </summary>
-    Dim limit_awal, limit_akhir, interval As Integer
+    Dim limit_awal, limit_akhir As Integer
+    Dim interval As Integer = 100
     ''' <summary>
     ''' Kept at form level so they outlive this click. commandsql_umum has no limit clause, so a
     ''' page can be added to it later. commandsql_umumqount counts the same rows.
