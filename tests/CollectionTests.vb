@@ -1,6 +1,11 @@
 ' Collection (issue 14): the LHI and its collection for printed kwitansi, their posting onto the
 ' instalments, the bank deposit, the collector assignment and the collection reports.
-Public Class CollectionTests
+Public Class CollectionTests : Implements IDisposable
+
+    ' each test leaves the program at its sign-in screen (Switch User), as the sign-in tests expect to find it
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Application.OpenForms.OfType(Of ZalneLia.Menu_Utama)().Any() Then ClickItem(ZalneLia.My.Forms.Menu_Utama.ButtonItem38)
+    End Sub
 
     ' runs act once on the first shown form of type T (a modal dialog the code under test opens)
     Private Shared Sub OnShown(Of T As Form)(act As Action(Of T))
