@@ -40,6 +40,9 @@ Public Module TestDb
     ' signs in through the program's own LoginForm, as a user does
     Public Sub SignIn(user As String, password As String, mb As MsgBoxCatcher)
         Connect()
+        For Each open In Application.OpenForms.OfType(Of ZalneLia.Menu_Utama)().ToList()
+            If open.Visible Then ClickItem(open.ButtonItem38)   ' Switch User first, as a user would
+        Next
         mb.CloseForms.Add("early_kwitansi_list")
         Dim login = ZalneLia.My.Forms.LoginForm
         If Not login.Visible Then login.Show()
