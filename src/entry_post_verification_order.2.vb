@@ -20,9 +20,9 @@ Partial Public Class entry_post_verification_order
     Dim cek_valid As Boolean
     Dim limit_awal, limit_akhir As Integer
     Dim jumlah_record As Integer
-    Dim interval As Integer
+    Dim interval As Integer = 100
     Dim commandsql_umum, commandsql_umumqount As String
-    Dim kode_branc As String
+    Dim kode_branc As String = Menu_Utama.ToolStripStatusLabel5.Tag
 
     Dim due_duration As Integer
 

@@ -410,7 +410,7 @@ Partial Public Class entry_sales_order_item
             If TextBox42.Text = ListView1.SelectedItems(0).SubItems(6).Text Then
                 Exit Sub
             End If
-            commandsql_umumqount = "select c.area_code,d.price_list_number,d.term_code,f.term_name,f.installment,f.install_interval,f.interval_unit,d.price,d.category,e.type_product " & _
+            commandsql_umumqount = "select count(*) " & _
                 "from area c,price_list d,product e,term f " & _
                 "where d.price_list_number = c.price_list and f.term_code = d.term_code and " & _
                 "e.product_code = d.product_code and c.area_code = '" & MySqlHelper.EscapeString(Mid(TextBox2.Tag, 1, Len(TextBox2.Tag) - 6)) & "' and e.product_code = '" & MySqlHelper.EscapeString(ListView1.SelectedItems(0).Text) & "' and f.term_code = '" & MySqlHelper.EscapeString(TextBox42.Text) & "'"
@@ -435,7 +435,7 @@ Partial Public Class entry_sales_order_item
     End Sub
 
     Private Sub TextBox8_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox8.TextChanged
-        Label12.Text = format_currency(Format(Val(TextBox8.Text), "###,##0"))
+        Label12.Text = format_currency(Format(Val(Replace(TextBox8.Text, ".", "")), "###,##0"))
     End Sub
 
     ''' <summary>

@@ -125,6 +125,8 @@ Partial Public Class entry_sales_order_item
         button = 1
         cek_batal = False
         ListView1.Items(0).Selected = True
+        TextBox42.Bounds = New Rectangle(ListView1.Left + 2, ListView1.Top + ListView1.Items(0).Bounds.Top, ListView1.Columns(0).Width, TextBox42.Height)
+        selCol = 0
         TextBox42.Text = ""
         TextBox1.Focus()
     End Sub

@@ -506,6 +506,7 @@ Partial Class entry_sales_order_item
         Me.Button5.Size = New System.Drawing.Size(78, 26)
         Me.Button5.TabIndex = 25
         Me.Button5.Text = "Exit"
+        Me.Button5.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Button5.UseVisualStyleBackColor = True
         '
         'entry_sales_order_item

@@ -373,7 +373,7 @@ Partial Public Class entry_sales_order_item_lama_vat
     End Sub
 
     Private Sub TextBox8_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox8.TextChanged
-        Label12.Text = format_currency(Format(Val(TextBox8.Text), "###,##0"))
+        Label12.Text = format_currency(Format(Val(Replace(TextBox8.Text, ".", "")), "###,##0"))
     End Sub
 
     ''' <summary>
