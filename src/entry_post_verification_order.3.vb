@@ -112,24 +112,27 @@ Partial Public Class entry_post_verification_order
     End Sub
 
     ''' <summary>
-    ''' The veri date and the due date are set or left empty together.
+    ''' The due date follows the veri date: set or left empty with it, due_duration days later.
     ''' </summary>
     Private Sub DateTimePicker1_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DateTimePicker1.ValueChanged
         DateTimePicker2.Checked = DateTimePicker1.Checked
-    End Sub
-
-    Private Sub DateTimePicker2_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DateTimePicker2.ValueChanged
-        DateTimePicker1.Checked = DateTimePicker2.Checked
+        DateTimePicker2.Value = DateTimePicker1.Value.Date.AddDays(due_duration)
     End Sub
 
     ''' <summary>
-    ''' On leaving either date, a due date outside the range Save accepts (1 to due_duration days
-    ''' after the veri date) goes back to the veri date plus due_duration.
+    ''' A due date needs a veri date.
+    ''' </summary>
+    Private Sub DateTimePicker2_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DateTimePicker2.ValueChanged
+        If DateTimePicker2.Checked Then DateTimePicker1.Checked = True
+    End Sub
+
+    ''' <summary>
+    ''' On leaving either date the due date is kept within what Save accepts: 1 to due_duration days
+    ''' after the veri date.
     ''' </summary>
     Private Sub DateTimePicker1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles DateTimePicker1.LostFocus, DateTimePicker2.LostFocus
-        If DateTimePicker2.Value.Date > DateTimePicker1.Value.Date.AddDays(due_duration) Or DateTimePicker2.Value.Date < DateTimePicker1.Value.Date.AddDays(1) Then
-            DateTimePicker2.Value = DateTimePicker1.Value.Date.AddDays(due_duration)
-        End If
+        If DateTimePicker2.Value.Date > DateTimePicker1.Value.Date.AddDays(due_duration) Then DateTimePicker2.Value = DateTimePicker1.Value.Date.AddDays(due_duration)
+        If DateTimePicker2.Value.Date < DateTimePicker1.Value.Date.AddDays(1) Then DateTimePicker2.Value = DateTimePicker1.Value.Date.AddDays(1)
     End Sub
 
     Private Sub ToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
