@@ -13,7 +13,8 @@ Partial Public Class entry_actual_of_sales
 
     ''' <summary>
     ''' "select" fills the list in the columns of DataGrid_datafield, "count" and "navigasi" read
-    ''' the number of rows (navigasi also sets the pager), anything else just runs.
+    ''' the number of rows (navigasi also sets the pager), anything else just runs. @status is the
+    ''' status filter of the toolbar, @cabang the user's branch prefix.
     ''' </summary>
     Function execute_commandsql(ByVal commandsql As String, ByVal jenis_query As String, ByVal nama_tabel As String) As String
         execute_commandsql = "fail"
@@ -21,6 +22,8 @@ Partial Public Class entry_actual_of_sales
         If konek_database() = False Then Exit Function
         conn.Open()
         Dim cmd As New MySqlCommand(commandsql, conn)
+        cmd.Parameters.AddWithValue("@status", ToolStripComboBox1.Tag)
+        cmd.Parameters.AddWithValue("@cabang", kode_branc & "-%")
         Select Case jenis_query
             Case "select"
                 ListView1.Items.Clear()
@@ -34,7 +37,7 @@ Partial Public Class entry_actual_of_sales
                         ElseIf kolom = "dp" Then
                             item.SubItems.Add(format_currency(dr.GetString(kolom)))
                         ElseIf kolom = "status_actual_of_sales" Then
-                            item.SubItems.Add(Split("Process|Accept|Reject|Cancel", "|")(Val(dr.GetString(kolom))))
+                            item.SubItems.Add(CStr(Choose(Val(dr.GetString(kolom)) + 1, "Process", "Accept", "Reject", "Cancel")))
                         Else
                             item.SubItems.Add(dr.GetString(kolom))
                         End If
@@ -66,7 +69,6 @@ Partial Public Class entry_actual_of_sales
     Private Sub entry_actual_of_sales_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ComboBox14.Text = "No order"
         ToolStripComboBox1.Text = "Process"
-        ToolStripComboBox1.Tag = "0"
         button = 10
         entry_actual_of_sales_text_kosong()
         refreshall()
@@ -81,9 +83,8 @@ Partial Public Class entry_actual_of_sales
     ''' user's branch ("ADM" sees all).
     ''' </summary>
     Public Function refreshall()
-        Dim hasil As String = " where status_actual_of_sales = '" & ToolStripComboBox1.Tag & "'"
-        If ToolStripComboBox1.Tag = "4" Then hasil = " where 1 = 1"
-        If kode_branc <> "ADM" Then hasil = hasil & " and nomor_sales_order like '" & MySqlHelper.EscapeString(kode_branc & "") & "-%'"
+        Dim hasil As String = " where (status_actual_of_sales = @status or @status = '4')"
+        If kode_branc <> "ADM" Then hasil = hasil & " and nomor_sales_order like @cabang"
         ListView1.Clear()
         DataGrid_datafield()
         limit_awal = 0
@@ -177,6 +178,13 @@ Partial Public Class entry_actual_of_sales
         entry_actual_of_sales_item.Tag = "edit|" & ListView1.SelectedItems(0).Tag & "|" & ListView1.SelectedItems(0).SubItems(15).Text
         conn.Close()
         entry_actual_of_sales_item.ShowDialog()
+    End Sub
+
+    ''' <summary>
+    ''' The status the list shows after Refresh: Process 0, Accept 1, Reject 2, Cancel 3, All 4.
+    ''' </summary>
+    Private Sub ToolStripComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripComboBox1.SelectedIndexChanged
+        ToolStripComboBox1.Tag = CStr(Math.Max(ToolStripComboBox1.SelectedIndex, 0) Mod 5)
     End Sub
 
     Private Sub TextBox4_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox4.KeyPress

@@ -135,6 +135,13 @@ Partial Public Class entry_post_verification_order
         If DateTimePicker2.Value.Date < DateTimePicker1.Value.Date.AddDays(1) Then DateTimePicker2.Value = DateTimePicker1.Value.Date.AddDays(1)
     End Sub
 
+    ''' <summary>
+    ''' The status the list shows after Refresh: Process 0, Accept 1, Reject 2, Cancel 3, All 4.
+    ''' </summary>
+    Private Sub ToolStripComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripComboBox1.SelectedIndexChanged
+        ToolStripComboBox1.Tag = CStr(Math.Max(ToolStripComboBox1.SelectedIndex, 0) Mod 5)
+    End Sub
+
     Private Sub ToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
         If ListView1.SelectedItems.Count = 0 Then Exit Sub
         entry_sales_order_detail.Tag = "edit|" & ListView1.SelectedItems(0).Tag
