@@ -12,8 +12,7 @@ Public Class SalesTests
     Shared Sub New()
         For Each t In {"customer where customer_code", "area where area_code", "product where product_code", "term where term_code", "price_list where product_code",
                        "operation_spv where spv_code", "operation_coordinator where kode_coordinator", "operation_verificator where kode_verificator",
-                       "operation_collector where kode_collector", "memo where memo_code", "deliveryman where deliveryman_code", "helper where helper_code",
-                       "warehouse where warehouse_code", "truck where truck_number"}
+                       "operation_collector where kode_collector", "warehouse where warehouse_code"}
             Exec("delete from " & t & " like 'T12%'")
         Next
         Exec("insert into customer (customer_code, customer_name_mr, customer_name_mrs, address1, location_code, registration_date, kode_provinsi, kode_kabupaten, kode_kecamatan, kode_desa, cabang) values ('T12-C1', 'Budi', 'Ani', 'Jl. Mawar 1', 'T12A001002', curdate(), '31', '71', '01', '001', 'JKT')")
