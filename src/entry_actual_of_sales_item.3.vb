@@ -436,8 +436,7 @@ Partial Public Class entry_actual_of_sales_item
                 Exit Sub
             End If
             If TextBox42.Text <> ListView1.SelectedItems(0).SubItems(6).Text Then
-                commandsql_umumqount = "select c.area_code,d.price_list_number,d.term_code,f.term_name,f.installment,f.install_interval,f.interval_unit," & _
-                "d.price,d.category,e.type_product " & _
+                commandsql_umumqount = "select count(*) " & _
                 "from area c,price_list d,product e,term f " & _
                 "where d.price_list_number = c.price_list and f.term_code = d.term_code " & _
                 "and e.product_code = d.product_code " & _
