@@ -3,24 +3,6 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Module TestDb
-    ' Forms the tests leave open are disposed before the test domain unloads: Mono's finalizers of
-    ' undisposed WinForms controls fail during the unload and take the runner down with them.
-    Sub New()
-        AddHandler AppDomain.CurrentDomain.DomainUnload, AddressOf DisposeForms
-    End Sub
-
-    Private Sub DisposeForms(sender As Object, e As EventArgs)
-        For attempt = 1 To 3
-            Try
-                For Each f In Application.OpenForms.Cast(Of Form)().ToArray()
-                    f.Dispose()
-                Next
-                Exit For
-            Catch ex As Exception   ' a form disposed another while we went through them: go again
-            End Try
-        Next
-    End Sub
-
     Public ReadOnly Host As String = If(Environment.GetEnvironmentVariable("ZL_DB_HOST"), "127.0.0.1")
     Public ReadOnly Port As String = If(Environment.GetEnvironmentVariable("ZL_DB_PORT"), "3306")
     Public ReadOnly User As String = If(Environment.GetEnvironmentVariable("ZL_DB_USER"), "zl")
