@@ -75,7 +75,7 @@ Public Class backup_data
                     processInfo = New ProcessStartInfo
                     processInfo.FileName = App_Path() + "mysqldump.exe"
 
-                    processInfo.Arguments = "--user=root --password=YOUR_DB_PASSWORD --host=" & server_lokal & " --port=" & port_lokal & " --databases direct_selling" & " -r " & Chr(34) & FolderBrowserDialog1.SelectedPath & "\BackUpDataBase.sql" & Chr(34)
+                    processInfo.Arguments = "--user=root --password=YOUR_DB_PASSWORD --host=" & server_lokal & " --port=" & port_lokal & " --databases direct_selling" & " -r " & Chr(34) & FolderBrowserDialog1.SelectedPath & "/BackUpDataBase.sql" & Chr(34)
 
 
                     processInfo.WindowStyle = ProcessWindowStyle.Hidden
@@ -130,10 +130,14 @@ Public Class backup_data
 
         For Each clsProcess As Process In Process.GetProcesses()
 
-            If clsProcess.ProcessName.StartsWith(name) Then
-                Return True
+            Try
+                If clsProcess.ProcessName.StartsWith(name) Then
+                    Return True
 
-            End If
+                End If
+            Catch ex As InvalidOperationException
+                ' Under Mono a process that ends after GetProcesses has no name to read (Windows keeps it in the list).
+            End Try
 
         Next
 
@@ -154,7 +158,7 @@ Public Class backup_data
                     processInfo = New ProcessStartInfo
                     processInfo.FileName = App_Path() + "mysqldump.exe"
 
-                    processInfo.Arguments = "--user=root --password=YOUR_DB_PASSWORD --host=" & server_lokal & " --port=" & port_lokal & " --databases direct_selling" & " -r " & Chr(34) & FolderBrowserDialog1.SelectedPath & "\BackUpDataBase.sql" & Chr(34)
+                    processInfo.Arguments = "--user=root --password=YOUR_DB_PASSWORD --host=" & server_lokal & " --port=" & port_lokal & " --databases direct_selling" & " -r " & Chr(34) & FolderBrowserDialog1.SelectedPath & "/BackUpDataBase.sql" & Chr(34)
 
 
                     processInfo.WindowStyle = ProcessWindowStyle.Hidden

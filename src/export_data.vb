@@ -675,7 +675,7 @@ Public Class export_data
                     ' never exported. The -r target is wrapped in quotes so a folder with spaces
                     ' stays one argument. Example: folder C:\Data and branch JKT give
                     ' C:\Data\ExportDataBaseJKT.sql.
-                    StartInfo.Arguments = "--user=" & username_lokal & " --password=" & password_lokal & " --host=" & server_lokal & " --port=" & port_lokal & " --databases direct_selling --tables billing_tampung billing_detail_tampung billing_pra_tampung customer_tampung customer_sub_tampung entry_actual_of_sales_tampung entry_actual_of_sales_item_tampung entry_collection_tampung entry_collection_item_tampung entry_credit_notes_tampung entry_credit_notes_item_tampung entry_credit_notes_detail_tampung entry_deliveryman_assignment_tampung entry_lembar_hasil_inkaso_tampung entry_lembar_hasil_inkaso_item_tampung entry_post_verification_order_tampung entry_sales_order_tampung entry_sales_order_item_tampung entry_verificator_assignment_tampung entry_inventory_transactions_tampung entry_inventory_transactions_item_tampung nomor_bank_tampung master_cabang_tampung piutang_tampung sales_asm_tampung sales_canvas_tampung sales_db_tampung sales_pd_tampung sales_tm_tampung sales_twoinone_tampung operation_collector_tampung operation_coordinator_tampung operation_spv_tampung operation_verificator_tampung deliveryman_tampung helper_tampung warehouse_tampung truck_tampung inventory_product_tampung collection_target_key_tampung outstanding_collection_lock_tampung outstanding_collection_detail_lock_tampung -r """ & FolderBrowserDialog1.SelectedPath & "\ExportDataBase" & Label3.Text & ".sql"""
+                    StartInfo.Arguments = "--user=" & username_lokal & " --password=" & password_lokal & " --host=" & server_lokal & " --port=" & port_lokal & " --databases direct_selling --tables billing_tampung billing_detail_tampung billing_pra_tampung customer_tampung customer_sub_tampung entry_actual_of_sales_tampung entry_actual_of_sales_item_tampung entry_collection_tampung entry_collection_item_tampung entry_credit_notes_tampung entry_credit_notes_item_tampung entry_credit_notes_detail_tampung entry_deliveryman_assignment_tampung entry_lembar_hasil_inkaso_tampung entry_lembar_hasil_inkaso_item_tampung entry_post_verification_order_tampung entry_sales_order_tampung entry_sales_order_item_tampung entry_verificator_assignment_tampung entry_inventory_transactions_tampung entry_inventory_transactions_item_tampung nomor_bank_tampung master_cabang_tampung piutang_tampung sales_asm_tampung sales_canvas_tampung sales_db_tampung sales_pd_tampung sales_tm_tampung sales_twoinone_tampung operation_collector_tampung operation_coordinator_tampung operation_spv_tampung operation_verificator_tampung deliveryman_tampung helper_tampung warehouse_tampung truck_tampung inventory_product_tampung collection_target_key_tampung outstanding_collection_lock_tampung outstanding_collection_detail_lock_tampung -r """ & FolderBrowserDialog1.SelectedPath & "/ExportDataBase" & Label3.Text & ".sql"""
                     StartInfo.WindowStyle = ProcessWindowStyle.Normal
                     Process.Start(StartInfo)
 
@@ -763,9 +763,13 @@ Public Class export_data
         Dim processes() As System.Diagnostics.Process
         processes = System.Diagnostics.Process.GetProcesses()
         For Each Process As System.Diagnostics.Process In processes
-            If Process.ProcessName.StartsWith(name) Then
-                Return True
-            End If
+            Try
+                If Process.ProcessName.StartsWith(name) Then
+                    Return True
+                End If
+            Catch ex As InvalidOperationException
+                ' Under Mono a process that ends after GetProcesses has no name to read (Windows keeps it in the list).
+            End Try
         Next
         Return False
     End Function

@@ -129,7 +129,7 @@ Public Class export_data_deposit
                     ' first. The output path is quoted so folders with spaces stay one argument;
                     ' for example, folder D:\Backup and branch 01 give
                     ' D:\Backup\ExportDataBaseDeposit_01.sql.
-                    startInfo.Arguments = "--user=" & username_lokal & " --password=" & password_lokal & " --host=" & server_lokal & " --port=" & port_lokal & " --databases direct_selling --tables master_bank_tampung master_rekening_bank_tampung setoran_bank_checking_tampung -r " & Chr(34) & "" & Me.FolderBrowserDialog1.SelectedPath & "\ExportDataBaseDeposit_" & Label3.Text & ".sql" & Chr(34)
+                    startInfo.Arguments = "--user=" & username_lokal & " --password=" & password_lokal & " --host=" & server_lokal & " --port=" & port_lokal & " --databases direct_selling --tables master_bank_tampung master_rekening_bank_tampung setoran_bank_checking_tampung -r " & Chr(34) & "" & Me.FolderBrowserDialog1.SelectedPath & "/ExportDataBaseDeposit_" & Label3.Text & ".sql" & Chr(34)
                     startInfo.WindowStyle = ProcessWindowStyle.Normal
 
                     System.Diagnostics.Process.Start(startInfo)
@@ -184,9 +184,13 @@ Public Class export_data_deposit
     Function IsProcessRunning(ByVal name As String) As Boolean
         For Each clsProcess As Process In Process.GetProcesses()
             ' The match is a prefix match and is case-sensitive.
-            If clsProcess.ProcessName.StartsWith(name) Then
-                Return True
-            End If
+            Try
+                If clsProcess.ProcessName.StartsWith(name) Then
+                    Return True
+                End If
+            Catch ex As InvalidOperationException
+                ' Under Mono a process that ends after GetProcesses has no name to read (Windows keeps it in the list).
+            End Try
         Next
         Return False
     End Function

@@ -160,7 +160,7 @@ Public Class export_data_kwitansi
                     ' are written. The output file is Folder\ExportDataBasekwitansi<branch>.sql,
                     ' for example ExportDataBasekwitansiJKT.sql, and -r replaces any existing
                     ' file.
-                    psi.Arguments = "--user=" & arg_quote(username_lokal) & " --password=" & arg_quote(password_lokal) & " --host=" & arg_quote(server_lokal) & " --port=" & arg_quote(port_lokal) & " --databases direct_selling --tables billing_detail_tampung master_cabang_tampung -r " & arg_quote(FolderBrowserDialog1.SelectedPath & "\ExportDataBasekwitansi" & Label3.Text & ".sql")
+                    psi.Arguments = "--user=" & arg_quote(username_lokal) & " --password=" & arg_quote(password_lokal) & " --host=" & arg_quote(server_lokal) & " --port=" & arg_quote(port_lokal) & " --databases direct_selling --tables billing_detail_tampung master_cabang_tampung -r " & arg_quote(FolderBrowserDialog1.SelectedPath & "/ExportDataBasekwitansi" & Label3.Text & ".sql")
                     psi.WindowStyle = ProcessWindowStyle.Hidden
                     System.Diagnostics.Process.Start(psi)
                     ' The staging copy of billing_detail was taken before billing_detail is
@@ -457,9 +457,13 @@ Public Class export_data_kwitansi
         Dim processes() As Process = Process.GetProcesses()
         Dim p As Process
         For Each p In processes
-            If p.ProcessName.StartsWith(name) Then
-                Return True
-            End If
+            Try
+                If p.ProcessName.StartsWith(name) Then
+                    Return True
+                End If
+            Catch ex As InvalidOperationException
+                ' Under Mono a process that ends after GetProcesses has no name to read (Windows keeps it in the list).
+            End Try
         Next
         Return False
     End Function
