@@ -322,7 +322,7 @@ ErrorHandler:
             ' Cancel restores the last stored picture from the temp file, because a picked file
             ' may have replaced the image on screen. A Tag of Nothing means the user has no stored
             ' picture to restore.
-            PictureBox1.Load(path_temp & "\dsx.BMP")
+            PictureBox1.Load(path_temp & "/dsx.BMP")
             PictureBox1.SizeMode = PictureBoxSizeMode.StretchImage
 
         End If
@@ -364,7 +364,7 @@ ErrorHandler:
                 myData = Nothing
                 conn.Close()
 
-                PictureBox1.Load(path_temp & "\dsx.BMP")
+                PictureBox1.Load(path_temp & "/dsx.BMP")
                 PictureBox1.SizeMode = PictureBoxSizeMode.StretchImage
 
             Else
@@ -487,7 +487,7 @@ ErrorHandler:
                     fstr = Nothing
                     ' counter_gambar makes the keys differ between refreshes. For example, row 0
                     ' on the third refresh gets key "30".
-                    ImageList1.Images.Add(CStr(counter_gambar) & CStr(urutan), Bitmap.FromFile(path_temp & "\dsx.BMP"))
+                    ImageList1.Images.Add(CStr(counter_gambar) & CStr(urutan), Bitmap.FromFile(path_temp & "/dsx.BMP"))
 
                 Next
                 cmdBuilder = Nothing
