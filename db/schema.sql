@@ -534,8 +534,10 @@ CREATE TABLE isi_kwitansi (
   judul_kwitansi varchar(100) NOT NULL DEFAULT '',
   nama_penanggung_jawab varchar(100) NOT NULL DEFAULT '',
   note varchar(255) NOT NULL DEFAULT '',
+  nomor int NOT NULL AUTO_INCREMENT,
   kota_penerbitan_kwitansi varchar(100) NOT NULL DEFAULT '',
-  note2 varchar(255) NOT NULL DEFAULT ''
+  note2 varchar(255) NOT NULL DEFAULT '',
+  PRIMARY KEY (nomor)
 );
 CREATE TABLE log_admin (
   tanggal datetime NOT NULL DEFAULT '9998-12-31 00:00:00',

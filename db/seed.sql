@@ -18,6 +18,10 @@ VALUES ('ZalneLia', '0', '1|31|http://127.0.0.1|Not Active', '1|31|Current Month
 -- Caption and running text of the main menu (its timer needs a non-empty text).
 INSERT INTO setting_tampilan (tulisan_header, tulisan_jalan) VALUES ('ZalneLia', 'Selamat datang di ZalneLia');
 
+-- The company and the receipt text: their screens (Office > Company, Setting > Content Of Kwitansi) only edit the one row.
+INSERT INTO master_perusahaan (nama_perusahaan, alamat, pimpinan) VALUES ('ZalneLia', '', '');
+INSERT INTO isi_kwitansi (judul_kwitansi) VALUES ('KWITANSI');
+
 INSERT INTO master_cabang (kode_cabang, nama_cabang) VALUES ('PST', 'Kantor Pusat'), ('JKT', 'Cabang Jakarta');
 
 -- Groups: every permission column "1|1|1|1|1" (the column default is "0|0|0|0|0").
