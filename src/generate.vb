@@ -58,6 +58,7 @@ Public Class generate
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        Me.Close() ' ends ShowDialog: Mono leaves the menu disabled after a bare Dispose
         Me.Dispose()
     End Sub
 

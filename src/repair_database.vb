@@ -93,6 +93,7 @@ Public Class repair_database
 
             MsgBox("Repair Database Success", MsgBoxStyle.Information, "Konfirmasi Data")
             logging("Repair Database [Success]")
+            Me.Close() ' ends ShowDialog: Mono leaves the menu disabled after a bare Dispose
             Me.Dispose()
 
         Else
@@ -102,6 +103,7 @@ Public Class repair_database
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        Me.Close() ' ends ShowDialog: Mono leaves the menu disabled after a bare Dispose
         Me.Dispose()
     End Sub
 
@@ -120,11 +122,15 @@ Public Class repair_database
         For Each clsProcess As Process In Process.GetProcesses()
 
             'the name is given without the .exe extension
-            If clsProcess.ProcessName.StartsWith(name) Then
+            Try
+                If clsProcess.ProcessName.StartsWith(name) Then
 
-                'a matching process is running
-                Return True
-            End If
+                    'a matching process is running
+                    Return True
+                End If
+            Catch ex As InvalidOperationException
+                ' Under Mono a process that ends after GetProcesses has no name to read (Windows keeps it in the list).
+            End Try
         Next
 
         'otherwise we return a false
