@@ -15,13 +15,6 @@ Public Class OfficeTests
         Exec("insert into master_group (group_name, office_company, setting_background) values ('T10-GROUP', '1|1|1|1|1', '1|1|1|1|1')")
     End Sub
 
-    ' signs out whoever is signed in (Switch User), then signs in through LoginForm
-    Private Shared Function SignInAs(user As String, pass As String, mb As MsgBoxCatcher) As ZalneLia.Menu_Utama
-        If ZalneLia.My.Forms.Menu_Utama.Visible Then ClickItem(ZalneLia.My.Forms.Menu_Utama.ButtonItem38)
-        SignIn(user, pass, mb)
-        Return ZalneLia.My.Forms.Menu_Utama
-    End Function
-
     ' acts once on the first shown form that matches (a dialog the code opens modally)
     Private Shared Sub WhenShown(match As Func(Of Form, Boolean), act As Action(Of Form))
         Dim t As New Timer With {.Interval = 50}
@@ -37,9 +30,9 @@ Public Class OfficeTests
         Exec("delete from log_admin where admin_id = 't10'")
         Dim mulai = CDate(Scalar("select now()")).AddSeconds(-1)
         Using mb As New MsgBoxCatcher()
-            SignInAs("", "", mb)
+            SignIn("", "", mb)
             Assert.Contains("Sorry, Access Denied", mb.Seen)
-            SignInAs("t10", "t10pass", mb)
+            SignIn("t10", "t10pass", mb)
             Assert.Equal("Login as t10", ZalneLia.My.Forms.Menu_Utama.ToolStripStatusLabel2.Text)
         End Using
         Assert.True(CDate(Scalar("select login_terakhir from master_karyawan where username = 't10'")) >= mulai)
@@ -48,7 +41,8 @@ Public Class OfficeTests
 
     <Fact> Public Sub MenuLoad_ShowsTheCompanyAndHidesBarsAndTabsWithNoButtonLeft()
         Using mb As New MsgBoxCatcher()
-            Dim menu = SignInAs("t10", "t10pass", mb)
+            SignIn("t10", "t10pass", mb)
+            Dim menu = ZalneLia.My.Forms.Menu_Utama
             Assert.Equal(Scalar("select kode_perusahaan from master_login"), menu.StatusStrip.Tag)
             Assert.True(menu.ButtonItem17.Visible)    ' office_company
             Assert.False(menu.ButtonItem16.Visible)   ' office_log_program = "0|0|0|0|0"
@@ -82,7 +76,7 @@ Public Class OfficeTests
             ' the program compares the server's copy with ZalneLia.exe in the current folder (its own folder)
             Environment.CurrentDirectory = ZalneLia.connect.App_Path()
             Using mb As New MsgBoxCatcher()
-                SignInAs("admin", "admin", mb)
+                SignIn("admin", "admin", mb)
                 Assert.Contains(mb.Seen, Function(s) s.StartsWith("Please, Lock Target Collection ( Branch : ") AndAlso s.Contains("T10"))
                 Assert.Contains("Your Program is Old Version, Please Contact Your Administrator", mb.Seen)
             End Using
@@ -105,7 +99,8 @@ Public Class OfficeTests
             page.simpan.PerformClick()
             Assert.Equal("T10 header#T10 running text", Scalar("select concat(tulisan_header, '#', tulisan_jalan) from setting_tampilan"))
             Using mb As New MsgBoxCatcher()
-                Dim menu = SignInAs("admin", "admin", mb)
+                SignIn("admin", "admin", mb)
+                Dim menu = ZalneLia.My.Forms.Menu_Utama
                 Assert.Equal(".: T10 header :.", menu.Text)
                 Dim jalan = menu.ToolStripStatusLabel.Text
                 Assert.Contains("T10 running text", jalan & jalan)   ' its timer rotates the text
@@ -123,7 +118,8 @@ Public Class OfficeTests
         End Using
         Try
             Using mb As New MsgBoxCatcher()
-                Dim menu = SignInAs("t10", "t10pass", mb)
+                SignIn("t10", "t10pass", mb)
+                Dim menu = ZalneLia.My.Forms.Menu_Utama
                 ClickItem(menu.ButtonItem85)
                 Application.DoEvents()
                 Dim page = menu.Panel1.Controls.OfType(Of ZalneLia.gambar_background)().First()
@@ -139,7 +135,8 @@ Public Class OfficeTests
                 page.simpan_foto.PerformClick()
                 Assert.Equal(New IO.FileInfo(file).Length + 1, CLng(Scalar("select length(background) from master_background where username = 't10'")))
                 Assert.Equal(40, page.PictureBox1.Image.Width)
-                menu = SignInAs("t10", "t10pass", mb)
+                SignIn("t10", "t10pass", mb)
+                menu = ZalneLia.My.Forms.Menu_Utama
                 Assert.Equal(40, menu.Panel1.BackgroundImage.Width)
             End Using
         Finally
