@@ -2,13 +2,6 @@
 ' The MySQL tools come from .ci/mysql-tools.sh (copies in the test bin folder and on PATH).
 Public Class BackupTests
 
-    ' The screens start their tools at their own App_Path (the base folder, which ends in a separator when the
-    ' program runs; the test runner's domain gives it none)
-    Shared Sub New()
-        Dim setup = CType(GetType(AppDomain).GetProperty("SetupInformationNoCopy", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(AppDomain.CurrentDomain), AppDomainSetup)
-        setup.ApplicationBase = ZalneLia.connect.App_Path()
-    End Sub
-
     ' runs act on the first open form of type T once it shows (a modal dialog the code opens)
     Private Shared Function WhenShown(Of T As Form)(act As Action(Of T)) As Timer
         Dim tm As New Timer With {.Interval = 100}

@@ -1,13 +1,6 @@
 ' Sign-in, the main menu's start, and the settings and office screens (issue 10). The user t10 (group T10-GROUP:
 ' only Office > Company and Setting > Background, branch JKT) is made afresh for each test.
 Public Class OfficeTests
-    ' repair_database starts App_Path & "mysqlcheck.exe": the runner's base folder lacks the closing separator the
-    ' program's has (the same set-up as BackupTests)
-    Shared Sub New()
-        Dim setup = CType(GetType(AppDomain).GetProperty("SetupInformationNoCopy", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(AppDomain.CurrentDomain), AppDomainSetup)
-        setup.ApplicationBase = ZalneLia.connect.App_Path()
-    End Sub
-
     Public Sub New()
         Exec("delete from master_karyawan where username = 't10'")
         Exec("insert into master_karyawan (username, password1, group1, branch) values ('t10', password('t10pass'), 'T10-GROUP', 'JKT')")

@@ -3,6 +3,13 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Module TestDb
+    ' The forms' own App_Path copies return the base folder as it is, which ends in a separator when the program
+    ' runs but not in the runner's test domain (App_Path & "mysqldump.exe" ...): give it the program's form.
+    Sub New()
+        Dim setup = CType(GetType(AppDomain).GetProperty("SetupInformationNoCopy", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(AppDomain.CurrentDomain), AppDomainSetup)
+        setup.ApplicationBase = ZalneLia.connect.App_Path()
+    End Sub
+
     Public ReadOnly Host As String = If(Environment.GetEnvironmentVariable("ZL_DB_HOST"), "127.0.0.1")
     Public ReadOnly Port As String = If(Environment.GetEnvironmentVariable("ZL_DB_PORT"), "3306")
     Public ReadOnly User As String = If(Environment.GetEnvironmentVariable("ZL_DB_USER"), "zl")
