@@ -1212,9 +1212,6 @@ CREATE TABLE scheme_bonus_tm_target (
   nama_tm varchar(100) NOT NULL DEFAULT '',
   promotor_target double NOT NULL DEFAULT 0
 );
-CREATE TABLE scheme_bonus_triwulan_demo (
-  bonus_number varchar(50) NOT NULL DEFAULT ''
-);
 CREATE TABLE scheme_bonus_triwulan_demo_booker (
   bonus_number varchar(50) NOT NULL DEFAULT '',
   bulan_akhir_triwulan1 varchar(100) NOT NULL DEFAULT '',
@@ -1233,9 +1230,13 @@ CREATE TABLE scheme_bonus_triwulan_demo_booker (
   year_awal_triwulan2 varchar(100) NOT NULL DEFAULT '',
   year_awal_triwulan3 varchar(100) NOT NULL DEFAULT '',
   year_awal_triwulan4 varchar(100) NOT NULL DEFAULT '',
+  target_per_bulan double NOT NULL DEFAULT 0,
+  value_cummulative varchar(50) NOT NULL DEFAULT '',
+  bonus double NOT NULL DEFAULT 0,
   nomor int NOT NULL AUTO_INCREMENT,
   PRIMARY KEY (nomor)
 );
+CREATE TABLE scheme_bonus_triwulan_demo LIKE scheme_bonus_triwulan_demo_booker;
 CREATE TABLE scheme_bonus_verifikator (
   bonus double NOT NULL DEFAULT 0,
   bonus_number varchar(50) NOT NULL DEFAULT '',

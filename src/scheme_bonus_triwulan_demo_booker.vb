@@ -291,4 +291,300 @@ Partial Public Class scheme_bonus_triwulan_demo_booker
         End If
         Return pesan
     End Function
+
+    Dim button As Byte
+    Dim id As Integer
+    Dim cek_valid As Boolean
+
+    ''' <summary>
+    ''' The fields of the four quarters in the column order of the list: starting year, starting
+    ''' month, ending year, ending month of Triwulan I, then II, III and IV.
+    ''' </summary>
+    Function isian_triwulan() As Object()
+        Return New Object() {TextBox1, ComboBox1, TextBox4, ComboBox2, TextBox5, ComboBox3, TextBox6, ComboBox4, TextBox8, ComboBox5, TextBox9, ComboBox6, TextBox10, ComboBox7, TextBox11, ComboBox8}
+    End Function
+
+    Private Sub scheme_bonus_triwulan_demo_booker_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        With Me
+            .Left = 0
+            .Top = 0
+            .Height = 660
+            .Width = 962
+        End With
+        ComboBox14.Text = "Year"
+        button = 10
+        scheme_bonus_triwulan_demo_booker_text_kosong()
+        refreshall()
+        scheme_bonus_triwulan_demo_booker_Active_True()
+        Panel3.Visible = False
+        Me.Tag = ""
+        If ListView1.Items.Count <> 0 Then
+            ListView1.Items(0).Selected = True
+        End If
+        logging("Open form of master scheme bonus triwulan demo_booker")
+    End Sub
+
+    Function scheme_bonus_triwulan_demo_booker_Active_True() As Boolean
+        batal.Enabled = False
+        simpan.Enabled = False
+        Cari.Enabled = True
+        refresh1.Enabled = True
+        ToolStrip3.Enabled = True
+        Panel1.Visible = False
+        ButtonX1.Enabled = True
+        keluar.Enabled = True
+        TextBox33.Enabled = True
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' Edit mode: every command that could change the list or the paging is locked. On edit
+    ''' (button 2) the bonus number is read-only.
+    ''' </summary>
+    Function scheme_bonus_triwulan_demo_booker_Active_False() As Boolean
+        TextBox7.ReadOnly = (button = 2)
+        If button = 2 Then
+            TextBox7.BackColor = Color.SkyBlue
+        Else
+            TextBox7.BackColor = Color.White
+        End If
+        tambah.Enabled = False
+        ubah.Enabled = False
+        hapus.Enabled = False
+        batal.Enabled = True
+        simpan.Enabled = True
+        Cari.Enabled = False
+        cetak.Enabled = False
+        refresh1.Enabled = False
+        ToolStrip3.Enabled = False
+        Panel1.Visible = True
+        ButtonX1.Enabled = False
+        keluar.Enabled = False
+        TextBox33.Enabled = False
+        Return Nothing
+    End Function
+
+    Function scheme_bonus_triwulan_demo_booker_text_kosong() As Boolean
+        For Each isian As Object In isian_triwulan()
+            If TypeOf isian Is ComboBox Then isian.Text = "January" Else isian.Text = ""
+        Next
+        TextBox7.Text = ""
+        TextBox2.Text = ""
+        TextBox3.Text = ""
+        CheckBox1.Checked = False
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' Copies the selected row into the fields, in the column order of the "select" case of
+    ''' execute_commandsql.
+    ''' </summary>
+    Function scheme_bonus_triwulan_demo_booker_datafield() As Boolean
+        Dim isian() As Object = isian_triwulan()
+        TextBox7.Text = ListView1.SelectedItems(0).Text
+        For i As Integer = 0 To 15
+            isian(i).Text = ListView1.SelectedItems(0).SubItems(i + 1).Text
+        Next
+        TextBox2.Text = ListView1.SelectedItems(0).SubItems(17).Text
+        CheckBox1.Checked = (ListView1.SelectedItems(0).SubItems(18).Text = "Yes")
+        TextBox3.Text = ListView1.SelectedItems(0).SubItems(19).Text
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' Stops at the first empty required field, then refuses a bonus number another row already
+    ''' holds (the row being edited, nomor = id, is left out). simpan_Click reads cek_valid.
+    ''' </summary>
+    Function pengecekan() As Boolean
+        Dim wajib() As TextBox = {TextBox7, TextBox1, TextBox4, TextBox5, TextBox6, TextBox8, TextBox9, TextBox10, TextBox11, TextBox2, TextBox3}
+        Dim nama() As String = {"bonus number #", "Year", "Year", "Year", "Year", "Year", "Year", "Year", "Year", "Target", "Bonus"}
+        cek_valid = False
+        For i As Integer = 0 To wajib.Length - 1
+            If Len(Replace(wajib(i).Text, " ", "")) = 0 Then
+                MsgBox("Please fill " & nama(i), MsgBoxStyle.Information, "Information")
+                wajib(i).Focus()
+                Return False
+            End If
+        Next
+        conn.Close()
+        If konek_database() = False Then Return False
+        conn.Open()
+        Dim command As New MySqlCommand("select count(*) from scheme_bonus_triwulan_demo_booker where bonus_number = @bonus_number and nomor <> @nomor", conn)
+        command.Parameters.AddWithValue("@bonus_number", TextBox7.Text)
+        command.Parameters.AddWithValue("@nomor", id)
+        cek_valid = (command.ExecuteScalar = 0)
+        command.Dispose()
+        conn.Close()
+        If Not cek_valid Then
+            MsgBox("This Rule, already exist", MsgBoxStyle.Information, "Information")
+            TextBox7.Focus()
+        End If
+        Return cek_valid
+    End Function
+
+    Private Sub first1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles first1.Click
+        limit_awal = 0
+        limit_akhir = interval
+        execute_commandsql(commandsql_umum & " limit " & limit_awal & "," & limit_akhir, "select", "")
+        execute_commandsql(commandsql_umumqount, "navigasi", "")
+    End Sub
+
+    Private Sub previous1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles previous1.Click
+        If limit_awal - interval >= 0 Then
+            limit_awal = limit_awal - interval
+            limit_akhir = limit_awal + interval
+        Else
+            limit_awal = 0
+            limit_akhir = interval
+        End If
+        execute_commandsql(commandsql_umum & " limit " & limit_awal & "," & interval, "select", "")
+        execute_commandsql(commandsql_umumqount, "navigasi", "")
+    End Sub
+
+    Private Sub next1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles next1.Click
+        If limit_akhir + interval <= jumlah_record Then
+            limit_akhir = limit_akhir + interval
+            limit_awal = limit_akhir - interval
+        Else
+            limit_akhir = jumlah_record
+            limit_awal = limit_awal + interval
+        End If
+        execute_commandsql(commandsql_umum & " limit " & limit_awal & "," & interval, "select", "")
+        execute_commandsql(commandsql_umumqount, "navigasi", "")
+    End Sub
+
+    Private Sub last1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles last1.Click
+        If jumlah_record - interval > 0 Then
+            limit_awal = jumlah_record - (jumlah_record Mod interval)
+        Else
+            limit_awal = 0
+        End If
+        limit_akhir = jumlah_record
+        execute_commandsql(commandsql_umum & " limit " & limit_awal & "," & limit_akhir, "select", "")
+        execute_commandsql(commandsql_umumqount, "navigasi", "")
+    End Sub
+
+    Private Sub tambah_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tambah.Click
+        button = 1
+        scheme_bonus_triwulan_demo_booker_text_kosong()
+        scheme_bonus_triwulan_demo_booker_Active_False()
+        id = 0
+        TextBox7.Focus()
+        ListView1.Enabled = False
+    End Sub
+
+    Private Sub ubah_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ubah.Click
+        If ListView1.Items.Count = 0 Then
+            hapus.Enabled = False
+            ubah.Enabled = False
+            Return
+        ElseIf ListView1.SelectedItems.Count = 0 Then
+            Return
+        End If
+        button = 2
+        scheme_bonus_triwulan_demo_booker_datafield()
+        scheme_bonus_triwulan_demo_booker_Active_False()
+        id = ListView1.SelectedItems(0).Tag
+        ListView1.Enabled = False
+        TextBox1.Focus()
+    End Sub
+
+    Private Sub hapus_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles hapus.Click
+        If ListView1.SelectedItems.Count = 0 Then Return
+        If MsgBox("Are you sure this record will be deleted?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Information") = MsgBoxResult.No Then Return
+        id = ListView1.SelectedItems(0).Tag
+        If execute_commandsql("delete from scheme_bonus_triwulan_demo_booker where nomor = " & Int(id), "delete", "") = "done" Then
+            logging("delete data scheme bonus triwulan demo_booker [" & ListView1.SelectedItems(0).Text & "," & ListView1.SelectedItems(0).SubItems(1).Text & "," & ListView1.SelectedItems(0).SubItems(2).Text & "]")
+            refreshall()
+            MsgBox("Done", MsgBoxStyle.Information, "Information")
+        Else
+            refreshall()
+            MsgBox("Record can not be removed", MsgBoxStyle.Information, "Information")
+        End If
+    End Sub
+
+    Private Sub refresh1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles refresh1.Click
+        refreshall()
+    End Sub
+
+    ''' <summary>
+    ''' Back to every record on page one: rebuilds the columns, reloads the list, the rights and
+    ''' the paging bar.
+    ''' </summary>
+    Function refreshall() As Boolean
+        limit_awal = 0
+        limit_akhir = interval
+        conn.Close()
+        ListView1.Clear()
+        DataGrid_datafield()
+        commandsql_umum = "select * from scheme_bonus_triwulan_demo_booker order by bonus_number,nomor asc "
+        If execute_commandsql(commandsql_umum & " limit " & limit_awal & "," & interval, "select", "") <> "done" Then Return False
+        autorisasi_user()
+        commandsql_umumqount = "select count(*) from scheme_bonus_triwulan_demo_booker order by bonus_number,nomor asc"
+        execute_commandsql(commandsql_umumqount, "navigasi", "")
+        Return True
+    End Function
+
+    Private Sub batal_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles batal.Click
+        button = 10
+        scheme_bonus_triwulan_demo_booker_text_kosong()
+        scheme_bonus_triwulan_demo_booker_Active_True()
+        ListView1.Enabled = True
+        refreshall()
+    End Sub
+
+    Private Sub keluar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles keluar.Click
+        Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' button 1 adds, 2 updates the row nomor = id; the target and bonus are stored without the
+    ''' "." thousands separators.
+    ''' </summary>
+    Private Sub simpan_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles simpan.Click
+        If button = 1 Or button = 2 Then
+            pengecekan()
+            If cek_valid = False Then Return
+            Dim isian() As Object = isian_triwulan()
+            Dim command As New MySqlCommand("", conn)
+            Dim kolom As String = "bonus_number = @bonus_number, target_per_bulan = @target_per_bulan, value_cummulative = @value_cummulative, bonus = @bonus"
+            command.Parameters.AddWithValue("@bonus_number", TextBox7.Text)
+            command.Parameters.AddWithValue("@target_per_bulan", Replace(TextBox2.Text, ".", ""))
+            command.Parameters.AddWithValue("@value_cummulative", If(CheckBox1.Checked, "1", "0"))
+            command.Parameters.AddWithValue("@bonus", Replace(TextBox3.Text, ".", ""))
+            For i As Integer = 0 To 15
+                Dim nama As String = Split("year_awal,bulan_awal,year_akhir,bulan_akhir", ",")(i Mod 4) & "_triwulan" & (i \ 4 + 1)
+                kolom = kolom & ", " & nama & " = @" & nama
+                command.Parameters.AddWithValue("@" & nama, isian(i).Text)
+            Next
+            If button = 1 Then
+                command.CommandText = "insert into scheme_bonus_triwulan_demo_booker set " & kolom
+            Else
+                command.CommandText = "update scheme_bonus_triwulan_demo_booker set " & kolom & " where nomor = @nomor"
+                command.Parameters.AddWithValue("@nomor", id)
+            End If
+            conn.Close()
+            If konek_database() = False Then Return
+            conn.Open()
+            command.ExecuteNonQuery()
+            command.Dispose()
+            conn.Close()
+            If button = 1 Then
+                logging("add data scheme bonus triwulan demo_booker [" & TextBox7.Text & "," & TextBox1.Text & "," & ComboBox1.Text & "]")
+            Else
+                logging("edit data scheme bonus triwulan demo_booker [" & TextBox7.Text & "," & TextBox1.Text & "," & ComboBox1.Text & "] and Old data [" & ListView1.SelectedItems(0).Text & "," & ListView1.SelectedItems(0).SubItems(1).Text & "," & ListView1.SelectedItems(0).SubItems(2).Text & "]")
+            End If
+        End If
+        scheme_bonus_triwulan_demo_booker_text_kosong()
+        scheme_bonus_triwulan_demo_booker_Active_True()
+        refreshall()
+        ListView1.Enabled = True
+        button = 10
+    End Sub
+
+    Private Sub TextBox33_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox33.KeyPress
+        If e.KeyChar = ChrW(13) Then
+            cari_Click(Nothing, Nothing)
+        End If
+    End Sub
 End Class
