@@ -1135,12 +1135,8 @@ CREATE TABLE scheme_bonus_coordinator (
   sampai_achievement double NOT NULL DEFAULT 0,
   sampai_range_achievement double NOT NULL DEFAULT 0
 );
-CREATE TABLE scheme_bonus_demo (
-  bonus_number varchar(50) NOT NULL DEFAULT ''
-);
-CREATE TABLE scheme_bonus_demo_booker (
-  bonus_number varchar(50) NOT NULL DEFAULT ''
-);
+CREATE TABLE scheme_bonus_demo LIKE scheme_bonus_2in1;
+CREATE TABLE scheme_bonus_demo_booker LIKE scheme_bonus_2in1;
 CREATE TABLE scheme_bonus_semester_2in1 (
   bonus double NOT NULL DEFAULT 0,
   bonus_number varchar(50) NOT NULL DEFAULT '',
@@ -1154,9 +1150,6 @@ CREATE TABLE scheme_bonus_semester_2in1 (
   year_akhir_semester2 int NOT NULL DEFAULT 0,
   year_awal_semester1 int NOT NULL DEFAULT 0,
   year_awal_semester2 int NOT NULL DEFAULT 0
-);
-CREATE TABLE scheme_bonus_semester_demo (
-  bonus_number varchar(50) NOT NULL DEFAULT ''
 );
 CREATE TABLE scheme_bonus_semester_demo_booker (
   bonus_number varchar(50) NOT NULL DEFAULT '',
@@ -1174,6 +1167,7 @@ CREATE TABLE scheme_bonus_semester_demo_booker (
   nomor int NOT NULL AUTO_INCREMENT,
   PRIMARY KEY (nomor)
 );
+CREATE TABLE scheme_bonus_semester_demo LIKE scheme_bonus_semester_demo_booker;
 CREATE TABLE scheme_bonus_semester_tm (
   bonus double NOT NULL DEFAULT 0,
   bonus_number varchar(50) NOT NULL DEFAULT '',
@@ -1312,12 +1306,8 @@ CREATE TABLE scheme_bonus_year_asm_detail (
   masa_6bulan_150_bonus double NOT NULL DEFAULT 0,
   masa_6bulan_value_cummulative varchar(50) NOT NULL DEFAULT ''
 );
-CREATE TABLE scheme_bonus_year_demo (
-  bonus_number varchar(50) NOT NULL DEFAULT ''
-);
-CREATE TABLE scheme_bonus_year_demo_booker (
-  bonus_number varchar(50) NOT NULL DEFAULT ''
-);
+CREATE TABLE scheme_bonus_year_demo LIKE scheme_bonus_year_2in1;
+CREATE TABLE scheme_bonus_year_demo_booker LIKE scheme_bonus_year_2in1;
 CREATE TABLE scheme_bonus_year_tm (
   bonus_number varchar(50) NOT NULL DEFAULT '',
   year_awal_interval1 int NOT NULL DEFAULT 0,
@@ -1386,24 +1376,16 @@ CREATE TABLE scheme_incentive_delivery (
   incentive double NOT NULL DEFAULT 0,
   incentive_number varchar(50) NOT NULL DEFAULT ''
 );
-CREATE TABLE scheme_incentive_demo (
-  incentive_number varchar(50) NOT NULL DEFAULT ''
-);
-CREATE TABLE scheme_incentive_demo_booker (
-  incentive_number varchar(50) NOT NULL DEFAULT ''
-);
+CREATE TABLE scheme_incentive_demo LIKE scheme_incentive_2in1;
+CREATE TABLE scheme_incentive_demo_booker LIKE scheme_incentive_2in1;
 CREATE TABLE scheme_incentive_lain_2in1 (
   incentive double NOT NULL DEFAULT 0,
   incentive_number varchar(50) NOT NULL DEFAULT '',
   product varchar(100) NOT NULL DEFAULT '',
   title_incentive varchar(100) NOT NULL DEFAULT ''
 );
-CREATE TABLE scheme_incentive_lain_demo (
-  incentive_number varchar(50) NOT NULL DEFAULT ''
-);
-CREATE TABLE scheme_incentive_lain_demo_booker (
-  incentive_number varchar(50) NOT NULL DEFAULT ''
-);
+CREATE TABLE scheme_incentive_lain_demo LIKE scheme_incentive_lain_2in1;
+CREATE TABLE scheme_incentive_lain_demo_booker LIKE scheme_incentive_lain_2in1;
 CREATE TABLE scheme_incentive_lain_tm (
   incentive double NOT NULL DEFAULT 0,
   incentive_number varchar(50) NOT NULL DEFAULT '',

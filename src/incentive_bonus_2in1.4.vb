@@ -375,5 +375,7 @@ Partial Public Class incentive_bonus_2in1
         conn.Close()
     End Sub
 
-
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        hitung_incentive_bonus(Me, "twoinone", True)
+    End Sub
 End Class

@@ -156,7 +156,7 @@ Partial Public Class incentive_bonus_demo
 
         'bonus semester
         ComboBox9.Items.Clear()
-        command_sql = "select count(*) from scheme_month_target_demo "
+        command_sql = "select count(*) from scheme_bonus_semester_demo "
         If (execute_commandsql(command_sql, "count", "") <> 0) Then
 
             If (conn.State <> ConnectionState.Open) Then

@@ -422,5 +422,11 @@ Partial Public Class incentive_bonus_demo
 
     End Sub
 
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        hitung_incentive_bonus(Me, "pd", False)
+    End Sub
 
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        hitung_incentive_bonus(Me, "pd", True)
+    End Sub
 End Class

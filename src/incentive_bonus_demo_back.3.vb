@@ -407,4 +407,7 @@ Partial Public Class incentive_bonus_demo_back
 
     End Sub
 
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        hitung_incentive_bonus(Me, "pd", False)
+    End Sub
 End Class

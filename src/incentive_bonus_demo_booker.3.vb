@@ -371,4 +371,11 @@ Partial Public Class incentive_bonus_demo_booker
 
     End Sub
 
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        hitung_incentive_bonus(Me, "db", False)
+    End Sub
+
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        hitung_incentive_bonus(Me, "db", True)
+    End Sub
 End Class

@@ -392,4 +392,7 @@ Partial Public Class incentive_bonus_demo_booker_backup
         Return temp_status
     End Function
 
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        hitung_incentive_bonus(Me, "db", False)
+    End Sub
 End Class

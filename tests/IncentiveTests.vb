@@ -17,7 +17,7 @@ Public Class IncentiveTests
 
     ' Opens a scheme screen from the menu, Add, fills the panel, Save; returns the screen.
     Private Shared Function SimpanSkema(Of T As Form)(item As Object, tabel As String, ParamArray isian() As String) As T
-        Exec("delete from " & tabel & " where bonus_number like 'T16-%'")
+        Exec("delete from " & tabel & " where " & If(tabel.Contains("incentive"), "incentive_number", "bonus_number") & " like 'T16-%'")
         Dim f = OpenFromMenu(Of T)(item)
         Using mb As New MsgBoxCatcher()
             Klik(f, "tambah")
@@ -54,5 +54,109 @@ Public Class IncentiveTests
             "TextBox3=100.000", "TextBox8=150.000", "TextBox9=200.000", "TextBox13=300.000", "TextBox15=450.000", "TextBox17=600.000")
         Assert.Equal(2000000.0, Scalar("select target_per_bulan_interval2 from scheme_bonus_year_2in1 where bonus_number = 'T16-Y2' and masa_12bulan_200_bonus = 600000"))
         Assert.Contains(f.ListView1.Items.Cast(Of ListViewItem)(), Function(i) i.Text = "T16-Y2")
+    End Sub
+
+    <Fact> Public Sub SchemeBonusSemesterDemoBooker_SaveListsTheScheme()
+        Dim f = SimpanSkema(Of ZalneLia.scheme_bonus_semester_demo_booker)(AdminMenu().ButtonItem118, "scheme_bonus_semester_demo_booker",
+            "TextBox7=T16-SDB", "TextBox1=2025", "ComboBox1=January", "TextBox4=2025", "ComboBox2=June", "TextBox5=2025",
+            "ComboBox3=July", "TextBox6=2025", "ComboBox4=December", "TextBox2=1.000.000", "TextBox3=500.000")
+        Assert.Equal(500000.0, Scalar("select bonus from scheme_bonus_semester_demo_booker where bonus_number = 'T16-SDB' and target_per_bulan = 1000000"))
+        Assert.Contains(f.ListView1.Items.Cast(Of ListViewItem)(), Function(i) i.Text = "T16-SDB")
+    End Sub
+
+    <Fact> Public Sub SchemeBonusYearTm_SaveListsTheScheme()
+        Dim f = SimpanSkema(Of ZalneLia.scheme_bonus_year_tm)(AdminMenu().ButtonItem127, "scheme_bonus_year_tm",
+            "TextBox19=T16-YTM", "TextBox1=2025", "ComboBox1=January", "TextBox4=2025", "ComboBox2=June", "TextBox2=1.000.000",
+            "TextBox5=2025", "ComboBox3=July", "TextBox6=2025", "ComboBox4=December", "TextBox7=2.000.000",
+            "TextBox3=100.000", "TextBox8=150.000", "TextBox9=200.000", "TextBox13=300.000", "TextBox15=450.000", "TextBox17=600.000", "CheckBox2=1")
+        Assert.Equal("1", Scalar("select masa_12bulan_value_cummulative from scheme_bonus_year_tm where bonus_number = 'T16-YTM' and masa_6bulan_150_bonus = 150000"))
+        Assert.Contains(f.ListView1.Items.Cast(Of ListViewItem)(), Function(i) i.Text = "T16-YTM")
+    End Sub
+
+    <Fact> Public Sub SchemeIncentiveCanvasExtraTarget_SaveListsTheTarget()
+        Exec("delete from scheme_incentive_canvas where incentive_number = 'T16-CV'")
+        Exec("insert into scheme_incentive_canvas (incentive_number) values ('T16-CV')")
+        Dim f = SimpanSkema(Of ZalneLia.scheme_incentive_canvas_extra_target)(AdminMenu().ButtonItem139, "scheme_incentive_canvas_extra_target",
+            "ComboBox2=T16-CV", "TextBox4=7.500.000")
+        Assert.Equal(7500000.0, Scalar("select target_achievement from scheme_incentive_canvas_extra_target where incentive_number = 'T16-CV'"))
+        Assert.Contains(f.ListView1.Items.Cast(Of ListViewItem)(), Function(i) i.Text = "T16-CV")
+    End Sub
+    ' Sales of promoter demo T16-PD1 in 2025 (posted unless said): January 2.000.000, February
+    ' 1.500.000, March 7.000.000 (P1 10 x, P2 4 x) less a posted credit note of 1.000.000 (P1 2 x),
+    ' and a rejected March order of 50.000.000 that counts nowhere. Net: 2.0 / 1.5 / 6.0 million.
+    Private Shared Sub DataDemo(peran As String, kode As String)
+        Dim no = kode & "-"
+        For Each t In {"entry_actual_of_sales where nomor_sales_order", "entry_actual_of_sales_item where nomor", "entry_credit_notes where nomor", "entry_credit_notes_item where nomor"}
+            Exec("delete from " & t & " like @p0", no & "%")
+        Next
+        Exec("delete from sales_" & peran & " where kode_" & peran & " = @p0", kode)
+        Exec("insert into sales_" & peran & " (kode_" & peran & ", nama_" & peran & ") values (@p0, 'Promotor T16')", kode)
+        For Each so In {"SO1|2025-01-15|1|T16-P1|4|2000000", "SO2|2025-02-10|1|T16-P2|3|1500000", "SO3|2025-03-10|1|T16-P1|10|5000000", "SO3|2025-03-10|1|T16-P2|4|2000000", "SO4|2025-03-12|2|T16-P1|100|50000000"}
+            Dim x = so.Split("|"c)
+            If Scalar("select count(*) from entry_actual_of_sales where nomor_sales_order = @p0", no & x(0)) = 0 Then
+                Exec("insert into entry_actual_of_sales (nomor_sales_order, deli_date, status_actual_of_sales, " & peran & "_code) values (@p0, @p1, @p2, @p3)", no & x(0), x(1), x(2), kode)
+            End If
+            Exec("insert into entry_actual_of_sales_item (nomor, product_code, product_name, quantity, total) values (@p0, @p1, @p1, @p2, @p3)", no & x(0), x(3), x(4), x(5))
+        Next
+        Exec("insert into entry_credit_notes (nomor, credit_note_date, status, " & peran & "_code) values (@p0, '2025-03-20', '1', @p1)", no & "CN1", kode)
+        Exec("insert into entry_credit_notes_item (nomor, product_code, product_name, quantity, total) values (@p0, 'T16-P1', 'T16-P1', 2, 1000000)", no & "CN1")
+    End Sub
+
+    ' The schemes T16-* of one role (demo, demo_booker or 2in1); cumulative sets the triwulan,
+    ' semester and 6-month year flags.
+    Private Shared Sub SkemaDemo(skema As String, kumulatif As String)
+        For Each t In {"scheme_incentive_" & skema & " where incentive_number", "scheme_incentive_lain_" & skema & " where incentive_number", "scheme_bonus_" & skema & " where bonus_number", "scheme_bonus_semester_" & skema & " where bonus_number", "scheme_bonus_year_" & skema & " where bonus_number"}
+            Exec("delete from " & t & " like 'T16-%'")
+        Next
+        Exec("insert into scheme_incentive_" & skema & " (incentive_number, product, operator, mulai_achievement, sampai_achievement, incentive) values " &
+             "('T16-I', 'T16-P1', '<=', 0, 5000000, 10000), ('T16-I', 'T16-P1', '>', 0, 5000000, 25000), ('T16-I', 'T16-P2', '>=', 0, 0, 5000)")
+        Exec("insert into scheme_incentive_lain_" & skema & " (incentive_number, product, title_incentive, incentive) values ('T16-L', 'T16-P1', 'Spiff', 3000), ('T16-L', 'T16-P1', 'Extra', 1000)")
+        Exec("insert into scheme_bonus_" & skema & " (bonus_number, acuan_nilai_tertinggi, operator, mulai_achievement, sampai_achievement, nilai_persen, bonus_persen, bonus, bonus_prestasi) values " &
+             "('T16-B', 0, '<', 0, 5000000, 0, 0, 100000, 0), ('T16-B', 0, '<=', 5000000, 10000000, 0, 0, 300000, 50000), ('T16-B', 1, '', 0, 10000000, 1, 5, 0, 0)")
+        Exec("insert into scheme_bonus_semester_" & skema & " (bonus_number, year_awal_semester1, bulan_awal_semester1, year_akhir_semester1, bulan_akhir_semester1, year_awal_semester2, bulan_awal_semester2, year_akhir_semester2, bulan_akhir_semester2, target_per_bulan, value_cummulative, bonus) values " &
+             "('T16-S', 2025, 'January', 2025, 'June', 2025, 'July', 2025, 'December', 1000000, @p0, 500000)", kumulatif)
+        Exec("insert into scheme_bonus_year_" & skema & " (bonus_number, year_awal_interval1, bulan_awal_interval1, year_akhir_interval1, bulan_akhir_interval1, target_per_bulan_interval1, year_awal_interval2, bulan_awal_interval2, year_akhir_interval2, bulan_akhir_interval2, target_per_bulan_interval2, " &
+             "masa_6bulan_100_bonus, masa_6bulan_150_bonus, masa_6bulan_200_bonus, masa_6bulan_value_cummulative, masa_12bulan_100_bonus, masa_12bulan_150_bonus, masa_12bulan_200_bonus, masa_12bulan_value_cummulative) values " &
+             "('T16-Y', 2025, 'January', 2025, 'June', 1000000, 2025, 'July', 2025, 'December', 1000000, 100000, 150000, 200000, @p0, 300000, 450000, 600000, '1')", kumulatif)
+        If skema <> "2in1" Then
+            Exec("delete from scheme_bonus_triwulan_" & skema & " where bonus_number like 'T16-%'")
+            Exec("insert into scheme_bonus_triwulan_" & skema & " (bonus_number, year_awal_triwulan1, bulan_awal_triwulan1, year_akhir_triwulan1, bulan_akhir_triwulan1, year_awal_triwulan2, bulan_awal_triwulan2, year_akhir_triwulan2, bulan_akhir_triwulan2, " &
+                 "year_awal_triwulan3, bulan_awal_triwulan3, year_akhir_triwulan3, bulan_akhir_triwulan3, year_awal_triwulan4, bulan_awal_triwulan4, year_akhir_triwulan4, bulan_akhir_triwulan4, target_per_bulan, value_cummulative, bonus) values " &
+                 "('T16-T', 2025, 'January', 2025, 'March', 2025, 'April', 2025, 'June', 2025, 'July', 2025, 'September', 2025, 'October', 2025, 'December', 1000000, @p0, 250000)", If(kumulatif = "1", "0", "1"))
+        End If
+    End Sub
+
+    ' Sets the screen as the user does: the promoter, every section ticked, the T16 schemes, March 2025.
+    Private Shared Sub IsiLayar(f As Form, kode As String)
+        Isi(f, "ComboBox1=" & kode, "ComboBox5=T16-I", "ComboBox6=T16-L", "ComboBox7=T16-B", "ComboBox9=T16-S", "ComboBox10=T16-Y",
+            "ComboBox11=March", "ComboBox12=March", "ComboBox13=March", "TextBox2=2025", "TextBox3=2025", "TextBox4=2025",
+            "CheckBox1=1", "CheckBox2=1", "CheckBox3=1", "CheckBox5=1", "CheckBox6=1")
+        If f.Controls.Find("ComboBox8", True).Length <> 0 Then Isi(f, "ComboBox8=T16-T", "CheckBox4=1")
+    End Sub
+
+    Private Shared Function Ringkas(f As Form, kode As String) As String()
+        Dim lv = CType(f.Controls.Find("ListView2", True)(0), ListView)
+        Return lv.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = kode).SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text).ToArray()
+    End Function
+
+    ' Promotor Demo, March 2025, by hand: achievement 7.000.000 - 1.000.000 = 6.000.000.
+    ' Incentive: P1 in the "> 5.000.000" tier 25.000 x (10 - 2) + P2 5.000 x 4 = 220.000.
+    ' Other: P1 (3.000 + 1.000) x 8 = 32.000. Bonus: 6.000.000 in 5.000.000-10.000.000: 300.000 + prestasi 50.000.
+    ' Triwulan I (not cumulative): 2.0, 1.5, 6.0 million all above 1.000.000: 250.000; II-IV no sales: 0.
+    ' Semester I (cumulative): 9.500.000 above 6.000.000: 500.000; II: 0.
+    ' Year: the best 6 months (cumulative) Jan-Jun 9.500.000 / 6.000.000 = 158%: the 150% bonus 150.000;
+    ' 12 months 9.500.000 not above 12.000.000: 0. Total 1.502.000.
+    <Fact> Public Sub IncentiveBonusDemo_Process_ComputesEachSectionOfThePromoter()
+        DataDemo("pd", "T16-PD1")
+        SkemaDemo("demo", "1")
+        Dim f = OpenFromMenu(Of ZalneLia.incentive_bonus_demo)(AdminMenu().ButtonItem120)
+        IsiLayar(f, "T16-PD1")
+        Using mb As New MsgBoxCatcher()
+            f.Button1.PerformClick()
+            Assert.Empty(mb.Seen)
+        End Using
+        Assert.Equal({"T16-PD1", "Promotor T16", "220.000", "32.000", "300.000", "50.000", "250.000", "0", "0", "0", "500.000", "0", "150.000", "1.502.000"}, Ringkas(f, "T16-PD1"))
+        Dim p1 = f.ListView1.Items.Cast(Of ListViewItem)().First(Function(i) i.SubItems(2).Text = "T16-P1")
+        Assert.Equal({"10", "5.000.000", "2", "1.000.000", "", "25.000", "200.000"}, p1.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Skip(4).Select(Function(s) s.Text).ToArray())
     End Sub
 End Class
