@@ -185,7 +185,7 @@ Module incentive_bonus_hitung
                     bulanan(p, nama & " " & romawi, r("year_awal" & x), r("bulan_awal" & x), r("year_akhir" & x), r("bulan_akhir" & x), r("target_per_bulan"), capai, target)
                     Dim bonus As Double = 0
                     If If(CStr(r("value_cummulative")) = "0", tercapai(capai, target), capai.Sum > target.Sum) Then bonus = r("bonus")
-                    tebal(baris(p("kode"), p("nama"), "", "", "Total Bonus Of " & nama & " " & romawi, "", uang(capai.Sum), uang(target.Sum), "Bonus : " & uang(bonus)))
+                    tebal(baris(p("kode"), p("nama"), "", "Total Bonus Of " & nama & " " & romawi, "", "", uang(capai.Sum), uang(target.Sum), "Bonus : " & uang(bonus)))
                     ringkas(p).SubItems(kolom2 + n - 1).Text = uang(bonus)
                 Next
             Next

@@ -158,5 +158,84 @@ Public Class IncentiveTests
         Assert.Equal({"T16-PD1", "Promotor T16", "220.000", "32.000", "300.000", "50.000", "250.000", "0", "0", "0", "500.000", "0", "150.000", "1.502.000"}, Ringkas(f, "T16-PD1"))
         Dim p1 = f.ListView1.Items.Cast(Of ListViewItem)().First(Function(i) i.SubItems(2).Text = "T16-P1")
         Assert.Equal({"10", "5.000.000", "2", "1.000.000", "", "25.000", "200.000"}, p1.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Skip(4).Select(Function(s) s.Text).ToArray())
+
+        ' Print, "Not Show Detail": the summary list reaches the viewer through the detail report.
+        ZalneLia.My.Forms.form_cetak.Tag = ""      ' as at a fresh start (the viewer keeps the Tag another screen's print left)
+        Using c As New Cetak(2)
+            f.Button2.PerformClick()
+            Assert.Contains("Report: incentive_bonus_demo_detail_cetak", c.Viewer)
+            Assert.Contains("Rows: 1 (table ListViewData)", c.Viewer)
+        End Using
     End Sub
+
+    ' Demo Booker, same sales under db_code, the schemes not cumulative (triwulan cumulative):
+    ' Triwulan I 9.500.000 above 3.000.000: 250.000; Semester I needs every month above 1.000.000 and
+    ' April-June have none: 0; year 6 months: no run of 6 months all reached: 0; 12 months: 0.
+    ' 220.000 + 32.000 + 300.000 + 50.000 + 250.000 = 852.000.
+    <Fact> Public Sub IncentiveBonusDemoBooker_Process_NotCumulativeNeedsEveryMonthOnTarget()
+        DataDemo("db", "T16-DB1")
+        SkemaDemo("demo_booker", "0")
+        Dim f = OpenFromMenu(Of ZalneLia.incentive_bonus_demo_booker)(AdminMenu().ButtonItem121)
+        IsiLayar(f, "T16-DB1")
+        Using mb As New MsgBoxCatcher()
+            f.Button1.PerformClick()
+            Assert.Empty(mb.Seen)
+        End Using
+        Assert.Equal({"T16-DB1", "Promotor T16", "220.000", "32.000", "300.000", "50.000", "250.000", "0", "0", "0", "0", "0", "0", "852.000"}, Ringkas(f, "T16-DB1"))
+        Assert.Contains(f.ListView1.Items.Cast(Of ListViewItem)(), Function(i) i.SubItems(3).Text = "Semester I" AndAlso i.SubItems(4).Text = "April" AndAlso i.SubItems(8).Text = "No Target")
+    End Sub
+
+    ' 2 in 1, Process by Period 01/01/2025 - 31/03/2025, with one more February order of P3 (no
+    ' incentive scheme) for 1.000.000: achievement 11.500.000 - 1.000.000 = 10.500.000.
+    ' Incentive: P1 25.000 x (14 - 2) + P2 5.000 x 7 + P3 0 = 335.000. Other: P1 4.000 x 12 = 48.000.
+    ' Bonus: above the top tier (10.000.000), 5% of 10.500.000 = 525.000, no prestasi.
+    ' Semester I 10.500.000 above 6.000.000: 500.000; year: Jan-Jun 175%: 150.000. Total 1.558.000.
+    ' A first date after the second is refused.
+    <Fact> Public Sub IncentiveBonus2in1_ProcessByPeriod_TakesThePeriodAndRefusesAReversedOne()
+        DataDemo("twoinone", "T16-2A")
+        Exec("insert into entry_actual_of_sales (nomor_sales_order, deli_date, status_actual_of_sales, twoinone_code) values ('T16-2A-SO5', '2025-02-20', '1', 'T16-2A')")
+        Exec("insert into entry_actual_of_sales_item (nomor, product_code, product_name, quantity, total) values ('T16-2A-SO5', 'T16-P3', 'T16-P3', 1, 1000000)")
+        SkemaDemo("2in1", "1")
+        Dim f = OpenFromMenu(Of ZalneLia.incentive_bonus_2in1)(AdminMenu().ButtonItem105)
+        IsiLayar(f, "T16-2A")
+        Using mb As New MsgBoxCatcher()
+            f.DateTimePicker1.Value = New Date(2025, 3, 31)
+            f.DateTimePicker2.Value = New Date(2025, 1, 1)
+            f.Button3.PerformClick()
+            Assert.Contains("Please Check Period (The first date is greater than the second date)", mb.Seen)
+            Assert.Equal(0, f.ListView2.Items.Count)
+            f.DateTimePicker1.Value = New Date(2025, 1, 1)
+            f.DateTimePicker2.Value = New Date(2025, 3, 31)
+            f.Button3.PerformClick()
+            Assert.Single(mb.Seen)
+        End Using
+        Assert.Equal({"T16-2A", "Promotor T16", "335.000", "48.000", "525.000", "0", "500.000", "0", "150.000", "1.558.000"}, Ringkas(f, "T16-2A"))
+        Assert.Equal("Incentive [ 01/01/2025 - 31/03/2025 ] :", f.ListView1.Items(0).Text)
+    End Sub
+
+    ' Answers the print choice (pilihan_cetak, the radio button given) and closes the viewer,
+    ' keeping what it showed.
+    Private NotInheritable Class Cetak : Implements IDisposable
+        Public Viewer As String = ""
+        Private ReadOnly _pilih As Integer
+        Private ReadOnly _timer As New Timer() With {.Interval = 50}
+        Public Sub New(pilih As Integer)
+            _pilih = pilih : AddHandler _timer.Tick, AddressOf Tick : _timer.Start()
+        End Sub
+        Private Sub Tick(sender As Object, e As EventArgs)
+            For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                If Not f.Visible Then
+                ElseIf TypeOf f Is ZalneLia.pilihan_cetak Then
+                    CType(f, ZalneLia.pilihan_cetak).RadioButton2.Checked = (_pilih = 2)
+                    CType(f, ZalneLia.pilihan_cetak).ok.PerformClick()
+                ElseIf TypeOf f Is ZalneLia.form_cetak Then
+                    Viewer = CType(f, ZalneLia.form_cetak).CrystalReportViewer2.SummaryText
+                    f.Close()
+                End If
+            Next
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            _timer.Stop() : _timer.Dispose()
+        End Sub
+    End Class
 End Class
