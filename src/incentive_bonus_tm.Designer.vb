@@ -256,9 +256,9 @@ Partial Class incentive_bonus_tm
         Me.ComboBox13.Name = "ComboBox13"
         Me.ComboBox13.Size = New System.Drawing.Size(107, 21)
         Me.CheckBox4.AutoSize = True
-        Me.CheckBox4.Location = New System.Drawing.Point(11, 84)
+        Me.CheckBox4.Location = New System.Drawing.Point(11, 108)
         Me.CheckBox4.Name = "CheckBox4"
-        Me.CheckBox4.Text = "Bonus Of Semester I"
+        Me.CheckBox4.Visible = False
         Me.ComboBox9.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboBox9.Location = New System.Drawing.Point(150, 82)
         Me.ComboBox9.Name = "ComboBox9"
@@ -285,9 +285,9 @@ Partial Class incentive_bonus_tm
         Me.ComboBox14.Size = New System.Drawing.Size(107, 21)
         Me.ComboBox14.Visible = False
         Me.CheckBox5.AutoSize = True
-        Me.CheckBox5.Location = New System.Drawing.Point(11, 108)
+        Me.CheckBox5.Location = New System.Drawing.Point(11, 84)
         Me.CheckBox5.Name = "CheckBox5"
-        Me.CheckBox5.Text = "Bonus Of Semester II"
+        Me.CheckBox5.Text = "Bonus Of Semester"
         Me.ComboBox8.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboBox8.Location = New System.Drawing.Point(150, 106)
         Me.ComboBox8.Name = "ComboBox8"
