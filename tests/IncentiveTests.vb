@@ -16,8 +16,8 @@ Public Class IncentiveTests
     End Sub
 
     ' Opens a scheme screen from the menu, Add, fills the panel, Save; returns the screen.
-    Private Shared Function SimpanSkema(Of T As Form)(item As Object, tabel As String, ParamArray isian() As String) As T
-        Exec("delete from " & tabel & " where " & If(tabel.Contains("incentive"), "incentive_number", "bonus_number") & " like 'T16-%'")
+    Private Shared Function SimpanSkema(Of T As Form)(item As Object, tabel As String, kunci As String, ParamArray isian() As String) As T
+        Exec("delete from " & tabel & " where " & If(tabel.Contains("incentive"), "incentive_number", "bonus_number") & " = @p0", kunci)
         Dim f = OpenFromMenu(Of T)(item)
         Using mb As New MsgBoxCatcher()
             Klik(f, "tambah")
@@ -34,7 +34,7 @@ Public Class IncentiveTests
         "TextBox2=1.000.000", "CheckBox1=1", "TextBox3=250.000"}
 
     <Fact> Public Sub SchemeBonusTriwulanDemo_SaveListsTheScheme()
-        Dim f = SimpanSkema(Of ZalneLia.scheme_bonus_triwulan_demo)(AdminMenu().ButtonItem122, "scheme_bonus_triwulan_demo", Triwulan.Concat({"TextBox7=T16-TWD"}).ToArray())
+        Dim f = SimpanSkema(Of ZalneLia.scheme_bonus_triwulan_demo)(AdminMenu().ButtonItem122, "scheme_bonus_triwulan_demo", "T16-TWD", Triwulan.Concat({"TextBox7=T16-TWD"}).ToArray())
         Assert.Equal(250000.0, Scalar("select bonus from scheme_bonus_triwulan_demo where bonus_number = 'T16-TWD' and target_per_bulan = 1000000 and value_cummulative = '1' and bulan_akhir_triwulan3 = 'September'"))
         Dim row = f.ListView1.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "T16-TWD")
         Assert.Equal("July", row.SubItems(10).Text)
@@ -42,13 +42,25 @@ Public Class IncentiveTests
     End Sub
 
     <Fact> Public Sub SchemeBonusTriwulanDemoBooker_SaveListsTheScheme()
-        Dim f = SimpanSkema(Of ZalneLia.scheme_bonus_triwulan_demo_booker)(AdminMenu().ButtonItem123, "scheme_bonus_triwulan_demo_booker", Triwulan.Concat({"TextBox7=T16-TWB"}).ToArray())
+        Dim f = SimpanSkema(Of ZalneLia.scheme_bonus_triwulan_demo_booker)(AdminMenu().ButtonItem123, "scheme_bonus_triwulan_demo_booker", "T16-TWB", Triwulan.Concat({"TextBox7=T16-TWB"}).ToArray())
         Assert.Equal(250000.0, Scalar("select bonus from scheme_bonus_triwulan_demo_booker where bonus_number = 'T16-TWB' and target_per_bulan = 1000000 and year_awal_triwulan4 = '2025'"))
         Assert.Contains(f.ListView1.Items.Cast(Of ListViewItem)(), Function(i) i.Text = "T16-TWB" AndAlso i.SubItems(19).Text = "250.000")
+        ' The same bonus number again, then an empty year: refused, the panel stays open, nothing saved.
+        Using mb As New MsgBoxCatcher()
+            Klik(f, "tambah")
+            Isi(f, Triwulan.Concat({"TextBox7=T16-TWB"}).ToArray())
+            Klik(f, "simpan")
+            Isi(f, "TextBox7=T16-TWB2", "TextBox9=")
+            Klik(f, "simpan")
+            Assert.Equal({"This Rule, already exist", "Please fill Year"}, mb.Seen)
+            Assert.True(f.Panel1.Visible)
+            Klik(f, "batal")
+        End Using
+        Assert.Equal(1L, Scalar("select count(*) from scheme_bonus_triwulan_demo_booker where bonus_number like 'T16-TWB%'"))
     End Sub
 
     <Fact> Public Sub SchemeBonusYear2in1_SaveListsTheScheme()
-        Dim f = SimpanSkema(Of ZalneLia.scheme_bonus_year_2in1)(AdminMenu().ButtonItem104, "scheme_bonus_year_2in1",
+        Dim f = SimpanSkema(Of ZalneLia.scheme_bonus_year_2in1)(AdminMenu().ButtonItem104, "scheme_bonus_year_2in1", "T16-Y2",
             "TextBox19=T16-Y2", "TextBox1=2025", "ComboBox1=January", "TextBox4=2025", "ComboBox2=June", "TextBox2=1.000.000",
             "TextBox5=2025", "ComboBox3=July", "TextBox6=2025", "ComboBox4=December", "TextBox7=2.000.000",
             "TextBox3=100.000", "TextBox8=150.000", "TextBox9=200.000", "TextBox13=300.000", "TextBox15=450.000", "TextBox17=600.000")
@@ -57,7 +69,7 @@ Public Class IncentiveTests
     End Sub
 
     <Fact> Public Sub SchemeBonusSemesterDemoBooker_SaveListsTheScheme()
-        Dim f = SimpanSkema(Of ZalneLia.scheme_bonus_semester_demo_booker)(AdminMenu().ButtonItem118, "scheme_bonus_semester_demo_booker",
+        Dim f = SimpanSkema(Of ZalneLia.scheme_bonus_semester_demo_booker)(AdminMenu().ButtonItem118, "scheme_bonus_semester_demo_booker", "T16-SDB",
             "TextBox7=T16-SDB", "TextBox1=2025", "ComboBox1=January", "TextBox4=2025", "ComboBox2=June", "TextBox5=2025",
             "ComboBox3=July", "TextBox6=2025", "ComboBox4=December", "TextBox2=1.000.000", "TextBox3=500.000")
         Assert.Equal(500000.0, Scalar("select bonus from scheme_bonus_semester_demo_booker where bonus_number = 'T16-SDB' and target_per_bulan = 1000000"))
@@ -65,7 +77,7 @@ Public Class IncentiveTests
     End Sub
 
     <Fact> Public Sub SchemeBonusYearTm_SaveListsTheScheme()
-        Dim f = SimpanSkema(Of ZalneLia.scheme_bonus_year_tm)(AdminMenu().ButtonItem127, "scheme_bonus_year_tm",
+        Dim f = SimpanSkema(Of ZalneLia.scheme_bonus_year_tm)(AdminMenu().ButtonItem127, "scheme_bonus_year_tm", "T16-YTM",
             "TextBox19=T16-YTM", "TextBox1=2025", "ComboBox1=January", "TextBox4=2025", "ComboBox2=June", "TextBox2=1.000.000",
             "TextBox5=2025", "ComboBox3=July", "TextBox6=2025", "ComboBox4=December", "TextBox7=2.000.000",
             "TextBox3=100.000", "TextBox8=150.000", "TextBox9=200.000", "TextBox13=300.000", "TextBox15=450.000", "TextBox17=600.000", "CheckBox2=1")
@@ -76,7 +88,7 @@ Public Class IncentiveTests
     <Fact> Public Sub SchemeIncentiveCanvasExtraTarget_SaveListsTheTarget()
         Exec("delete from scheme_incentive_canvas where incentive_number = 'T16-CV'")
         Exec("insert into scheme_incentive_canvas (incentive_number) values ('T16-CV')")
-        Dim f = SimpanSkema(Of ZalneLia.scheme_incentive_canvas_extra_target)(AdminMenu().ButtonItem139, "scheme_incentive_canvas_extra_target",
+        Dim f = SimpanSkema(Of ZalneLia.scheme_incentive_canvas_extra_target)(AdminMenu().ButtonItem139, "scheme_incentive_canvas_extra_target", "T16-CV",
             "ComboBox2=T16-CV", "TextBox4=7.500.000")
         Assert.Equal(7500000.0, Scalar("select target_achievement from scheme_incentive_canvas_extra_target where incentive_number = 'T16-CV'"))
         Assert.Contains(f.ListView1.Items.Cast(Of ListViewItem)(), Function(i) i.Text = "T16-CV")
@@ -105,8 +117,8 @@ Public Class IncentiveTests
     ' The schemes T16-* of one role (demo, demo_booker or 2in1); cumulative sets the triwulan,
     ' semester and 6-month year flags.
     Private Shared Sub SkemaDemo(skema As String, kumulatif As String)
-        For Each t In {"scheme_incentive_" & skema & " where incentive_number", "scheme_incentive_lain_" & skema & " where incentive_number", "scheme_bonus_" & skema & " where bonus_number", "scheme_bonus_semester_" & skema & " where bonus_number", "scheme_bonus_year_" & skema & " where bonus_number"}
-            Exec("delete from " & t & " like 'T16-%'")
+        For Each t In {"scheme_incentive_" & skema & " where incentive_number in ('T16-I', 'T16-L')", "scheme_incentive_lain_" & skema & " where incentive_number = 'T16-L'", "scheme_bonus_" & skema & " where bonus_number = 'T16-B'", "scheme_bonus_semester_" & skema & " where bonus_number = 'T16-S'", "scheme_bonus_year_" & skema & " where bonus_number = 'T16-Y'"}
+            Exec("delete from " & t)
         Next
         Exec("insert into scheme_incentive_" & skema & " (incentive_number, product, operator, mulai_achievement, sampai_achievement, incentive) values " &
              "('T16-I', 'T16-P1', '<=', 0, 5000000, 10000), ('T16-I', 'T16-P1', '>', 0, 5000000, 25000), ('T16-I', 'T16-P2', '>=', 0, 0, 5000)")
@@ -119,7 +131,7 @@ Public Class IncentiveTests
              "masa_6bulan_100_bonus, masa_6bulan_150_bonus, masa_6bulan_200_bonus, masa_6bulan_value_cummulative, masa_12bulan_100_bonus, masa_12bulan_150_bonus, masa_12bulan_200_bonus, masa_12bulan_value_cummulative) values " &
              "('T16-Y', 2025, 'January', 2025, 'June', 1000000, 2025, 'July', 2025, 'December', 1000000, 100000, 150000, 200000, @p0, 300000, 450000, 600000, '1')", kumulatif)
         If skema <> "2in1" Then
-            Exec("delete from scheme_bonus_triwulan_" & skema & " where bonus_number like 'T16-%'")
+            Exec("delete from scheme_bonus_triwulan_" & skema & " where bonus_number = 'T16-T'")
             Exec("insert into scheme_bonus_triwulan_" & skema & " (bonus_number, year_awal_triwulan1, bulan_awal_triwulan1, year_akhir_triwulan1, bulan_akhir_triwulan1, year_awal_triwulan2, bulan_awal_triwulan2, year_akhir_triwulan2, bulan_akhir_triwulan2, " &
                  "year_awal_triwulan3, bulan_awal_triwulan3, year_akhir_triwulan3, bulan_akhir_triwulan3, year_awal_triwulan4, bulan_awal_triwulan4, year_akhir_triwulan4, bulan_akhir_triwulan4, target_per_bulan, value_cummulative, bonus) values " &
                  "('T16-T', 2025, 'January', 2025, 'March', 2025, 'April', 2025, 'June', 2025, 'July', 2025, 'September', 2025, 'October', 2025, 'December', 1000000, @p0, 250000)", If(kumulatif = "1", "0", "1"))
