@@ -289,7 +289,7 @@ CREATE TABLE entry_collection_item (
   invoice_number varchar(50) NOT NULL DEFAULT '',
   kwitansi_number varchar(50) NOT NULL DEFAULT '',
   nomor varchar(50) NOT NULL DEFAULT '',
-  nomor_lhi int NOT NULL DEFAULT 0,
+  nomor_lhi varchar(50) NOT NULL DEFAULT '',
   outstanding double NOT NULL DEFAULT 0,
   pay double NOT NULL DEFAULT 0,
   product_code varchar(50) NOT NULL DEFAULT ''
@@ -404,7 +404,7 @@ CREATE TABLE entry_lembar_hasil_inkaso (
 );
 CREATE TABLE entry_lembar_hasil_inkaso_item (
   nomor varchar(50) NOT NULL DEFAULT '',
-  nomor_lhi int NOT NULL DEFAULT 0,
+  nomor_lhi varchar(50) NOT NULL DEFAULT '',
   outstanding double NOT NULL DEFAULT 0
 );
 CREATE TABLE entry_post_verification_order (
@@ -534,8 +534,10 @@ CREATE TABLE isi_kwitansi (
   judul_kwitansi varchar(100) NOT NULL DEFAULT '',
   nama_penanggung_jawab varchar(100) NOT NULL DEFAULT '',
   note varchar(255) NOT NULL DEFAULT '',
+  nomor int NOT NULL AUTO_INCREMENT,
   kota_penerbitan_kwitansi varchar(100) NOT NULL DEFAULT '',
-  note2 varchar(255) NOT NULL DEFAULT ''
+  note2 varchar(255) NOT NULL DEFAULT '',
+  PRIMARY KEY (nomor)
 );
 CREATE TABLE log_admin (
   tanggal datetime NOT NULL DEFAULT '9998-12-31 00:00:00',
