@@ -22,7 +22,7 @@ Module incentive_bonus_hitung
     Sub hitung_incentive_bonus(ByVal form As Form, ByVal peran As String, ByVal per_periode As Boolean)
         f = form
         kol = peran & "_code"
-        skema = Split("demo|demo_booker|2in1", "|")(Array.IndexOf(New String() {"pd", "db", "twoinone"}, peran))
+        skema = If(peran = "pd", "demo", If(peran = "db", "demo_booker", "2in1"))
         label = If(peran = "twoinone", "2 In 1", UCase(peran))
         lebar2 = If(peran = "twoinone", 10, 14)
         k("ListView1").Items.Clear()
