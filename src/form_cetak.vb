@@ -232,5 +232,8 @@ Public Class form_cetak
                     End Select
             End Select
         End If
+        ' The default instance is shown again by the next print: one that hands its report in without a
+        ' Tag (the incentive screens) must not reload this one.
+        Me.Tag = ""
     End Sub
 End Class
