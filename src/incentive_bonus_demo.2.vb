@@ -16,7 +16,7 @@ Partial Public Class incentive_bonus_demo
     ''' jumlah_record is the total from the most recent count or navigasi query.
     ''' </summary>
     Dim jumlah_record As Integer
-    Dim interval As Integer
+    Dim interval As Integer = 100
     Dim item As ListViewItem
 
     Private Sub laporan_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -156,7 +156,7 @@ Partial Public Class incentive_bonus_demo
 
         'bonus semester
         ComboBox9.Items.Clear()
-        command_sql = "select count(*) from scheme_month_target_demo "
+        command_sql = "select count(*) from scheme_bonus_semester_demo "
         If (execute_commandsql(command_sql, "count", "") <> 0) Then
 
             If (conn.State <> ConnectionState.Open) Then
