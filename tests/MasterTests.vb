@@ -1,6 +1,6 @@
 ' Master data screens opened from the admin's menu (issue 11): area, customer, province, prospect, 2 / 1.
 ' Test rows: province T11 (and T1E) with one regency, district and two villages, price list 911.
-Public Class MasterTests : Implements IClassFixture(Of SignOut)
+Public Class MasterTests
     Const AREA As String = "T1101001001"
 
     ' the region rows no screen of this source makes, a price list, and none of the rows a test saved before
@@ -264,13 +264,6 @@ Public Class MasterTests : Implements IClassFixture(Of SignOut)
             Assert.Equal("T11 PROMOTOR|3171000000000021|Kawin", Scalar("select concat(nama_twoinone, '|', nik, '|', status_perkawinan) from sales_twoinone where kode_twoinone = 'T11-21'"))
             Assert.NotNull(Row(f.ListView1, "T11-21"))
         End Using
-    End Sub
-End Class
-
-' Signs the admin out after the class, so that a test signing in through LoginForm starts from it.
-Public NotInheritable Class SignOut : Implements IDisposable
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If ZalneLia.My.Forms.Menu_Utama.Visible Then ClickItem(ZalneLia.My.Forms.Menu_Utama.ButtonItem38)
     End Sub
 End Class
 
