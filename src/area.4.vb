@@ -331,6 +331,9 @@ Partial Public Class area
         End If
         ListView1.ListViewItemSorter = New ListViewComparer(e.Column, urutan)
         ListView1.Sort()
+        ' Sorted once: a sorter left on the list would re-sort the rows the next query adds, and their
+        ' Tags are set by position.
+        ListView1.ListViewItemSorter = Nothing
         For i = 0 To ListView1.Items.Count - 1
             If i Mod 2 = 0 Then
                 ListView1.Items(i).BackColor = Color.FromArgb(223, 237, 254)

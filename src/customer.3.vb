@@ -292,6 +292,9 @@ Partial Public Class customer
         End If
         ListView1.ListViewItemSorter = New ListViewComparer(e.Column, sort_order)
         ListView1.Sort()
+        ' Sorted once: a sorter left on the list would re-sort the rows the next query adds, and their
+        ' Tags are set by position.
+        ListView1.ListViewItemSorter = Nothing
         ListView1.BackColor = System.Drawing.Color.White
         ' Stripes are reapplied after sorting because each item keeps its own BackColor when it
         ' moves.

@@ -854,6 +854,9 @@ Public Class master_provinsi
         ' Sorts only the rows of the current page that are loaded in the list.
         ListView1.ListViewItemSorter = New ListViewComparer(e.Column, sort_order)
         ListView1.Sort()
+        ' Sorted once: a sorter left on the list would re-sort the rows the next query adds, and their
+        ' Tags are set by position.
+        ListView1.ListViewItemSorter = Nothing
 
         ListView1.BackColor = Color.White
         ' Shading follows position, so it is reapplied after the rows move.

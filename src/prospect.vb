@@ -786,6 +786,9 @@ Public Class prospect
         End If
         ListView1.ListViewItemSorter = New ListViewComparer(e.Column, sort_order)
         ListView1.Sort()
+        ' Sorted once: a sorter left on the list would re-sort the rows the next query adds, and their
+        ' Tags are set by position.
+        ListView1.ListViewItemSorter = Nothing
 
         ' Colours are stored on each item, so rows are repainted after sorting to keep the stripes
         ' in display order.

@@ -833,6 +833,9 @@ Public Class sales_twoinone_new
 
         ' Sort.
         Me.ListView1.Sort()
+        ' Sorted once: a sorter left on the list would re-sort the rows the next query adds, and their
+        ' Tags are set by position.
+        ListView1.ListViewItemSorter = Nothing
         ' Row colours stay with their items when sorted, so the stripes are repainted by the new
         ' positions.
         Me.ListView1.BackColor = Color.White

@@ -94,6 +94,23 @@ Public Class MasterTests
         End Using
     End Sub
 
+    <Fact> Public Sub Area_SortedThenSearchedAgain_DeletesTheChosenRow()
+        Wilayah()
+        AddArea(AREA, "001")
+        AddArea(AREA.Replace("001001", "001002"), "002")
+        Using mb As New MsgBoxCatcher()
+            Dim f = OpenFromMenu(Of ZalneLia.area)(AdminMenu().ButtonItem42)
+            Search(f, "T11")
+            Dim sort = GetType(ListView).GetMethod("OnColumnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            sort.Invoke(f.ListView1, {New ColumnClickEventArgs(0)})
+            sort.Invoke(f.ListView1, {New ColumnClickEventArgs(0)})
+            f.Cari.PerformClick()
+            Row(f.ListView1, AREA).Selected = True
+            f.hapus.PerformClick()
+            Assert.Equal("T1101001002", Scalar("select group_concat(area_code) from area where kode_provinsi = 'T11'"))
+        End Using
+    End Sub
+
     <Fact> Public Sub Area_SearchByVillageName_PagesThroughWhatItFinds()
         Wilayah()
         For i = 1 To 104
