@@ -46,6 +46,7 @@ Public Class BackupTests
             Using WhenShown(Of ZalneLia.restore_data)(Sub(r)
                                                           r.TextBox1.Text = dump
                                                           r.Button3.PerformClick()
+                                                          If r.Visible Then r.Close()
                                                       End Sub)
                 ClickItem(menu.RestoreData)
             End Using
