@@ -220,6 +220,48 @@ Partial Public Class entry_credit_notes_item
         End If
     End Function
 
+    Private Sub TextBox4_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox4.KeyPress
+        If e.KeyChar = Chr(13) Then
+            ComboBox2.Focus()
+        ElseIf e.KeyChar = "'" Then
+            Beep()
+            e.KeyChar = ""
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The invoice typed in TextBox4 (a billing of the branch) fills the header as the save reads it:
+    ''' TextBox4.Tag "nomor_sales_order|no_order", the customer, warehouse, deliveryman, sales team
+    ''' (from its first instalment) and region; an unknown invoice clears them.
+    ''' </summary>
+    Private Sub TextBox4_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox4.LostFocus
+        Dim kolom() As String = {"customer_code", "deliveryman_code", "spv_code", "coordinator_code", "verificator_code", "collector_code", "asm_code", "tm_code", "db_code", "twoinone_code", "pd_code", "canvas_code", "kode_provinsi", "kode_kabupaten", "kode_kecamatan", "kode_desa"}
+        Dim isian() As Label = {Label3, Label26, Label14, Label22, Label23, Label12, Label31, Label32, Label33, Label21, Label36, Label38, Label40, Label41, Label42, Label43}
+        Dim ada As Boolean = False
+        TextBox4.Tag = ""
+        If konek_database() = False Then Exit Sub
+        conn.Close()
+        conn.Open()
+        Dim cmd As New MySqlCommand("select a.*, b.spv_code, b.coordinator_code, b.verificator_code, b.collector_code, b.asm_code, b.tm_code, b.db_code, b.twoinone_code, b.pd_code, b.canvas_code from billing a, billing_detail b where a.invoice_number = @inv and a.nomor_sales_order like concat(@cabang, '-%') and b.nomor_sales_order = a.nomor_sales_order order by b.installment limit 1", conn)
+        cmd.Parameters.AddWithValue("@inv", TextBox4.Text)
+        cmd.Parameters.AddWithValue("@cabang", kode_branc)
+        Dim dr As MySqlDataReader = cmd.ExecuteReader
+        If dr.Read Then
+            ada = True
+            TextBox4.Tag = dr.GetString("nomor_sales_order") & "|" & dr.GetString("no_order")
+            ComboBox2.Text = dr.GetString("warehouse_code")
+        End If
+        For i As Integer = 0 To isian.Length - 1
+            isian(i).Text = If(ada, dr.GetString(kolom(i)), "")
+        Next
+        dr.Close()
+        cmd.Dispose()
+        conn.Close()
+        Dim ff As String = customer_detail(Label3.Text)
+        Label17.Text = If(ada, Split(ff, "|")(1) & "/" & Split(ff, "|")(2), "")
+        Label18.Text = If(ada, Split(ff, "|")(3), "")
+    End Sub
+
     Private Function Locate(ByVal itm As Integer, ByVal col As Integer) As Rectangle
         Dim LVFI As New LVFind.LVFindItem
         Locate = LVFI.GetSubItemRect(Me.ListView1, itm, col, 2)

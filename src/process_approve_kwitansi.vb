@@ -793,7 +793,7 @@ Public Class process_approve_kwitansi
         If ListView1.SelectedItems.Count = 0 Then
             Exit Sub
         End If
-        inquiry_statement_of_account_detail.Tag = ListView1.SelectedItems(0).Tag
+        inquiry_statement_of_account_detail.Tag = ListView1.SelectedItems(0).Tag & "|Existing"
     End Sub
 
     Private Sub ListView1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles ListView1.KeyPress
@@ -804,7 +804,7 @@ Public Class process_approve_kwitansi
             If ListView1.SelectedItems.Count = 0 Then
                 Exit Sub
             End If
-            inquiry_statement_of_account_detail.Tag = ListView1.SelectedItems(0).Tag
+            inquiry_statement_of_account_detail.Tag = ListView1.SelectedItems(0).Tag & "|Existing"
             inquiry_statement_of_account_detail.ShowDialog()
         End If
     End Sub
@@ -833,7 +833,7 @@ Public Class process_approve_kwitansi
         If ListView1.SelectedItems.Count = 0 Then
             Exit Sub
         End If
-        inquiry_statement_of_account_detail.Tag = ListView1.SelectedItems(0).Tag
+        inquiry_statement_of_account_detail.Tag = ListView1.SelectedItems(0).Tag & "|Existing"
         inquiry_statement_of_account_detail.ShowDialog()
     End Sub
 
@@ -1178,7 +1178,7 @@ Public Class process_approve_kwitansi
         If ListView1.SelectedItems.Count = 0 Then
             Exit Sub
         End If
-        inquiry_statement_of_account_detail.Tag = ListView1.SelectedItems(0).Tag
+        inquiry_statement_of_account_detail.Tag = ListView1.SelectedItems(0).Tag & "|Existing"
         inquiry_statement_of_account_detail.ShowDialog()
     End Sub
 

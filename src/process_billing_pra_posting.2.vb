@@ -401,4 +401,95 @@ Partial Public Class process_billing_pra_posting
         execute_commandsql(commandsql_umumqount, "navigasi", "")
     End Sub
 
+    Private Sub previous1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles previous1.Click
+        If (limit_awal - interval >= 0) Then
+            limit_awal = limit_awal - interval
+            limit_akhir = limit_awal + interval
+        Else
+            limit_awal = 0
+            limit_akhir = interval
+        End If
+        execute_commandsql(commandsql_umum & " limit " & limit_awal & "," & interval, "select", "")
+        execute_commandsql(commandsql_umumqount, "navigasi", "")
+    End Sub
+
+    Private Sub next1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles next1.Click
+        If (limit_akhir + interval <= jumlah_record) Then
+            limit_akhir = limit_akhir + interval
+            limit_awal = limit_akhir - interval
+        Else
+            limit_akhir = jumlah_record
+            limit_awal = limit_awal + interval
+        End If
+        execute_commandsql(commandsql_umum & " limit " & limit_awal & "," & interval, "select", "")
+        execute_commandsql(commandsql_umumqount, "navigasi", "")
+    End Sub
+
+    Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
+        If (jumlah_record - interval > 0) Then
+            limit_awal = (jumlah_record - (jumlah_record Mod interval))
+            If limit_awal = jumlah_record Then limit_awal = jumlah_record - interval
+        Else
+            limit_awal = 0
+        End If
+        limit_akhir = jumlah_record
+        execute_commandsql(commandsql_umum & " limit " & limit_awal & "," & limit_akhir, "select", "")
+        execute_commandsql(commandsql_umumqount, "navigasi", "")
+    End Sub
+
+    Private Sub ListView1_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles ListView1.ColumnClick
+        Dim new_sorting_column As ColumnHeader = ListView1.Columns(e.Column)
+        Dim sort_order As System.Windows.Forms.SortOrder = System.Windows.Forms.SortOrder.Ascending
+        If m_SortingColumn IsNot Nothing Then
+            If new_sorting_column.Equals(m_SortingColumn) AndAlso m_SortingColumn.Text.StartsWith("> ") Then
+                sort_order = System.Windows.Forms.SortOrder.Descending
+            End If
+            m_SortingColumn.Text = m_SortingColumn.Text.Substring(2)
+        End If
+        m_SortingColumn = new_sorting_column
+        If sort_order = System.Windows.Forms.SortOrder.Ascending Then
+            m_SortingColumn.Text = "> " & m_SortingColumn.Text
+        Else
+            m_SortingColumn.Text = "< " & m_SortingColumn.Text
+        End If
+        ListView1.ListViewItemSorter = New ListViewComparer(e.Column, sort_order)
+        ListView1.Sort()
+        ListView1.BackColor = Color.White
+        For i = 0 To ListView1.Items.Count - 1
+            If (i Mod 2 = 0) Then
+                ListView1.Items(i).BackColor = Color.FromArgb(223, 237, 254)
+            Else
+                ListView1.Items(i).BackColor = Color.White
+            End If
+        Next
+    End Sub
+
+    Private Sub transaksi_billing_pra_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
+        Call DataGrid_datafield()
+    End Sub
+
+    Private Sub reject_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles reject.Click
+        ubah_status_billing("2", "reject")
+    End Sub
+
+    Private Sub cancel1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cancel1.Click
+        ubah_status_billing("3", "cancel")
+    End Sub
+
+    ''' <summary>
+    ''' Reject ('2') or cancel ('3') the checked orders: only their status changes, billing and stock stay.
+    ''' </summary>
+    Sub ubah_status_billing(ByVal status As String, ByVal ket As String)
+        Dim ket_log As String = ""
+        If ListView1.CheckedItems.Count = 0 Then Exit Sub
+        For i = 0 To ListView1.Items.Count - 1
+            If ListView1.Items(i).Checked = True Then
+                execute_parameterized("update billing_pra set status_billing = @p0 where nomor_sales_order = @p1", status, ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text)
+                ket_log = ket_log & " " & ListView1.Items(i).Text
+            End If
+        Next
+        logging(ket & " for data process billing posting [" & ket_log & "]")
+        refreshall()
+    End Sub
+
 End Class
