@@ -65,4 +65,141 @@ Public Class BillingTests
         Assert.Equal("T13-P1 9 1,T13-P3 24 6,T13-SET 8 2", Scalar("select group_concat(concat(product_code, ' ', qty_total, ' ', qty_penjualan) order by product_code) from inventory_product where warehouse_code = 'T13-WH'"))
     End Sub
 
+    ' the Approve Kwitansi screen's Yes for branch JKT over the due dates from today to three months on,
+    ' printing in format 1; gives what the print viewer showed
+    Friend Shared Function Approve(Optional sampai As Integer = 3) As String
+        Dim cetak As String = ""
+        Dim f = OpenFromMenu(Of process_approve_kwitansi)(AdminMenu().ButtonItem254)
+        Using mb As New MsgBoxCatcher(), d As New DialogAnswerer()
+            d.Add("pilihan_cabang", Sub(x)
+                                        Dim p = DirectCast(x, pilihan_cabang)
+                                        p.ComboBox1.SelectedItem = "Cabang Jakarta"
+                                        p.ok.PerformClick()
+                                    End Sub)
+            d.Add("interval_kwitansi", Sub(x)
+                                           Dim i = DirectCast(x, interval_kwitansi)
+                                           i.DateTimePicker1.Value = Today
+                                           i.DateTimePicker2.Value = Today.AddMonths(sampai)
+                                           i.RadioButton1.Checked = True
+                                           i.ok.PerformClick()
+                                       End Sub)
+            d.Add("form_cetak", Sub(x)
+                                    cetak = DirectCast(x, form_cetak).CrystalReportViewer2.SummaryText
+                                    x.Close()
+                                End Sub)
+            f.yes1.PerformClick()
+            Assert.Equal({"Done !", "Done !"}, mb.Seen)
+        End Using
+        Return cetak
+    End Function
+
+    <Fact>
+    Public Sub ApproveKwitansi_NumbersTheDueInstalmentsAndPrintsThem()
+        Dim nomor = Penjualan("201")
+        Posting(nomor)
+        Dim cetak = Approve()
+
+        Dim rows = Scalar("select group_concat(concat(installment, '|', kuitansi_number, '|', no_urut_kwitansi, '|', terbilang, '|', cetak_kwitansi) order by installment separator ';') from billing_detail where nomor_sales_order = @p0", nomor)
+        ' instalments 2 to 4 numbered in due-date order from the branch counter: the invoice without its first
+        ' 2 and last 12 characters, the month and year, the instalment, the counter
+        Dim n = Split(Scalar("select group_concat(no_urut_kwitansi order by installment) from billing_detail where nomor_sales_order = @p0", nomor), ",")
+        Dim k = Function(i As Integer) i & "|T31" & Format(Today, "MMyy") & "/0" & i & "/" & Format(CInt(n(i - 1)), "000000") & "|" & n(i - 1) & "|Tiga Ratus Ribu Rupiah|true"
+        Assert.Equal("1|DP3171" & Format(Today, "MMyy") & "/01/0201|0|Enam Ratus Ribu|false;" & k(2) & ";" & k(3) & ";" & k(4), rows)
+        Assert.True(0 < CInt(n(1)) AndAlso CInt(n(1)) < CInt(n(2)) AndAlso CInt(n(2)) < CInt(n(3)))
+        Assert.Equal(Scalar("select max(no_urut_kwitansi) from billing_detail where nomor_sales_order like 'JKT-%'"), Scalar("select kuitansi from master_cabang where kode_cabang = 'JKT'"))
+        ' the viewer got the receipt report of format 1 for the instalments just numbered
+        Assert.Contains("kwitansi_cetak1.rpt", cetak)
+        Assert.Contains("{billing_detail.cetak_kwitansi} = 'false' and {billing_detail.kuitansi_number} <> '' and {billing_detail.nomor_sales_order} like 'JKT-*' and {billing_detail.installment} <> 1", cetak)
+    End Sub
+
+    ' the statement of account (inquiry_statement_of_account_detail) of the order, opened with Detail on the
+    ' Approve Kwitansi screen (status Process); the action runs on it while it is open
+    Friend Shared Sub Statement(nomor As String, d As DialogAnswerer, lihat As Action(Of inquiry_statement_of_account_detail))
+        Dim f = OpenFromMenu(Of process_approve_kwitansi)(AdminMenu().ButtonItem254)
+        f.ListView1.Items.Cast(Of ListViewItem).First(Function(x) x.Tag = nomor).Selected = True
+        d.Add("inquiry_statement_of_account_detail", Sub(x)
+                                                         lihat(DirectCast(x, inquiry_statement_of_account_detail))
+                                                         x.Close()
+                                                     End Sub)
+        f.detail.PerformClick()
+    End Sub
+
+    Friend Shared Function Baris(lv As ListView) As String
+        Return String.Join(";", lv.Items.Cast(Of ListViewItem).Select(Function(x) String.Join("|", x.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(c) c.Text))))
+    End Function
+
+    <Fact>
+    Public Sub StatementOfAccount_ShowsTheInstalmentsOfTheInvoice()
+        Dim nomor = Penjualan("301")
+        Posting(nomor)
+        Dim rows As String = "", total As String = ""
+        Using mb As New MsgBoxCatcher(), d As New DialogAnswerer()
+            Statement(nomor, d, Sub(s)
+                                    rows = Baris(s.ListView1)
+                                    total = s.ToolStripLabel3.Text
+                                End Sub)
+        End Using
+        Dim inv = "JKT3171" & Format(Today, "MMyy") & "0301"
+        Assert.Equal(inv & "|DP3171" & Format(Today, "MMyy") & "/01/0301|" & Format(Today, "dd/MM/yyyy") & "|1|600.000|0|600.000|0|00/00/0000||false|T13-COL;" &
+                     inv & "||" & Format(Today.AddMonths(1), "dd/MM/yyyy") & "|2|300.000|0|300.000|0|00/00/0000||false|T13-COL;" &
+                     inv & "||" & Format(Today.AddMonths(2), "dd/MM/yyyy") & "|3|300.000|0|300.000|0|00/00/0000||false|T13-COL;" &
+                     inv & "||" & Format(Today.AddMonths(3), "dd/MM/yyyy") & "|4|300.000|0|300.000|0|00/00/0000||false|T13-COL", rows)
+        Assert.Equal("1.500.000", total)
+    End Sub
+
+    <Fact>
+    Public Sub StatementOfAccount_ReprintOfAPrintedKwitansi_IsRefusedWithoutTheKey()
+        Dim nomor = Penjualan("302")
+        Posting(nomor)
+        Exec("update billing_detail set cetak_kwitansi = 'true' where nomor_sales_order = @p0 and installment = 1", nomor)
+        Using mb As New MsgBoxCatcher(), d As New DialogAnswerer()
+            d.Add("generate_activate", Sub(x)
+                                           Dim g = DirectCast(x, generate_activate)
+                                           g.TextBox2.Text = "12345678"
+                                           g.Button3.PerformClick()
+                                           g.Button2.PerformClick()
+                                       End Sub)
+            Statement(nomor, d, Sub(s)
+                                    s.ListView1.Items(0).Selected = True
+                                    s.ButtonX1.PerformClick()
+                                End Sub)
+            Assert.Equal({"inquiry_statement_of_account_detail", "generate_activate"}, d.Seen)
+            Assert.Equal({"Sorry, Key Code is wrong"}, mb.Seen)
+        End Using
+        Assert.Equal(0L, Scalar("select count(*) from log_admin where action like concat('print kwitansi [no sales code : ', @p0, '%')", nomor))
+    End Sub
+
+End Class
+
+' Answers the modal dialogs a screen opens (pilihan_cabang, interval_kwitansi, form_cetak ...): runs the
+' action given for its type once each time such a form is open, and lists the types it saw.
+Friend NotInheritable Class DialogAnswerer : Implements IDisposable
+    Public ReadOnly Seen As New List(Of String)
+    Private ReadOnly _jawab As New Dictionary(Of String, Action(Of Form))
+    Private ReadOnly _sudah As New HashSet(Of Form)
+    Private ReadOnly _timer As New Timer() With {.Interval = 50}
+    Public Sub New()
+        AddHandler _timer.Tick, AddressOf Tick : _timer.Start()
+    End Sub
+    Public Sub Add(jenis As String, jawab As Action(Of Form))
+        _jawab(jenis) = jawab
+    End Sub
+    Private Sub Tick(sender As Object, e As EventArgs)
+        Dim buka = Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible).ToList()
+        _sudah.RemoveWhere(Function(f) Not buka.Contains(f))
+        For Each f In buka
+            If _jawab.ContainsKey(f.GetType().Name) AndAlso _sudah.Add(f) Then
+                Seen.Add(f.GetType().Name)
+                ' run after this tick, so that a dialog the action opens is answered by the next ones
+                Dim jawab = _jawab(f.GetType().Name), form = f
+                f.BeginInvoke(Sub()
+                                  jawab(form)
+                                  If Not form.Visible Then _sudah.Remove(form)
+                              End Sub)
+            End If
+        Next
+    End Sub
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _timer.Stop() : _timer.Dispose()
+    End Sub
 End Class
