@@ -262,6 +262,36 @@ Partial Public Class entry_credit_notes_item
         Label18.Text = If(ada, Split(ff, "|")(3), "")
     End Sub
 
+    ''' <summary>
+    ''' A click on the grid puts the editor on the cell clicked (code, VAT, quantity or unit price; the
+    ''' cell Tag is its column); a row without a product takes it to the code cell, as entry_sales_order_item.
+    ''' </summary>
+    Private Sub ListView1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListView1.MouseClick
+        Dim hit As ListViewHitTestInfo = ListView1.HitTest(e.X, e.Y)
+        If hit.Item Is Nothing OrElse hit.SubItem Is Nothing Then Exit Sub
+        hit.Item.Selected = True
+        selCol = hit.SubItem.Tag
+        If selCol = 1 Or selCol = 4 Or selCol = 6 Then Exit Sub
+        If selCol = 0 Or (hit.Item.Tag = "" And hit.Item.SubItems(1).Text = "") Then
+            Dim r As Rectangle = hit.Item.Bounds
+            r.Width = ListView1.Columns(0).Width
+            r.X = 2 + ListView1.Left
+            r.Y = r.Y + ListView1.Top
+            TextBox42.Bounds = r
+            TextBox42.Text = hit.Item.Text
+            selCol = 0
+        Else
+            TextBox42.Left = ListView1.Left + hit.SubItem.Bounds.Left
+            TextBox42.Top = ListView1.Top + hit.SubItem.Bounds.Top
+            TextBox42.Width = hit.SubItem.Bounds.Width
+            TextBox42.Text = hit.SubItem.Text
+        End If
+        TextBox42.Visible = True
+        TextBox42.BringToFront()
+        TextBox42.Focus()
+        TextBox42.SelectAll()
+    End Sub
+
     Private Function Locate(ByVal itm As Integer, ByVal col As Integer) As Rectangle
         Dim LVFI As New LVFind.LVFindItem
         Locate = LVFI.GetSubItemRect(Me.ListView1, itm, col, 2)

@@ -7,6 +7,9 @@ Public Class BillingTests
     ' Items: T13-P1 x1 for 1.200.000 on the term given, T13-SET (a set of 3 x T13-P3) x2 for 300.000 cash.
     Friend Shared Function Penjualan(n As String, Optional term As String = "1|4|1|Months", Optional diskon As Double = 0) As String
         Dim nomor = "JKT-T13-" & n
+        Dim invoice = "JKT3171" & Format(Today, "MMyy") & "0" & n
+        Exec("delete from entry_credit_notes_item where nomor in (select nomor from entry_credit_notes where nomor_sales_order = @p0)", nomor)
+        Exec("delete from entry_credit_notes_detail where invoice_number = @p0", invoice)
         For Each t In {"billing_pra", "billing", "billing_detail", "entry_credit_notes"}
             Exec("delete from " & t & " where nomor_sales_order = @p0", nomor)
         Next
@@ -21,7 +24,6 @@ Public Class BillingTests
         Exec("insert into entry_sales_order (nomor, no_order, customer_code, status_sales_order) values (@p0, @p1, 'T13-C1', '1')", nomor, "T13-" & n)
         Exec("insert into entry_actual_of_sales_item (nomor, no_urut, product_code, product_name, quantity, unit, code_term, unit_price, total, category) values " &
              "(@p0, 1, 'T13-P1', 'Kompor', 1, 'Pcs', 'T13-K', 1200000, 1200000, @p1), (@p0, 2, 'T13-SET', 'Paket Panci', 2, 'Set', 'T13-C', 150000, 300000, '1|1|1|Months')", nomor, term)
-        Dim invoice = "JKT3171" & Format(Today, "MMyy") & "0" & n
         Exec("insert into billing_pra (nomor_sales_order, no_order, deliveryman_code, warehouse_code, deli_date, due_date, status_billing, invoice_number, dp_receipt, diskon, total, total_installment, customer_code, veri_date, sp_date, kode_provinsi, kode_kabupaten, spv_code, collector_code) values " &
              "(@p0, @p1, 'T13-D', 'T13-WH', @p2, @p3, '0', @p4, @p5, @p6, 1500000, @p7, 'T13-C1', @p2, @p2, '31', '71', 'T13-SPV', 'T13-COL')",
              nomor, "T13-" & n, Today, Today.AddMonths(1), invoice, "DP3171" & Format(Today, "MMyy") & "/01/0" & n, diskon, Split(term, "|")(1))
@@ -71,11 +73,7 @@ Public Class BillingTests
         Dim cetak As String = ""
         Dim f = OpenFromMenu(Of process_approve_kwitansi)(AdminMenu().ButtonItem254)
         Using mb As New MsgBoxCatcher(), d As New DialogAnswerer()
-            d.Add("pilihan_cabang", Sub(x)
-                                        Dim p = DirectCast(x, pilihan_cabang)
-                                        p.ComboBox1.SelectedItem = "Cabang Jakarta"
-                                        p.ok.PerformClick()
-                                    End Sub)
+            d.Add("pilihan_cabang", AddressOf CabangJakarta)
             d.Add("interval_kwitansi", Sub(x)
                                            Dim i = DirectCast(x, interval_kwitansi)
                                            i.DateTimePicker1.Value = Today
@@ -169,12 +167,118 @@ Public Class BillingTests
         Assert.Equal(0L, Scalar("select count(*) from log_admin where action like concat('print kwitansi [no sales code : ', @p0, '%')", nomor))
     End Sub
 
+    Friend Shared Sub CabangJakarta(x As Form)
+        Dim p = DirectCast(x, pilihan_cabang)
+        p.ComboBox1.SelectedItem = "Cabang Jakarta"
+        p.ok.PerformClick()
+    End Sub
+
+    ' a key typed into a control (its KeyDown, or its KeyPress for a character); Nothing: the focus leaves it
+    Friend Shared Sub Ketik(c As Control, k As Object)
+        Dim bf = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        If k Is Nothing Then
+            GetType(Control).GetMethod("OnLostFocus", bf).Invoke(c, {EventArgs.Empty})
+        ElseIf TypeOf k Is Char Then
+            GetType(Control).GetMethod("OnKeyPress", bf).Invoke(c, {New KeyPressEventArgs(k)})
+        Else
+            GetType(Control).GetMethod("OnKeyDown", bf).Invoke(c, {New KeyEventArgs(k)})
+        End If
+    End Sub
+
+    ' a mouse click on a cell of a grid
+    Friend Shared Sub Klik(lv As ListView, baris As Integer, kolom As Integer)
+        Dim x = lv.Columns.Cast(Of ColumnHeader).Take(kolom).Sum(Function(c) c.Width) + 5
+        Dim bf = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        GetType(Control).GetMethod("OnMouseClick", bf).Invoke(lv, {New MouseEventArgs(MouseButtons.Left, 1, x, lv.Items(baris).Bounds.Y + 3, 0)})
+    End Sub
+
+    <Fact>
+    Public Sub CreditNote_EnteredAndPosted_LowersTheBalanceReturnsTheGoods_ShownInDetailStatementAndReport()
+        Dim nomor = Penjualan("401")
+        Posting(nomor)
+        Dim inv = "JKT3171" & Format(Today, "MMyy") & "0401"
+        Dim history As String = "", detail As String = ""
+        Exec("delete from entry_credit_notes where credit_note_number = 'T13-CN-401'")
+        Using mb As New MsgBoxCatcher(), d As New DialogAnswerer()
+            ' Entry > Credit Notes > Add: the header from the invoice, one line returned (T13-P1, 1 x 300.000)
+            Dim daftar = OpenFromMenu(Of entry_credit_notes)(AdminMenu().ButtonItem92)
+            d.Add("pilihan_cabang", AddressOf CabangJakarta)
+            d.Add("entry_credit_notes_item", Sub(x)
+                                                 Dim f = DirectCast(x, entry_credit_notes_item)
+                                                 f.TextBox1.Text = "T13-CN-401"
+                                                 f.ComboBox9.Text = "Retur"
+                                                 f.TextBox2.Text = "T13-R401"
+                                                 f.TextBox4.Text = inv
+                                                 Ketik(f.TextBox4, ChrW(13))
+                                                 Ketik(f.TextBox4, Nothing)
+                                                 Klik(f.ListView1, 0, 0)
+                                                 f.TextBox42.Text = "T13-P1"
+                                                 Ketik(f.TextBox42, ChrW(13))
+                                                 Klik(f.ListView1, 0, 3)
+                                                 f.TextBox42.Text = "1"
+                                                 Ketik(f.TextBox42, ChrW(13))
+                                                 Klik(f.ListView1, 0, 5)
+                                                 f.TextBox42.Text = "300000"
+                                                 Ketik(f.TextBox42, ChrW(13))
+                                                 Assert.Equal("T13-C1|Ani/Budi|T13-WH|T13-SPV|300.000", String.Join("|", f.Label3.Text, f.Label17.Text, f.ComboBox2.Text, f.Label14.Text, f.TextBox3.Text))
+                                                 f.Button3.PerformClick()
+                                                 f.Button5.PerformClick()
+                                             End Sub)
+            daftar.tambah.PerformClick()
+            Assert.Contains("T13-CN-401", daftar.ListView1.Items.Cast(Of ListViewItem).Select(Function(x) x.SubItems(1).Text))
+            Assert.Equal("Retur|T13-C1|T13-WH|T13-D|" & inv & "|T13-SPV|T13-COL|300000|0|" & nomor,
+                         Scalar("select concat_ws('|', type_transaction, customer_code, warehouse_code, deliveryman_code, invoice_number, spv_code, collector_code, total, status, nomor_sales_order) from entry_credit_notes where credit_note_number = 'T13-CN-401'"))
+            Assert.Equal("T13-P1|1|300000|300000|T13-K", Scalar("select concat_ws('|', product_code, quantity, unit_price, i.total, category) from entry_credit_notes c, entry_credit_notes_item i where i.nomor = c.nomor and c.credit_note_number = 'T13-CN-401'"))
+
+            ' Process > Credit Notes Posting: Yes
+            Dim p = OpenFromMenu(Of process_credit_notes_posting)(AdminMenu().ButtonItem93)
+            For Each it As ListViewItem In p.ListView1.Items
+                it.Checked = it.Text = "T13-CN-401"
+            Next
+            p.yes1.PerformClick()
+
+            ' the statement's history of instalment 2 lists the credit note
+            d.Add("inquiry_statement_history", Sub(x)
+                                                   history = Baris(DirectCast(x, inquiry_statement_history).ListView2)
+                                                   x.Close()
+                                               End Sub)
+            Statement(nomor, d, Sub(s)
+                                    s.ListView1.Items(1).Selected = True
+                                    s.ButtonX3.PerformClick()
+                                End Sub)
+            ' Report > Credit Notes, status Accept, and its Detail
+            Dim r = OpenFromMenu(Of report_credit_notes)(AdminMenu().ButtonItem180)
+            r.ComboBox1.Text = "Credit Note Number"
+            r.TextBox1.Text = "T13-CN-401"
+            r.ToolStripComboBox1.Text = "Accept"
+            r.Button1.PerformClick()
+            r.ListView1.Items(0).Selected = True
+            d.Add("entry_credit_notes_detail", Sub(x)
+                                                   detail = Baris(DirectCast(x, entry_credit_notes_detail).ListView2)
+                                                   x.Close()
+                                               End Sub)
+            r.ToolStripButton1.PerformClick()
+            Assert.Equal(1, r.ListView1.Items.Count)
+            Assert.Equal("Accept", r.ListView1.Items(0).SubItems(15).Text)
+        End Using
+        ' the note is spread over the four unpaid instalments; the returned set goes back to stock
+        Assert.Equal("1", Scalar("select status from entry_credit_notes where credit_note_number = 'T13-CN-401'"))
+        Assert.Equal("1|75000|525000|75000|Lima Ratus Dua Puluh Lima Ribu Rupiah;2|75000|225000|75000|Dua Ratus Dua Puluh Lima Ribu Rupiah;3|75000|225000|75000|Dua Ratus Dua Puluh Lima Ribu Rupiah;4|75000|225000|75000|Dua Ratus Dua Puluh Lima Ribu Rupiah",
+                     Scalar("select group_concat(concat_ws('|', installment, kredit, balance, cn_pay, terbilang) order by installment separator ';') from billing_detail where nomor_sales_order = @p0", nomor))
+        Assert.Equal(4L, Scalar("select count(*) from entry_credit_notes_detail where invoice_number = @p0 and cn_pay = 75000", inv))
+        Assert.Equal("10 1", Scalar("select concat(qty_total, ' ', qty_cn) from inventory_product where warehouse_code = 'T13-WH' and product_code = 'T13-P1'"))
+        Assert.StartsWith("T13-CN-401|" & Format(Today, "dd/MM/yyyy") & "|T13-R401|T13-WH|T13-D|T13-SPV", history)
+        Assert.Contains("T13-CN-401|1|T13-P1|Kompor|", detail)
+    End Sub
+
 End Class
 
 ' Answers the modal dialogs a screen opens (pilihan_cabang, interval_kwitansi, form_cetak ...): runs the
 ' action given for its type once each time such a form is open, and lists the types it saw.
 Friend NotInheritable Class DialogAnswerer : Implements IDisposable
     Public ReadOnly Seen As New List(Of String)
+    ' what the actions threw (their dialog is closed then); Dispose throws the first
+    Public ReadOnly Errors As New List(Of Exception)
     Private ReadOnly _jawab As New Dictionary(Of String, Action(Of Form))
     Private ReadOnly _sudah As New HashSet(Of Form)
     Private ReadOnly _timer As New Timer() With {.Interval = 50}
@@ -185,21 +289,27 @@ Friend NotInheritable Class DialogAnswerer : Implements IDisposable
         _jawab(jenis) = jawab
     End Sub
     Private Sub Tick(sender As Object, e As EventArgs)
-        Dim buka = Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible).ToList()
-        _sudah.RemoveWhere(Function(f) Not buka.Contains(f))
-        For Each f In buka
-            If _jawab.ContainsKey(f.GetType().Name) AndAlso _sudah.Add(f) Then
-                Seen.Add(f.GetType().Name)
-                ' run after this tick, so that a dialog the action opens is answered by the next ones
-                Dim jawab = _jawab(f.GetType().Name), form = f
-                f.BeginInvoke(Sub()
-                                  jawab(form)
-                                  If Not form.Visible Then _sudah.Remove(form)
-                              End Sub)
-            End If
-        Next
+        Dim buka = Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible).ToList()
+        _sudah.RemoveWhere(Function(x) Not buka.Contains(x))
+        ' only the form opened last: the one the user has in front (a dialog its Load opens comes first)
+        Dim f = buka.LastOrDefault()
+        If f IsNot Nothing AndAlso _jawab.ContainsKey(f.GetType().Name) AndAlso _sudah.Add(f) Then
+            Seen.Add(f.GetType().Name)
+            ' run after this tick, so that a dialog the action opens is answered by the next ones
+            Dim jawab = _jawab(f.GetType().Name)
+            f.BeginInvoke(Sub()
+                              Try
+                                  jawab(f)
+                              Catch ex As Exception
+                                  Errors.Add(ex)
+                                  f.Close()
+                              End Try
+                              If Not f.Visible Then _sudah.Remove(f)
+                          End Sub)
+        End If
     End Sub
     Public Sub Dispose() Implements IDisposable.Dispose
         _timer.Stop() : _timer.Dispose()
+        If Errors.Count > 0 Then Throw New Exception("in a dialog", Errors(0))
     End Sub
 End Class
