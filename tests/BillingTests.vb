@@ -271,6 +271,132 @@ Public Class BillingTests
         Assert.Contains("T13-CN-401|1|T13-P1|Kompor|", detail)
     End Sub
 
+    <Fact>
+    Public Sub BillingPosting_RejectAndCancel_OnlyMarkTheOrders()
+        Dim a = Penjualan("102"), b = Penjualan("103")
+        Using mb As New MsgBoxCatcher()
+            LayarPosting(a).reject.PerformClick()
+            Dim f = LayarPosting(b)
+            f.cancel1.PerformClick()
+            Assert.DoesNotContain(b, f.ListView1.Items.Cast(Of ListViewItem).Select(Function(x) x.SubItems(f.ListView1.Columns.Count - 1).Text))
+        End Using
+        Assert.Equal("2", Scalar("select status_billing from billing_pra where nomor_sales_order = @p0", a))
+        Assert.Equal("3", Scalar("select status_billing from billing_pra where nomor_sales_order = @p0", b))
+        Assert.Equal(0L, Scalar("select count(*) from billing_detail where nomor_sales_order in (@p0, @p1)", a, b))
+        Assert.Equal(10.0, Scalar("select qty_total from inventory_product where warehouse_code = 'T13-WH' and product_code = 'T13-P1'"))
+    End Sub
+
+    ' A term in weeks spaces the instalments by days; the discount (%) comes off each item, rounded.
+    <Fact>
+    Public Sub BillingPosting_WeeklyTermWithDiscount_GivesInstalmentsEveryTwoWeeks()
+        Dim nomor = Penjualan("104", "1|3|2|Weeks", 10)
+        Posting(nomor)
+        Dim d = Function(w As Integer) Format(Today.AddMonths(1).AddDays(14 * w), "yyyy-MM-dd")
+        Assert.Equal("1|" & Format(Today, "yyyy-MM-dd") & "|630000|Enam Ratus Tiga Puluh Ribu;2|" & d(0) & "|360000|Tiga Ratus Enam Puluh Ribu;3|" & d(1) & "|360000|Tiga Ratus Enam Puluh Ribu",
+                     Scalar("select group_concat(concat_ws('|', installment, date_format(due_date, '%Y-%m-%d'), debet, terbilang) order by installment separator ';') from billing_detail where nomor_sales_order = @p0", nomor))
+    End Sub
+
+    ' Terbilang1 (the posting) and f_terbilang (the approval's SQL) write the same column: same words.
+    <Fact>
+    Public Sub Terbilang_AndTheSqlFunctionGiveTheSameWords()
+        For Each n In {0, 7, 11, 19, 100, 1000, 1999, 12345, 100000, 1000005, 1001000, 25750000, 1234567890, 1000000000000.0, -300000}
+            Assert.Equal(New Terbilang1().Terbilang(n), Scalar("select f_terbilang(@p0)", n))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ReindexKwitansi_RaisesTheBranchCounterToTheHighestNumberUsed()
+        Dim nomor = Penjualan("501")
+        Posting(nomor)
+        Exec("update billing_detail set no_urut_kwitansi = 7 where nomor_sales_order = @p0 and installment = 2", nomor)
+        Exec("update master_cabang set kuitansi = 0 where kode_cabang = 'JKT'")
+        Dim f = OpenFromMenu(Of reindex_kwitansi)(AdminMenu().ButtonItem255)
+        Using mb As New MsgBoxCatcher()
+            f.ComboBox1.SelectedItem = "Cabang Jakarta"
+            f.ok.PerformClick()
+            Assert.Equal({"Re-index Success"}, mb.Seen)
+        End Using
+        Dim n = Scalar("select kuitansi from master_cabang where kode_cabang = 'JKT'")
+        Assert.True(n >= 7)
+        Assert.Equal(n, Scalar("select max(no_urut_kwitansi) from billing_detail where nomor_sales_order like 'JKT-%'"))
+    End Sub
+
+    <Fact>
+    Public Sub NomorInvoiceKwitansi_ShowsTheCountersAndResetsTheKwitansiOne()
+        Exec("update master_cabang set invoice = 5, kuitansi = 9 where kode_cabang = 'PST'")
+        Dim before As String = "", after As String = ""
+        Using mb As New MsgBoxCatcher(), d As New DialogAnswerer()
+            d.Add("nomor_invoice_kwitansi_admin", Sub(x)
+                                                      Dim f = DirectCast(x, nomor_invoice_kwitansi_admin)
+                                                      Dim pst = f.ListView1.Items.Cast(Of ListViewItem).First(Function(r) r.Text = "PST")
+                                                      before = Baris(f.ListView1)
+                                                      pst.Checked = True
+                                                      f.reset_kui.PerformClick()
+                                                      after = Baris(f.ListView1)
+                                                      f.Close()
+                                                  End Sub)
+            ClickItem(AdminMenu().ButtonItem178)
+            Assert.Equal({"Are you sure to reset kwitansi number?"}, mb.Seen)
+        End Using
+        Assert.Contains("PST|Kantor Pusat|5|9", before)
+        Assert.Contains("PST|Kantor Pusat|5|0", after)
+        Assert.Equal("5 0", Scalar("select concat(invoice, ' ', kuitansi) from master_cabang where kode_cabang = 'PST'"))
+    End Sub
+
+    <Fact>
+    Public Sub ToolCekDp_ListsTheDownPaymentsNotPaidYet()
+        Dim nomor = Penjualan("601")
+        Posting(nomor)
+        Dim f = OpenFromMenu(Of tool_cek_dp)(AdminMenu().ButtonItem233)
+        f.Button1.PerformClick()
+        Dim rows = f.ListView1.Items.Cast(Of ListViewItem).Where(Function(x) x.Text = "T13-601").ToList()
+        Assert.Single(rows)
+        Assert.Equal("T13-601|JKT3171" & Format(Today, "MMyy") & "0601|DP3171" & Format(Today, "MMyy") & "/01/0601|" & Format(Today, "dd/MM/yyyy") & "|1|600.000|0",
+                     String.Join("|", rows(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Take(7).Select(Function(c) c.Text)))
+    End Sub
+
+    ' the outstanding balance of the branch's sales delivered last year, once a year
+    <Fact>
+    Public Sub YearlyClosing_TotalsLastYearsBalanceOnce()
+        Dim lalu = New Date(Today.Year - 1, 6, 1)
+        Exec("delete from master_cabang where kode_cabang = 'T13'")
+        Exec("insert into master_cabang (kode_cabang, nama_cabang) values ('T13', 'Cabang T13')")
+        Exec("delete from piutang where cabang = 'T13'")
+        Exec("delete from billing where nomor_sales_order like 'T13-%'")
+        Exec("delete from billing_detail where nomor_sales_order like 'T13-%'")
+        Exec("insert into billing (nomor_sales_order, no_order, deli_date, invoice_number) values ('T13-1', 'Y1', @p0, 'INV-Y1'), ('T13-2', 'Y2', @p0, 'INV-Y2'), ('T13-3', 'Y3', @p1, 'INV-Y3')", lalu, Today)
+        Exec("insert into billing_detail (nomor_sales_order, invoice_number, installment, debet, balance) values ('T13-1', 'INV-Y1', 1, 400000, 0), ('T13-1', 'INV-Y1', 2, 400000, 400000), ('T13-2', 'INV-Y2', 1, 250000, 250000), ('T13-3', 'INV-Y3', 1, 999000, 999000)")
+        Dim f = OpenFromMenu(Of process_yearly_closing)(AdminMenu().ButtonItem96)
+        Using mb As New MsgBoxCatcher(), d As New DialogAnswerer()
+            d.Add("pilihan_cabang", Sub(x)
+                                        Dim p = DirectCast(x, pilihan_cabang)
+                                        p.ComboBox1.SelectedItem = "Cabang T13"
+                                        p.ok.PerformClick()
+                                    End Sub)
+            f.yes1.PerformClick()
+            Assert.Equal("650000", CStr(Scalar("select group_concat(total_piutang) from piutang where cabang = 'T13' and akhir_tahun = @p0", Today.Year - 1)))
+            Assert.Contains("T13|" & Format(Today, "dd/MM/yyyy") & "|" & Today.Year - 1 & "|650.000", Baris(f.ListView1))
+            f.yes1.PerformClick()
+            Assert.Equal({Today.Year - 1 & " have been closed "}, mb.Seen)
+        End Using
+        Assert.Equal(1L, Scalar("select count(*) from piutang where cabang = 'T13'"))
+    End Sub
+
+    <Fact>
+    Public Sub BillingReports_ShowThePostedBillingAndItsBillingPra()
+        Dim nomor = Penjualan("801")
+        Posting(nomor)
+        Dim r = OpenFromMenu(Of report_billing)(AdminMenu().ButtonItem75)
+        r.TextBox1.Text = "T13-801"
+        r.Button1.PerformClick()
+        Assert.Equal("T13-801|T13-D", String.Join("|", r.ListView1.Items.Cast(Of ListViewItem).Select(Function(x) x.Text & "|" & x.SubItems(1).Text)))
+        Dim q = OpenFromMenu(Of report_billing_process)(AdminMenu().ButtonItem74)
+        q.TextBox1.Text = "T13-801"
+        q.ToolStripComboBox1.Text = "Accept"
+        q.Button1.PerformClick()
+        Assert.Equal("T13-801", String.Join("|", q.ListView1.Items.Cast(Of ListViewItem).Select(Function(x) x.Text)))
+    End Sub
+
 End Class
 
 ' Answers the modal dialogs a screen opens (pilihan_cabang, interval_kwitansi, form_cetak ...): runs the
