@@ -289,7 +289,7 @@ CREATE TABLE entry_collection_item (
   invoice_number varchar(50) NOT NULL DEFAULT '',
   kwitansi_number varchar(50) NOT NULL DEFAULT '',
   nomor varchar(50) NOT NULL DEFAULT '',
-  nomor_lhi int NOT NULL DEFAULT 0,
+  nomor_lhi varchar(50) NOT NULL DEFAULT '',
   outstanding double NOT NULL DEFAULT 0,
   pay double NOT NULL DEFAULT 0,
   product_code varchar(50) NOT NULL DEFAULT ''
@@ -404,7 +404,7 @@ CREATE TABLE entry_lembar_hasil_inkaso (
 );
 CREATE TABLE entry_lembar_hasil_inkaso_item (
   nomor varchar(50) NOT NULL DEFAULT '',
-  nomor_lhi int NOT NULL DEFAULT 0,
+  nomor_lhi varchar(50) NOT NULL DEFAULT '',
   outstanding double NOT NULL DEFAULT 0
 );
 CREATE TABLE entry_post_verification_order (
@@ -534,8 +534,10 @@ CREATE TABLE isi_kwitansi (
   judul_kwitansi varchar(100) NOT NULL DEFAULT '',
   nama_penanggung_jawab varchar(100) NOT NULL DEFAULT '',
   note varchar(255) NOT NULL DEFAULT '',
+  nomor int NOT NULL AUTO_INCREMENT,
   kota_penerbitan_kwitansi varchar(100) NOT NULL DEFAULT '',
-  note2 varchar(255) NOT NULL DEFAULT ''
+  note2 varchar(255) NOT NULL DEFAULT '',
+  PRIMARY KEY (nomor)
 );
 CREATE TABLE log_admin (
   tanggal datetime NOT NULL DEFAULT '9998-12-31 00:00:00',
@@ -1135,12 +1137,8 @@ CREATE TABLE scheme_bonus_coordinator (
   sampai_achievement double NOT NULL DEFAULT 0,
   sampai_range_achievement double NOT NULL DEFAULT 0
 );
-CREATE TABLE scheme_bonus_demo (
-  bonus_number varchar(50) NOT NULL DEFAULT ''
-);
-CREATE TABLE scheme_bonus_demo_booker (
-  bonus_number varchar(50) NOT NULL DEFAULT ''
-);
+CREATE TABLE scheme_bonus_demo LIKE scheme_bonus_2in1;
+CREATE TABLE scheme_bonus_demo_booker LIKE scheme_bonus_2in1;
 CREATE TABLE scheme_bonus_semester_2in1 (
   bonus double NOT NULL DEFAULT 0,
   bonus_number varchar(50) NOT NULL DEFAULT '',
@@ -1154,9 +1152,6 @@ CREATE TABLE scheme_bonus_semester_2in1 (
   year_akhir_semester2 int NOT NULL DEFAULT 0,
   year_awal_semester1 int NOT NULL DEFAULT 0,
   year_awal_semester2 int NOT NULL DEFAULT 0
-);
-CREATE TABLE scheme_bonus_semester_demo (
-  bonus_number varchar(50) NOT NULL DEFAULT ''
 );
 CREATE TABLE scheme_bonus_semester_demo_booker (
   bonus_number varchar(50) NOT NULL DEFAULT '',
@@ -1174,6 +1169,7 @@ CREATE TABLE scheme_bonus_semester_demo_booker (
   nomor int NOT NULL AUTO_INCREMENT,
   PRIMARY KEY (nomor)
 );
+CREATE TABLE scheme_bonus_semester_demo LIKE scheme_bonus_semester_demo_booker;
 CREATE TABLE scheme_bonus_semester_tm (
   bonus double NOT NULL DEFAULT 0,
   bonus_number varchar(50) NOT NULL DEFAULT '',
@@ -1212,9 +1208,6 @@ CREATE TABLE scheme_bonus_tm_target (
   nama_tm varchar(100) NOT NULL DEFAULT '',
   promotor_target double NOT NULL DEFAULT 0
 );
-CREATE TABLE scheme_bonus_triwulan_demo (
-  bonus_number varchar(50) NOT NULL DEFAULT ''
-);
 CREATE TABLE scheme_bonus_triwulan_demo_booker (
   bonus_number varchar(50) NOT NULL DEFAULT '',
   bulan_akhir_triwulan1 varchar(100) NOT NULL DEFAULT '',
@@ -1233,9 +1226,13 @@ CREATE TABLE scheme_bonus_triwulan_demo_booker (
   year_awal_triwulan2 varchar(100) NOT NULL DEFAULT '',
   year_awal_triwulan3 varchar(100) NOT NULL DEFAULT '',
   year_awal_triwulan4 varchar(100) NOT NULL DEFAULT '',
+  target_per_bulan double NOT NULL DEFAULT 0,
+  value_cummulative varchar(50) NOT NULL DEFAULT '',
+  bonus double NOT NULL DEFAULT 0,
   nomor int NOT NULL AUTO_INCREMENT,
   PRIMARY KEY (nomor)
 );
+CREATE TABLE scheme_bonus_triwulan_demo LIKE scheme_bonus_triwulan_demo_booker;
 CREATE TABLE scheme_bonus_verifikator (
   bonus double NOT NULL DEFAULT 0,
   bonus_number varchar(50) NOT NULL DEFAULT '',
@@ -1311,12 +1308,8 @@ CREATE TABLE scheme_bonus_year_asm_detail (
   masa_6bulan_150_bonus double NOT NULL DEFAULT 0,
   masa_6bulan_value_cummulative varchar(50) NOT NULL DEFAULT ''
 );
-CREATE TABLE scheme_bonus_year_demo (
-  bonus_number varchar(50) NOT NULL DEFAULT ''
-);
-CREATE TABLE scheme_bonus_year_demo_booker (
-  bonus_number varchar(50) NOT NULL DEFAULT ''
-);
+CREATE TABLE scheme_bonus_year_demo LIKE scheme_bonus_year_2in1;
+CREATE TABLE scheme_bonus_year_demo_booker LIKE scheme_bonus_year_2in1;
 CREATE TABLE scheme_bonus_year_tm (
   bonus_number varchar(50) NOT NULL DEFAULT '',
   year_awal_interval1 int NOT NULL DEFAULT 0,
@@ -1385,24 +1378,16 @@ CREATE TABLE scheme_incentive_delivery (
   incentive double NOT NULL DEFAULT 0,
   incentive_number varchar(50) NOT NULL DEFAULT ''
 );
-CREATE TABLE scheme_incentive_demo (
-  incentive_number varchar(50) NOT NULL DEFAULT ''
-);
-CREATE TABLE scheme_incentive_demo_booker (
-  incentive_number varchar(50) NOT NULL DEFAULT ''
-);
+CREATE TABLE scheme_incentive_demo LIKE scheme_incentive_2in1;
+CREATE TABLE scheme_incentive_demo_booker LIKE scheme_incentive_2in1;
 CREATE TABLE scheme_incentive_lain_2in1 (
   incentive double NOT NULL DEFAULT 0,
   incentive_number varchar(50) NOT NULL DEFAULT '',
   product varchar(100) NOT NULL DEFAULT '',
   title_incentive varchar(100) NOT NULL DEFAULT ''
 );
-CREATE TABLE scheme_incentive_lain_demo (
-  incentive_number varchar(50) NOT NULL DEFAULT ''
-);
-CREATE TABLE scheme_incentive_lain_demo_booker (
-  incentive_number varchar(50) NOT NULL DEFAULT ''
-);
+CREATE TABLE scheme_incentive_lain_demo LIKE scheme_incentive_lain_2in1;
+CREATE TABLE scheme_incentive_lain_demo_booker LIKE scheme_incentive_lain_2in1;
 CREATE TABLE scheme_incentive_lain_tm (
   incentive double NOT NULL DEFAULT 0,
   incentive_number varchar(50) NOT NULL DEFAULT '',

@@ -3,6 +3,13 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Module TestDb
+    ' The forms' own App_Path copies return the base folder as it is, which ends in a separator when the program
+    ' runs but not in the runner's test domain (App_Path & "mysqldump.exe" ...): give it the program's form.
+    Sub New()
+        Dim setup = CType(GetType(AppDomain).GetProperty("SetupInformationNoCopy", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(AppDomain.CurrentDomain), AppDomainSetup)
+        setup.ApplicationBase = ZalneLia.connect.App_Path()
+    End Sub
+
     Public ReadOnly Host As String = If(Environment.GetEnvironmentVariable("ZL_DB_HOST"), "127.0.0.1")
     Public ReadOnly Port As String = If(Environment.GetEnvironmentVariable("ZL_DB_PORT"), "3306")
     Public ReadOnly User As String = If(Environment.GetEnvironmentVariable("ZL_DB_USER"), "zl")
@@ -40,6 +47,9 @@ Public Module TestDb
     ' signs in through the program's own LoginForm, as a user does
     Public Sub SignIn(user As String, password As String, mb As MsgBoxCatcher)
         Connect()
+        For Each open In Application.OpenForms.OfType(Of ZalneLia.Menu_Utama)().ToList()
+            If open.Visible Then ClickItem(open.ButtonItem38)   ' Switch User first, as a user would
+        Next
         mb.CloseForms.Add("early_kwitansi_list")
         Dim login = ZalneLia.My.Forms.LoginForm
         If Not login.Visible Then login.Show()

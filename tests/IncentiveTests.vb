@@ -1,0 +1,253 @@
+' Incentive and bonus: the scheme screens (Master Scheme) and the calculations (Incentive dan Bonus),
+' run from the admin's menu on rows made here (codes and numbers start with T16-).
+Public Class IncentiveTests
+
+    ' Fills the named controls ("TextBox7=T16-A"; a CheckBox takes 1 or 0), as a user types them.
+    Private Shared Sub Isi(f As Form, ParamArray isian() As String)
+        For Each s In isian
+            Dim p = s.Split("="c)
+            Dim c = f.Controls.Find(p(0), True)(0)
+            If TypeOf c Is CheckBox Then CType(c, CheckBox).Checked = (p(1) = "1") Else c.Text = p(1)
+        Next
+    End Sub
+
+    Private Shared Sub Klik(f As Form, nama As String)
+        CType(f.Controls.Find(nama, True)(0), Button).PerformClick()
+    End Sub
+
+    ' Opens a scheme screen from the menu, Add, fills the panel, Save; returns the screen.
+    Private Shared Function SimpanSkema(Of T As Form)(item As Object, tabel As String, kunci As String, ParamArray isian() As String) As T
+        Exec("delete from " & tabel & " where " & If(tabel.Contains("incentive"), "incentive_number", "bonus_number") & " = @p0", kunci)
+        Dim f = OpenFromMenu(Of T)(item)
+        Using mb As New MsgBoxCatcher()
+            Klik(f, "tambah")
+            Isi(f, isian)
+            Klik(f, "simpan")
+            Assert.Empty(mb.Seen)
+        End Using
+        Return f
+    End Function
+
+    Private Shared ReadOnly Triwulan As String() = {"TextBox1=2025", "ComboBox1=January", "TextBox4=2025", "ComboBox2=March",
+        "TextBox5=2025", "ComboBox3=April", "TextBox6=2025", "ComboBox4=June", "TextBox8=2025", "ComboBox5=July",
+        "TextBox9=2025", "ComboBox6=September", "TextBox10=2025", "ComboBox7=October", "TextBox11=2025", "ComboBox8=December",
+        "TextBox2=1.000.000", "CheckBox1=1", "TextBox3=250.000"}
+
+    <Fact> Public Sub SchemeBonusTriwulanDemo_SaveListsTheScheme()
+        Dim f = SimpanSkema(Of ZalneLia.scheme_bonus_triwulan_demo)(AdminMenu().ButtonItem122, "scheme_bonus_triwulan_demo", "T16-TWD", Triwulan.Concat({"TextBox7=T16-TWD"}).ToArray())
+        Assert.Equal(250000.0, Scalar("select bonus from scheme_bonus_triwulan_demo where bonus_number = 'T16-TWD' and target_per_bulan = 1000000 and value_cummulative = '1' and bulan_akhir_triwulan3 = 'September'"))
+        Dim row = f.ListView1.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "T16-TWD")
+        Assert.Equal("July", row.SubItems(10).Text)
+        Assert.False(f.Panel1.Visible)
+    End Sub
+
+    <Fact> Public Sub SchemeBonusTriwulanDemoBooker_SaveListsTheScheme()
+        Dim f = SimpanSkema(Of ZalneLia.scheme_bonus_triwulan_demo_booker)(AdminMenu().ButtonItem123, "scheme_bonus_triwulan_demo_booker", "T16-TWB", Triwulan.Concat({"TextBox7=T16-TWB"}).ToArray())
+        Assert.Equal(250000.0, Scalar("select bonus from scheme_bonus_triwulan_demo_booker where bonus_number = 'T16-TWB' and target_per_bulan = 1000000 and year_awal_triwulan4 = '2025'"))
+        Assert.Contains(f.ListView1.Items.Cast(Of ListViewItem)(), Function(i) i.Text = "T16-TWB" AndAlso i.SubItems(19).Text = "250.000")
+        ' The same bonus number again, then an empty year: refused, the panel stays open, nothing saved.
+        Using mb As New MsgBoxCatcher()
+            Klik(f, "tambah")
+            Isi(f, Triwulan.Concat({"TextBox7=T16-TWB"}).ToArray())
+            Klik(f, "simpan")
+            Isi(f, "TextBox7=T16-TWB2", "TextBox9=")
+            Klik(f, "simpan")
+            Assert.Equal({"This Rule, already exist", "Please fill Year"}, mb.Seen)
+            Assert.True(f.Panel1.Visible)
+            Klik(f, "batal")
+        End Using
+        Assert.Equal(1L, Scalar("select count(*) from scheme_bonus_triwulan_demo_booker where bonus_number like 'T16-TWB%'"))
+    End Sub
+
+    <Fact> Public Sub SchemeBonusYear2in1_SaveListsTheScheme()
+        Dim f = SimpanSkema(Of ZalneLia.scheme_bonus_year_2in1)(AdminMenu().ButtonItem104, "scheme_bonus_year_2in1", "T16-Y2",
+            "TextBox19=T16-Y2", "TextBox1=2025", "ComboBox1=January", "TextBox4=2025", "ComboBox2=June", "TextBox2=1.000.000",
+            "TextBox5=2025", "ComboBox3=July", "TextBox6=2025", "ComboBox4=December", "TextBox7=2.000.000",
+            "TextBox3=100.000", "TextBox8=150.000", "TextBox9=200.000", "TextBox13=300.000", "TextBox15=450.000", "TextBox17=600.000")
+        Assert.Equal(2000000.0, Scalar("select target_per_bulan_interval2 from scheme_bonus_year_2in1 where bonus_number = 'T16-Y2' and masa_12bulan_200_bonus = 600000"))
+        Assert.Contains(f.ListView1.Items.Cast(Of ListViewItem)(), Function(i) i.Text = "T16-Y2")
+    End Sub
+
+    <Fact> Public Sub SchemeBonusSemesterDemoBooker_SaveListsTheScheme()
+        Dim f = SimpanSkema(Of ZalneLia.scheme_bonus_semester_demo_booker)(AdminMenu().ButtonItem118, "scheme_bonus_semester_demo_booker", "T16-SDB",
+            "TextBox7=T16-SDB", "TextBox1=2025", "ComboBox1=January", "TextBox4=2025", "ComboBox2=June", "TextBox5=2025",
+            "ComboBox3=July", "TextBox6=2025", "ComboBox4=December", "TextBox2=1.000.000", "TextBox3=500.000")
+        Assert.Equal(500000.0, Scalar("select bonus from scheme_bonus_semester_demo_booker where bonus_number = 'T16-SDB' and target_per_bulan = 1000000"))
+        Assert.Contains(f.ListView1.Items.Cast(Of ListViewItem)(), Function(i) i.Text = "T16-SDB")
+    End Sub
+
+    <Fact> Public Sub SchemeBonusYearTm_SaveListsTheScheme()
+        Dim f = SimpanSkema(Of ZalneLia.scheme_bonus_year_tm)(AdminMenu().ButtonItem127, "scheme_bonus_year_tm", "T16-YTM",
+            "TextBox19=T16-YTM", "TextBox1=2025", "ComboBox1=January", "TextBox4=2025", "ComboBox2=June", "TextBox2=1.000.000",
+            "TextBox5=2025", "ComboBox3=July", "TextBox6=2025", "ComboBox4=December", "TextBox7=2.000.000",
+            "TextBox3=100.000", "TextBox8=150.000", "TextBox9=200.000", "TextBox13=300.000", "TextBox15=450.000", "TextBox17=600.000", "CheckBox2=1")
+        Assert.Equal("1", Scalar("select masa_12bulan_value_cummulative from scheme_bonus_year_tm where bonus_number = 'T16-YTM' and masa_6bulan_150_bonus = 150000"))
+        Assert.Contains(f.ListView1.Items.Cast(Of ListViewItem)(), Function(i) i.Text = "T16-YTM")
+    End Sub
+
+    <Fact> Public Sub SchemeIncentiveCanvasExtraTarget_SaveListsTheTarget()
+        Exec("delete from scheme_incentive_canvas where incentive_number = 'T16-CV'")
+        Exec("insert into scheme_incentive_canvas (incentive_number) values ('T16-CV')")
+        Dim f = SimpanSkema(Of ZalneLia.scheme_incentive_canvas_extra_target)(AdminMenu().ButtonItem139, "scheme_incentive_canvas_extra_target", "T16-CV",
+            "ComboBox2=T16-CV", "TextBox4=7.500.000")
+        Assert.Equal(7500000.0, Scalar("select target_achievement from scheme_incentive_canvas_extra_target where incentive_number = 'T16-CV'"))
+        Assert.Contains(f.ListView1.Items.Cast(Of ListViewItem)(), Function(i) i.Text = "T16-CV")
+    End Sub
+    ' Sales of promoter demo T16-PD1 in 2025 (posted unless said): January 2.000.000, February
+    ' 1.500.000, March 7.000.000 (P1 10 x, P2 4 x) less a posted credit note of 1.000.000 (P1 2 x),
+    ' and a rejected March order of 50.000.000 that counts nowhere. Net: 2.0 / 1.5 / 6.0 million.
+    Private Shared Sub DataDemo(peran As String, kode As String)
+        Dim no = kode & "-"
+        For Each t In {"entry_actual_of_sales where nomor_sales_order", "entry_actual_of_sales_item where nomor", "entry_credit_notes where nomor", "entry_credit_notes_item where nomor"}
+            Exec("delete from " & t & " like @p0", no & "%")
+        Next
+        Exec("delete from sales_" & peran & " where kode_" & peran & " = @p0", kode)
+        Exec("insert into sales_" & peran & " (kode_" & peran & ", nama_" & peran & ") values (@p0, 'Promotor T16')", kode)
+        For Each so In {"SO1|2025-01-15|1|T16-P1|4|2000000", "SO2|2025-02-10|1|T16-P2|3|1500000", "SO3|2025-03-10|1|T16-P1|10|5000000", "SO3|2025-03-10|1|T16-P2|4|2000000", "SO4|2025-03-12|2|T16-P1|100|50000000"}
+            Dim x = so.Split("|"c)
+            If Scalar("select count(*) from entry_actual_of_sales where nomor_sales_order = @p0", no & x(0)) = 0 Then
+                Exec("insert into entry_actual_of_sales (nomor_sales_order, deli_date, status_actual_of_sales, " & peran & "_code) values (@p0, @p1, @p2, @p3)", no & x(0), x(1), x(2), kode)
+            End If
+            Exec("insert into entry_actual_of_sales_item (nomor, product_code, product_name, quantity, total) values (@p0, @p1, @p1, @p2, @p3)", no & x(0), x(3), x(4), x(5))
+        Next
+        Exec("insert into entry_credit_notes (nomor, credit_note_date, status, " & peran & "_code) values (@p0, '2025-03-20', '1', @p1)", no & "CN1", kode)
+        Exec("insert into entry_credit_notes_item (nomor, product_code, product_name, quantity, total) values (@p0, 'T16-P1', 'T16-P1', 2, 1000000)", no & "CN1")
+    End Sub
+
+    ' The schemes T16-* of one role (demo, demo_booker or 2in1); cumulative sets the triwulan,
+    ' semester and 6-month year flags.
+    Private Shared Sub SkemaDemo(skema As String, kumulatif As String)
+        For Each t In {"scheme_incentive_" & skema & " where incentive_number in ('T16-I', 'T16-L')", "scheme_incentive_lain_" & skema & " where incentive_number = 'T16-L'", "scheme_bonus_" & skema & " where bonus_number = 'T16-B'", "scheme_bonus_semester_" & skema & " where bonus_number = 'T16-S'", "scheme_bonus_year_" & skema & " where bonus_number = 'T16-Y'"}
+            Exec("delete from " & t)
+        Next
+        Exec("insert into scheme_incentive_" & skema & " (incentive_number, product, operator, mulai_achievement, sampai_achievement, incentive) values " &
+             "('T16-I', 'T16-P1', '<=', 0, 5000000, 10000), ('T16-I', 'T16-P1', '>', 0, 5000000, 25000), ('T16-I', 'T16-P2', '>=', 0, 0, 5000)")
+        Exec("insert into scheme_incentive_lain_" & skema & " (incentive_number, product, title_incentive, incentive) values ('T16-L', 'T16-P1', 'Spiff', 3000), ('T16-L', 'T16-P1', 'Extra', 1000)")
+        Exec("insert into scheme_bonus_" & skema & " (bonus_number, acuan_nilai_tertinggi, operator, mulai_achievement, sampai_achievement, nilai_persen, bonus_persen, bonus, bonus_prestasi) values " &
+             "('T16-B', 0, '<', 0, 5000000, 0, 0, 100000, 0), ('T16-B', 0, '<=', 5000000, 10000000, 0, 0, 300000, 50000), ('T16-B', 1, '', 0, 10000000, 1, 5, 0, 0)")
+        Exec("insert into scheme_bonus_semester_" & skema & " (bonus_number, year_awal_semester1, bulan_awal_semester1, year_akhir_semester1, bulan_akhir_semester1, year_awal_semester2, bulan_awal_semester2, year_akhir_semester2, bulan_akhir_semester2, target_per_bulan, value_cummulative, bonus) values " &
+             "('T16-S', 2025, 'January', 2025, 'June', 2025, 'July', 2025, 'December', 1000000, @p0, 500000)", kumulatif)
+        Exec("insert into scheme_bonus_year_" & skema & " (bonus_number, year_awal_interval1, bulan_awal_interval1, year_akhir_interval1, bulan_akhir_interval1, target_per_bulan_interval1, year_awal_interval2, bulan_awal_interval2, year_akhir_interval2, bulan_akhir_interval2, target_per_bulan_interval2, " &
+             "masa_6bulan_100_bonus, masa_6bulan_150_bonus, masa_6bulan_200_bonus, masa_6bulan_value_cummulative, masa_12bulan_100_bonus, masa_12bulan_150_bonus, masa_12bulan_200_bonus, masa_12bulan_value_cummulative) values " &
+             "('T16-Y', 2025, 'January', 2025, 'June', 1000000, 2025, 'July', 2025, 'December', 1000000, 100000, 150000, 200000, @p0, 300000, 450000, 600000, '1')", kumulatif)
+        If skema <> "2in1" Then
+            Exec("delete from scheme_bonus_triwulan_" & skema & " where bonus_number = 'T16-T'")
+            Exec("insert into scheme_bonus_triwulan_" & skema & " (bonus_number, year_awal_triwulan1, bulan_awal_triwulan1, year_akhir_triwulan1, bulan_akhir_triwulan1, year_awal_triwulan2, bulan_awal_triwulan2, year_akhir_triwulan2, bulan_akhir_triwulan2, " &
+                 "year_awal_triwulan3, bulan_awal_triwulan3, year_akhir_triwulan3, bulan_akhir_triwulan3, year_awal_triwulan4, bulan_awal_triwulan4, year_akhir_triwulan4, bulan_akhir_triwulan4, target_per_bulan, value_cummulative, bonus) values " &
+                 "('T16-T', 2025, 'January', 2025, 'March', 2025, 'April', 2025, 'June', 2025, 'July', 2025, 'September', 2025, 'October', 2025, 'December', 1000000, @p0, 250000)", If(kumulatif = "1", "0", "1"))
+        End If
+    End Sub
+
+    ' Sets the screen as the user does: the promoter, every section ticked, the T16 schemes, March 2025.
+    Private Shared Sub IsiLayar(f As Form, kode As String)
+        Isi(f, "ComboBox1=" & kode, "ComboBox5=T16-I", "ComboBox6=T16-L", "ComboBox7=T16-B", "ComboBox9=T16-S", "ComboBox10=T16-Y",
+            "ComboBox11=March", "ComboBox12=March", "ComboBox13=March", "TextBox2=2025", "TextBox3=2025", "TextBox4=2025",
+            "CheckBox1=1", "CheckBox2=1", "CheckBox3=1", "CheckBox5=1", "CheckBox6=1")
+        If f.Controls.Find("ComboBox8", True).Length <> 0 Then Isi(f, "ComboBox8=T16-T", "CheckBox4=1")
+    End Sub
+
+    Private Shared Function Ringkas(f As Form, kode As String) As String()
+        Dim lv = CType(f.Controls.Find("ListView2", True)(0), ListView)
+        Return lv.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = kode).SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text).ToArray()
+    End Function
+
+    ' Promotor Demo, March 2025, by hand: achievement 7.000.000 - 1.000.000 = 6.000.000.
+    ' Incentive: P1 in the "> 5.000.000" tier 25.000 x (10 - 2) + P2 5.000 x 4 = 220.000.
+    ' Other: P1 (3.000 + 1.000) x 8 = 32.000. Bonus: 6.000.000 in 5.000.000-10.000.000: 300.000 + prestasi 50.000.
+    ' Triwulan I (not cumulative): 2.0, 1.5, 6.0 million all above 1.000.000: 250.000; II-IV no sales: 0.
+    ' Semester I (cumulative): 9.500.000 above 6.000.000: 500.000; II: 0.
+    ' Year: the best 6 months (cumulative) Jan-Jun 9.500.000 / 6.000.000 = 158%: the 150% bonus 150.000;
+    ' 12 months 9.500.000 not above 12.000.000: 0. Total 1.502.000.
+    <Fact> Public Sub IncentiveBonusDemo_Process_ComputesEachSectionOfThePromoter()
+        DataDemo("pd", "T16-PD1")
+        SkemaDemo("demo", "1")
+        Dim f = OpenFromMenu(Of ZalneLia.incentive_bonus_demo)(AdminMenu().ButtonItem120)
+        IsiLayar(f, "T16-PD1")
+        Using mb As New MsgBoxCatcher()
+            f.Button1.PerformClick()
+            Assert.Empty(mb.Seen)
+        End Using
+        Assert.Equal({"T16-PD1", "Promotor T16", "220.000", "32.000", "300.000", "50.000", "250.000", "0", "0", "0", "500.000", "0", "150.000", "1.502.000"}, Ringkas(f, "T16-PD1"))
+        Dim p1 = f.ListView1.Items.Cast(Of ListViewItem)().First(Function(i) i.SubItems(2).Text = "T16-P1")
+        Assert.Equal({"10", "5.000.000", "2", "1.000.000", "", "25.000", "200.000"}, p1.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Skip(4).Select(Function(s) s.Text).ToArray())
+
+        ' Print, "Not Show Detail": the summary list reaches the viewer through the detail report.
+        ZalneLia.My.Forms.form_cetak.Tag = ""      ' as at a fresh start (the viewer keeps the Tag another screen's print left)
+        Using c As New Cetak(2)
+            f.Button2.PerformClick()
+            Assert.Contains("Report: incentive_bonus_demo_detail_cetak", c.Viewer)
+            Assert.Contains("Rows: 1 (table ListViewData)", c.Viewer)
+        End Using
+    End Sub
+
+    ' Demo Booker, same sales under db_code, the schemes not cumulative (triwulan cumulative):
+    ' Triwulan I 9.500.000 above 3.000.000: 250.000; Semester I needs every month above 1.000.000 and
+    ' April-June have none: 0; year 6 months: no run of 6 months all reached: 0; 12 months: 0.
+    ' 220.000 + 32.000 + 300.000 + 50.000 + 250.000 = 852.000.
+    <Fact> Public Sub IncentiveBonusDemoBooker_Process_NotCumulativeNeedsEveryMonthOnTarget()
+        DataDemo("db", "T16-DB1")
+        SkemaDemo("demo_booker", "0")
+        Dim f = OpenFromMenu(Of ZalneLia.incentive_bonus_demo_booker)(AdminMenu().ButtonItem121)
+        IsiLayar(f, "T16-DB1")
+        Using mb As New MsgBoxCatcher()
+            f.Button1.PerformClick()
+            Assert.Empty(mb.Seen)
+        End Using
+        Assert.Equal({"T16-DB1", "Promotor T16", "220.000", "32.000", "300.000", "50.000", "250.000", "0", "0", "0", "0", "0", "0", "852.000"}, Ringkas(f, "T16-DB1"))
+        Assert.Contains(f.ListView1.Items.Cast(Of ListViewItem)(), Function(i) i.SubItems(3).Text = "Semester I" AndAlso i.SubItems(4).Text = "April" AndAlso i.SubItems(8).Text = "No Target")
+    End Sub
+
+    ' 2 in 1, Process by Period 01/01/2025 - 31/03/2025, with one more February order of P3 (no
+    ' incentive scheme) for 1.000.000: achievement 11.500.000 - 1.000.000 = 10.500.000.
+    ' Incentive: P1 25.000 x (14 - 2) + P2 5.000 x 7 + P3 0 = 335.000. Other: P1 4.000 x 12 = 48.000.
+    ' Bonus: above the top tier (10.000.000), 5% of 10.500.000 = 525.000, no prestasi.
+    ' Semester I 10.500.000 above 6.000.000: 500.000; year: Jan-Jun 175%: 150.000. Total 1.558.000.
+    ' A first date after the second is refused.
+    <Fact> Public Sub IncentiveBonus2in1_ProcessByPeriod_TakesThePeriodAndRefusesAReversedOne()
+        DataDemo("twoinone", "T16-2A")
+        Exec("insert into entry_actual_of_sales (nomor_sales_order, deli_date, status_actual_of_sales, twoinone_code) values ('T16-2A-SO5', '2025-02-20', '1', 'T16-2A')")
+        Exec("insert into entry_actual_of_sales_item (nomor, product_code, product_name, quantity, total) values ('T16-2A-SO5', 'T16-P3', 'T16-P3', 1, 1000000)")
+        SkemaDemo("2in1", "1")
+        Dim f = OpenFromMenu(Of ZalneLia.incentive_bonus_2in1)(AdminMenu().ButtonItem105)
+        IsiLayar(f, "T16-2A")
+        Using mb As New MsgBoxCatcher()
+            f.DateTimePicker1.Value = New Date(2025, 3, 31)
+            f.DateTimePicker2.Value = New Date(2025, 1, 1)
+            f.Button3.PerformClick()
+            Assert.Contains("Please Check Period (The first date is greater than the second date)", mb.Seen)
+            Assert.Equal(0, f.ListView2.Items.Count)
+            f.DateTimePicker1.Value = New Date(2025, 1, 1)
+            f.DateTimePicker2.Value = New Date(2025, 3, 31)
+            f.Button3.PerformClick()
+            Assert.Single(mb.Seen)
+        End Using
+        Assert.Equal({"T16-2A", "Promotor T16", "335.000", "48.000", "525.000", "0", "500.000", "0", "150.000", "1.558.000"}, Ringkas(f, "T16-2A"))
+        Assert.Equal("Incentive [ 01/01/2025 - 31/03/2025 ] :", f.ListView1.Items(0).Text)
+    End Sub
+
+    ' Answers the print choice (pilihan_cetak, the radio button given) and closes the viewer,
+    ' keeping what it showed.
+    Private NotInheritable Class Cetak : Implements IDisposable
+        Public Viewer As String = ""
+        Private ReadOnly _pilih As Integer
+        Private ReadOnly _timer As New Timer() With {.Interval = 50}
+        Public Sub New(pilih As Integer)
+            _pilih = pilih : AddHandler _timer.Tick, AddressOf Tick : _timer.Start()
+        End Sub
+        Private Sub Tick(sender As Object, e As EventArgs)
+            For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                If Not f.Visible Then
+                ElseIf TypeOf f Is ZalneLia.pilihan_cetak Then
+                    CType(f, ZalneLia.pilihan_cetak).RadioButton2.Checked = (_pilih = 2)
+                    CType(f, ZalneLia.pilihan_cetak).ok.PerformClick()
+                ElseIf TypeOf f Is ZalneLia.form_cetak Then
+                    Viewer = CType(f, ZalneLia.form_cetak).CrystalReportViewer2.SummaryText
+                    f.Close()
+                End If
+            Next
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            _timer.Stop() : _timer.Dispose()
+        End Sub
+    End Class
+End Class
