@@ -892,7 +892,7 @@ Public Class process_credit_notes_posting
         If ListView1.SelectedItems.Count = 0 Then
             Exit Sub
         End If
-        id = Int(ListView1.SelectedItems(0).Tag)
+        id = ListView1.SelectedItems(0).Tag
         ' The detail form reads "edit|" followed by the note's nomor from its Tag.
         entry_credit_notes_detail.Tag = "edit|" & ListView1.SelectedItems(0).Tag
         conn.Close()

@@ -230,11 +230,18 @@ Public Class BillingTests
                          Scalar("select concat_ws('|', type_transaction, customer_code, warehouse_code, deliveryman_code, invoice_number, spv_code, collector_code, total, status, nomor_sales_order) from entry_credit_notes where credit_note_number = 'T13-CN-401'"))
             Assert.Equal("T13-P1|1|300000|300000|T13-K", Scalar("select concat_ws('|', product_code, quantity, unit_price, i.total, category) from entry_credit_notes c, entry_credit_notes_item i where i.nomor = c.nomor and c.credit_note_number = 'T13-CN-401'"))
 
-            ' Process > Credit Notes Posting: Yes
+            ' Process > Credit Notes Posting: its Detail, then Yes
             Dim p = OpenFromMenu(Of process_credit_notes_posting)(AdminMenu().ButtonItem93)
             For Each it As ListViewItem In p.ListView1.Items
                 it.Checked = it.Text = "T13-CN-401"
+                it.Selected = it.Checked
             Next
+            d.Add("entry_credit_notes_detail", Sub(x)
+                                                   detail = Baris(DirectCast(x, entry_credit_notes_detail).ListView2)
+                                                   x.Close()
+                                               End Sub)
+            p.ToolStripButton1.PerformClick()
+            Assert.Contains("T13-CN-401|1|T13-P1|Kompor|", detail)
             p.yes1.PerformClick()
 
             ' the statement's history of instalment 2 lists the credit note
@@ -253,10 +260,7 @@ Public Class BillingTests
             r.ToolStripComboBox1.Text = "Accept"
             r.Button1.PerformClick()
             r.ListView1.Items(0).Selected = True
-            d.Add("entry_credit_notes_detail", Sub(x)
-                                                   detail = Baris(DirectCast(x, entry_credit_notes_detail).ListView2)
-                                                   x.Close()
-                                               End Sub)
+            detail = ""
             r.ToolStripButton1.PerformClick()
             Assert.Equal(1, r.ListView1.Items.Count)
             Assert.Equal("Accept", r.ListView1.Items(0).SubItems(15).Text)
