@@ -290,6 +290,39 @@ Public Class BillingTests
         Assert.Equal(10.0, Scalar("select qty_total from inventory_product where warehouse_code = 'T13-WH' and product_code = 'T13-P1'"))
     End Sub
 
+    ' more orders than a page (100): the pages, and the list sorted by a column clicked twice
+    <Fact>
+    Public Sub BillingPosting_PagesAndSortsTheList()
+        Try
+            For i = 1 To 130
+                Exec("insert into billing_pra (nomor_sales_order, no_order, status_billing, deli_date, due_date, diskon) values (@p0, @p1, '0', '2000-01-01', '2000-01-01', 0)", "T13PG-" & i, "T13PG" & Format(i, "000"))
+            Next
+            Dim f = OpenFromMenu(Of process_billing_pra_posting)(AdminMenu().ButtonItem51)
+            Dim halaman = Function() f.ToolStripLabel4.Text & " " & f.ListView1.Items(0).Text
+            Assert.Equal("1 - 100 dari ", halaman().Substring(0, 13))
+            f.next1.PerformClick()
+            Assert.Equal("T13PG101", f.ListView1.Items(0).Text)
+            f.previous1.PerformClick()
+            Assert.Equal("T13PG001", f.ListView1.Items(0).Text)
+            f.last1.PerformClick()
+            Assert.Contains("T13PG130", f.ListView1.Items.Cast(Of ListViewItem).Select(Function(x) x.Text))
+            f.first1.PerformClick()
+            For Each kali In {1, 2}
+                BillingTests.Kolom(f.ListView1, 0)
+            Next
+            Assert.Equal("< Sales Order", f.ListView1.Columns(0).Text)
+            Assert.Equal("T13PG100", f.ListView1.Items(0).Text)
+        Finally
+            Exec("delete from billing_pra where nomor_sales_order like 'T13PG-%'")
+        End Try
+    End Sub
+
+    ' a click on a column header
+    Friend Shared Sub Kolom(lv As ListView, kolom As Integer)
+        Dim bf = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        GetType(ListView).GetMethod("OnColumnClick", bf).Invoke(lv, {New ColumnClickEventArgs(kolom)})
+    End Sub
+
     ' A term in weeks spaces the instalments by days; the discount (%) comes off each item, rounded.
     <Fact>
     Public Sub BillingPosting_WeeklyTermWithDiscount_GivesInstalmentsEveryTwoWeeks()
