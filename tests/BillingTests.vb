@@ -58,7 +58,8 @@ Public Class BillingTests
         Assert.Equal("0|4|1500000|T13-C1", Scalar("select concat(status_billing, '|', total_installment, '|', total, '|', customer_code) from billing where nomor_sales_order = @p0", nomor))
         ' the cash item falls in the first instalment, the credit item is spread over the four of its term
         Dim rows = Scalar("select group_concat(concat(installment, '|', date_format(due_date, '%Y-%m-%d'), '|', debet, '|', balance, '|', kuitansi_number <> '', '|', terbilang, '|', installment_text) order by installment separator ';') from billing_detail where nomor_sales_order = @p0", nomor)
-        Dim d = Function(m As Integer) Format(Today.AddMonths(m), "yyyy-MM-dd")
+        ' the first on the delivery date, the second on the due date, the later ones a month apart from it
+        Dim d = Function(m As Integer) Format(If(m = 0, Today, Today.AddMonths(1).AddMonths(m - 1)), "yyyy-MM-dd")
         Assert.Equal("1|" & d(0) & "|600000|600000|1|Enam Ratus Ribu|Satu;" &
                      "2|" & d(1) & "|300000|300000|0|Tiga Ratus Ribu|Dua;" &
                      "3|" & d(2) & "|300000|300000|0|Tiga Ratus Ribu|Tiga;" &
@@ -69,7 +70,7 @@ Public Class BillingTests
 
     ' the Approve Kwitansi screen's Yes for branch JKT over the due dates from today to three months on,
     ' printing in format 1; gives what the print viewer showed
-    Friend Shared Function Approve(Optional sampai As Integer = 3) As String
+    Friend Shared Function Approve() As String
         Dim cetak As String = ""
         Dim f = OpenFromMenu(Of process_approve_kwitansi)(AdminMenu().ButtonItem254)
         Using mb As New MsgBoxCatcher(), d As New DialogAnswerer()
@@ -77,7 +78,7 @@ Public Class BillingTests
             d.Add("interval_kwitansi", Sub(x)
                                            Dim i = DirectCast(x, interval_kwitansi)
                                            i.DateTimePicker1.Value = Today
-                                           i.DateTimePicker2.Value = Today.AddMonths(sampai)
+                                           i.DateTimePicker2.Value = Today.AddMonths(3)
                                            i.RadioButton1.Checked = True
                                            i.ok.PerformClick()
                                        End Sub)
@@ -140,8 +141,8 @@ Public Class BillingTests
         Dim inv = "JKT3171" & Format(Today, "MMyy") & "0301"
         Assert.Equal(inv & "|DP3171" & Format(Today, "MMyy") & "/01/0301|" & Format(Today, "dd/MM/yyyy") & "|1|600.000|0|600.000|0|00/00/0000||false|T13-COL;" &
                      inv & "||" & Format(Today.AddMonths(1), "dd/MM/yyyy") & "|2|300.000|0|300.000|0|00/00/0000||false|T13-COL;" &
-                     inv & "||" & Format(Today.AddMonths(2), "dd/MM/yyyy") & "|3|300.000|0|300.000|0|00/00/0000||false|T13-COL;" &
-                     inv & "||" & Format(Today.AddMonths(3), "dd/MM/yyyy") & "|4|300.000|0|300.000|0|00/00/0000||false|T13-COL", rows)
+                     inv & "||" & Format(Today.AddMonths(1).AddMonths(1), "dd/MM/yyyy") & "|3|300.000|0|300.000|0|00/00/0000||false|T13-COL;" &
+                     inv & "||" & Format(Today.AddMonths(1).AddMonths(2), "dd/MM/yyyy") & "|4|300.000|0|300.000|0|00/00/0000||false|T13-COL", rows)
         Assert.Equal("1.500.000", total)
     End Sub
 
