@@ -264,6 +264,7 @@ Partial Public Class maintenance_collection_back
         With customer_list
             .Text = "Master Customer"
             .Tag = "maintenance_collection"
+            .Label155.Tag = Menu_Utama.ToolStripStatusLabel5.Tag
             .ShowDialog()
             If .value <> "" Then
                 ComboBox6.Text = Split(.value, "|")(0)
