@@ -102,6 +102,9 @@ Partial Public Class report_collection_analysis
         If konek_database() Then
             conn.Open()
             Dim cmd As New MySqlCommand(commandsql, conn)
+            For i As Integer = 0 To nilai_analisa.Count - 1
+                cmd.Parameters.AddWithValue("@a" & i, nilai_analisa(i))
+            Next
             Select Case jenis_query
                 Case "select"
                     ListView1.Items.Clear()

@@ -38,6 +38,9 @@ Partial Public Class report_collection_analysis_back
             connect.conn.Open()
 
             commandDB = New MySqlCommand(commandsql, connect.conn)
+            For i As Integer = 0 To nilai_analisa.Count - 1
+                commandDB.Parameters.AddWithValue("@a" & i, nilai_analisa(i))
+            Next
             Select Case jenis_query
                 Case "select"
                     ' The list is cleared so that a, the reader row counter, matches each row's

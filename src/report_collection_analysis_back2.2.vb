@@ -38,6 +38,9 @@ Partial Public Class report_collection_analysis_back2
         If konek_database() = True Then
             conn.Open()
             cmd = New MySqlCommand(commandsql, conn)
+            For i As Integer = 0 To nilai_analisa.Count - 1
+                cmd.Parameters.AddWithValue("@a" & i, nilai_analisa(i))
+            Next
 
             Select Case jenis_query
                 Case "select"
