@@ -273,13 +273,13 @@ Public Class customer_list
             TextBox33.SelectAll()
         ElseIf e.KeyChar = Chr(Keys.Enter) Then
             If ListView1.Items.Count = 0 Then
-                Me.Dispose()
                 Me.Close()
+                Me.Dispose()
                 Exit Sub
             Else
                 If ListView1.SelectedItems.Count = 0 Then
-                    Me.Dispose()
                     Me.Close()
+                    Me.Dispose()
                     Exit Sub
                 Else
                     ' Me.Tag names the caller. The pick is written straight into that caller's
@@ -598,10 +598,10 @@ Public Class customer_list
     ''' </summary>
     Private Sub ListView1_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListView1.MouseDoubleClick
         If ListView1.Items.Count = 0 Then
-            Me.Dispose()
+            Me.Close() : Me.Dispose()
         Else
             If ListView1.SelectedItems.Count = 0 Then
-                Me.Dispose()
+                Me.Close() : Me.Dispose()
             Else
                 If Me.Tag = "entry_sales_order" Then
                     entry_sales_order_item.TextBox2.Text = Me.ListView1.SelectedItems(0).Text

@@ -244,13 +244,13 @@ Public Class lhi_list
             TextBox33.SelectAll()
         ElseIf Asc(e.KeyChar) = Keys.Enter Then
             If ListView1.Items.Count = 0 Then
-                Me.Dispose()
                 Me.Close()
+                Me.Dispose()
                 Exit Sub
             End If
             If ListView1.SelectedItems.Count = 0 Then
-                Me.Dispose()
                 Me.Close()
+                Me.Dispose()
                 Exit Sub
             End If
             ' Collection entry opens only when the sheet has no open entry yet. Otherwise the user
@@ -468,11 +468,11 @@ Public Class lhi_list
     Private Sub ListView1_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListView1.MouseDoubleClick
         Dim commandsql As String
         If ListView1.Items.Count = 0 Then
-            Me.Dispose()
+            Me.Close() : Me.Dispose()
             Exit Sub
         End If
         If ListView1.SelectedItems.Count = 0 Then
-            Me.Dispose()
+            Me.Close() : Me.Dispose()
             Exit Sub
         End If
         If hitung_entry_collection(ListView1.SelectedItems.Item(0).SubItems(0).Text, CStr(ListView1.SelectedItems.Item(0).Tag)) = 0 Then

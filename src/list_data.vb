@@ -48,8 +48,8 @@ Public Class list_data
                 End If
             End If
             ' Enter closes the list even with no selection, leaving value unchanged.
-            Me.Dispose()
             Me.Close()
+            Me.Dispose()
         End If
     End Sub
 

@@ -384,6 +384,6 @@ Public Class nomor_invoice_kwitansi_admin
 
     Private Sub cancel1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cancel1.Click
         ' Disposing the form also closes it.
-        Me.Dispose()
+        Me.Close() : Me.Dispose()
     End Sub
 End Class

@@ -291,8 +291,8 @@ Public Class product_list
         ElseIf e.KeyChar = Chr(13) Then
 
             'ENTER
-            If ListView1.Items.Count = 0 Then Me.Dispose() : Me.Close() : Exit Sub
-            If ListView1.SelectedItems.Count = 0 Then Me.Dispose() : Me.Close() : Exit Sub
+            If ListView1.Items.Count = 0 Then Me.Close() : Me.Dispose() : Exit Sub
+            If ListView1.SelectedItems.Count = 0 Then Me.Close() : Me.Dispose() : Exit Sub
             If Me.Tag = "entry_sales_order" Then
                 ' A product already on the order only has its quantity raised. Otherwise the
                 ' selected order line is overwritten with this product. This block is repeated in
@@ -535,8 +535,8 @@ Public Class product_list
     End Sub
 
     Private Sub ListView1_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListView1.MouseDoubleClick
-        If ListView1.Items.Count = 0 Then Me.Dispose() : Exit Sub
-        If ListView1.SelectedItems.Count = 0 Then Me.Dispose() : Exit Sub
+        If ListView1.Items.Count = 0 Then Me.Close() : Me.Dispose() : Exit Sub
+        If ListView1.SelectedItems.Count = 0 Then Me.Close() : Me.Dispose() : Exit Sub
         If Me.Tag = "entry_sales_order" Then
             If pencarian_item(ListView1.SelectedItems(0).Text) = False Then
                 entry_sales_order_item.TextBox42.Text = ListView1.SelectedItems(0).SubItems(1).Text

@@ -445,10 +445,10 @@ Public Class term_list
     End Sub
     Private Sub ListView1_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListView1.MouseDoubleClick
         If Me.ListView1.Items.Count = 0 Then
-            Me.Dispose()
+            Me.Close() : Me.Dispose()
         Else
             If Me.ListView1.SelectedItems.Count = 0 Then
-                Me.Dispose()
+                Me.Close() : Me.Dispose()
             Else
                 If Me.Tag = "entry_sales_order" Then
                     entry_sales_order_item.TextBox42.Text = ListView1.SelectedItems(0).Text
