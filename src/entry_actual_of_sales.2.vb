@@ -24,6 +24,7 @@ Partial Public Class entry_actual_of_sales
         Dim cmd As New MySqlCommand(commandsql, conn)
         cmd.Parameters.AddWithValue("@status", ToolStripComboBox1.Tag)
         cmd.Parameters.AddWithValue("@cabang", kode_branc & "-%")
+        cmd.Parameters.AddWithValue("@cari", "%" & TextBox33.Text & "%")
         Select Case jenis_query
             Case "select"
                 ListView1.Items.Clear()
@@ -80,11 +81,12 @@ Partial Public Class entry_actual_of_sales
 
     ''' <summary>
     ''' Page 1 of the orders with the status of the toolbar filter (Tag 4 is every status), of the
-    ''' user's branch ("ADM" sees all).
+    ''' user's branch ("ADM" sees all); with kolom, those whose kolom holds the search text (@cari).
     ''' </summary>
-    Public Function refreshall()
+    Public Function refreshall(Optional ByVal kolom As String = "")
         Dim hasil As String = " where (status_actual_of_sales = @status or @status = '4')"
         If kode_branc <> "ADM" Then hasil = hasil & " and nomor_sales_order like @cabang"
+        If kolom <> "" Then hasil = hasil & " and " & kolom & " like @cari"
         ListView1.Clear()
         DataGrid_datafield()
         limit_awal = 0
@@ -203,6 +205,51 @@ Partial Public Class entry_actual_of_sales
             Beep()
             e.KeyChar = ""
         End If
+    End Sub
+
+    Private Sub ButtonX1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonX1.Click
+        Panel3.Visible = True
+        ButtonX1.Visible = False
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Panel3.Visible = False
+        ButtonX1.Visible = True
+        TextBox33.Text = ""
+    End Sub
+
+    ''' <summary>
+    ''' The column of the ComboBox14 search field, in the order of its items.
+    ''' </summary>
+    Function kolom_cari() As String
+        Return Split("no_order deliveryman_code helper_code truck_number")(Math.Max(ComboBox14.SelectedIndex, 0))
+    End Function
+
+    Private Sub Cari_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cari.Click
+        refreshall(kolom_cari())
+        autorisasi_user()
+    End Sub
+
+    Private Sub TextBox33_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox33.KeyPress
+        If e.KeyChar = Chr(Keys.Enter) Then Cari_Click(Nothing, Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' Prints the rows of the search, as report_actual_of_sales prints them: the Crystal formula of
+    ''' the list's filter, summary or detail.
+    ''' </summary>
+    Private Sub cetak_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cetak.Click
+        Cari_Click(Nothing, Nothing)
+        Dim rumus As String = "{entry_actual_of_sales." & kolom_cari() & "} like '*" & Replace(TextBox33.Text, "'", "''") & "*'"
+        If ToolStripComboBox1.Tag <> "4" Then rumus = rumus & " and {entry_actual_of_sales.status_actual_of_sales} = '" & ToolStripComboBox1.Tag & "'"
+        If kode_branc <> "ADM" Then rumus = rumus & " and {entry_actual_of_sales.nomor_sales_order} like '" & kode_branc & "-*'"
+        Dim pilihan As New pilihan_cetak
+        pilihan.RadioButton1.Text = "Not Show Detail"
+        pilihan.RadioButton2.Text = "Show Detail"
+        pilihan.ShowDialog()
+        If pilihan.value = "" Then Exit Sub
+        form_cetak.Tag = "Print Of Actual Of Sales|" & App_Path() & "entry_actual_of_sales_cetak" & If(pilihan.value = "2", "_detail", "") & ".rpt|" & rumus & "|4|" & Menu_Utama.StatusStrip.Tag & " " & Split(Menu_Utama.ToolStripStatusLabel5.Text, " : ")(1)
+        form_cetak.ShowDialog()
     End Sub
 
 End Class

@@ -129,7 +129,7 @@ Partial Public Class entry_post_verification_order
         autorisasi_user()
     End Sub
 
-    Public Function refreshall()
+    Public Function refreshall(Optional ByVal kolom As String = "")
         Dim hasil As String
         hasil = ""
         If kode_branc = "ADM" Then
@@ -146,6 +146,9 @@ Partial Public Class entry_post_verification_order
 
             End If
         End If
+
+        ' kolom: only the rows whose kolom holds the search text (@cari of execute_commandsql)
+        If kolom <> "" Then hasil = If(hasil = "", " where ", hasil & " and ") & kolom & " like @cari "
 
         limit_awal = 0
         limit_akhir = interval

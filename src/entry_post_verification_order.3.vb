@@ -149,4 +149,49 @@ Partial Public Class entry_post_verification_order
         entry_sales_order_detail.ShowDialog()
     End Sub
 
+    Private Sub ButtonX1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonX1.Click
+        Panel3.Visible = True
+        ButtonX1.Visible = False
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Panel3.Visible = False
+        ButtonX1.Visible = True
+        TextBox33.Text = ""
+    End Sub
+
+    ''' <summary>
+    ''' The column of the ComboBox14 search field, in the order of its items.
+    ''' </summary>
+    Function kolom_cari() As String
+        Return Split("no_order spv_code coordinator_code verificator_code collector_code")(Math.Max(ComboBox14.SelectedIndex, 0))
+    End Function
+
+    Private Sub Cari_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cari.Click
+        refreshall(kolom_cari())
+        autorisasi_user()
+    End Sub
+
+    Private Sub TextBox33_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox33.KeyPress
+        If e.KeyChar = Chr(Keys.Enter) Then Cari_Click(Nothing, Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' Prints the rows of the search, as report_post_verification_order prints them: the Crystal
+    ''' formula of the list's filter, summary or detail.
+    ''' </summary>
+    Private Sub cetak_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cetak.Click
+        Cari_Click(Nothing, Nothing)
+        Dim rumus As String = "{entry_post_verification_order." & kolom_cari() & "} like '*" & Replace(TextBox33.Text, "'", "''") & "*'"
+        If ToolStripComboBox1.Tag <> "4" Then rumus = rumus & " and {entry_post_verification_order.status_post_verificator} = '" & ToolStripComboBox1.Tag & "'"
+        If kode_branc <> "ADM" Then rumus = rumus & " and {entry_post_verification_order.nomor_sales_order} like '" & kode_branc & "-*'"
+        Dim pilihan As New pilihan_cetak
+        pilihan.RadioButton1.Text = "Not Show Detail"
+        pilihan.RadioButton2.Text = "Show Detail"
+        pilihan.ShowDialog()
+        If pilihan.value = "" Then Exit Sub
+        form_cetak.Tag = "Print Of Post Verification Order|" & App_Path() & "entry_post_verification_order_cetak" & If(pilihan.value = "2", "_detail", "") & ".rpt|" & rumus & "|4|" & Menu_Utama.StatusStrip.Tag & " " & Split(Menu_Utama.ToolStripStatusLabel5.Text, " : ")(1)
+        form_cetak.ShowDialog()
+    End Sub
+
 End Class

@@ -294,6 +294,7 @@ Partial Public Class entry_post_verification_order
         If konek_database() = True Then
             conn.Open()
             sqlCommand2 = New MySqlCommand(commandsql, conn)
+            sqlCommand2.Parameters.AddWithValue("@cari", "%" & TextBox33.Text & "%")
             Select Case jenis_query
                 Case "select"
                     ListView1.Items.Clear()

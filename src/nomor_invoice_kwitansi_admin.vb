@@ -386,4 +386,49 @@ Public Class nomor_invoice_kwitansi_admin
         ' Disposing the form also closes it.
         Me.Close() : Me.Dispose()
     End Sub
+
+    Private Sub first1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles first1.Click
+        limit_awal = 0
+        limit_akhir = interval
+        execute_commandsql(commandsql_umum & " limit " & limit_awal & "," & limit_akhir, "select", "")
+        execute_commandsql(commandsql_umumqount, "navigasi", "")
+    End Sub
+
+    Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
+        If jumlah_record - interval > 0 Then
+            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            If limit_awal = jumlah_record Then
+                limit_awal = jumlah_record - interval
+            End If
+        Else
+            limit_awal = 0
+        End If
+        limit_akhir = jumlah_record
+        execute_commandsql(commandsql_umum & " limit " & limit_awal & "," & limit_akhir, "select", "")
+        execute_commandsql(commandsql_umumqount, "navigasi", "")
+    End Sub
+
+    Private Sub previous1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles previous1.Click
+        If limit_awal - interval >= 0 Then
+            limit_awal = limit_awal - interval
+            limit_akhir = limit_awal + interval
+        Else
+            limit_awal = 0
+            limit_akhir = interval
+        End If
+        execute_commandsql(commandsql_umum & " limit " & limit_awal & "," & interval, "select", "")
+        execute_commandsql(commandsql_umumqount, "navigasi", "")
+    End Sub
+
+    Private Sub next1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles next1.Click
+        If limit_akhir + interval <= jumlah_record Then
+            limit_akhir = limit_akhir + interval
+            limit_awal = limit_akhir - interval
+        Else
+            limit_akhir = jumlah_record
+            limit_awal = limit_awal + interval
+        End If
+        execute_commandsql(commandsql_umum & " limit " & limit_awal & "," & interval, "select", "")
+        execute_commandsql(commandsql_umumqount, "navigasi", "")
+    End Sub
 End Class

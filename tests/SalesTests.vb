@@ -299,4 +299,36 @@ Public Class SalesTests
             Assert.Equal(0L, Scalar("select count(*) from billing_pra where nomor_sales_order in ('JKT-T12-REJ', 'JKT-T12-CAN')"))
         End Using
     End Sub
+
+    ' Search lists the orders whose chosen field holds the text, within the status filter; Print prints those
+    <Fact> Public Sub ActualOfSales_SearchAndPrint_TheRowsFound()
+        For Each n In {"JKT-T12-CR1", "JKT-T12-CR2"}
+            SeedOrder(n, "1")
+            Exec("insert into entry_actual_of_sales (nomor_sales_order, no_order, customer_code, deliveryman_code, status_actual_of_sales) values (@p0, @p1, 'T12-C1', @p2, '0')", n, n.Substring(4), "T12-DX" & n.Substring(10))
+        Next
+        Exec("update entry_actual_of_sales set status_actual_of_sales = '1' where nomor_sales_order = 'JKT-T12-CR2'")
+        Dim printed As String = ""
+        Using mb As New MsgBoxCatcher()
+            Dim f = OpenFromMenu(Of entry_actual_of_sales)(AdminMenu().ButtonItem41)
+            f.ButtonX1.PerformClick()
+            Assert.True(f.Panel3.Visible)
+            f.ComboBox14.Text = "Deliveryman code"
+            f.TextBox33.Text = "T12-DX"
+            Raise(f.TextBox33, "OnKeyPress", New KeyPressEventArgs(Chr(13)))
+            Assert.Equal({"JKT-T12-CR1"}, f.ListView1.Items.Cast(Of ListViewItem)().Select(Function(i) CStr(i.Tag)))
+            WhenShown("pilihan_cetak", Sub(x)
+                                           CType(x, pilihan_cetak).ok.PerformClick()
+                                           WhenShown("form_cetak", Sub(v)
+                                                                       printed = CType(v, form_cetak).CrystalReportViewer2.SummaryText
+                                                                       v.Close()
+                                                                   End Sub)
+                                       End Sub)
+            f.cetak.PerformClick()
+            Rethrow()
+            Assert.Contains("Report file: entry_actual_of_sales_cetak.rpt", printed)
+            Assert.Contains("Selection formula: {entry_actual_of_sales.deliveryman_code} like '*T12-DX*' and {entry_actual_of_sales.status_actual_of_sales} = '0'", printed)
+            f.Button1.PerformClick()
+            Assert.False(f.Panel3.Visible)
+        End Using
+    End Sub
 End Class
