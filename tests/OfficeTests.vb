@@ -8,12 +8,19 @@ Public Class OfficeTests
         Exec("insert into master_group (group_name, office_company, setting_background) values ('T10-GROUP', '1|1|1|1|1', '1|1|1|1|1')")
     End Sub
 
-    ' acts once on the first shown form that matches (a dialog the code opens modally)
-    Private Shared Sub WhenShown(match As Func(Of Form, Boolean), act As Action(Of Form))
+    ' acts on the first shown form that matches (a dialog the code opens modally): once, or with again, on every tick
+    ' while it stays open (a busy machine may show the file dialog before it takes input)
+    Private Shared Sub WhenShown(match As Func(Of Form, Boolean), act As Action(Of Form), Optional again As Boolean = False)
         Dim t As New Timer With {.Interval = 50}
+        Dim done = False
         AddHandler t.Tick, Sub()
                                Dim f = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso match(x))
-                               If f IsNot Nothing Then t.Stop() : t.Dispose() : act(f)
+                               If f IsNot Nothing Then
+                                   If Not again Then t.Stop() : t.Dispose()
+                                   done = True : act(f)
+                               ElseIf done Then
+                                   t.Stop() : t.Dispose()
+                               End If
                            End Sub
         t.Start()
     End Sub
@@ -123,7 +130,7 @@ Public Class OfficeTests
                               Dim bf = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
                               CType(GetType(FileDialog).GetField("fileNameComboBox", bf).GetValue(page.OpenFileDialog1), ComboBox).Text = file
                               CType(GetType(FileDialog).GetField("openSaveButton", bf).GetValue(page.OpenFileDialog1), Button).PerformClick()
-                          End Sub)
+                          End Sub, again:=True)
                 page.ambil_foto.PerformClick()
                 page.simpan_foto.PerformClick()
                 Assert.Equal(New IO.FileInfo(file).Length + 1, CLng(Scalar("select length(background) from master_background where username = 't10'")))
