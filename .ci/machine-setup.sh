@@ -19,4 +19,6 @@ if ! lpstat -p ZalneLia >/dev/null 2>&1; then
   lpadmin -p ZalneLia -E -v file:///dev/null -P /tmp/zalnelia-ppd/generic.ppd
 fi
 lpadmin -d ZalneLia
+# The Desktop folder a Windows user has: Mono's file dialogs open in it and stop on a message where it is missing.
+mkdir -p "${HOME:-/root}/Desktop"
 exit 0
