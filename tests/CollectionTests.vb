@@ -19,11 +19,6 @@ Public Class CollectionTests : Implements IDisposable
         tm.Start()
     End Sub
 
-    ' raises a control's event as the user's action does (double-click, leaving a field)
-    Private Shared Sub Raise(c As Control, name As String, e As EventArgs)
-        c.GetType().GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {e})
-    End Sub
-
     ' answers the supervisor-key dialog with the key the Keygen screen gives for its code, or a wrong one
     Private Shared Sub Key(right As Boolean)
         OnShown(Of generate_activate)(Sub(g)

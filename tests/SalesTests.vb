@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports ZalneLia
 
 ' The sales flow: sales order -> SO posting -> (verificator assignment) -> post verification order ->
@@ -36,11 +35,6 @@ Public Class SalesTests
         Next
         Exec("insert into entry_sales_order (nomor, no_order, deli_date, order_date, customer_code, status_sales_order, total, kode_provinsi, kode_kabupaten, kode_kecamatan, kode_desa, dp) values (@p0, @p1, curdate(), curdate(), 'T12-C1', @p2, 5850000, '31', '71', '01', '001', 3450000)", nomor, nomor.Substring(4), status)
         Exec("insert into entry_sales_order_item (nomor, no_urut, product_code, product_name, quantity, unit, code_term, unit_price, total, category) values (@p0, 1, 'T12-P1', 'Kompor Gas', 2, 'PCS', 'T12-K3', 1800000, 3600000, '0|3|1|Month'), (@p0, 2, 'T12-P2', 'Panci Set', 3, 'SET', 'T12-CASH', 750000, 2250000, '0|1|1|Month')", nomor)
-    End Sub
-
-    ' raises a control's event as the user's key, click or leaving does
-    Private Shared Sub Raise(ctl As Control, onEvent As String, args As EventArgs)
-        GetType(Control).GetMethod(onEvent, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {args})
     End Sub
 
     ' runs act on the modal form named name once it shows (a modal dialog blocks the test until closed);

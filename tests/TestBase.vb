@@ -23,6 +23,11 @@ Public Module TestDb
         ZalneLia.connect.connect_database1(Host, User, Pass, Port)
     End Sub
 
+    ' raises a control's event as the user's key, click, double-click or leaving does
+    Public Sub Raise(c As Control, onEvent As String, e As EventArgs)
+        c.GetType().GetMethod(onEvent, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {e})
+    End Sub
+
     Public Function Scalar(sql As String, ParamArray args() As Object) As Object
         Using c As New MySqlConnection("server=" & Host & ";port=" & Port & ";user id=" & User & ";password=" & Pass & ";database=direct_selling;Allow Zero Datetime=True")
             c.Open()
