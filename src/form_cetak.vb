@@ -103,6 +103,7 @@ Public Class form_cetak
             ' texts without a filter but a sort order with one.
             Select Case Split(Me.Tag, "|")(2)
                 Case "" 'tidak pakai filter
+                    Me.CrystalReportViewer2.SelectionFormula = ""
                     Select Case Split(Me.Tag, "|")(3)
                         Case "4"
                             rptdoc.Load(Split(Me.Tag, "|")(1))

@@ -195,14 +195,20 @@ Public Class OfficeTests
         Assert.Equal(1, page.ListView1.Items.Count)
         Assert.Equal("T10-page", page.ListView1.Items(0).SubItems(2).Text)
         Dim printed As String = ""
-        WhenShown(Function(f) TypeOf f Is ZalneLia.form_cetak,
-                  Sub(f)
-                      printed = CType(f, ZalneLia.form_cetak).CrystalReportViewer2.SummaryText
-                      f.Close()
-                  End Sub)
+        Dim viewer As Action(Of Form) = Sub(f)
+                                            printed = CType(f, ZalneLia.form_cetak).CrystalReportViewer2.SummaryText
+                                            f.Close()
+                                        End Sub
+        WhenShown(Function(f) TypeOf f Is ZalneLia.form_cetak, viewer)
         page.Button2.PerformClick()
         Assert.Contains("log_cetak.rpt", printed)
         Assert.Contains("{log_admin.action} like '*T10-page*'", printed)
+        ' printed again without a filter: the viewer keeps no formula of the first print
+        page.TextBox1.Text = "" : page.DateTimePicker1.Checked = False : printed = ""
+        WhenShown(Function(f) TypeOf f Is ZalneLia.form_cetak, viewer)
+        page.Button2.PerformClick()
+        Assert.Contains("log_cetak.rpt", printed)
+        Assert.DoesNotContain("{log_admin", printed)
         Using mb As New MsgBoxCatcher()
             page.ToolStripButton1.PerformClick()
             Assert.Equal({"Are you sure ?", "Done"}, mb.Seen.ToArray())
