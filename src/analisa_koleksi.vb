@@ -66,8 +66,10 @@ Module analisa_koleksi
                 If cab <> "" Then sql &= " and b.nomor_sales_order" & cab
                 sql &= " group by b.collector_code, category order by b.collector_code, category"
             Case "Operational Collection Target"
-                ' The target locked for the month, also under the names the _back copies read.
+                ' The target locked for the month, also under the names the _back copies read;
+                ' report_collection_analysis lists it in the collection-target layout.
                 grid = "_operational_collection_target"
+                If TypeOf f Is report_collection_analysis Then grid = "_collection_target"
                 sql = "select *, concat(month, ' ', year) as periode, month as bulan, year as tahun, collector_code as code_collector, collector_name as nama_collector, '9998-12-31' as duedatemin, 0 as week1, 0 as week2, 0 as week3, 0 as week4, 0 as week5, if(category = 'CA', total, 0) as CA, if(category = 'CL', total, 0) as CL, if(category = 'TF', total, 0) as TF, if(category = 'CC', total, 0) as CC from collection_target_key" & kunci
                 If kode <> "" Then sql &= " and collector_code = " & p(kode)
                 sql &= " order by collector_code, category"

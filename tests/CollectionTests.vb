@@ -315,6 +315,25 @@ Public Class CollectionTests : Implements IDisposable
         End Using
     End Sub
 
+    ' Operational Collection Target lists the month's locked target: one row of T14-COL, CA, 2 kwitansi of 1
+    ' customer, 800.000, which stands under Total (not under a week column of the operational layout)
+    <Fact>
+    Public Sub CollectionAnalysis_OperationalTarget_ShowsTheLockedRowsUnderTheirHeaders()
+        CutOff()
+        Dim month = Today.ToString("MMMM", Globalization.CultureInfo.InvariantCulture)
+        Exec("delete from collection_target_key where month = @p0 and cabang = 'JKT'", month)
+        Exec("insert into collection_target_key (month, year, collector_code, collector_name, category, jml_kwt, jml_acc, total, cabang) values (@p0, year(curdate()), 'T14-COL', 'Kolektor', 'CA', '2', '1', 800000, 'JKT')", month)
+        Using mb As New MsgBoxCatcher()
+            Dim r = OpenFromMenu(Of report_collection_analysis)(AdminMenu().ButtonItem88)
+            r.ComboBox5.SelectedItem = "Cabang Jakarta"
+            r.ComboBox2.Text = month : r.ComboBox3.Text = "All" : r.ToolStripComboBox1.Text = "All"
+            r.ComboBox1.Text = "Operational Collection Target"
+            r.Button1.PerformClick()
+            Assert.Equal("Month|Year|Collection Code|Collection Name|Invoice Number|Category|Jumlah Kwitansi|Jumlah Acc|Total", String.Join("|", r.ListView1.Columns.Cast(Of ColumnHeader).Select(Function(c) c.Text)))
+            Assert.Equal({month & "|" & Today.Year & "|T14-COL|Kolektor||CA|2|1|800.000"}, Rows(r.ListView1))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Reports_ShowTheSheet_TheCollection_TheBankNumber_AndTheDeposit()
         CutOff()
