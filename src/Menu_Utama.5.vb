@@ -1078,9 +1078,9 @@ Partial Public Class Menu_Utama
             End If
 
 
-            'daftar kredit
-            ButtonItem91.Tag = dr.GetString("process_entry_credit_notes")
-            If dr.GetString("process_entry_credit_notes") = "0|0|0|0|0" Then
+            'mutasi barang
+            ButtonItem91.Tag = dr.GetString("process_inventory_transaction")
+            If dr.GetString("process_inventory_transaction") = "0|0|0|0|0" Then
                 ButtonItem91.Visible = False
             Else
                 ButtonItem91.Visible = True
@@ -1091,9 +1091,9 @@ Partial Public Class Menu_Utama
                 RibbonBar27.Tag = "1"
             End If
 
-            'mutasi barang
-            ButtonItem93.Tag = dr.GetString("process_inventory_transaction")
-            If dr.GetString("process_inventory_transaction") = "0|0|0|0|0" Then
+            'daftar kredit
+            ButtonItem93.Tag = dr.GetString("process_entry_credit_notes")
+            If dr.GetString("process_entry_credit_notes") = "0|0|0|0|0" Then
                 ButtonItem93.Visible = False
             Else
                 ButtonItem93.Visible = True
