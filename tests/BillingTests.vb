@@ -227,8 +227,8 @@ Public Class BillingTests
                                              End Sub)
             daftar.tambah.PerformClick()
             Assert.Contains("T13-CN-401", daftar.ListView1.Items.Cast(Of ListViewItem).Select(Function(x) x.SubItems(1).Text))
-            Assert.Equal("Retur|T13-C1|T13-WH|T13-D|" & inv & "|T13-SPV|T13-COL|300000|0|" & nomor,
-                         Scalar("select concat_ws('|', type_transaction, customer_code, warehouse_code, deliveryman_code, invoice_number, spv_code, collector_code, total, status, nomor_sales_order) from entry_credit_notes where credit_note_number = 'T13-CN-401'"))
+            Assert.Equal("Retur|T13-C1|T13-WH|T13-D|" & inv & "|T13-SPV|T13-COL|300000|0|" & nomor & "|T13-401",
+                         Scalar("select concat_ws('|', type_transaction, customer_code, warehouse_code, deliveryman_code, invoice_number, spv_code, collector_code, total, status, nomor_sales_order, no_order) from entry_credit_notes where credit_note_number = 'T13-CN-401'"))
             Assert.Equal("T13-P1|1|300000|300000|T13-K", Scalar("select concat_ws('|', product_code, quantity, unit_price, i.total, category) from entry_credit_notes c, entry_credit_notes_item i where i.nomor = c.nomor and c.credit_note_number = 'T13-CN-401'"))
 
             ' Process > Credit Notes Posting: its Detail, then Yes
