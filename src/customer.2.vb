@@ -42,6 +42,7 @@ Partial Public Class customer
                             form_p.value_branc = ""
                         Else
                             Me.Close()
+                            Exit Sub
                         End If
                     Else
                         kode_branc = Menu_Utama.ToolStripStatusLabel5.Tag
@@ -84,6 +85,7 @@ Partial Public Class customer
                             form_p.value_branc = ""
                         Else
                             Me.Close()
+                            Exit Sub
                         End If
                     Else
                         kode_branc = Menu_Utama.ToolStripStatusLabel5.Tag
