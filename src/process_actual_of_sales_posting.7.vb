@@ -64,4 +64,7 @@ Partial Public Class process_actual_of_sales_posting
         DataGrid_datafield()
     End Sub
 
+    Private Sub ListView1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListView1.SelectedIndexChanged
+
+    End Sub
 End Class

@@ -81,6 +81,9 @@ Partial Public Class report_populasi_product_backup
         End If
     End Sub
 
+    Private Sub ToolStripComboBox1_Click(sender As Object, e As EventArgs) Handles ToolStripComboBox1.Click
+    End Sub
+
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         ' The button text holds the current mode: "Choice 1" shows the text and code controls and
         ' hides the dates, and "Choice 2" does the reverse. Any other text does nothing.
