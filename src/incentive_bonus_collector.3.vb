@@ -153,11 +153,14 @@ Partial Public Class incentive_bonus_collector
                     rd = com.ExecuteReader
                     While rd.Read
                         If conn.State <> ConnectionState.Open Then conn.Open()
-                        ' The arrays are cleared per collector so a previous collector's
-                        ' categories and nomor lists do not leak into this one. Each holds 11
-                        ' slots (0 to 10), so more than 11 category rows would raise
-                        ' IndexOutOfRangeException.
+                        ' The arrays and the Total All sums are cleared per collector so a previous
+                        ' collector's categories, nomor lists and totals do not leak into this one.
+                        ' Each array holds 11 slots (0 to 10), so more than 11 category rows would
+                        ' raise IndexOutOfRangeException.
                         ReDim arr_customer_code(10), arr_customer_code2(10), arr_total(10), arr_total2(10), arr_invoice(10), arr_ins(10), arr_incentive(10), arr_id1(10)
+                        inc_total = 0
+                        total_ic_pay2 = 0
+                        tot_batas2 = 0
 
                         count_custom = cc
                         sSQL = "select GROUP_CONCAT(customer_code SEPARATOR '|') as customer2," _
@@ -500,9 +503,7 @@ Partial Public Class incentive_bonus_collector
                             ' paid, 2 failed, incentive 10000 and non_target 5000, the total is
                             ' 50000 − 10000 = 40000.
                             item4.SubItems.Add(tot_batas3 * rd2.GetString("incentive") - tot_batas4 * rd2.GetString("non_target"))
-                            ' These sums are reset only once, before the collector loop. Each
-                            ' collector's Total All row therefore carries the totals of all
-                            ' collectors listed so far, not just its own.
+                            ' These sums feed this collector's Total All row.
                             total_ic_pay2 = total_ic_pay2 + tot_batas3
                             tot_batas2 = tot_batas2 + tot_batas4
                             inc_total = inc_total + (tot_batas3 * rd2.GetString("incentive") - tot_batas4 * rd2.GetString("non_target"))
@@ -534,6 +535,16 @@ Partial Public Class incentive_bonus_collector
                         End If
                         ListView4.Items.Item(co).BackColor = Color.FromArgb(223, 237, 254)
                         ListView4.Items.Item(co).Font = New Font(ListView4.Font, FontStyle.Bold)
+                        item2 = ListView2.Items.Add(rd.GetString("kode_collector"))
+                        item2.SubItems.Add(rd.GetString("nama_collector"))
+                        item2.SubItems.Add(format_currency(inc_total))
+                        item2.SubItems.Add("")
+                        item2.SubItems.Add("")
+                        item2.SubItems.Add("")
+                        item2.SubItems.Add("")
+                        item2.SubItems.Add("")
+                        item2.SubItems.Add("")
+                        item2.SubItems.Add("")
 
                     End While
                     rd.Close()
@@ -872,6 +883,16 @@ Partial Public Class incentive_bonus_collector
                     End If
                     ListView4.Items.Item(co).BackColor = Color.FromArgb(223, 237, 254)
                     ListView4.Items.Item(co).Font = New Font(ListView4.Font, FontStyle.Bold)
+                    item2 = ListView2.Items.Add(Split(ComboBox1.Text, " - ")(0))
+                    item2.SubItems.Add(Split(ComboBox1.Text, " - ")(1))
+                    item2.SubItems.Add(format_currency(inc_total))
+                    item2.SubItems.Add("")
+                    item2.SubItems.Add("")
+                    item2.SubItems.Add("")
+                    item2.SubItems.Add("")
+                    item2.SubItems.Add("")
+                    item2.SubItems.Add("")
+                    item2.SubItems.Add("")
                 End If
                 ' This adds a blank separator row. The first increment points co at it, and the
                 ' second points co at the title row the next section will add.
@@ -1024,9 +1045,9 @@ Partial Public Class incentive_bonus_collector
 
 
                         ' cc1 records which section created the summary rows in ListView2: 2 for
-                        ' other incentive, 3 for bonus, 0 for neither yet. A section appends new
-                        ' rows only while it is the one that created them. Otherwise it updates
-                        ' the row with the same collector code.
+                        ' other incentive, 3 for bonus, 0 for incentive or none yet. A section
+                        ' appends new rows only while it is the one that created them. Otherwise it
+                        ' updates the row with the same collector code.
                         If ListView2.Items.Count <> 0 Then
                             If cc1 = 2 Then
                                 item2 = ListView2.Items.Add(rd.GetString("kode_collector"))

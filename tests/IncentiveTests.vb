@@ -225,6 +225,108 @@ Public Class IncentiveTests
         Assert.Equal("Incentive [ 01/01/2025 - 31/03/2025 ] :", f.ListView1.Items(0).Text)
     End Sub
 
+    ' Issue 21: rows of March 2024 (branch JKT, codes T21-), the lock row the incentive sections ask
+    ' for, and paid receipts "kolom|code|no|installment|kredit|pay" (billing_detail, posted to an LHI).
+    Private Shared Sub Data21(ParamArray kw() As String)
+        For Each t In {"billing where nomor_sales_order", "billing_detail where nomor_sales_order", "entry_post_verification_order where nomor_sales_order",
+                       "outstanding_collection_lock where customer_code", "outstanding_collection_detail_lock where customer_code", "entry_collection_item where nomor",
+                       "entry_collection where nomor", "collection_target_key where collector_code", "operation_collector where kode_collector",
+                       "operation_verificator where kode_verificator", "operation_coordinator where kode_coordinator"}
+            Exec("delete from " & t & " like '%T21-%'")
+        Next
+        For Each t In {"scheme_incentive_collector", "scheme_incentive_collector_lain", "scheme_incentive_verifikator_sp_verifikasi", "scheme_incentive_verifikator_collection"}
+            Exec("delete from " & t & " where incentive_number like 'T21-%'")
+        Next
+        For Each t In {"scheme_bonus_collector", "scheme_bonus_verifikator", "scheme_bonus_coordinator"}
+            Exec("delete from " & t & " where bonus_number like 'T21-%'")
+        Next
+        Exec("insert into outstanding_collection_lock (customer_code, category, month, year, cabang) values ('T21-C0', 'CA', 'March', 2024, 'JKT')")
+        For Each k In kw
+            Dim x = k.Split("|"c)
+            Exec("insert into billing (nomor_sales_order) values (@p0)", x(2))
+            Exec("insert into billing_detail (nomor_sales_order, kuitansi_number, installment, kredit, pay, lhi_no, collection_date, " & x(0) & "_code) values (@p0, @p0, @p1, @p2, @p3, 'T21-LHI', '2024-03-15', @p4)", x(2), x(3), x(4), x(5), x(1))
+        Next
+    End Sub
+
+    ' Opens a calculation screen from the menu, March 2024 in branch JKT for all, Process; no message.
+    Private Shared Function Proses21(Of T As Form)(item As Object, ParamArray isian() As String) As T
+        Dim f = OpenFromMenu(Of T)(item)
+        For Each c As ComboBox In f.Controls.Find("ComboBox2", True) : c.SelectedItem = "Cabang Jakarta" : Next
+        Isi(f, isian.Concat({"ComboBox1=all", "ComboBox11=March", "TextBox2=2024", "CheckBox1=1"}).ToArray())
+        Using mb As New MsgBoxCatcher()
+            Klik(f, "Button1")
+            Assert.Empty(mb.Seen)
+        End Using
+        Return f
+    End Function
+
+    ' Collector, March 2024. Incentive T21-I: CA 0-1.000.000 2.000 paid / 500 failed a kwitansi, CL above 0
+    ' 3.000 / 1.000. CL1: K1 CA 500.000 paid, K2 CA 400.000 unpaid, K3 CL 600.000 paid: 2.000 - 500 + 3.000
+    ' = 4.500 (2 paid, 1 failed); CL2: K4 CA 300.000 paid: 2.000. Other T21-L, 1.000 a kwitansi of 500.000
+    ' and more: CL1 2.000, CL2 0. Bonus T21-B on pay against the target: CL1 1.100.000 of 2.000.000 = 55%,
+    ' 1.000.000 and more, 50% and more: 50.000; CL2 300.000 of 1.000.000 = 30%, under 1.000.000, 0-50%:
+    ' 20.000. Totals 56.500 and 22.000; each collector's Total All is its own.
+    <Fact> Public Sub IncentiveBonusCollector_Process_SummaryHasEachCollectorsIncentive()
+        Data21()
+        Exec("insert into operation_collector (kode_collector, nama_collector) values ('T21-CL1', 'Kolektor Satu'), ('T21-CL2', 'Kolektor Dua')")
+        For Each k In {"C1|CL1|K1|2|500000|CA|1", "C2|CL1|K2|3|400000|CA|0", "C3|CL1|K3|4|600000|CL|1", "C4|CL2|K4|2|300000|CA|1"}
+            Dim x = k.Split("|"c)
+            Exec("insert into outstanding_collection_lock (customer_code, category, month, year, cabang) values (@p0, @p1, 'March', 2024, 'JKT')", "T21-" & x(0), x(5))
+            Exec("insert into outstanding_collection_detail_lock (customer_code, collector_code, invoice_number, kwitansi_number, installment, total, month, year, cabang) values (@p0, @p1, @p2, @p2, @p3, @p4, 'March', 2024, 'JKT')", "T21-" & x(0), "T21-" & x(1), "T21-" & x(2), x(3), x(4))
+            If x(6) = "1" Then Exec("insert into entry_collection_item (nomor, invoice_number, kwitansi_number, installment, pay) values (@p0, @p1, @p1, @p2, @p3)", "JKT-T21-" & x(1), "T21-" & x(2), x(3), x(4))
+        Next
+        Exec("insert into entry_collection (nomor, collector_code, bank_date, status_LHI) values ('JKT-T21-CL1', 'T21-CL1', '2024-03-15', '1'), ('JKT-T21-CL2', 'T21-CL2', '2024-03-15', '1')")
+        Exec("insert into collection_target_key (month, year, collector_code, total, category, cabang) values ('March', 2024, 'T21-CL1', 2000000, 'CA', 'JKT'), ('March', 2024, 'T21-CL2', 1000000, 'CA', 'JKT')")
+        Exec("insert into scheme_incentive_collector (incentive_number, category, operator_value_kuitansi, value_kuitansi_bawah, value_kuitansi_atas, mulai_angsuran, sampai_angsuran, incentive, incentive_per, non_target, non_target_per) values " &
+             "('T21-I', 'CA', '<=', 0, 1000000, 2, 12, 2000, 'kwitansi', 500, 'kwitansi'), ('T21-I', 'CL', '>', 0, 0, 2, 12, 3000, 'kwitansi', 1000, 'kwitansi')")
+        Exec("insert into scheme_incentive_collector_lain (incentive_number, operator, kwitansi_value_up, mulai_angsuran, sampai_angsuran, incentive) values ('T21-L', '>=', '500000', 2, 12, 1000)")
+        Exec("insert into scheme_bonus_collector (bonus_number, operator_range, mulai_range_achievement, sampai_range_achievement, operator, mulai_achievement, sampai_achievement, bonus) values " &
+             "('T21-B', '>=', 0, 1000000, '>=', 0, 50, 50000), ('T21-B', '<', 0, 1000000, '<', 0, 50, 20000)")
+        Dim f = Proses21(Of ZalneLia.incentive_bonus_collector)(AdminMenu().ButtonItem160, "ComboBox5=T21-I", "ComboBox6=T21-L", "ComboBox7=T21-B", "CheckBox2=1", "CheckBox3=1")
+        Assert.Equal({"T21-CL1", "Kolektor Satu", "4.500", "2.000", "50.000", "0", "0", "0", "0", "56.500"}, Ringkas(f, "T21-CL1"))
+        Assert.Equal({"T21-CL2", "Kolektor Dua", "2.000", "0", "20.000", "0", "0", "0", "0", "22.000"}, Ringkas(f, "T21-CL2"))
+        Dim rows = f.ListView4.Items.Cast(Of ListViewItem)().ToList()
+        For Each k In {"T21-CL1|2|1|4.500", "T21-CL2|1|0|2.000"}
+            Dim x = k.Split("|"c)
+            Dim total = rows(rows.FindIndex(Function(r) r.Text = x(0) AndAlso r.SubItems(1).Text = "CL") + 1)
+            Assert.Equal({"Total All", "", "", x(1), x(2), x(3)}, total.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Skip(3).Select(Function(s) s.Text).ToArray())
+        Next
+    End Sub
+
+    ' Verificator, March 2024 (percent of achievement = pay of first installments / 1.000.000).
+    ' VR1: first installments 600.000 and 400.000 paid, an SP rejected (status 2) and one accepted,
+    ' installment 2 of 300.000 paid; VR2: first installment 800.000. Incentive T21-SP: SP ACC of
+    ' 500.000 and more 5.000, SP REJECT 1.000: VR1 5.000 + 1.000 = 6.000, VR2 5.000. Other T21-VC,
+    ' installments 2-12 2.000: VR1 2.000. Bonus T21-VB: VR1 1.000.000 = 100%: 100.000; VR2 80%,
+    ' under 1.000.000, 0-100%: 40.000. Totals 108.000 and 45.000.
+    <Fact> Public Sub IncentiveBonusVerificator_Process_SummaryOfEachVerificator()
+        Data21("verificator|T21-VR1|T21-V1|1|600000|600000", "verificator|T21-VR1|T21-V2|1|400000|400000", "verificator|T21-VR1|T21-V3|2|300000|300000", "verificator|T21-VR2|T21-V4|1|800000|800000")
+        Exec("insert into operation_verificator (kode_verificator, nama_verificator) values ('T21-VR1', 'Vera'), ('T21-VR2', 'Vino')")
+        Exec("insert into entry_post_verification_order (nomor_sales_order, verificator_code, veri_date, status_post_verificator) values ('T21-P1', 'T21-VR1', '2024-03-10', '2'), ('T21-P2', 'T21-VR1', '2024-03-10', '1')")
+        Exec("insert into scheme_incentive_verifikator_sp_verifikasi (incentive_number, sp_verifikasi, operator, mulai_value_sp, sampai_value_sp, incentive) values ('T21-SP', 'SP ACC', '>=', 0, '500000', 5000), ('T21-SP', 'SP REJECT', '', 0, '0', 1000)")
+        Exec("insert into scheme_incentive_verifikator_collection (incentive_number, mulai_angsuran, sampai_angsuran, incentive) values ('T21-VC', 2, 12, 2000)")
+        Exec("insert into scheme_bonus_verifikator (bonus_number, operator_range, mulai_range_achievement, sampai_range_achievement, operator, mulai_achievement, sampai_achievement, bonus) values " &
+             "('T21-VB', '>=', 0, 1000000, '>=', 0, 100, 100000), ('T21-VB', '<', 0, 1000000, '<', 0, 100, 40000)")
+        Dim f = Proses21(Of ZalneLia.incentive_bonus_verifikator)(AdminMenu().ButtonItem161, "ComboBox5=T21-SP", "ComboBox6=T21-VC", "ComboBox7=T21-VB", "CheckBox2=1", "CheckBox3=1")
+        Assert.Equal({"T21-VR1", "Vera", "6.000", "2.000", "100.000", "0", "0", "0", "0", "108.000"}, Ringkas(f, "T21-VR1"))
+        Assert.Equal({"T21-VR2", "Vino", "5.000", "0", "40.000", "0", "0", "0", "0", "45.000"}, Ringkas(f, "T21-VR2"))
+    End Sub
+
+    ' Coordinator, March 2024, bonus on fully paid installments after the first (percent = pay /
+    ' 1.000.000): CO1 700.000 + 800.000 = 1.500.000 = 150% (its first installment of 500.000 and a
+    ' part payment of 300.000 of 500.000 do not count); CO2 600.000 = 60%. T21-CB: 1.000.000 and more,
+    ' 100% and more 150.000; under 1.000.000, 0-100% 60.000.
+    <Fact> Public Sub IncentiveBonusCoordinator_Process_BonusOfEachCoordinator()
+        Data21("coordinator|T21-CO1|T21-O1|2|700000|700000", "coordinator|T21-CO1|T21-O2|3|800000|800000", "coordinator|T21-CO1|T21-O3|1|500000|500000",
+               "coordinator|T21-CO1|T21-O4|4|500000|300000", "coordinator|T21-CO2|T21-O5|2|600000|600000")
+        Exec("insert into operation_coordinator (kode_coordinator, nama_coordinator) values ('T21-CO1', 'Cora'), ('T21-CO2', 'Coki')")
+        Exec("insert into scheme_bonus_coordinator (bonus_number, operator_range, mulai_range_achievement, sampai_range_achievement, operator, mulai_achievement, sampai_achievement, bonus) values " &
+             "('T21-CB', '>=', 0, 1000000, '>=', 0, 100, 150000), ('T21-CB', '<', 0, 1000000, '<', 0, 100, 60000)")
+        Dim f = Proses21(Of ZalneLia.incentive_bonus_coordinator)(AdminMenu().ButtonItem162, "ComboBox5=T21-CB")
+        Assert.Equal({"T21-CO1", "Cora", "0", "0", "150.000", "0", "0", "0", "0", "150.000"}, Ringkas(f, "T21-CO1"))
+        Assert.Equal({"T21-CO2", "Coki", "0", "0", "60.000", "0", "0", "0", "0", "60.000"}, Ringkas(f, "T21-CO2"))
+    End Sub
+
     ' Answers the print choice (pilihan_cetak, the radio button given) and closes the viewer,
     ' keeping what it showed.
     Private NotInheritable Class Cetak : Implements IDisposable
