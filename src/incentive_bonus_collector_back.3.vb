@@ -161,6 +161,9 @@ Partial Public Class incentive_bonus_collector_back
                         ReDim data_ass7(10)
                         ReDim data_ass8(10)
                         ReDim data_test(10)
+                        grand_total_1 = 0
+                        grand_total_pembayaran_1 = 0
+                        grand_total_pembayaran_2 = 0
 
                         hitung_data_2 = hitung_data_3
 
@@ -479,6 +482,16 @@ Partial Public Class incentive_bonus_collector_back
                         End If
                         ListView4.Items(no_coll).BackColor = Color.FromArgb(223, 237, 254)
                         ListView4.Items(no_coll).Font = New Font(ListView4.Font, FontStyle.Bold)
+                        item2 = ListView2.Items.Add(readkol_r.GetString("kode_collector"))
+                        item2.SubItems.Add(readkol_r.GetString("nama_collector"))
+                        item2.SubItems.Add(format_currency(grand_total_1))
+                        item2.SubItems.Add("")
+                        item2.SubItems.Add("")
+                        item2.SubItems.Add("")
+                        item2.SubItems.Add("")
+                        item2.SubItems.Add("")
+                        item2.SubItems.Add("")
+                        item2.SubItems.Add("")
                     End While
                     readkol_r.Close()
                     readkol_t.Dispose()
@@ -805,6 +818,16 @@ Partial Public Class incentive_bonus_collector_back
                     End If
                     ListView4.Items(no_coll).BackColor = Color.FromArgb(223, 237, 254)
                     ListView4.Items(no_coll).Font = New Font(ListView4.Font, FontStyle.Bold)
+                    item2 = ListView2.Items.Add(Split(ComboBox1.Text, " - ")(0))
+                    item2.SubItems.Add(Split(ComboBox1.Text, " - ")(1))
+                    item2.SubItems.Add(format_currency(grand_total_1))
+                    item2.SubItems.Add("")
+                    item2.SubItems.Add("")
+                    item2.SubItems.Add("")
+                    item2.SubItems.Add("")
+                    item2.SubItems.Add("")
+                    item2.SubItems.Add("")
+                    item2.SubItems.Add("")
 
                 End If
                 no_coll = no_coll + 1
