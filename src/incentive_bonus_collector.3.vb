@@ -1829,8 +1829,10 @@ Partial Public Class incentive_bonus_collector
                                         ' added for this collector. Cell 5 takes the cell after
                                         ' it, which is blank on a bonus row and becomes 0 in the
                                         ' final pass.
-                                        ListView2.Items.Item(cc).SubItems(4).Text = ListView4.Items(co).SubItems(3).Text
-                                        ListView2.Items.Item(cc).SubItems(5).Text = ListView4.Items(co).SubItems(4).Text
+                                        If ListView4.Items(co).SubItems.Count > 3 Then
+                                            ListView2.Items.Item(cc).SubItems(4).Text = ListView4.Items(co).SubItems(3).Text
+                                            ListView2.Items.Item(cc).SubItems(5).Text = ListView4.Items(co).SubItems(4).Text
+                                        End If
                                     End If
                                 Next
 
@@ -2311,8 +2313,10 @@ Partial Public Class incentive_bonus_collector
                                     ' The bonus is copied into cell 4 of the existing summary row
                                     ' with this collector's code, and the following blank cell
                                     ' into cell 5.
-                                    ListView2.Items.Item(cc).SubItems(4).Text = ListView4.Items(co).SubItems(3).Text
-                                    ListView2.Items.Item(cc).SubItems(5).Text = ListView4.Items(co).SubItems(4).Text
+                                    If ListView4.Items(co).SubItems.Count > 3 Then
+                                        ListView2.Items.Item(cc).SubItems(4).Text = ListView4.Items(co).SubItems(3).Text
+                                        ListView2.Items.Item(cc).SubItems(5).Text = ListView4.Items(co).SubItems(4).Text
+                                    End If
                                 End If
                             Next
 

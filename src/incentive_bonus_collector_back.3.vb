@@ -1698,8 +1698,10 @@ Partial Public Class incentive_bonus_collector_back
                                 For i = 0 To ListView2.Items.Count - 1
                                     If ListView2.Items(i).Text = readkol_r.GetString("kode_collector") Then
 
-                                        ListView2.Items(i).SubItems(4).Text = ListView4.Items(no_coll).SubItems(3).Text
-                                        ListView2.Items(i).SubItems(5).Text = ListView4.Items(no_coll).SubItems(4).Text
+                                        If ListView4.Items(no_coll).SubItems.Count > 3 Then
+                                            ListView2.Items(i).SubItems(4).Text = ListView4.Items(no_coll).SubItems(3).Text
+                                            ListView2.Items(i).SubItems(5).Text = ListView4.Items(no_coll).SubItems(4).Text
+                                        End If
 
                                     End If
 
@@ -2170,8 +2172,10 @@ Partial Public Class incentive_bonus_collector_back
                         Else
                             For i = 0 To ListView2.Items.Count - 1
                                 If ListView2.Items(i).Text = Split(ComboBox1.Text, " - ")(0) Then
-                                    ListView2.Items(i).SubItems(4).Text = ListView4.Items(no_coll).SubItems(3).Text
-                                    ListView2.Items(i).SubItems(5).Text = ListView4.Items(no_coll).SubItems(4).Text
+                                    If ListView4.Items(no_coll).SubItems.Count > 3 Then
+                                        ListView2.Items(i).SubItems(4).Text = ListView4.Items(no_coll).SubItems(3).Text
+                                        ListView2.Items(i).SubItems(5).Text = ListView4.Items(no_coll).SubItems(4).Text
+                                    End If
 
                                 End If
 
