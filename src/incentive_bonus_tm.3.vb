@@ -3010,9 +3010,9 @@ Partial Public Class incentive_bonus_tm
                                 cmd.Parameters.AddWithValue("@bulan", bulan3)
                                 cmd.Parameters.AddWithValue("@tahun", y2)
                                 cmd.Parameters.AddWithValue("@tm_code", dr7.GetString("kode_tm"))
-                                ' The same scalar rule as the semester section applies: tm_code is
-                                ' the value tested, and Nothing becomes 0.
-                                sesudah_databulan2 = cmd.ExecuteScalar
+                                ' tm_code comes back when the month has sales, Nothing when it
+                                ' has none: 1 or 0.
+                                sesudah_databulan2 = If(cmd.ExecuteScalar Is Nothing, 0, 1)
                                 ' The target is added for every month, with or without sales.
                                 target_interval1 = target_interval1 + drincent.GetDouble("target_per_bulan_interval1")
                                 If sesudah_databulan2 > 0 Then
@@ -3082,7 +3082,7 @@ Partial Public Class incentive_bonus_tm
                                     cmd.Parameters.AddWithValue("@bulan", bulan3)
                                     cmd.Parameters.AddWithValue("@tahun", y2)
                                     cmd.Parameters.AddWithValue("@tm_code", dr7.GetString("kode_tm"))
-                                    sesudah_databulan2 = cmd.ExecuteScalar
+                                    sesudah_databulan2 = If(cmd.ExecuteScalar Is Nothing, 0, 1)
                                     target_interval1 = target_interval1 + drincent.GetDouble("target_per_bulan_interval1")
 
                                     If sesudah_databulan2 > 0 Then
@@ -3149,7 +3149,7 @@ Partial Public Class incentive_bonus_tm
                                 cmd.Parameters.AddWithValue("@bulan", bulan3)
                                 cmd.Parameters.AddWithValue("@tahun", y2)
                                 cmd.Parameters.AddWithValue("@tm_code", dr7.GetString("kode_tm"))
-                                sesudah_databulan2 = cmd.ExecuteScalar
+                                sesudah_databulan2 = If(cmd.ExecuteScalar Is Nothing, 0, 1)
                                 ' Interval II uses its own monthly target column,
                                 ' target_per_bulan_interval2.
                                 target_interval1 = target_interval1 + drincent.GetDouble("target_per_bulan_interval2")
@@ -3203,7 +3203,7 @@ Partial Public Class incentive_bonus_tm
                                     cmd.Parameters.AddWithValue("@bulan", bulan3)
                                     cmd.Parameters.AddWithValue("@tahun", y2)
                                     cmd.Parameters.AddWithValue("@tm_code", dr7.GetString("kode_tm"))
-                                    sesudah_databulan2 = cmd.ExecuteScalar
+                                    sesudah_databulan2 = If(cmd.ExecuteScalar Is Nothing, 0, 1)
                                     target_interval1 = target_interval1 + drincent.GetDouble("target_per_bulan_interval2")
                                     If sesudah_databulan2 > 0 Then
                                         dr = cmd.ExecuteReader
@@ -3660,7 +3660,7 @@ Partial Public Class incentive_bonus_tm
                             cmd.Parameters.AddWithValue("@tahun", y2)
                             ' ComboBox1.Text is the tm_code for every month query in this branch.
                             cmd.Parameters.AddWithValue("@tm_code", ComboBox1.Text)
-                            sesudah_databulan2 = cmd.ExecuteScalar
+                            sesudah_databulan2 = If(cmd.ExecuteScalar Is Nothing, 0, 1)
                             target_interval1 = target_interval1 + drincent.GetDouble("target_per_bulan_interval1")
                             If sesudah_databulan2 > 0 Then
                                 dr = cmd.ExecuteReader
@@ -3718,7 +3718,7 @@ Partial Public Class incentive_bonus_tm
                                 cmd.Parameters.AddWithValue("@bulan", bulan3)
                                 cmd.Parameters.AddWithValue("@tahun", y2)
                                 cmd.Parameters.AddWithValue("@tm_code", ComboBox1.Text)
-                                sesudah_databulan2 = cmd.ExecuteScalar
+                                sesudah_databulan2 = If(cmd.ExecuteScalar Is Nothing, 0, 1)
                                 target_interval1 = target_interval1 + drincent.GetDouble("target_per_bulan_interval1")
                                 If sesudah_databulan2 > 0 Then
                                     dr = cmd.ExecuteReader
@@ -3782,7 +3782,7 @@ Partial Public Class incentive_bonus_tm
                             cmd.Parameters.AddWithValue("@bulan", bulan3)
                             cmd.Parameters.AddWithValue("@tahun", y2)
                             cmd.Parameters.AddWithValue("@tm_code", ComboBox1.Text)
-                            sesudah_databulan2 = cmd.ExecuteScalar
+                            sesudah_databulan2 = If(cmd.ExecuteScalar Is Nothing, 0, 1)
                             target_interval1 = target_interval1 + drincent.GetDouble("target_per_bulan_interval2")
                             If sesudah_databulan2 > 0 Then
                                 dr = cmd.ExecuteReader
@@ -3834,7 +3834,7 @@ Partial Public Class incentive_bonus_tm
                                 cmd.Parameters.AddWithValue("@bulan", bulan3)
                                 cmd.Parameters.AddWithValue("@tahun", y2)
                                 cmd.Parameters.AddWithValue("@tm_code", ComboBox1.Text)
-                                sesudah_databulan2 = cmd.ExecuteScalar
+                                sesudah_databulan2 = If(cmd.ExecuteScalar Is Nothing, 0, 1)
                                 target_interval1 = target_interval1 + drincent.GetDouble("target_per_bulan_interval2")
                                 If sesudah_databulan2 > 0 Then
                                     dr = cmd.ExecuteReader
