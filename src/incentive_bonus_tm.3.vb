@@ -4267,6 +4267,13 @@ Partial Public Class incentive_bonus_tm
             Next
         End If
         '--------------------------------------
+        ' The rows above have nine cells or fewer; the print reads all eleven columns of ListView1,
+        ' as Process by Period fills them, so each row gets the blank cells it lacks.
+        For Each item In ListView1.Items
+            Do While item.SubItems.Count < ListView1.Columns.Count
+                item.SubItems.Add("")
+            Loop
+        Next
 
     End Sub
 
