@@ -2521,17 +2521,17 @@ Partial Public Class incentive_bonus_tm
                                     sum_buttom_six_month = 0
                                     terendah = 0
 
-                                    For x As Integer = index_awal_year + 1 To index_akhir_year
+                                    For x As Integer = index_awal_year + 1 To CInt(index_awal_year + 1 + Int((index_akhir_year - (index_awal_year + 1)) / 2) + 1)
                                         If x - index_akhir_year - Int(index_awal_year / 2) <> 0 Then
                                             is_cn_orintreturn = True
-                                            For y As Integer = x To CInt(x + index_akhir_year - Int(index_awal_year / 2))
+                                            For y As Integer = x To CInt(x + Int((index_akhir_year - (index_awal_year + 1)) / 2))
                                                 'untuk pencapaian 6 bulan
-                                                If ListView1.Items(x).SubItems(9).Text = "No Target" Then
+                                                If ListView1.Items(y).SubItems(9).Text = "No Target" Then
                                                     is_cn_orintreturn = False
                                                     GoTo NEXT_BONUS_YEAR
                                                 Else
-                                                    bonus_year_6_bulan_kotor_pencapaian += Int(Replace(ListView1.Items(x).SubItems(5).Text, ".", ""))
-                                                    terendah += Int(Replace(ListView1.Items(x).SubItems(6).Text, ".", ""))
+                                                    bonus_year_6_bulan_kotor_pencapaian += Int(Replace(ListView1.Items(y).SubItems(6).Text, ".", ""))
+                                                    terendah += Int(Replace(ListView1.Items(y).SubItems(7).Text, ".", ""))
                                                 End If
                                             Next
 NEXT_BONUS_YEAR:
@@ -2599,8 +2599,8 @@ EXIT_SUM_YEAR_6_BLN:
                                     For x As Integer = index_awal_year + 1 To CInt(index_awal_year + 1 + Int((index_akhir_year - (index_awal_year + 1)) / 2) + 1)
                                         For y As Integer = x To CInt(x + Int((index_akhir_year - (index_awal_year + 1)) / 2))
 
-                                            bonus_year_6_bulan_kotor_pencapaian += Int(Replace(ListView1.Items(y).SubItems(5).Text, ".", ""))
-                                            terendah += Int(Replace(ListView1.Items(y).SubItems(6).Text, ".", ""))
+                                            bonus_year_6_bulan_kotor_pencapaian += Int(Replace(ListView1.Items(y).SubItems(6).Text, ".", ""))
+                                            terendah += Int(Replace(ListView1.Items(y).SubItems(7).Text, ".", ""))
 
                                         Next
                                         If sum_buttom_six_month = 0 Then
@@ -3286,17 +3286,17 @@ NEXT_BONUS_YEAR_12_BULAN:
                                 sum_buttom_six_month = 0
                                 terendah = 0
 
-                                For x As Integer = index_awal_year + 1 To index_akhir_year
+                                For x As Integer = index_awal_year + 1 To CInt(index_awal_year + 1 + Int((index_akhir_year - (index_awal_year + 1)) / 2) + 1)
                                     If x - index_akhir_year - Int(index_awal_year / 2) <> 0 Then
                                         is_cn_orintreturn = True
-                                        For y As Integer = x To CInt(x + index_akhir_year - Int(index_awal_year / 2))
+                                        For y As Integer = x To CInt(x + Int((index_akhir_year - (index_awal_year + 1)) / 2))
                                             'untuk pencapaian 6 bulan
-                                            If ListView1.Items(x).SubItems(9).Text = "No Target" Then
+                                            If ListView1.Items(y).SubItems(9).Text = "No Target" Then
                                                 is_cn_orintreturn = False
                                                 GoTo NEXT_BONUS_YEAR_3
                                             Else
-                                                bonus_year_6_bulan_kotor_pencapaian += Int(Replace(ListView1.Items(x).SubItems(5).Text, ".", ""))
-                                                terendah += Int(Replace(ListView1.Items(x).SubItems(6).Text, ".", ""))
+                                                bonus_year_6_bulan_kotor_pencapaian += Int(Replace(ListView1.Items(y).SubItems(6).Text, ".", ""))
+                                                terendah += Int(Replace(ListView1.Items(y).SubItems(7).Text, ".", ""))
                                             End If
                                         Next
 NEXT_BONUS_YEAR_3:
@@ -3364,8 +3364,8 @@ EXIT_SUM_YEAR_6_BLN_3:
                                 For x As Integer = index_awal_year + 1 To CInt(index_awal_year + 1 + Int((index_akhir_year - (index_awal_year + 1)) / 2) + 1)
                                     For y As Integer = x To CInt(x + Int((index_akhir_year - (index_awal_year + 1)) / 2))
 
-                                        bonus_year_6_bulan_kotor_pencapaian += Int(Replace(ListView1.Items(y).SubItems(5).Text, ".", ""))
-                                        terendah += Int(Replace(ListView1.Items(y).SubItems(6).Text, ".", ""))
+                                        bonus_year_6_bulan_kotor_pencapaian += Int(Replace(ListView1.Items(y).SubItems(6).Text, ".", ""))
+                                        terendah += Int(Replace(ListView1.Items(y).SubItems(7).Text, ".", ""))
 
                                     Next
                                     If sum_buttom_six_month = 0 Then
