@@ -142,7 +142,7 @@ Public Class IncentiveTests
     Private Shared Sub IsiLayar(f As Form, kode As String)
         Isi(f, "ComboBox1=" & kode, "ComboBox5=T16-I", "ComboBox6=T16-L", "ComboBox7=T16-B", "ComboBox9=T16-S", "ComboBox10=T16-Y",
             "ComboBox11=March", "ComboBox12=March", "ComboBox13=March", "TextBox2=2025", "TextBox3=2025", "TextBox4=2025",
-            "CheckBox1=1", "CheckBox2=1", "CheckBox3=1", "CheckBox5=1", "CheckBox6=1")
+            "CheckBox1=1", "CheckBox2=1", "CheckBox3=1", "CheckBox5=0", "CheckBox6=1")
         If f.Controls.Find("ComboBox8", True).Length <> 0 Then Isi(f, "ComboBox8=T16-T", "CheckBox4=1")
     End Sub
 
@@ -250,4 +250,46 @@ Public Class IncentiveTests
             _timer.Stop() : _timer.Dispose()
         End Sub
     End Class
+
+    ' Team Manager T21-TM1, posted sales 2025 (one line each, unit_price): January 5.000.000, February
+    ' 4.000.000, March 1.000.000 + 2.000.000, April-December 100.000 each, all of T21-P1. Incentive,
+    ' March: 3.000.000 / target 2.000.000 = 150% >= 100: 10.000 x 2 lines = 20.000. Year (cumulative,
+    ' 1.000.000 a month): best 6 months Jan-Jun 12.300.000 / 6.000.000 = 205%: 200.000; 12 months
+    ' 12.900.000 / 12.000.000 = 107,5%: 100.000; the larger 200.000. Total 220.000. The same year
+    ' bonus by Process by Period.
+    <Fact> Public Sub IncentiveBonusTm_ProcessAndDetailPrint()
+        Exec("delete from entry_actual_of_sales_item where nomor like 'T21-TM1-%'")
+        Exec("delete from entry_actual_of_sales where nomor_sales_order like 'T21-TM1-%'")
+        Exec("delete from sales_tm where kode_tm = 'T21-TM1'")
+        Exec("insert into sales_tm (kode_tm, nama_tm) values ('T21-TM1', 'TM T21')")
+        For Each so In {"1|2025-01-15|5000000", "2|2025-02-10|4000000", "3|2025-03-10|1000000", "4|2025-03-12|2000000"}.Concat(Enumerable.Range(4, 9).Select(Function(m) m + 1 & "|2025-" & m & "-10|100000"))
+            Dim x = so.Split("|"c)
+            Exec("insert into entry_actual_of_sales (nomor_sales_order, deli_date, status_actual_of_sales, tm_code) values (@p0, @p1, '1', 'T21-TM1')", "T21-TM1-" & x(0), x(1))
+            Exec("insert into entry_actual_of_sales_item (nomor, product_code, product_name, quantity, unit_price, total) values (@p0, 'T21-P1', 'T21-P1', 1, @p1, @p1)", "T21-TM1-" & x(0), x(2))
+        Next
+        For Each t In {"scheme_incentive_tm", "scheme_incentive_tm_target"} : Exec("delete from " & t & " where incentive_number = 'T21-TMI'") : Next
+        Exec("delete from scheme_bonus_year_tm where bonus_number = 'T21-TMY'")
+        Exec("insert into scheme_incentive_tm_target (incentive_number, incentive) values ('T21-TMI', 2000000)")
+        Exec("insert into scheme_incentive_tm (incentive_number, product, operator, mulai_achievement, sampai_achievement, incentive) values ('T21-TMI', 'T21-P1', '>=', 0, 100, 10000)")
+        Exec("insert into scheme_bonus_year_tm (bonus_number, year_awal_interval1, bulan_awal_interval1, year_akhir_interval1, bulan_akhir_interval1, target_per_bulan_interval1, year_awal_interval2, bulan_awal_interval2, year_akhir_interval2, bulan_akhir_interval2, target_per_bulan_interval2, " &
+             "masa_6bulan_100_bonus, masa_6bulan_150_bonus, masa_6bulan_200_bonus, masa_6bulan_value_cummulative, masa_12bulan_100_bonus, masa_12bulan_150_bonus, masa_12bulan_200_bonus, masa_12bulan_value_cummulative) values " &
+             "('T21-TMY', 2025, 'January', 2025, 'June', 1000000, 2025, 'July', 2025, 'December', 1000000, 100000, 150000, 200000, '1', 100000, 450000, 600000, '1')")
+        Dim f = OpenFromMenu(Of ZalneLia.incentive_bonus_tm)(AdminMenu().ButtonItem128)
+        Isi(f, "ComboBox1=T21-TM1", "ComboBox5=T21-TMI", "ComboBox10=T21-TMY", "ComboBox11=March", "TextBox2=2025",
+            "CheckBox1=1", "CheckBox2=0", "CheckBox3=0", "CheckBox4=0", "CheckBox5=0", "CheckBox6=1")
+        Using mb As New MsgBoxCatcher()
+            f.Button1.PerformClick()
+            Assert.Empty(mb.Seen)
+        End Using
+        Assert.Equal({"T21-TM1", "TM T21", "20.000", "0", "0", "0", "0", "0", "200.000", "220.000"}, Ringkas(f, "T21-TM1"))
+        ZalneLia.My.Forms.form_cetak.Tag = ""
+        Using c As New Cetak(1)
+            f.Button2.PerformClick()
+            Assert.Contains("Report: incentive_bonus_tm_cetak", c.Viewer)
+        End Using
+        f.DateTimePicker1.Value = New Date(2025, 3, 1)
+        f.DateTimePicker2.Value = New Date(2025, 3, 31)
+        f.Button3.PerformClick()
+        Assert.Equal("200.000", Ringkas(f, "T21-TM1")(8))
+    End Sub
 End Class
