@@ -98,9 +98,9 @@ Partial Public Class incentive_bonus_2in1
 
                         ' This is the team total for the incentive month in ComboBox11 / TextBox2.
                         ' GROUP BY makes the query return no row when the team sold nothing, so
-                        ' the loop leaves the total at 0 rather than reading a NULL sum. Unlike
-                        ' the per-product queries below, this total has no status filter.
-                        Dim query As String = "select sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
+                        ' the loop leaves the total at 0 rather than reading a NULL sum. Like the
+                        ' per-product queries below, it counts status '1' documents only.
+                        Dim query As String = "select sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
                         Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                         cmd.Parameters.AddWithValue("@bulan", bulan(ComboBox11.Text, "huruf"))
                         cmd.Parameters.AddWithValue("@tahun", TextBox2.Text)
@@ -120,7 +120,7 @@ Partial Public Class incentive_bonus_2in1
                         ' These are credit notes for the same team and month. With no credit notes
                         ' no row is returned, and hasil_total_cn keeps the 0 it was reset to after
                         ' the previous team.
-                        query = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun group by a.twoinone_code "
+                        query = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun and a.status = '1' group by a.twoinone_code "
                         cmd = New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                         cmd.Parameters.AddWithValue("@kode", DR3.GetString("kode_twoinone"))
                         cmd.Parameters.AddWithValue("@bulan", bulan(ComboBox11.Text, "huruf"))
@@ -383,7 +383,7 @@ Partial Public Class incentive_bonus_2in1
 
                     ' These are the same team totals as in the all-teams branch; they choose the
                     ' tier for every product below.
-                    Dim query As String = "select sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
+                    Dim query As String = "select sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
                     Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                     cmd.Parameters.AddWithValue("@bulan", bulan(ComboBox11.Text, "huruf"))
                     cmd.Parameters.AddWithValue("@tahun", TextBox2.Text)
@@ -398,7 +398,7 @@ Partial Public Class incentive_bonus_2in1
                     DR.Close()
                     cmd.Dispose()
 
-                    query = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun group by a.twoinone_code "
+                    query = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun and a.status = '1' group by a.twoinone_code "
                     cmd = New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                     cmd.Parameters.AddWithValue("@kode", ComboBox1.Text)
                     cmd.Parameters.AddWithValue("@bulan", bulan(ComboBox11.Text, "huruf"))
@@ -683,13 +683,12 @@ Partial Public Class incentive_bonus_2in1
 
                         If conn.State = ConnectionState.Open Then Else conn.Open()
 
-                        ' In the all-teams branch, sales are taken between DateTimePicker1 and
-                        ' DateTimePicker2, passed through toSQLDate. The comparison includes both
-                        ' end values.
-                        Dim query As String = "select twoinone_code, product_code, product_name, sum(b.quantity) as jumlah_item,sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and (a.deli_date >= @dari and a.deli_date <= @sampai) and twoinone_code = @kode group by twoinone_code,product_code "
+                        ' Sales come from the month in ComboBox12 / TextBox3, as in the
+                        ' single-team branch.
+                        Dim query As String = "select twoinone_code, product_code, product_name, sum(b.quantity) as jumlah_item,sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code,product_code "
                         Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(query, conn)
-                        cmd.Parameters.AddWithValue("@dari", toSQLDate(DateTimePicker1.Value.Date))
-                        cmd.Parameters.AddWithValue("@sampai", toSQLDate(DateTimePicker2.Value.Date))
+                        cmd.Parameters.AddWithValue("@bulan", bulan(ComboBox12.Text, "huruf"))
+                        cmd.Parameters.AddWithValue("@tahun", TextBox3.Text)
                         cmd.Parameters.AddWithValue("@kode", DR3.GetString("kode_twoinone"))
                         Dim DR As MySql.Data.MySqlClient.MySqlDataReader = cmd.ExecuteReader
 
@@ -879,7 +878,7 @@ Partial Public Class incentive_bonus_2in1
                     ' In the single-team branch, sales come from the month in ComboBox12 /
                     ' TextBox3, while the credit-note lookup below still uses ComboBox11 /
                     ' TextBox2.
-                    Dim query As String = "select twoinone_code, product_code, product_name, sum(b.quantity) as jumlah_item,sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code,product_code "
+                    Dim query As String = "select twoinone_code, product_code, product_name, sum(b.quantity) as jumlah_item,sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code,product_code "
                     Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                     cmd.Parameters.AddWithValue("@bulan", bulan(ComboBox12.Text, "huruf"))
                     cmd.Parameters.AddWithValue("@tahun", TextBox3.Text)
@@ -1122,7 +1121,7 @@ Partial Public Class incentive_bonus_2in1
                         ' Credit notes come from the incentive month in ComboBox11 / TextBox2,
                         ' while sales below use the bonus month in ComboBox13 / TextBox4. The net
                         ' achievement subtracts one from the other.
-                        Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun group by a.twoinone_code "
+                        Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun and a.status = '1' group by a.twoinone_code "
                         Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                         cmd.Parameters.AddWithValue("@kode", DR3.GetString("kode_twoinone"))
                         cmd.Parameters.AddWithValue("@bulan", bulan(ComboBox11.Text, "huruf"))
@@ -1134,7 +1133,7 @@ Partial Public Class incentive_bonus_2in1
                         DR.Close()
                         cmd.Dispose()
 
-                        query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
+                        query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
                         cmd = New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                         cmd.Parameters.AddWithValue("@bulan", bulan(ComboBox13.Text, "huruf"))
                         cmd.Parameters.AddWithValue("@tahun", TextBox4.Text)
@@ -1386,8 +1385,8 @@ Partial Public Class incentive_bonus_2in1
 
                         ' The summary merge works as in the other-incentive section, but with flag
                         ' 3. Cells are copied from ListView1.Items.Item(np), which must still be
-                        ' this team's last detail row, where cell 3 is the net achievement and
-                        ' cell 4 the bonus. Adding any ListView1 row between the team's detail
+                        ' this team's last detail row, where cell 4 is the bonus and cell 5 the
+                        ' bonus prestasi. Adding any ListView1 row between the team's detail
                         ' rows and this block would copy the wrong cells.
                         If ListView2.Items.Count <> 0 Then
 
@@ -1397,9 +1396,9 @@ Partial Public Class incentive_bonus_2in1
                                 Item2.SubItems.Add(DR3.GetString("nama_twoinone"))
                                 Item2.SubItems.Add("")
                                 Item2.SubItems.Add("")
-                                Item2.SubItems.Add("")
-                                Item2.SubItems.Add(ListView1.Items.Item(np).SubItems(3).Text)
                                 Item2.SubItems.Add(ListView1.Items.Item(np).SubItems(4).Text)
+                                Item2.SubItems.Add(ListView1.Items.Item(np).SubItems(5).Text)
+                                Item2.SubItems.Add("")
                                 Item2.SubItems.Add("")
                                 Item2.SubItems.Add("")
                                 Item2.SubItems.Add("")
@@ -1408,8 +1407,8 @@ Partial Public Class incentive_bonus_2in1
 
                                 For iip = 0 To ListView2.Items.Count - 1
                                     If ListView2.Items.Item(iip).Text = DR3.GetString("kode_twoinone") Then
-                                        ListView2.Items.Item(iip).SubItems.Item(4).Text = ListView1.Items.Item(np).SubItems(3).Text
-                                        ListView2.Items.Item(iip).SubItems.Item(5).Text = ListView1.Items.Item(np).SubItems(4).Text
+                                        ListView2.Items.Item(iip).SubItems.Item(4).Text = ListView1.Items.Item(np).SubItems(4).Text
+                                        ListView2.Items.Item(iip).SubItems.Item(5).Text = ListView1.Items.Item(np).SubItems(5).Text
                                     End If
                                 Next
 
@@ -1421,9 +1420,9 @@ Partial Public Class incentive_bonus_2in1
                             Item2.SubItems.Add(DR3.GetString("nama_twoinone"))
                             Item2.SubItems.Add("")
                             Item2.SubItems.Add("")
-                            Item2.SubItems.Add("")
-                            Item2.SubItems.Add(ListView1.Items.Item(np).SubItems(3).Text)
                             Item2.SubItems.Add(ListView1.Items.Item(np).SubItems(4).Text)
+                            Item2.SubItems.Add(ListView1.Items.Item(np).SubItems(5).Text)
+                            Item2.SubItems.Add("")
                             Item2.SubItems.Add("")
                             Item2.SubItems.Add("")
                             Item2.SubItems.Add("")
@@ -1449,7 +1448,7 @@ Partial Public Class incentive_bonus_2in1
                     If conn.State = ConnectionState.Open Then Else conn.Open()
                     t_bon = 0
 
-                    Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun group by a.twoinone_code "
+                    Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun and a.status = '1' group by a.twoinone_code "
                     Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                     cmd.Parameters.AddWithValue("@kode", ComboBox1.Text)
                     cmd.Parameters.AddWithValue("@bulan", bulan(ComboBox11.Text, "huruf"))
@@ -1463,7 +1462,7 @@ Partial Public Class incentive_bonus_2in1
 
                     a_isi = False
 
-                    query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
+                    query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
                     cmd = New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                     cmd.Parameters.AddWithValue("@bulan", bulan(ComboBox13.Text, "huruf"))
                     cmd.Parameters.AddWithValue("@tahun", TextBox4.Text)
@@ -1692,7 +1691,7 @@ Partial Public Class incentive_bonus_2in1
                     End If
 
                     ' Same merge as in the all-teams branch. np must still be the team's last
-                    ' detail row when cells 3 and 4 are copied.
+                    ' detail row when cells 4 and 5 are copied.
                     If ListView2.Items.Count <> 0 Then
 
                         If cekWhileValidasi = 3 Then
@@ -1701,9 +1700,9 @@ Partial Public Class incentive_bonus_2in1
                             Item2.SubItems.Add(Label2.Text)
                             Item2.SubItems.Add("")
                             Item2.SubItems.Add("")
-                            Item2.SubItems.Add("")
-                            Item2.SubItems.Add(ListView1.Items.Item(np).SubItems(3).Text)
                             Item2.SubItems.Add(ListView1.Items.Item(np).SubItems(4).Text)
+                            Item2.SubItems.Add(ListView1.Items.Item(np).SubItems(5).Text)
+                            Item2.SubItems.Add("")
                             Item2.SubItems.Add("")
                             Item2.SubItems.Add("")
                             Item2.SubItems.Add("")
@@ -1712,8 +1711,8 @@ Partial Public Class incentive_bonus_2in1
 
                             For iip = 0 To ListView2.Items.Count - 1
                                 If ListView2.Items.Item(iip).Text = ComboBox1.Text Then
-                                    ListView2.Items.Item(iip).SubItems.Item(4).Text = ListView1.Items.Item(np).SubItems(3).Text
-                                    ListView2.Items.Item(iip).SubItems.Item(5).Text = ListView1.Items.Item(np).SubItems(4).Text
+                                    ListView2.Items.Item(iip).SubItems.Item(4).Text = ListView1.Items.Item(np).SubItems(4).Text
+                                    ListView2.Items.Item(iip).SubItems.Item(5).Text = ListView1.Items.Item(np).SubItems(5).Text
                                 End If
                             Next
 
@@ -1725,9 +1724,9 @@ Partial Public Class incentive_bonus_2in1
                         Item2.SubItems.Add(Label2.Text)
                         Item2.SubItems.Add("")
                         Item2.SubItems.Add("")
-                        Item2.SubItems.Add("")
-                        Item2.SubItems.Add(ListView1.Items.Item(np).SubItems(3).Text)
                         Item2.SubItems.Add(ListView1.Items.Item(np).SubItems(4).Text)
+                        Item2.SubItems.Add(ListView1.Items.Item(np).SubItems(5).Text)
+                        Item2.SubItems.Add("")
                         Item2.SubItems.Add("")
                         Item2.SubItems.Add("")
                         Item2.SubItems.Add("")
@@ -1850,7 +1849,7 @@ Partial Public Class incentive_bonus_2in1
                             ' reported; otherwise the month walk below runs.
                             If b = f And d = g Then
                                 targetInterval = 0
-                                Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun group by a.twoinone_code "
+                                Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun and a.status = '1' group by a.twoinone_code "
                                 Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                                 cmd.Parameters.AddWithValue("@kode", DR3.GetString("kode_twoinone"))
                                 cmd.Parameters.AddWithValue("@bulan", d)
@@ -1862,7 +1861,7 @@ Partial Public Class incentive_bonus_2in1
                                 DR.Close()
                                 cmd.Dispose()
 
-                                query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
+                                query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
                                 cmd = New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                                 cmd.Parameters.AddWithValue("@bulan", d)
                                 cmd.Parameters.AddWithValue("@tahun", b)
@@ -1995,7 +1994,7 @@ Partial Public Class incentive_bonus_2in1
                                     End If
                                     targetInterval = 0
 
-                                    Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun group by a.twoinone_code "
+                                    Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun and a.status = '1' group by a.twoinone_code "
                                     Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                                     cmd.Parameters.AddWithValue("@kode", DR3.GetString("kode_twoinone"))
                                     cmd.Parameters.AddWithValue("@bulan", d)
@@ -2008,7 +2007,7 @@ Partial Public Class incentive_bonus_2in1
                                     cmd.Dispose()
 
                                     isi2 = False
-                                    query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
+                                    query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
                                     cmd = New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                                     cmd.Parameters.AddWithValue("@bulan", d)
                                     cmd.Parameters.AddWithValue("@tahun", b)
@@ -2115,7 +2114,7 @@ Partial Public Class incentive_bonus_2in1
 
                             If b = f And d = g Then
                                 targetInterval = 0
-                                Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun group by a.twoinone_code "
+                                Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun and a.status = '1' group by a.twoinone_code "
                                 Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                                 cmd.Parameters.AddWithValue("@kode", DR3.GetString("kode_twoinone"))
                                 cmd.Parameters.AddWithValue("@bulan", d)
@@ -2128,7 +2127,7 @@ Partial Public Class incentive_bonus_2in1
                                 cmd.Dispose()
 
                                 isi2 = False
-                                query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
+                                query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
                                 cmd = New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                                 cmd.Parameters.AddWithValue("@bulan", d)
                                 cmd.Parameters.AddWithValue("@tahun", b)
@@ -2242,7 +2241,7 @@ Partial Public Class incentive_bonus_2in1
                                     End If
 
                                     targetInterval = 0
-                                    Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun group by a.twoinone_code "
+                                    Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun and a.status = '1' group by a.twoinone_code "
                                     Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                                     cmd.Parameters.AddWithValue("@kode", DR3.GetString("kode_twoinone"))
                                     cmd.Parameters.AddWithValue("@bulan", d)
@@ -2255,7 +2254,7 @@ Partial Public Class incentive_bonus_2in1
                                     cmd.Dispose()
 
                                     isi2 = False
-                                    query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
+                                    query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
                                     cmd = New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                                     cmd.Parameters.AddWithValue("@bulan", d)
                                     cmd.Parameters.AddWithValue("@tahun", b)
@@ -2428,7 +2427,7 @@ Partial Public Class incentive_bonus_2in1
                         If conn.State = ConnectionState.Open Then Else conn.Open()
                         If b = f And d = g Then
                             targetInterval = 0
-                            Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun group by a.twoinone_code "
+                            Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun and a.status = '1' group by a.twoinone_code "
                             Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                             cmd.Parameters.AddWithValue("@kode", ComboBox1.Text)
                             cmd.Parameters.AddWithValue("@bulan", d)
@@ -2441,7 +2440,7 @@ Partial Public Class incentive_bonus_2in1
                             cmd.Dispose()
 
                             isi2 = False
-                            query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
+                            query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
                             cmd = New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                             cmd.Parameters.AddWithValue("@bulan", d)
                             cmd.Parameters.AddWithValue("@tahun", b)
@@ -2555,7 +2554,7 @@ Partial Public Class incentive_bonus_2in1
                                     isi = False
                                 End If
                                 targetInterval = 0
-                                Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun group by a.twoinone_code "
+                                Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun and a.status = '1' group by a.twoinone_code "
                                 Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                                 cmd.Parameters.AddWithValue("@kode", ComboBox1.Text)
                                 cmd.Parameters.AddWithValue("@bulan", d)
@@ -2568,7 +2567,7 @@ Partial Public Class incentive_bonus_2in1
                                 cmd.Dispose()
 
                                 isi2 = False
-                                query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
+                                query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
                                 cmd = New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                                 cmd.Parameters.AddWithValue("@bulan", d)
                                 cmd.Parameters.AddWithValue("@tahun", b)
@@ -2670,7 +2669,7 @@ Partial Public Class incentive_bonus_2in1
 
                         If b = f And d = g Then
                             targetInterval = 0
-                            Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun group by a.twoinone_code "
+                            Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun and a.status = '1' group by a.twoinone_code "
                             Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                             cmd.Parameters.AddWithValue("@kode", ComboBox1.Text)
                             cmd.Parameters.AddWithValue("@bulan", d)
@@ -2683,7 +2682,7 @@ Partial Public Class incentive_bonus_2in1
                             cmd.Dispose()
 
                             isi2 = False
-                            query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
+                            query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
                             cmd = New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                             cmd.Parameters.AddWithValue("@bulan", d)
                             cmd.Parameters.AddWithValue("@tahun", b)
@@ -2798,7 +2797,7 @@ Partial Public Class incentive_bonus_2in1
                                     isi = False
                                 End If
                                 targetInterval = 0
-                                Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun group by a.twoinone_code "
+                                Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun and a.status = '1' group by a.twoinone_code "
                                 Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                                 cmd.Parameters.AddWithValue("@kode", ComboBox1.Text)
                                 cmd.Parameters.AddWithValue("@bulan", d)
@@ -2811,7 +2810,7 @@ Partial Public Class incentive_bonus_2in1
                                 cmd.Dispose()
 
                                 isi2 = False
-                                query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
+                                query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
                                 cmd = New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                                 cmd.Parameters.AddWithValue("@bulan", d)
                                 cmd.Parameters.AddWithValue("@tahun", b)
@@ -3058,7 +3057,7 @@ Partial Public Class incentive_bonus_2in1
 
                             If b = f And d = g Then
                                 targetInterval12 = 0
-                                Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun group by a.twoinone_code "
+                                Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun and a.status = '1' group by a.twoinone_code "
                                 Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                                 cmd.Parameters.AddWithValue("@kode", DR3.GetString("kode_twoinone"))
                                 cmd.Parameters.AddWithValue("@bulan", d)
@@ -3070,7 +3069,7 @@ Partial Public Class incentive_bonus_2in1
                                 DR.Close()
                                 cmd.Dispose()
                                 isi = False
-                                query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
+                                query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
                                 cmd = New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                                 cmd.Parameters.AddWithValue("@bulan", d)
                                 cmd.Parameters.AddWithValue("@tahun", b)
@@ -3147,7 +3146,7 @@ Partial Public Class incentive_bonus_2in1
                                     End If
 
                                     targetInterval12 = 0
-                                    Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun group by a.twoinone_code "
+                                    Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun and a.status = '1' group by a.twoinone_code "
                                     Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                                     cmd.Parameters.AddWithValue("@kode", DR3.GetString("kode_twoinone"))
                                     cmd.Parameters.AddWithValue("@bulan", d)
@@ -3159,7 +3158,7 @@ Partial Public Class incentive_bonus_2in1
                                     DR.Close()
                                     cmd.Dispose()
                                     isi = False
-                                    query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
+                                    query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
                                     cmd = New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                                     cmd.Parameters.AddWithValue("@bulan", d)
                                     cmd.Parameters.AddWithValue("@tahun", b)
@@ -3228,7 +3227,7 @@ Partial Public Class incentive_bonus_2in1
 
                             If b = f And d = g Then
                                 targetInterval22 = 0
-                                Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun group by a.twoinone_code "
+                                Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun and a.status = '1' group by a.twoinone_code "
                                 Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                                 cmd.Parameters.AddWithValue("@kode", DR3.GetString("kode_twoinone"))
                                 cmd.Parameters.AddWithValue("@bulan", d)
@@ -3240,7 +3239,7 @@ Partial Public Class incentive_bonus_2in1
                                 DR.Close()
                                 cmd.Dispose()
                                 isi = False
-                                query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
+                                query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
                                 cmd = New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                                 cmd.Parameters.AddWithValue("@bulan", d)
                                 cmd.Parameters.AddWithValue("@tahun", b)
@@ -3296,7 +3295,7 @@ Partial Public Class incentive_bonus_2in1
                                         target6bln1 = False
                                     End If
                                     targetInterval22 = 0
-                                    Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun group by a.twoinone_code "
+                                    Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun and a.status = '1' group by a.twoinone_code "
                                     Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                                     cmd.Parameters.AddWithValue("@kode", DR3.GetString("kode_twoinone"))
                                     cmd.Parameters.AddWithValue("@bulan", d)
@@ -3308,7 +3307,7 @@ Partial Public Class incentive_bonus_2in1
                                     DR.Close()
                                     cmd.Dispose()
                                     isi = False
-                                    query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
+                                    query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
                                     cmd = New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                                     cmd.Parameters.AddWithValue("@bulan", d)
                                     cmd.Parameters.AddWithValue("@tahun", b)
@@ -3415,8 +3414,8 @@ Partial Public Class incentive_bonus_2in1
                                 item.SubItems.Add("")
                                 item.SubItems.Add("")
                                 ' In non-cumulative 6-month mode, windows of rows starting after j
-                                ' are scanned. A row whose cell 8 reads "No Target" drops the
-                                ' window and clears target6b. Surviving windows sum cells 5 and 6
+                                ' are scanned. A row whose cell 9 reads "No Target" drops the
+                                ' window and clears target6b. Surviving windows sum cells 6 and 7
                                 ' into target and target2.
                                 If DR2.GetString("masa_6bulan_value_cummulative") = "0" Then
 
@@ -3429,12 +3428,12 @@ Partial Public Class incentive_bonus_2in1
                                         If k - jAkhir - Int(j / 2) <> 0 Then
                                             target6b = True
                                             For kmpl = k To k + jAkhir - Int(j / 2)
-                                                If ListView1.Items.Item(k).SubItems(8).Text = "No Target" Then
+                                                If ListView1.Items.Item(kmpl).SubItems(9).Text = "No Target" Then
                                                     target6b = False
                                                     Exit For
                                                 Else
-                                                    target += Int(Replace(ListView1.Items.Item(k).SubItems(5).Text, ".", ""))
-                                                    target2 += Int(Replace(ListView1.Items.Item(k).SubItems(6).Text, ".", ""))
+                                                    target += Int(Replace(ListView1.Items.Item(kmpl).SubItems(6).Text, ".", ""))
+                                                    target2 += Int(Replace(ListView1.Items.Item(kmpl).SubItems(7).Text, ".", ""))
                                                 End If
                                             Next
                                             If target6b = False Then
@@ -3500,8 +3499,8 @@ Partial Public Class incentive_bonus_2in1
                                     ' tried.
                                     For k = j + 1 To ((j + 1) + (Int((jAkhir - (j + 1)) / 2))) + 1
                                         For kmpl = k To (k + Int((jAkhir - (j + 1)) / 2))
-                                            target += Int(Replace(ListView1.Items.Item(kmpl).SubItems(5).Text, ".", ""))
-                                            target2 += Int(Replace(ListView1.Items.Item(kmpl).SubItems(6).Text, ".", ""))
+                                            target += Int(Replace(ListView1.Items.Item(kmpl).SubItems(6).Text, ".", ""))
+                                            target2 += Int(Replace(ListView1.Items.Item(kmpl).SubItems(7).Text, ".", ""))
                                         Next
                                         If kumulasi2 = 0 Then
                                             If target > kumulasi Then
@@ -3561,11 +3560,11 @@ Partial Public Class incentive_bonus_2in1
                                 ' falls in the 100 to 150 tier.
                                 item.SubItems.Add(FormatNumber(target6bln / target12bln * 100, 2))
                                 ' In non-cumulative 12-month mode, none of rows j + 1 to jAkhir
-                                ' may read "No Target" in cell 8 before a tier is chosen.
+                                ' may read "No Target" in cell 9 before a tier is chosen.
                                 If DR2.GetString("masa_12bulan_value_cummulative") = "0" Then
                                     target6b = True
                                     For k = j + 1 To jAkhir
-                                        If ListView1.Items.Item(k).SubItems(8).Text = "No Target" Then
+                                        If ListView1.Items.Item(k).SubItems(9).Text = "No Target" Then
                                             target6b = False
                                             Exit For
                                         End If
@@ -3729,7 +3728,7 @@ Partial Public Class incentive_bonus_2in1
 
                         If b = f And d = g Then
                             targetInterval12 = 0
-                            Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun group by a.twoinone_code "
+                            Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun and a.status = '1' group by a.twoinone_code "
                             Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                             cmd.Parameters.AddWithValue("@kode", ComboBox1.Text)
                             cmd.Parameters.AddWithValue("@bulan", d)
@@ -3741,7 +3740,7 @@ Partial Public Class incentive_bonus_2in1
                             DR.Close()
                             cmd.Dispose()
                             isi = False
-                            query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
+                            query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
                             cmd = New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                             cmd.Parameters.AddWithValue("@bulan", d)
                             cmd.Parameters.AddWithValue("@tahun", b)
@@ -3810,7 +3809,7 @@ Partial Public Class incentive_bonus_2in1
                                 End If
 
                                 targetInterval12 = 0
-                                Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun group by a.twoinone_code "
+                                Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun and a.status = '1' group by a.twoinone_code "
                                 Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                                 cmd.Parameters.AddWithValue("@kode", ComboBox1.Text)
                                 cmd.Parameters.AddWithValue("@bulan", d)
@@ -3822,7 +3821,7 @@ Partial Public Class incentive_bonus_2in1
                                 DR.Close()
                                 cmd.Dispose()
                                 isi = False
-                                query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
+                                query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
                                 cmd = New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                                 cmd.Parameters.AddWithValue("@bulan", d)
                                 cmd.Parameters.AddWithValue("@tahun", b)
@@ -3891,7 +3890,7 @@ Partial Public Class incentive_bonus_2in1
                         ' interval I.
                         If b = f And d = g Then
                             targetInterval22 = 0
-                            Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun group by a.twoinone_code "
+                            Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun and a.status = '1' group by a.twoinone_code "
                             Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                             cmd.Parameters.AddWithValue("@kode", ComboBox1.Text)
                             cmd.Parameters.AddWithValue("@bulan", d)
@@ -3903,7 +3902,7 @@ Partial Public Class incentive_bonus_2in1
                             DR.Close()
                             cmd.Dispose()
                             isi = False
-                            query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
+                            query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
                             cmd = New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                             cmd.Parameters.AddWithValue("@bulan", d)
                             cmd.Parameters.AddWithValue("@tahun", b)
@@ -3959,7 +3958,7 @@ Partial Public Class incentive_bonus_2in1
                                     target6bln1 = False
                                 End If
                                 targetInterval22 = 0
-                                Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun group by a.twoinone_code "
+                                Dim query As String = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.twoinone_code = @kode and month(a.credit_note_date) = @bulan and year(a.credit_note_date) = @tahun and a.status = '1' group by a.twoinone_code "
                                 Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                                 cmd.Parameters.AddWithValue("@kode", ComboBox1.Text)
                                 cmd.Parameters.AddWithValue("@bulan", d)
@@ -3971,7 +3970,7 @@ Partial Public Class incentive_bonus_2in1
                                 DR.Close()
                                 cmd.Dispose()
                                 isi = False
-                                query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
+                                query = "select twoinone_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode group by twoinone_code "
                                 cmd = New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                                 cmd.Parameters.AddWithValue("@bulan", d)
                                 cmd.Parameters.AddWithValue("@tahun", b)
@@ -4088,12 +4087,12 @@ Partial Public Class incentive_bonus_2in1
                                     If k - jAkhir - Int(j / 2) <> 0 Then
                                         target6b = True
                                         For kmpl = k To k + jAkhir - Int(j / 2)
-                                            If ListView1.Items.Item(k).SubItems(8).Text = "No Target" Then
+                                            If ListView1.Items.Item(kmpl).SubItems(9).Text = "No Target" Then
                                                 target6b = False
                                                 Exit For
                                             Else
-                                                target += Int(Replace(ListView1.Items.Item(k).SubItems(5).Text, ".", ""))
-                                                target2 += Int(Replace(ListView1.Items.Item(k).SubItems(6).Text, ".", ""))
+                                                target += Int(Replace(ListView1.Items.Item(kmpl).SubItems(6).Text, ".", ""))
+                                                target2 += Int(Replace(ListView1.Items.Item(kmpl).SubItems(7).Text, ".", ""))
                                             End If
                                         Next
                                         If target6b = False Then
@@ -4149,8 +4148,8 @@ Partial Public Class incentive_bonus_2in1
                                 ' start rows are tried, as in the all-teams branch.
                                 For k = j + 1 To ((j + 1) + (Int((jAkhir - (j + 1)) / 2))) + 1
                                     For kmpl = k To (k + Int((jAkhir - (j + 1)) / 2))
-                                        target += Int(Replace(ListView1.Items.Item(kmpl).SubItems(5).Text, ".", ""))
-                                        target2 += Int(Replace(ListView1.Items.Item(kmpl).SubItems(6).Text, ".", ""))
+                                        target += Int(Replace(ListView1.Items.Item(kmpl).SubItems(6).Text, ".", ""))
+                                        target2 += Int(Replace(ListView1.Items.Item(kmpl).SubItems(7).Text, ".", ""))
                                     Next
                                     If kumulasi2 = 0 Then
                                         If target > kumulasi Then
@@ -4208,7 +4207,7 @@ Partial Public Class incentive_bonus_2in1
                             If DR2.GetString("masa_12bulan_value_cummulative") = "0" Then
                                 target6b = True
                                 For k = j + 1 To jAkhir
-                                    If ListView1.Items.Item(k).SubItems(8).Text = "No Target" Then
+                                    If ListView1.Items.Item(k).SubItems(9).Text = "No Target" Then
                                         target6b = False
                                         Exit For
                                     End If

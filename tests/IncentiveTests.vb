@@ -63,8 +63,10 @@ Public Class IncentiveTests
         Dim f = SimpanSkema(Of ZalneLia.scheme_bonus_year_2in1)(AdminMenu().ButtonItem104, "scheme_bonus_year_2in1", "T16-Y2",
             "TextBox19=T16-Y2", "TextBox1=2025", "ComboBox1=January", "TextBox4=2025", "ComboBox2=June", "TextBox2=1.000.000",
             "TextBox5=2025", "ComboBox3=July", "TextBox6=2025", "ComboBox4=December", "TextBox7=2.000.000",
-            "TextBox3=100.000", "TextBox8=150.000", "TextBox9=200.000", "TextBox13=300.000", "TextBox15=450.000", "TextBox17=600.000")
+            "TextBox3=100.000", "TextBox8=150.000", "TextBox9=200.000", "TextBox13=300.000", "TextBox15=450.000", "TextBox17=600.000", "CheckBox1=1", "CheckBox2=0")
         Assert.Equal(2000000.0, Scalar("select target_per_bulan_interval2 from scheme_bonus_year_2in1 where bonus_number = 'T16-Y2' and masa_12bulan_200_bonus = 600000"))
+        ' The cumulative choices (Interval I, Interval II) are the 6- and 12-month flags the calculations read.
+        Assert.Equal("1/0", Scalar("select concat(masa_6bulan_value_cummulative, '/', masa_12bulan_value_cummulative) from scheme_bonus_year_2in1 where bonus_number = 'T16-Y2'"))
         Assert.Contains(f.ListView1.Items.Cast(Of ListViewItem)(), Function(i) i.Text = "T16-Y2")
     End Sub
 
@@ -250,4 +252,21 @@ Public Class IncentiveTests
             _timer.Stop() : _timer.Dispose()
         End Sub
     End Class
+
+    ' 2 in 1, Process (month) for all, March 2025, on DataDemo's rows (the rejected March order
+    ' counts nowhere): achievement 7.000.000 - 1.000.000 = 6.000.000. Incentive 220.000; Other:
+    ' P1 4.000 x (10 - 2) = 32.000 from March's sales (not the Period's dates); Bonus 6.000.000 in
+    ' 5.000.000-10.000.000: 300.000 + prestasi 50.000; Semester I 9.500.000 above 6.000.000: 500.000;
+    ' Year: 6 months Jan-Jun 9.500.000 / 6.000.000 = 158%: 150.000 (12 months 0). Total 1.252.000.
+    <Fact> Public Sub IncentiveBonus2in1_Process_ComputesTheMonthOfEveryTeam()
+        DataDemo("twoinone", "T21-2B")
+        SkemaDemo("2in1", "1")
+        Dim f = OpenFromMenu(Of ZalneLia.incentive_bonus_2in1)(AdminMenu().ButtonItem105)
+        IsiLayar(f, "all")
+        Using mb As New MsgBoxCatcher()
+            f.Button1.PerformClick()
+            Assert.Empty(mb.Seen)
+        End Using
+        Assert.Equal({"T21-2B", "Promotor T16", "220.000", "32.000", "300.000", "50.000", "500.000", "0", "150.000", "1.252.000"}, Ringkas(f, "T21-2B"))
+    End Sub
 End Class
