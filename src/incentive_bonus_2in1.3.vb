@@ -3424,10 +3424,10 @@ Partial Public Class incentive_bonus_2in1
                                     target = 0
                                     kumulasi2 = 0
                                     target2 = 0
-                                    For k = j + 1 To jAkhir
+                                    For k = j + 1 To ((j + 1) + (Int((jAkhir - (j + 1)) / 2))) + 1
                                         If k - jAkhir - Int(j / 2) <> 0 Then
                                             target6b = True
-                                            For kmpl = k To k + jAkhir - Int(j / 2)
+                                            For kmpl = k To (k + Int((jAkhir - (j + 1)) / 2))
                                                 If ListView1.Items.Item(kmpl).SubItems(9).Text = "No Target" Then
                                                     target6b = False
                                                     Exit For
@@ -3472,9 +3472,9 @@ Partial Public Class incentive_bonus_2in1
                                                 item.SubItems.Add("Bonus : " & format_currency(DR2.GetString("masa_6bulan_200_bonus")))
                                             End If
                                         Else
-                                            If kumulasi / kumulasi2 * 100 >= 100 And target6bln / target12bln * 100 < 150 Then
+                                            If kumulasi / kumulasi2 * 100 >= 100 And kumulasi / kumulasi2 * 100 < 150 Then
                                                 item.SubItems.Add("Bonus : " & format_currency(DR2.GetString("masa_6bulan_100_bonus")))
-                                            ElseIf kumulasi / kumulasi2 * 100 >= 150 And target6bln / target12bln * 100 < 200 Then
+                                            ElseIf kumulasi / kumulasi2 * 100 >= 150 And kumulasi / kumulasi2 * 100 < 200 Then
                                                 item.SubItems.Add("Bonus : " & format_currency(DR2.GetString("masa_6bulan_150_bonus")))
                                             ElseIf kumulasi / kumulasi2 * 100 >= 200 Then
                                                 item.SubItems.Add("Bonus : " & format_currency(DR2.GetString("masa_6bulan_200_bonus")))
@@ -4083,10 +4083,10 @@ Partial Public Class incentive_bonus_2in1
                                 target = 0
                                 kumulasi2 = 0
                                 target2 = 0
-                                For k = j + 1 To jAkhir
+                                For k = j + 1 To ((j + 1) + (Int((jAkhir - (j + 1)) / 2))) + 1
                                     If k - jAkhir - Int(j / 2) <> 0 Then
                                         target6b = True
-                                        For kmpl = k To k + jAkhir - Int(j / 2)
+                                        For kmpl = k To (k + Int((jAkhir - (j + 1)) / 2))
                                             If ListView1.Items.Item(kmpl).SubItems(9).Text = "No Target" Then
                                                 target6b = False
                                                 Exit For
@@ -4125,9 +4125,9 @@ Partial Public Class incentive_bonus_2in1
                                             item.SubItems.Add("Bonus : " & format_currency(DR2.GetString("masa_6bulan_200_bonus")))
                                         End If
                                     Else
-                                        If kumulasi / kumulasi2 * 100 >= 100 And target6bln / target12bln * 100 < 150 Then
+                                        If kumulasi / kumulasi2 * 100 >= 100 And kumulasi / kumulasi2 * 100 < 150 Then
                                             item.SubItems.Add("Bonus : " & format_currency(DR2.GetString("masa_6bulan_100_bonus")))
-                                        ElseIf kumulasi / kumulasi2 * 100 >= 150 And target6bln / target12bln * 100 < 200 Then
+                                        ElseIf kumulasi / kumulasi2 * 100 >= 150 And kumulasi / kumulasi2 * 100 < 200 Then
                                             item.SubItems.Add("Bonus : " & format_currency(DR2.GetString("masa_6bulan_150_bonus")))
                                         ElseIf kumulasi / kumulasi2 * 100 >= 200 Then
                                             item.SubItems.Add("Bonus : " & format_currency(DR2.GetString("masa_6bulan_200_bonus")))

@@ -3313,15 +3313,15 @@ Partial Public Class incentive_bonus_tm
                                     interval2 = 0
                                     second1 = 0
 
-                                    For j2 = (nomjo + 1) To sesudah_j
+                                    For j2 = (nomjo + 1) To CInt(nomjo + 1 + Int((sesudah_j - (nomjo + 1)) / 2) + 1)
                                         If j2 - sesudah_j = Int(nomjo / 2) Then
                                             Exit For
                                         Else
                                             L3 = True
 
-                                            For j3 = (j2) To CInt(j2 + sesudah_j - Int(nomjo / 2))
+                                            For j3 = (j2) To CInt(j2 + Int((sesudah_j - (nomjo + 1)) / 2))
 
-                                                If ListView1.Items(j2).SubItems(8).Text = "No Target" Then
+                                                If ListView1.Items(j3).SubItems(8).Text = "No Target" Then
                                                     L3 = False
                                                     Exit For
                                                 End If
@@ -3330,8 +3330,8 @@ Partial Public Class incentive_bonus_tm
                                                 ' Int drops any fraction. This relies on
                                                 ' format_currency using "." only as a thousands
                                                 ' separator.
-                                                first1 = first1 + Int(Replace(ListView1.Items(j2).SubItems(5).Text, ".", ""))
-                                                second1 = second1 + Int(Replace(ListView1.Items(j2).SubItems(6).Text, ".", ""))
+                                                first1 = first1 + Int(Replace(ListView1.Items(j3).SubItems(5).Text, ".", ""))
+                                                second1 = second1 + Int(Replace(ListView1.Items(j3).SubItems(6).Text, ".", ""))
                                             Next
 
                                             If L3 = False Then
@@ -3941,20 +3941,20 @@ Partial Public Class incentive_bonus_tm
                                 interval2 = 0
                                 second1 = 0
 
-                                For j2 = (nomjo + 1) To sesudah_j
+                                For j2 = (nomjo + 1) To CInt(nomjo + 1 + Int((sesudah_j - (nomjo + 1)) / 2) + 1)
                                     If j2 - sesudah_j = Int(nomjo / 2) Then
                                         Exit For
                                     Else
                                         L3 = True
 
-                                        For j3 = (j2) To CInt(j2 + sesudah_j - Int(nomjo / 2))
+                                        For j3 = (j2) To CInt(j2 + Int((sesudah_j - (nomjo + 1)) / 2))
 
-                                            If ListView1.Items(j2).SubItems(8).Text = "No Target" Then
+                                            If ListView1.Items(j3).SubItems(8).Text = "No Target" Then
                                                 L3 = False
                                                 Exit For
                                             End If
-                                            first1 = first1 + Int(Replace(ListView1.Items(j2).SubItems(5).Text, ".", ""))
-                                            second1 = second1 + Int(Replace(ListView1.Items(j2).SubItems(6).Text, ".", ""))
+                                            first1 = first1 + Int(Replace(ListView1.Items(j3).SubItems(5).Text, ".", ""))
+                                            second1 = second1 + Int(Replace(ListView1.Items(j3).SubItems(6).Text, ".", ""))
                                         Next
 
                                         If L3 = False Then

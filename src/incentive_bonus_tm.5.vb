@@ -2574,9 +2574,9 @@ EXIT_SUM_YEAR_6_BLN:
                                                 item.SubItems.Add("Bonus : 0")
                                             End If
                                         Else
-                                            If ((bonus_year_6_bulan_bersih_pencapaian / sum_buttom_six_month) * 100) >= 100 And ((bonus_year_12_bulan_bersih_pencapaian / target_bonus_year_12_bulan_bersih_pencapaian) * 100) < 150 Then
+                                            If ((bonus_year_6_bulan_bersih_pencapaian / sum_buttom_six_month) * 100) >= 100 And ((bonus_year_6_bulan_bersih_pencapaian / sum_buttom_six_month) * 100) < 150 Then
                                                 item.SubItems.Add("Bonus : " & format_currency(dr2.GetString("masa_6bulan_100_bonus")))
-                                            ElseIf ((bonus_year_6_bulan_bersih_pencapaian / sum_buttom_six_month) * 100) >= 150 And ((bonus_year_12_bulan_bersih_pencapaian / target_bonus_year_12_bulan_bersih_pencapaian) * 100) < 200 Then
+                                            ElseIf ((bonus_year_6_bulan_bersih_pencapaian / sum_buttom_six_month) * 100) >= 150 And ((bonus_year_6_bulan_bersih_pencapaian / sum_buttom_six_month) * 100) < 200 Then
                                                 item.SubItems.Add("Bonus : " & format_currency(dr2.GetString("masa_6bulan_150_bonus")))
                                             ElseIf ((bonus_year_6_bulan_bersih_pencapaian / sum_buttom_six_month) * 100) >= 200 Then
                                                 item.SubItems.Add("Bonus : " & format_currency(dr2.GetString("masa_6bulan_200_bonus")))
@@ -3339,9 +3339,9 @@ EXIT_SUM_YEAR_6_BLN_3:
                                             item.SubItems.Add("Bonus : 0")
                                         End If
                                     Else
-                                        If ((bonus_year_6_bulan_bersih_pencapaian / sum_buttom_six_month) * 100) >= 100 And ((bonus_year_12_bulan_bersih_pencapaian / target_bonus_year_12_bulan_bersih_pencapaian) * 100) < 150 Then
+                                        If ((bonus_year_6_bulan_bersih_pencapaian / sum_buttom_six_month) * 100) >= 100 And ((bonus_year_6_bulan_bersih_pencapaian / sum_buttom_six_month) * 100) < 150 Then
                                             item.SubItems.Add("Bonus : " & format_currency(dr2.GetString("masa_6bulan_100_bonus")))
-                                        ElseIf ((bonus_year_6_bulan_bersih_pencapaian / sum_buttom_six_month) * 100) >= 150 And ((bonus_year_12_bulan_bersih_pencapaian / target_bonus_year_12_bulan_bersih_pencapaian) * 100) < 200 Then
+                                        ElseIf ((bonus_year_6_bulan_bersih_pencapaian / sum_buttom_six_month) * 100) >= 150 And ((bonus_year_6_bulan_bersih_pencapaian / sum_buttom_six_month) * 100) < 200 Then
                                             item.SubItems.Add("Bonus : " & format_currency(dr2.GetString("masa_6bulan_150_bonus")))
                                         ElseIf ((bonus_year_6_bulan_bersih_pencapaian / sum_buttom_six_month) * 100) >= 200 Then
                                             item.SubItems.Add("Bonus : " & format_currency(dr2.GetString("masa_6bulan_200_bonus")))

@@ -144,7 +144,7 @@ Public Class IncentiveTests
     Private Shared Sub IsiLayar(f As Form, kode As String)
         Isi(f, "ComboBox1=" & kode, "ComboBox5=T16-I", "ComboBox6=T16-L", "ComboBox7=T16-B", "ComboBox9=T16-S", "ComboBox10=T16-Y",
             "ComboBox11=March", "ComboBox12=March", "ComboBox13=March", "TextBox2=2025", "TextBox3=2025", "TextBox4=2025",
-            "CheckBox1=1", "CheckBox2=1", "CheckBox3=1", "CheckBox5=0", "CheckBox6=1")
+            "CheckBox1=1", "CheckBox2=1", "CheckBox3=1", "CheckBox5=1", "CheckBox6=1")
         If f.Controls.Find("ComboBox8", True).Length <> 0 Then Isi(f, "ComboBox8=T16-T", "CheckBox4=1")
     End Sub
 
