@@ -179,7 +179,7 @@ Partial Public Class incentive_bonus_asm
                         While rowData.Read
                             Adadata = True
                             ' The increment comes before the Add so that j names this ASM's row
-                            ' when the summary later reads column 7 from it.
+                            ' when the summary later reads column 8 from it.
                             j = j + 1
                             item = ListView1.Items.Add(rowData3.GetString("asm_code"))
                             item.SubItems.Add(rowData3.GetString("asm_name"))
@@ -455,10 +455,10 @@ Partial Public Class incentive_bonus_asm
                                 item2.SubItems.Add(rowData3.GetString("asm_name"))
                                 item2.SubItems.Add("")
                                 item2.SubItems.Add("")
-                                ' The summary's column 4 takes column 7 of ListView1 row j, which
+                                ' The summary's column 4 takes column 8 of ListView1 row j, which
                                 ' is the row just written for this ASM by either the sales branch
                                 ' or the zero-row branch.
-                                item2.SubItems.Add(ListView1.Items(j).SubItems(7).Text)
+                                item2.SubItems.Add(ListView1.Items(j).SubItems(8).Text)
 
                                 item2.SubItems.Add("")
                                 item2.SubItems.Add("")
@@ -475,7 +475,7 @@ Partial Public Class incentive_bonus_asm
                                 ' a new row being added.
                                 For si As Integer = 0 To ListView2.Items.Count - 1
                                     If ListView2.Items(si).Text = rowData3.GetString("asm_code") Then
-                                        ListView2.Items(si).SubItems(4).Text = ListView1.Items(j).SubItems(7).Text
+                                        ListView2.Items(si).SubItems(4).Text = ListView1.Items(j).SubItems(8).Text
                                     End If
                                 Next
                             End If
@@ -488,7 +488,7 @@ Partial Public Class incentive_bonus_asm
                             item2.SubItems.Add(rowData3.GetString("asm_name"))
                             item2.SubItems.Add("")
                             item2.SubItems.Add("")
-                            item2.SubItems.Add(ListView1.Items(j).SubItems(7).Text)
+                            item2.SubItems.Add(ListView1.Items(j).SubItems(8).Text)
 
                             item2.SubItems.Add("")
                             item2.SubItems.Add("")
@@ -772,7 +772,7 @@ Partial Public Class incentive_bonus_asm
                             item2.SubItems.Add(Label2.Text)
                             item2.SubItems.Add("")
                             item2.SubItems.Add("")
-                            item2.SubItems.Add(ListView1.Items(j).SubItems(7).Text)
+                            item2.SubItems.Add(ListView1.Items(j).SubItems(8).Text)
 
                             item2.SubItems.Add("")
                             item2.SubItems.Add("")
@@ -786,7 +786,7 @@ Partial Public Class incentive_bonus_asm
                         Else
                             For si As Integer = 0 To ListView2.Items.Count - 1
                                 If ListView2.Items(si).Text = ComboBox1.Text Then
-                                    ListView2.Items(si).SubItems(4).Text = ListView1.Items(j).SubItems(7).Text
+                                    ListView2.Items(si).SubItems(4).Text = ListView1.Items(j).SubItems(8).Text
                                 End If
                             Next
                         End If
@@ -800,7 +800,7 @@ Partial Public Class incentive_bonus_asm
                         item2.SubItems.Add(Label2.Text)
                         item2.SubItems.Add("")
                         item2.SubItems.Add("")
-                        item2.SubItems.Add(ListView1.Items(j).SubItems(7).Text)
+                        item2.SubItems.Add(ListView1.Items(j).SubItems(8).Text)
 
                         item2.SubItems.Add("")
                         item2.SubItems.Add("")

@@ -529,9 +529,9 @@ End Sub
                                 item2.SubItems.Add(rda.GetString("deliveryman_name"))
                                 item2.SubItems.Add("")
                                 item2.SubItems.Add("")
-                                ' SubItems(3) of the worker row is the "Bonus @ Product" cell; the
+                                ' SubItems(4) of the worker row is the "Bonus" cell; the
                                 ' summary row stores it at its own index 4.
-                                item2.SubItems.Add(ListView1.Items.Item(loop1).SubItems(3).Text)
+                                item2.SubItems.Add(ListView1.Items.Item(loop1).SubItems(4).Text)
                                 item2.SubItems.Add("")
                                 item2.SubItems.Add("")
                                 item2.SubItems.Add("")
@@ -540,8 +540,8 @@ End Sub
                             Else
                                 For flag3 = 0 To ListView2.Items.Count - 1
                                     If ListView2.Items.Item(flag3).Text = rda.GetString("deliveryman_code") Then
-                                        ListView2.Items.Item(flag3).SubItems.Item(4).Text = ListView1.Items.Item(loop1).SubItems(3).Text
-                                        ListView2.Items.Item(flag3).SubItems.Item(5).Text = ListView1.Items.Item(loop1).SubItems(4).Text
+                                        ListView2.Items.Item(flag3).SubItems.Item(4).Text = ListView1.Items.Item(loop1).SubItems(4).Text
+                                        ListView2.Items.Item(flag3).SubItems.Item(5).Text = ListView1.Items.Item(loop1).SubItems(5).Text
                                     End If
 
                                 Next
@@ -551,7 +551,7 @@ End Sub
                             item2.SubItems.Add(rda.GetString("deliveryman_name"))
                             item2.SubItems.Add("")
                             item2.SubItems.Add("")
-                            item2.SubItems.Add(ListView1.Items.Item(loop1).SubItems(3).Text)
+                            item2.SubItems.Add(ListView1.Items.Item(loop1).SubItems(4).Text)
                             item2.SubItems.Add("")
                             item2.SubItems.Add("")
                             item2.SubItems.Add("")
@@ -644,7 +644,7 @@ End Sub
                             item2.SubItems.Add(Split(ComboBox1.Text, " - ")(1))
                             item2.SubItems.Add("")
                             item2.SubItems.Add("")
-                            item2.SubItems.Add(ListView1.Items.Item(loop1).SubItems(3).Text)
+                            item2.SubItems.Add(ListView1.Items.Item(loop1).SubItems(4).Text)
                             item2.SubItems.Add("")
                             item2.SubItems.Add("")
                             item2.SubItems.Add("")
@@ -653,8 +653,8 @@ End Sub
                         Else
                             For flag3 = 0 To ListView2.Items.Count - 1
                                 If ListView2.Items.Item(flag3).Text = Split(ComboBox1.Text, " - ")(0) Then
-                                    ListView2.Items.Item(flag3).SubItems.Item(4).Text = ListView1.Items.Item(loop1).SubItems(3).Text
-                                    ListView2.Items.Item(flag3).SubItems.Item(5).Text = ListView1.Items.Item(loop1).SubItems(4).Text
+                                    ListView2.Items.Item(flag3).SubItems.Item(4).Text = ListView1.Items.Item(loop1).SubItems(4).Text
+                                    ListView2.Items.Item(flag3).SubItems.Item(5).Text = ListView1.Items.Item(loop1).SubItems(5).Text
                                 End If
 
                             Next
@@ -664,7 +664,7 @@ End Sub
                         item2.SubItems.Add(Split(ComboBox1.Text, " - ")(1))
                         item2.SubItems.Add("")
                         item2.SubItems.Add("")
-                        item2.SubItems.Add(ListView1.Items.Item(loop1).SubItems(3).Text)
+                        item2.SubItems.Add(ListView1.Items.Item(loop1).SubItems(4).Text)
                         item2.SubItems.Add("")
                         item2.SubItems.Add("")
                         item2.SubItems.Add("")

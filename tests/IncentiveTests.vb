@@ -250,4 +250,44 @@ Public Class IncentiveTests
             _timer.Stop() : _timer.Dispose()
         End Sub
     End Class
+
+    ' A S M, March 2025: T21-ASM1 sells 600.000 and T21-ASM2 400.000, each with one TM; the TM
+    ' target 500.000 gives 120% (">= 100": 90.000) and 80% ("0 < x < 100": 40.000).
+    ' Summary "Bonus " and Total: 90.000 / 40.000 (not the target 500.000).
+    <Fact> Public Sub IncentiveBonusAsm_Process_SummaryTakesTheBonus()
+        For Each t In {"sales_asm where asm_code", "entry_actual_of_sales where nomor_sales_order", "entry_actual_of_sales_item where nomor", "scheme_bonus_tm_target where bonus_number", "scheme_bonus_asm where bonus_number"}
+            Exec("delete from " & t & " like 'T21-ASM%'")
+        Next
+        Exec("insert into scheme_bonus_tm_target (bonus_number, bonus) values ('T21-ASMT', 500000)")
+        Exec("insert into scheme_bonus_asm (bonus_number, operator, mulai_achievement, sampai_achievement, jumlah_team, bonus) values ('T21-ASMB', '<', 0, 100, 1, 40000), ('T21-ASMB', '>=', 0, 100, 1, 90000)")
+        For Each a In {"1|600000", "2|400000"}
+            Dim x = a.Split("|"c)
+            Exec("insert into sales_asm (asm_code, asm_name) values (@p0, @p0)", "T21-ASM" & x(0))
+            Exec("insert into entry_actual_of_sales (nomor_sales_order, deli_date, status_actual_of_sales, asm_code, tm_code) values (@p0, '2025-03-10', '1', @p1, @p1)", "T21-ASM" & x(0) & "-SO", "T21-ASM" & x(0))
+            Exec("insert into entry_actual_of_sales_item (nomor, total) values (@p0, @p1)", "T21-ASM" & x(0) & "-SO", x(1))
+        Next
+        Dim f = OpenFromMenu(Of ZalneLia.incentive_bonus_asm)(AdminMenu().ButtonItem136)
+        Isi(f, "CheckBox3=1", "ComboBox1=all", "ComboBox2=T21-ASMT", "ComboBox7=T21-ASMB")
+        f.DateTimePicker1.Value = New Date(2025, 3, 1)
+        f.DateTimePicker2.Value = New Date(2025, 3, 31)
+        Klik(f, "Button1")
+        Assert.Equal({"T21-ASM1", "T21-ASM1", "0", "0", "90.000", "0", "0", "0", "0", "0", "0", "0", "0", "90.000"}, Ringkas(f, "T21-ASM1"))
+        Assert.Equal({"40.000", "40.000"}, Ringkas(f, "T21-ASM2").Where(Function(c, i) i = 4 OrElse i = 13).ToArray())
+    End Sub
+
+    ' Delivery Product, March 2025: T21-DL1 delivered 3 + 2 = 5 products at 1.500 a product:
+    ' summary "Bonus " and Total 7.500 (not the rate 1.500).
+    <Fact> Public Sub IncentiveBonusDelivery_Process_SummaryTakesTheBonus()
+        For Each t In {"deliveryman where deliveryman_code", "billing where nomor_sales_order", "entry_actual_of_sales_item where nomor", "scheme_incentive_delivery where incentive_number"}
+            Exec("delete from " & t & " like 'T21-DL%'")
+        Next
+        Exec("insert into deliveryman (deliveryman_code, deliveryman_name) values ('T21-DL1', 'Antar T21')")
+        Exec("insert into scheme_incentive_delivery (incentive_number, incentive) values ('T21-DLS', 1500)")
+        Exec("insert into billing (nomor_sales_order, deli_date, deliveryman_code) values ('T21-DL1-B1', '2025-03-10', 'T21-DL1')")
+        Exec("insert into entry_actual_of_sales_item (nomor, quantity) values ('T21-DL1-B1', 3), ('T21-DL1-B1', 2)")
+        Dim f = OpenFromMenu(Of ZalneLia.incentive_bonus_delivery)(AdminMenu().ButtonItem164)
+        Isi(f, "CheckBox1=1", "ComboBox5=T21-DLS", "ComboBox1=all", "ComboBox11=March", "TextBox2=2025")
+        Klik(f, "Button1")
+        Assert.Equal({"T21-DL1", "Antar T21", "0", "0", "7.500", "0", "0", "0", "0", "7.500"}, Ringkas(f, "T21-DL1"))
+    End Sub
 End Class
