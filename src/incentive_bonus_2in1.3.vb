@@ -3462,7 +3462,7 @@ Partial Public Class incentive_bonus_2in1
                                     Next
                                     ' The tiers are 100, 150 and 200 percent, and each selects the
                                     ' matching masa_6bulan bonus column.
-                                    If target6b = True Then
+                                    If kumulasi <> 0 Then
                                         If kumulasi2 = 0 Then
                                             If kumulasi * 100 >= 100 And kumulasi * 100 < 150 Then
                                                 item.SubItems.Add("Bonus : " & format_currency(DR2.GetString("masa_6bulan_100_bonus")))
@@ -4115,7 +4115,7 @@ Partial Public Class incentive_bonus_2in1
                                         Exit For
                                     End If
                                 Next
-                                If target6b = True Then
+                                If kumulasi <> 0 Then
                                     If kumulasi2 = 0 Then
                                         If kumulasi * 100 >= 100 And kumulasi * 100 < 150 Then
                                             item.SubItems.Add("Bonus : " & format_currency(DR2.GetString("masa_6bulan_100_bonus")))

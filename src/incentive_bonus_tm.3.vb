@@ -3303,9 +3303,9 @@ Partial Public Class incentive_bonus_tm
                                 item.SubItems.Add("")
                                 item.SubItems.Add("")
 
-                                ' When masa_6bulan_value_cummulative is "0", month rows marked "No
-                                ' Target" clear L3, and L3 False at the end pays "Bonus : 0". Any
-                                ' other value uses the sliding windows in the Else branch.
+                                ' When masa_6bulan_value_cummulative is "0", a window with a month
+                                ' marked "No Target" is dropped, and no window left pays "Bonus :
+                                ' 0". Any other value uses the sliding windows in the Else branch.
                                 If drincent.GetString("masa_6bulan_value_cummulative") = "0" Then
                                     L3 = True
                                     interval1 = 0
@@ -3364,9 +3364,9 @@ Partial Public Class incentive_bonus_tm
                                         End If
                                     Next
 
-                                    ' The band is chosen only when L3 is still True after the
-                                    ' scan.
-                                    If L3 = True Then
+                                    ' The band is chosen only when some window had every month
+                                    ' on target.
+                                    If interval1 <> 0 Then
                                         If interval2 = 0 Then
                                             If interval1 * 100 >= 100 And interval1 * 100 < 150 Then
                                                 item.SubItems.Add("Bonus : " & format_currency(drincent.GetString("masa_6bulan_100_bonus")))
@@ -3980,7 +3980,7 @@ Partial Public Class incentive_bonus_tm
                                     End If
                                 Next
 
-                                If L3 = True Then
+                                If interval1 <> 0 Then
                                     If interval2 = 0 Then
                                         If interval1 * 100 >= 100 And interval1 * 100 < 150 Then
                                             item.SubItems.Add("Bonus : " & format_currency(drincent.GetString("masa_6bulan_100_bonus")))

@@ -2561,7 +2561,7 @@ NEXT_BONUS_YEAR:
                                     Next
 EXIT_SUM_YEAR_6_BLN:
 
-                                    If is_cn_orintreturn = True Then
+                                    If bonus_year_6_bulan_bersih_pencapaian <> 0 Then
 
                                         If sum_buttom_six_month = 0 Then
                                             If bonus_year_6_bulan_bersih_pencapaian * 100 >= 100 And bonus_year_6_bulan_bersih_pencapaian * 100 < 150 Then
@@ -3326,7 +3326,7 @@ NEXT_BONUS_YEAR_3:
                                 Next
 EXIT_SUM_YEAR_6_BLN_3:
 
-                                If is_cn_orintreturn = True Then
+                                If bonus_year_6_bulan_bersih_pencapaian <> 0 Then
 
                                     If sum_buttom_six_month = 0 Then
                                         If (bonus_year_6_bulan_bersih_pencapaian * 100) >= 100 And (bonus_year_6_bulan_bersih_pencapaian * 100) < 150 Then

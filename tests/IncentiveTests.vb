@@ -356,17 +356,18 @@ Public Class IncentiveTests
     End Class
 
     ' Team Manager T21-TM1, posted sales 2025 (one line each, unit_price): January 5.000.000, February
-    ' 4.000.000, March 1.000.000 + 2.000.000, April-December 100.000 each, all of T21-P1. Incentive,
-    ' March: 3.000.000 / target 2.000.000 = 150% >= 100: 10.000 x 2 lines = 20.000. Year (cumulative,
-    ' 1.000.000 a month): best 6 months Jan-Jun 12.300.000 / 6.000.000 = 205%: 200.000; 12 months
-    ' 12.900.000 / 12.000.000 = 107,5%: 100.000; the larger 200.000. Total 220.000. The same year
-    ' bonus by Process by Period.
+    ' 4.000.000, March 1.000.000 + 2.000.000, April-June 1.100.000, July-December 100.000 each, all of
+    ' T21-P1. Incentive, March: 3.000.000 / target 2.000.000 = 150% >= 100: 10.000 x 2 lines = 20.000.
+    ' Year (cumulative, 1.000.000 a month): best 6 months Jan-Jun 15.300.000 / 6.000.000 = 255%:
+    ' 200.000; 12 months 15.900.000 / 12.000.000 = 132,5%: 100.000; the larger 200.000. Total 220.000.
+    ' The same year bonus by Process by Period. Not cumulative: Jan-Jun is the one run of 6 months all
+    ' on target (later windows hold July): 255%, 200.000 in both processes.
     <Fact> Public Sub IncentiveBonusTm_ProcessAndDetailPrint()
         Exec("delete from entry_actual_of_sales_item where nomor like 'T21-TM1-%'")
         Exec("delete from entry_actual_of_sales where nomor_sales_order like 'T21-TM1-%'")
         Exec("delete from sales_tm where kode_tm = 'T21-TM1'")
         Exec("insert into sales_tm (kode_tm, nama_tm) values ('T21-TM1', 'TM T21')")
-        For Each so In {"1|2025-01-15|5000000", "2|2025-02-10|4000000", "3|2025-03-10|1000000", "4|2025-03-12|2000000"}.Concat(Enumerable.Range(4, 9).Select(Function(m) m + 1 & "|2025-" & m & "-10|100000"))
+        For Each so In {"1|2025-01-15|5000000", "2|2025-02-10|4000000", "3|2025-03-10|1000000", "4|2025-03-12|2000000"}.Concat(Enumerable.Range(4, 9).Select(Function(m) m + 1 & "|2025-" & m & "-10|" & If(m < 7, 1100000, 100000)))
             Dim x = so.Split("|"c)
             Exec("insert into entry_actual_of_sales (nomor_sales_order, deli_date, status_actual_of_sales, tm_code) values (@p0, @p1, '1', 'T21-TM1')", "T21-TM1-" & x(0), x(1))
             Exec("insert into entry_actual_of_sales_item (nomor, product_code, product_name, quantity, unit_price, total) values (@p0, 'T21-P1', 'T21-P1', 1, @p1, @p1)", "T21-TM1-" & x(0), x(2))
@@ -395,7 +396,18 @@ Public Class IncentiveTests
         f.DateTimePicker2.Value = New Date(2025, 3, 31)
         f.Button3.PerformClick()
         Assert.Equal("200.000", Ringkas(f, "T21-TM1")(8))
+        Exec("update scheme_bonus_year_tm set masa_6bulan_value_cummulative = '0' where bonus_number = 'T21-TMY'")
+        For Each b In {f.Button1, f.Button3}
+            b.PerformClick()
+            Assert.Equal("Bonus : 200.000", Enam(f.ListView1, "T21-TM1"))
+        Next
     End Sub
+
+    ' The bonus text of the code's "Total Bonus Of Year [6 Month]" row.
+    Private Shared Function Enam(lv As ListView, kode As String) As String
+        Dim cells = lv.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = kode AndAlso i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Any(Function(c) c.Text = "Total Bonus Of Year [6 Month]")).SubItems.Cast(Of ListViewItem.ListViewSubItem)()
+        Return cells.First(Function(c) c.Text.StartsWith("Bonus : ")).Text
+    End Function
 
     ' 2 in 1, Process (month) for all, March 2025, on DataDemo's rows (the rejected March order
     ' counts nowhere): achievement 7.000.000 - 1.000.000 = 6.000.000. Incentive 220.000; Other:
@@ -412,6 +424,15 @@ Public Class IncentiveTests
             Assert.Empty(mb.Seen)
         End Using
         Assert.Equal({"T21-2B", "Promotor T16", "220.000", "32.000", "300.000", "50.000", "500.000", "0", "150.000", "1.252.000"}, Ringkas(f, "T21-2B"))
+        ' Not cumulative, with April-June 1.200.000 each: Jan-Jun, the one run of 6 months all on
+        ' target (later windows hold July), 13.100.000 / 6.000.000 = 218%: 200.000.
+        For m = 4 To 6
+            Exec("insert into entry_actual_of_sales (nomor_sales_order, deli_date, status_actual_of_sales, twoinone_code) values (@p0, @p1, '1', 'T21-2B')", "T21-2B-M" & m, New Date(2025, m, 10))
+            Exec("insert into entry_actual_of_sales_item (nomor, product_code, product_name, quantity, total) values (@p0, 'T16-P2', 'T16-P2', 1, 1200000)", "T21-2B-M" & m)
+        Next
+        Exec("update scheme_bonus_year_2in1 set masa_6bulan_value_cummulative = '0' where bonus_number = 'T16-Y'")
+        f.Button1.PerformClick()
+        Assert.Equal("Bonus : 200.000", Enam(f.ListView1, "T21-2B"))
     End Sub
 
     ' A S M, March 2025: T21-ASM1 sells 600.000 and T21-ASM2 400.000, each with one TM; the TM
