@@ -3082,7 +3082,7 @@ Partial Public Class incentive_bonus_2in1
                                     isi = True
                                     np += 1
                                     item = ListView1.Items.Add(DR3.GetString("kode_twoinone"))
-                                    item.SubItems.Add(Label2.Text)
+                                    item.SubItems.Add(DR3.GetString("nama_twoinone"))
                                     item.SubItems.Add("")
                                     item.SubItems.Add("Interval I")
                                     item.SubItems.Add(bulan(d, "angka"))
@@ -3114,7 +3114,7 @@ Partial Public Class incentive_bonus_2in1
 
                                     np += 1
                                     item = ListView1.Items.Add(DR3.GetString("kode_twoinone"))
-                                    item.SubItems.Add(Label2.Text)
+                                    item.SubItems.Add(DR3.GetString("nama_twoinone"))
                                     item.SubItems.Add("")
                                     item.SubItems.Add("Interval I")
                                     item.SubItems.Add(bulan(d, "angka"))
@@ -3169,7 +3169,7 @@ Partial Public Class incentive_bonus_2in1
                                         isi = True
                                         np += 1
                                         item = ListView1.Items.Add(DR3.GetString("kode_twoinone"))
-                                        item.SubItems.Add(Label2.Text)
+                                        item.SubItems.Add(DR3.GetString("nama_twoinone"))
                                         item.SubItems.Add("")
                                         item.SubItems.Add("Interval I")
                                         item.SubItems.Add(bulan(d, "angka"))
@@ -3194,7 +3194,7 @@ Partial Public Class incentive_bonus_2in1
 
                                         np += 1
                                         item = ListView1.Items.Add(DR3.GetString("kode_twoinone"))
-                                        item.SubItems.Add(Label2.Text)
+                                        item.SubItems.Add(DR3.GetString("nama_twoinone"))
                                         item.SubItems.Add("")
                                         item.SubItems.Add("Interval I")
                                         item.SubItems.Add(bulan(d, "angka"))
@@ -3250,7 +3250,7 @@ Partial Public Class incentive_bonus_2in1
                                     isi = True
                                     np += 1
                                     item = ListView1.Items.Add(DR3.GetString("kode_twoinone"))
-                                    item.SubItems.Add(Label2.Text)
+                                    item.SubItems.Add(DR3.GetString("nama_twoinone"))
                                     item.SubItems.Add("")
                                     item.SubItems.Add("Interval II")
                                     item.SubItems.Add(bulan(d, "angka"))
@@ -3275,7 +3275,7 @@ Partial Public Class incentive_bonus_2in1
 
                                     np += 1
                                     item = ListView1.Items.Add(DR3.GetString("kode_twoinone"))
-                                    item.SubItems.Add(Label2.Text)
+                                    item.SubItems.Add(DR3.GetString("nama_twoinone"))
                                     item.SubItems.Add("")
                                     item.SubItems.Add("Interval II")
                                     item.SubItems.Add(bulan(d, "angka"))
@@ -3318,7 +3318,7 @@ Partial Public Class incentive_bonus_2in1
                                         isi = True
                                         np += 1
                                         item = ListView1.Items.Add(DR3.GetString("kode_twoinone"))
-                                        item.SubItems.Add(Label2.Text)
+                                        item.SubItems.Add(DR3.GetString("nama_twoinone"))
                                         item.SubItems.Add("")
                                         item.SubItems.Add("Interval II")
                                         item.SubItems.Add(bulan(d, "angka"))
@@ -3341,7 +3341,7 @@ Partial Public Class incentive_bonus_2in1
                                     If isi = False Then
                                         np += 1
                                         item = ListView1.Items.Add(DR3.GetString("kode_twoinone"))
-                                        item.SubItems.Add(Label2.Text)
+                                        item.SubItems.Add(DR3.GetString("nama_twoinone"))
                                         item.SubItems.Add("")
                                         item.SubItems.Add("Interval II")
                                         item.SubItems.Add(bulan(d, "angka"))
@@ -3370,7 +3370,7 @@ Partial Public Class incentive_bonus_2in1
 
                                 np += 1
                                 item = ListView1.Items.Add(DR3.GetString("kode_twoinone"))
-                                item.SubItems.Add(Label2.Text)
+                                item.SubItems.Add(DR3.GetString("nama_twoinone"))
                                 item.SubItems.Add("")
                                 item.SubItems.Add("")
                                 item.SubItems.Add("Total Bonus Of Year [6 bulan]")
@@ -3405,7 +3405,7 @@ Partial Public Class incentive_bonus_2in1
 
                                 np += 1
                                 item = ListView1.Items.Add(DR3.GetString("kode_twoinone"))
-                                item.SubItems.Add(Label2.Text)
+                                item.SubItems.Add(DR3.GetString("nama_twoinone"))
                                 item.SubItems.Add("")
                                 item.SubItems.Add("")
                                 item.SubItems.Add("Total Bonus Of Year [6 Month]")
@@ -3548,7 +3548,7 @@ Partial Public Class incentive_bonus_2in1
 
                                 np += 1
                                 item = ListView1.Items.Add(DR3.GetString("kode_twoinone"))
-                                item.SubItems.Add(Label2.Text)
+                                item.SubItems.Add(DR3.GetString("nama_twoinone"))
                                 item.SubItems.Add("")
                                 item.SubItems.Add("")
                                 item.SubItems.Add("Total Bonus Of Year [12 Month]")
@@ -3635,7 +3635,7 @@ Partial Public Class incentive_bonus_2in1
                             If cekWhileValidasi = 6 Then
 
                                 Item2 = ListView2.Items.Add(DR3.GetString("kode_twoinone"))
-                                Item2.SubItems.Add(Label2.Text)
+                                Item2.SubItems.Add(DR3.GetString("nama_twoinone"))
                                 Item2.SubItems.Add("")
                                 Item2.SubItems.Add("")
                                 Item2.SubItems.Add("")
@@ -3668,7 +3668,7 @@ Partial Public Class incentive_bonus_2in1
                         Else
 
                             Item2 = ListView2.Items.Add(DR3.GetString("kode_twoinone"))
-                            Item2.SubItems.Add(Label2.Text)
+                            Item2.SubItems.Add(DR3.GetString("nama_twoinone"))
                             Item2.SubItems.Add("")
                             Item2.SubItems.Add("")
                             Item2.SubItems.Add("")

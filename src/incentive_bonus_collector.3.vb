@@ -1757,9 +1757,10 @@ Partial Public Class incentive_bonus_collector
 
 
                             Loop
-                            ' No scheme row's range matched, so six blanks pad the row after code,
-                            ' name and achievement.
-                            If message_e = False Then
+                            ' No scheme row paid a bonus (no range matched, or the matching row's
+                            ' percentage did not), so six blanks pad the row after code, name and
+                            ' achievement.
+                            If item.SubItems.Count = 3 Then
                                 item.SubItems.Add("")
                                 item.SubItems.Add("")
                                 item.SubItems.Add("")
@@ -2248,7 +2249,7 @@ Partial Public Class incentive_bonus_collector
 
 
                         Loop
-                        If message_e = False Then
+                        If item.SubItems.Count = 3 Then
                             item.SubItems.Add("")
                             item.SubItems.Add("")
                             item.SubItems.Add("")

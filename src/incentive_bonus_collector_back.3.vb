@@ -1637,7 +1637,7 @@ Partial Public Class incentive_bonus_collector_back
 
                                 End Select
                             End While
-                            If lock_pay_2 = False Then
+                            If item.SubItems.Count = 3 Then
                                 item.SubItems.Add("")
                                 item.SubItems.Add("")
                                 item.SubItems.Add("")
@@ -2112,7 +2112,7 @@ Partial Public Class incentive_bonus_collector_back
 
                             End Select
                         End While
-                        If lock_pay_2 = False Then
+                        If item.SubItems.Count = 3 Then
                             item.SubItems.Add("")
                             item.SubItems.Add("")
                             item.SubItems.Add("")

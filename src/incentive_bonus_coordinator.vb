@@ -839,10 +839,10 @@ Public Class incentive_bonus_coordinator
                                         Exit Select
                                 End Select
                             End While
-                            ' detil_3 is set back to False for every scheme row. After a scan that
-                            ' ran to the end without stopping on a range match it is False, and
-                            ' the row is padded with six blanks to reach nine cells.
-                            If detil_3 = False Then
+                            ' When no scheme row paid a bonus (no range matched, or the matching
+                            ' row's percentage test failed), the row still has only code, name
+                            ' and total, and is padded with six blanks to reach nine cells.
+                            If item.SubItems.Count = 3 Then
                                 item.SubItems.Add("")
                                 item.SubItems.Add("")
                                 item.SubItems.Add("")
@@ -1315,7 +1315,7 @@ Public Class incentive_bonus_coordinator
                                     Exit Select
                             End Select
                         End While
-                        If detil_3 = False Then
+                        If item.SubItems.Count = 3 Then
                             item.SubItems.Add("")
                             item.SubItems.Add("")
                             item.SubItems.Add("")

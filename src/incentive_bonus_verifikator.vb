@@ -1683,7 +1683,7 @@ Public Class incentive_bonus_verifikator
                                         End If
                                 End Select
                             End While
-                            If ketemu3 = False Then
+                            If item.SubItems.Count = 3 Then
                                 item.SubItems.Add("")
                                 item.SubItems.Add("")
                                 item.SubItems.Add("")
@@ -2141,7 +2141,7 @@ Public Class incentive_bonus_verifikator
                                     End If
                             End Select
                         End While
-                        If ketemu3 = False Then
+                        If item.SubItems.Count = 3 Then
                             item.SubItems.Add("")
                             item.SubItems.Add("")
                             item.SubItems.Add("")

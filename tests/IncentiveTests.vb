@@ -283,7 +283,7 @@ Public Class IncentiveTests
              "('T21-I', 'CA', '<=', 0, 1000000, 2, 12, 2000, 'kwitansi', 500, 'kwitansi'), ('T21-I', 'CL', '>', 0, 0, 2, 12, 3000, 'kwitansi', 1000, 'kwitansi')")
         Exec("insert into scheme_incentive_collector_lain (incentive_number, operator, kwitansi_value_up, mulai_angsuran, sampai_angsuran, incentive) values ('T21-L', '>=', '500000', 2, 12, 1000)")
         Exec("insert into scheme_bonus_collector (bonus_number, operator_range, mulai_range_achievement, sampai_range_achievement, operator, mulai_achievement, sampai_achievement, bonus) values " &
-             "('T21-B', '>=', 0, 1000000, '>=', 0, 50, 50000), ('T21-B', '<', 0, 1000000, '<', 0, 50, 20000)")
+             "('T21-B', '>=', 0, 1000000, '>=', 0, 50, 50000), ('T21-B', '<', 0, 1000000, '<', 0, 50, 20000), ('T21-B2', '>=', 0, 1000000, '>=', 0, 50, 50000), ('T21-B2', '<=', 0, 1000000, '<=', 90, 100, 77000)")
         Dim f = Proses21(Of ZalneLia.incentive_bonus_collector)(AdminMenu().ButtonItem160, "ComboBox5=T21-I", "ComboBox6=T21-L", "ComboBox7=T21-B", "CheckBox2=1", "CheckBox3=1")
         Assert.Equal({"T21-CL1", "Kolektor Satu", "4.500", "2.000", "50.000", "0", "0", "0", "0", "56.500"}, Ringkas(f, "T21-CL1"))
         Assert.Equal({"T21-CL2", "Kolektor Dua", "2.000", "0", "20.000", "0", "0", "0", "0", "22.000"}, Ringkas(f, "T21-CL2"))
@@ -293,6 +293,9 @@ Public Class IncentiveTests
             Dim total = rows(rows.FindIndex(Function(r) r.Text = x(0) AndAlso r.SubItems(1).Text = "CL") + 1)
             Assert.Equal({"Total All", "", "", x(1), x(2), x(3)}, total.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Skip(3).Select(Function(s) s.Text).ToArray())
         Next
+        ' T21-B2: CL1 (1.100.000, 55%) gets 50.000 as before; CL2's 300.000 is in the second row's
+        ' range but its 30% is not in the 90-100% band: no bonus, and the detail print goes on.
+        BonusDiLuarPita(f, "T21-B2", "T21-CL1|50.000|56.500", "T21-CL2|0|2.000")
     End Sub
 
     ' Verificator, March 2024 (percent of achievement = pay of first installments / 1.000.000).
@@ -308,10 +311,32 @@ Public Class IncentiveTests
         Exec("insert into scheme_incentive_verifikator_sp_verifikasi (incentive_number, sp_verifikasi, operator, mulai_value_sp, sampai_value_sp, incentive) values ('T21-SP', 'SP ACC', '>=', 0, '500000', 5000), ('T21-SP', 'SP REJECT', '', 0, '0', 1000)")
         Exec("insert into scheme_incentive_verifikator_collection (incentive_number, mulai_angsuran, sampai_angsuran, incentive) values ('T21-VC', 2, 12, 2000)")
         Exec("insert into scheme_bonus_verifikator (bonus_number, operator_range, mulai_range_achievement, sampai_range_achievement, operator, mulai_achievement, sampai_achievement, bonus) values " &
-             "('T21-VB', '>=', 0, 1000000, '>=', 0, 100, 100000), ('T21-VB', '<', 0, 1000000, '<', 0, 100, 40000)")
+             "('T21-VB', '>=', 0, 1000000, '>=', 0, 100, 100000), ('T21-VB', '<', 0, 1000000, '<', 0, 100, 40000), ('T21-VB2', '<=', 0, 1000000, '<=', 90, 100, 33000)")
         Dim f = Proses21(Of ZalneLia.incentive_bonus_verifikator)(AdminMenu().ButtonItem161, "ComboBox5=T21-SP", "ComboBox6=T21-VC", "ComboBox7=T21-VB", "CheckBox2=1", "CheckBox3=1")
         Assert.Equal({"T21-VR1", "Vera", "6.000", "2.000", "100.000", "0", "0", "0", "0", "108.000"}, Ringkas(f, "T21-VR1"))
         Assert.Equal({"T21-VR2", "Vino", "5.000", "0", "40.000", "0", "0", "0", "0", "45.000"}, Ringkas(f, "T21-VR2"))
+        ' T21-VB2 (up to 1.000.000, 90-100%): VR1 at 100% gets 33.000; VR2's 800.000 is in the range but
+        ' its 80% is not in the band: no bonus, and Process and the detail print go on.
+        BonusDiLuarPita(f, "T21-VB2", "T21-VR1|33.000|41.000", "T21-VR2|0|5.000")
+    End Sub
+
+    ' Processes again with the bonus scheme given, checks "code|bonus|total" of each summary row, and
+    ' prints Show Detail.
+    Private Shared Sub BonusDiLuarPita(f As Form, skema As String, ParamArray hasil() As String)
+        Isi(f, "ComboBox7=" & skema)
+        Using mb As New MsgBoxCatcher()
+            Klik(f, "Button1")
+            Assert.Empty(mb.Seen)
+        End Using
+        For Each h In hasil
+            Dim x = h.Split("|"c)
+            Assert.Equal({x(1), x(2)}, {Ringkas(f, x(0))(4), Ringkas(f, x(0))(9)})
+        Next
+        ZalneLia.My.Forms.form_cetak.Tag = ""
+        Using c As New Cetak(1)
+            Klik(f, "Button2")
+            Assert.Contains("Report: incentive_bonus_colection_cetak", c.Viewer)
+        End Using
     End Sub
 
     ' Coordinator, March 2024, bonus on fully paid installments after the first (percent = pay /
