@@ -70,6 +70,7 @@ Partial Public Class entry_sales_order_item_lama_vat
         Dim y As Boolean = konek_database()
         If y = True Then
             connect.conn.Open()
+            Try
 
             DateTimePicker1.Value = Now
             DateTimePicker1.Visible = True
@@ -107,6 +108,7 @@ Partial Public Class entry_sales_order_item_lama_vat
             If Split(Me.Tag, "|")(0) = "edit" Then
                 Dim i As Integer = 0
                 Dim tanggal As Date = Nothing
+                Dim canvas_code As String = ""
                 nomor_urut = nomor_urut - 1
                 commandsql = "select *from entry_sales_order where nomor = @nomor limit 1"
                 cmmd = New MySqlCommand(commandsql, connect.conn)
@@ -117,13 +119,12 @@ Partial Public Class entry_sales_order_item_lama_vat
                 While dt_reader.Read
                     id = Split(Me.Tag, "|")(1)
                     TextBox1.Text = dt_reader.GetString("no_order")
-                    ' The stored text goes through two implicit conversions, string to Date and
-                    ' then formatted text back to Date. It must parse as a date under the current
-                    ' culture.
+                    ' The stored text goes through an implicit conversion from string to Date. It
+                    ' must parse as a date under the current culture.
                     tanggal = dt_reader.GetString("deli_date")
-                    DateTimePicker1.Value = Format(tanggal, "dd/MM/yyyy")
+                    DateTimePicker1.Value = tanggal.Date
                     tanggal = dt_reader.GetString("order_date")
-                    DateTimePicker2.Value = Format(tanggal, "dd/MM/yyyy")
+                    DateTimePicker2.Value = tanggal.Date
                     ComboBox1.Text = dt_reader.GetString("customer_code")
                     ComboBox2.Text = dt_reader.GetString("asm_code")
 
@@ -137,9 +138,9 @@ Partial Public Class entry_sales_order_item_lama_vat
                     ComboBox7.Text = dt_reader.GetString("db_code")
                     ComboBox8.Text = dt_reader.GetString("pd_code")
                     ComboBox9.Text = dt_reader.GetString("twoinone_code")
-                    ' ComboBox1 is written twice and ends holding canvas_code. customer_detail and
-                    ' canvas_detail below both read this final value.
-                    ComboBox1.Text = dt_reader.GetString("canvas_code")
+                    ' canvas_code is kept apart for canvas_detail below, so ComboBox1 keeps the
+                    ' customer code for customer_detail.
+                    canvas_code = dt_reader.GetString("canvas_code")
                     TextBox4.Text = dt_reader.GetString("diskon")
                 End While
                 dt_reader.Close()
@@ -158,7 +159,7 @@ Partial Public Class entry_sales_order_item_lama_vat
                 Label22.Text = Split(db_detail2(ComboBox7.Text), "|")(1)
                 Label23.Text = Split(pd_detail2(ComboBox8.Text), "|")(1)
                 Label29.Text = Split(twoinone_detail2(ComboBox9.Text), "|")(1)
-                Label24.Text = Split(canvas_detail(ComboBox1.Text), "|")(1)
+                Label24.Text = Split(canvas_detail(canvas_code), "|")(1)
                 commandsql = "select *from entry_sales_order_item where nomor = @nomor order by no_urut"
                 cmmd = New MySqlCommand(commandsql, connect.conn)
                 cmmd.Parameters.AddWithValue("@nomor", Split(Me.Tag, "|")(1))
@@ -195,7 +196,10 @@ Partial Public Class entry_sales_order_item_lama_vat
                 jumlah_subtotal()
                 button = 2
             End If
-            connect.conn.Close()
+            Finally
+                If dt_reader IsNot Nothing AndAlso Not dt_reader.IsClosed Then dt_reader.Close()
+                connect.conn.Close()
+            End Try
         Else
             MsgBox("Loss Connection", MsgBoxStyle.Information, "Information")
             connect_database.ShowDialog()
@@ -225,6 +229,7 @@ Partial Public Class entry_sales_order_item_lama_vat
                     ' The clicked column is found by comparing SubItem Tags, so each column's Tag
                     ' must be distinct. If two are equal, the first of them wins.
                     If lvhti.SubItem.Tag = itm.SubItems(c1).Tag Then
+                        If c1 <> 0 And (c1 = 1 Or c1 = 4 Or c1 = 5 Or c1 = ListView1.SelectedItems(0).SubItems.Count - 2 Or c1 = ListView1.SelectedItems(0).SubItems.Count - 1) Then Exit Sub
                         selCol = c1
                         If selCol = 0 Then
                             lvItem = ListView1.GetItemAt(e.X, e.Y)
@@ -334,7 +339,7 @@ Partial Public Class entry_sales_order_item_lama_vat
             TextBox42.Focus()
             selCol = 0
         ElseIf e.KeyCode = Keys.Left Then
-            If TextBox42.Bounds.X = 2 Then
+            If TextBox42.Bounds.X = 2 + ListView1.Left Then
                 Exit Sub
             End If
             ' Left mirrors the Right jumps: 2 goes back to 0 over the name, and 6 goes back to 3
@@ -410,12 +415,12 @@ Partial Public Class entry_sales_order_item_lama_vat
             ' Right stops at column SubItems.Count - 3, the last editable column. With the nine
             ' columns filled on load (0 to 8), that is column 6, so the two amount columns after
             ' it are never entered.
-            If TextBox42.Bounds.X = ListView1.SelectedItems(0).SubItems(ListView1.SelectedItems(0).SubItems.Count - 3).Bounds.X Then
+            If TextBox42.Bounds.X = ListView1.Left + ListView1.SelectedItems(0).SubItems(ListView1.SelectedItems(0).SubItems.Count - 3).Bounds.X Then
                 Exit Sub
             End If
             ' On a row with no category Tag and no product name, the editor cannot leave the code
             ' column, so a product code has to be entered first.
-            If TextBox42.Bounds.X = 2 And ListView1.SelectedItems(0).Tag = "" And ListView1.SelectedItems(0).SubItems(1).Text = "" Then
+            If TextBox42.Bounds.X = 2 + ListView1.Left And ListView1.SelectedItems(0).Tag = "" And ListView1.SelectedItems(0).SubItems(1).Text = "" Then
                 Exit Sub
             End If
 
