@@ -223,10 +223,10 @@ Partial Public Class incentive_bonus_demo_booker_backup
 
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
         If jumlah_record - interval > 0 Then
-            ' For the last page the offset is the total rounded down to a multiple of interval.
-            ' For example, 45 records with interval 20 gives 45 - (45 Mod 20) = 40. This branch
+            ' For the last page the offset is the start of the page holding the last record.
+            ' For example, 45 records with interval 20 gives 44 - (44 Mod 20) = 40. This branch
             ' runs only when there is more than one page; otherwise the offset stays 0.
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = (jumlah_record - 1) - ((jumlah_record - 1) Mod interval)
         Else
             limit_awal = 0
         End If
