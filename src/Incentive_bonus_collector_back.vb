@@ -177,7 +177,7 @@ Partial Public Class incentive_bonus_collector_back
         query = "select count(*) from scheme_incentive_collector "
         ' The count guard keeps Items(0) below from throwing on an empty table. With at least one
         ' row, distinct returns at least one value.
-        jumlah = execute_commandsql(query, "count", "")
+        jumlah = Val(execute_commandsql(query, "count", ""))
         If jumlah <> 0 Then
             ' The shared connection is opened only when it is not already open, and it is closed
             ' after reading. Either way, it ends up closed.
@@ -206,7 +206,7 @@ Partial Public Class incentive_bonus_collector_back
         ComboBox6.Items.Clear()
 
         query = "select count(*) from scheme_incentive_collector_lain"
-        jumlah = execute_commandsql(query, "count", "")
+        jumlah = Val(execute_commandsql(query, "count", ""))
         If jumlah <> 0 Then
             If conn.State = ConnectionState.Open Then
             Else
@@ -233,7 +233,7 @@ Partial Public Class incentive_bonus_collector_back
         ComboBox7.Items.Clear()
 
         query = "select count(*) from scheme_bonus_collector "
-        jumlah = execute_commandsql(query, "count", "")
+        jumlah = Val(execute_commandsql(query, "count", ""))
         If jumlah <> 0 Then
             If conn.State = ConnectionState.Open Then
             Else
@@ -263,7 +263,7 @@ Partial Public Class incentive_bonus_collector_back
         ComboBox1.Items.Clear()
 
         query = "select count(*) from operation_collector "
-        jumlah = execute_commandsql(query, "count", "")
+        jumlah = Val(execute_commandsql(query, "count", ""))
         If jumlah <> 0 Then
             If conn.State = ConnectionState.Open Then
             Else
@@ -278,12 +278,15 @@ Partial Public Class incentive_bonus_collector_back
             ' "all" is added before the collectors so it becomes the default selection. Each other
             ' entry reads "kode - nama".
             ComboBox1.Items.Add("all")
-            Do While reader.Read
-                ComboBox1.Items.Add("" & reader.GetString("kode_collector") & " - " & reader.GetString("nama_collector") & "")
-            Loop
-            reader.Close()
-            perintah.Dispose()
-            conn.Close()
+            Try
+                Do While reader.Read
+                    ComboBox1.Items.Add("" & reader.GetString("kode_collector") & " - " & reader.GetString("nama_collector") & "")
+                Loop
+            Finally
+                reader.Close()
+                perintah.Dispose()
+                conn.Close()
+            End Try
             ComboBox1.Text = ComboBox1.Items(0).ToString
         Else
             ComboBox1.Items.Clear()
