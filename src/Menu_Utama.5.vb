@@ -95,6 +95,7 @@ Partial Public Class Menu_Utama
         ' do not change the query.
         str = "select * from master_group where group_name = @group_name "
         conn.Open()
+        Try
         cmd = New MySqlCommand(str, conn)
         cmd.Parameters.AddWithValue("@group_name", Split(Me.Tag, "|")(5))
         dr = cmd.ExecuteReader
@@ -1673,11 +1674,13 @@ Partial Public Class Menu_Utama
             '==============================================================================================
 
         Loop
+        Finally
         ' The reader must be closed before conn is closed. If the query matched no row, this still
         ' runs and all menu items keep their designer state.
         dr.Close()
         cmd.Dispose()
         conn.Close()
+        End Try
 
         ' Collapsing and re-expanding around Refresh makes the ribbon redraw with the new
         ' visibility settings. The ribbon always ends expanded, whatever state it was in before.
