@@ -838,4 +838,11 @@ Partial Public Class Menu_Utama
         form.BringToFront()
         form.Focus()
     End Sub
+
+    Private Sub Panel1_ControlRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.ControlEventArgs) Handles Panel1.ControlRemoved
+        ' A screen taken out of Panel1 is no longer used, so its window handles are released here.
+        If Not e.Control.IsDisposed AndAlso Not e.Control.Disposing Then
+            e.Control.Dispose()
+        End If
+    End Sub
 End Class

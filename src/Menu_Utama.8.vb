@@ -7,9 +7,9 @@ Partial Public Class Menu_Utama
     ''' so a change to the sequence here should be copied to all of them.
     ''' </summary>
     Private Sub ButtonItem108_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonItem108.Click
-        ' This removes the previous screen from the panel without closing it. Its FormClosing and
-        ' FormClosed handlers do not run, so a screen cannot rely on them to save data when the
-        ' user moves to another item.
+        ' This removes the previous screen from the panel, and Panel1_ControlRemoved disposes it
+        ' without closing it. Its FormClosing and FormClosed handlers do not run, so a screen cannot
+        ' rely on them to save data when the user moves to another item.
         Panel1.Controls.Clear()
         ' A new instance is made on every click, even for the item already shown. Anything typed
         ' and not yet saved in the old screen is lost.
