@@ -58,6 +58,11 @@ Partial Public Class Menu_Utama
         x.Focus()
 
     End Sub
+    Private Sub lepas_background()
+        Dim lama As Image = Panel1.BackgroundImage
+        Panel1.BackgroundImage = Nothing
+        If lama IsNot Nothing Then lama.Dispose()
+    End Sub
     Private Sub cek_file_update()
         Dim list_version As String = "|||"
         Dim cmd As MySql.Data.MySqlClient.MySqlCommand
@@ -148,7 +153,7 @@ Partial Public Class Menu_Utama
 
             request = WebRequest.Create(url)
 
-            Dim response = CType(request.GetResponse(), System.Net.HttpWebResponse)
+            Using response As System.Net.HttpWebResponse = CType(request.GetResponse(), System.Net.HttpWebResponse)
             ' Returns True only when the server copy's Last-Modified is later than the local
             ' file's timestamp. Any failure, such as an unreachable server, an error status or no
             ' local file in the current directory, lands in the empty Catch and leaves the result
@@ -158,6 +163,7 @@ Partial Public Class Menu_Utama
             ElseIf FileDateTime("ZalneLia.exe") < response.LastModified Then
                 UrlExists = True
             End If
+            End Using
 
         Catch ex As Exception
         End Try
@@ -298,7 +304,7 @@ Partial Public Class Menu_Utama
             ' again. Opening it while it is already open raises an exception.
             connect.conn.Close()
             If konek_database() = True Then
-                Panel1.BackgroundImage = Nothing
+                lepas_background()
                 Panel1.Refresh()
 
                 connect.conn.Open()
@@ -324,10 +330,14 @@ Partial Public Class Menu_Utama
                 Do While a = True
 
                     ' Image.FromFile keeps its file open while the image is in use, so an earlier
-                    ' ds file cannot be overwritten. The first unused number is taken instead,
-                    ' e.g. ds3.BMP when ds1 and ds2 already exist.
+                    ' ds file still in use cannot be overwritten. A free one is deleted and reused,
+                    ' one in use is skipped, e.g. ds3.BMP when ds1 and ds2 are still open.
                     If System.IO.File.Exists(path_temp + "/ds" + i.ToString + ".BMP") Then
-                        i = i + 1
+                        Try
+                            System.IO.File.Delete(path_temp & "\ds" + i.ToString + ".BMP")
+                        Catch ex As Exception
+                            i = i + 1
+                        End Try
                     Else
                         Dim mstream As New System.IO.FileStream(path_temp & "\ds" + i.ToString + ".BMP", System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.ReadWrite)
                         mstream.Write(MyData, 0, size + 1)
@@ -346,13 +356,13 @@ Partial Public Class Menu_Utama
                 myDataAdapter = Nothing
                 connect.conn.Close()
             Else
-                Panel1.BackgroundImage = Nothing
+                lepas_background()
                 Panel1.Refresh()
                 connect.conn.Close()
             End If
 
         Else
-            Panel1.BackgroundImage = Nothing
+            lepas_background()
             Panel1.Refresh()
             connect.conn.Close()
         End If
