@@ -29,7 +29,7 @@ Partial Public Class report_populasi_product_backup
             limit_awal = limit_akhir - interval
         Else
             limit_akhir = jumlah_record
-            limit_awal = limit_awal + interval
+            If (limit_awal + interval) < jumlah_record Then limit_awal = limit_awal + interval
         End If
         Dim commandsql As String
         commandsql = commandsql_umum & " limit " & limit_awal & "," & interval
@@ -46,7 +46,7 @@ Partial Public Class report_populasi_product_backup
     End Sub
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
         If (jumlah_record - interval) > 0 Then
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = ((jumlah_record - 1) \ interval) * interval
         Else
             limit_awal = 0
         End If
