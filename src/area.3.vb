@@ -50,6 +50,7 @@ Partial Public Class area
         cmd.Parameters.AddWithValue("@kode_provinsi", Convert.ToString(ComboBox1.Tag))
         cmd.Parameters.AddWithValue("@kode_kabupaten", Convert.ToString(ComboBox2.Tag))
         r = cmd.ExecuteReader
+        Try
         number = 0
         ' baca data
         Do While r.Read
@@ -73,8 +74,10 @@ Partial Public Class area
             End If
             number = number + 1
         Loop
-        r.Close()
-        cmd.Dispose()
+        Finally
+            r.Close()
+            cmd.Dispose()
+        End Try
         ' jika list-nya tdk kosong
         If frm.ListView1.Items.Count <> 0 Then
             frm.ListView1.Items(0).Selected = True
@@ -88,6 +91,7 @@ Partial Public Class area
             ComboBox3.Text = Split(frm.value, "|")(5)
             ComboBox3.Tag = Split(frm.value, "|")(4)
         End If
+        frm.Dispose()
     End Sub
 
     ''' <summary>
@@ -134,6 +138,7 @@ Partial Public Class area
         cmd.Parameters.AddWithValue("@kode_kabupaten", Convert.ToString(ComboBox2.Tag))
         cmd.Parameters.AddWithValue("@kode_kecamatan", Convert.ToString(ComboBox3.Tag))
         r = cmd.ExecuteReader
+        Try
         number = 0
         ' baca data
         Do While r.Read
@@ -154,8 +159,10 @@ Partial Public Class area
             End If
             number = number + 1
         Loop
-        r.Close()
-        cmd.Dispose()
+        Finally
+            r.Close()
+            cmd.Dispose()
+        End Try
         ' jika list-nya tdk kosong
         If frm.ListView1.Items.Count <> 0 Then
             frm.ListView1.Items(0).Selected = True
@@ -166,6 +173,7 @@ Partial Public Class area
             ComboBox4.Text = Split(frm.value, "|")(7)
             ComboBox4.Tag = Split(frm.value, "|")(6)
         End If
+        frm.Dispose()
     End Sub
 
     ''' <summary>
@@ -208,6 +216,7 @@ Partial Public Class area
         q = "select *from price_list "
         cmd = New MySqlCommand(q, conn)
         r = cmd.ExecuteReader
+        Try
         number = 0
         ' baca data
         Do While r.Read
@@ -243,8 +252,10 @@ Partial Public Class area
             End If
             number = number + 1
         Loop
-        r.Close()
-        cmd.Dispose()
+        Finally
+            r.Close()
+            cmd.Dispose()
+        End Try
         ' jika list-nya tdk kosong
         If frm.ListView1.Items.Count <> 0 Then
             frm.ListView1.Items(0).Selected = True
@@ -254,6 +265,7 @@ Partial Public Class area
             ' Index 0 is the Price List # column.
             ComboBox5.Text = Split(frm.value, "|")(0)
         End If
+        frm.Dispose()
     End Sub
 
     ''' <summary>
