@@ -62,7 +62,7 @@ Public Class area_definition
         sql = "select count(*) from master_provinsi"
         ' The count comes back as text such as " 3", because Str pads non-negative numbers with a
         ' space, and it is turned back into a number for this test.
-        If execute_commandsql(sql, "count", "") <> 0 Then
+        If Val(execute_commandsql(sql, "count", "")) <> 0 Then
             ' execute_commandsql always closes conn before returning, so it must be reopened here
             ' before reading.
             conn.Open()
@@ -83,7 +83,7 @@ Public Class area_definition
         End If
         ComboBox2.Items.Clear()
         sql = "select count(*) from master_kabupaten where kode_provinsi = '" & MySqlHelper.EscapeString(Split(ComboBox1.Text, " - ")(0)) & "'"
-        If execute_commandsql(sql, "count", "") <> 0 Then
+        If Val(execute_commandsql(sql, "count", "")) <> 0 Then
             conn.Open()
             sql = "select *from master_kabupaten where kode_provinsi = '" & MySqlHelper.EscapeString(Split(ComboBox1.Text, " - ")(0)) & "' order by kode_provinsi,nama_kabupaten asc"
             xcommand = New MySqlCommand(sql, conn)
@@ -160,7 +160,7 @@ Public Class area_definition
         ComboBox2.Text = ""
         ComboBox2.Items.Clear()
         sql = "select count(*) from master_kabupaten where kode_provinsi = '" & MySqlHelper.EscapeString(Split(ComboBox1.Text, " - ")(0)) & "'"
-        If execute_commandsql(sql, "count", "") <> 0 Then
+        If Val(execute_commandsql(sql, "count", "")) <> 0 Then
             conn.Open()
             sql = "select *from master_kabupaten where kode_provinsi = '" & MySqlHelper.EscapeString(Split(ComboBox1.Text, " - ")(0)) & "' order by kode_provinsi,nama_kabupaten asc"
             xcommand = New MySqlCommand(sql, conn)
