@@ -146,12 +146,12 @@ Public Class area_list
 
             item.Tag = dataset.GetString(0)
             ' This overwrites the Tag set just above, so the Tag that stays is the nomor column.
-            ListView1.Items(ab).Tag = dataset.GetString("nomor")
+            item.Tag = dataset.GetString("nomor")
             ' Alternate rows are shaded so they are easy to tell apart.
             If ab Mod 2 = 0 Then
-              ListView1.Items(ab).BackColor = Color.Lavender
+              item.BackColor = Color.Lavender
             Else
-              ListView1.Items(ab).BackColor = Color.White
+              item.BackColor = Color.White
             End If
             ab = ab + 1
           Loop
@@ -249,10 +249,10 @@ Public Class area_list
   End Sub
 
   Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
-    ' Start of the last page. Example: 250 rows minus 250 Mod 100 gives 200. The row count of 250
-    ' returns every remaining row.
+    ' Start of the last page. Example: 249 minus 249 Mod 100 gives 200 for 250 rows, and 300 rows
+    ' also give 200. The row count of 250 returns every remaining row.
     If jumlah_record - interval > 0 Then
-      limit_awal = jumlah_record - (jumlah_record Mod interval)
+      limit_awal = (jumlah_record - 1) - ((jumlah_record - 1) Mod interval)
     Else
       limit_awal = 0
     End If
@@ -305,10 +305,12 @@ Public Class area_list
     Select Case ComboBox1.Text
       Case "Area Code"
         commandsql_umum = "select * from area where area_code like '%" & kata_kunci & "%' order by kode_provinsi asc "
-        commandsql = commandsql_umum
+        commandsql = commandsql_umum & " limit " & limit_awal & "," & interval
         If execute_commandsql(commandsql, "select", "") = "done" Then
 
         End If
+        commandsql_umumqount = "select count(*) from area where area_code like '%" & kata_kunci & "%' "
+        execute_commandsql(commandsql_umumqount, "navigasi", "")
       Case "Provinsi"
 
 
