@@ -376,7 +376,7 @@ Public Class customer_list
         End If
         ' The string result is compared numerically. With no rows the else branch still runs the
         ' select and navigasi so the grid is empty and the pager shows zero.
-        If execute_commandsql(commandsql_umumqount, "count", "") > 0 Then
+        If Val(execute_commandsql(commandsql_umumqount, "count", "")) > 0 Then
             If Me.Tag = "entry_sales_order" Or Me.Tag = "entry_credit_notes" Or Me.Tag = "customer sub" Or Me.Tag = "maintenance_collection" Then
                 If kode_branc = "ADM" Then
                     commandsql_umum = "select * from customer where date(registration_date) = DATE(NOW()) order by registration_date desc,location_code,customer_code,customer_name_mr"
@@ -449,14 +449,14 @@ Public Class customer_list
     End Sub
 
     ''' <summary>
-    ''' Jumps to the last partial page. Example: total 2500 gives limit_awal 2500 - (2500 mod 1000)
+    ''' Jumps to the last page. Example: total 2500 gives limit_awal 2499 - (2499 mod 1000)
     ''' = 2000. The second limit argument is a row count, so "limit 2000,2500" returns the remaining
     ''' 500 rows.
     ''' </summary>
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
         Dim commandstring_query As String
         If jumlah_record - interval > 0 Then
-            limit_awal = ((jumlah_record) - (jumlah_record Mod interval))
+            limit_awal = ((jumlah_record - 1) - ((jumlah_record - 1) Mod interval))
         Else
             limit_awal = 0
         End If
