@@ -136,6 +136,7 @@ Partial Public Class entry_actual_of_sales
         TextBox1.Text = ""
         TextBox2.Text = ""
         TextBox3.Text = ""
+        TextBox4.Text = ""
         ' DateValue drops the time of day, so both pickers start at midnight today.
         DateTimePicker1.Value = DateValue(Now)
         DateTimePicker2.Value = DateValue(Now)
