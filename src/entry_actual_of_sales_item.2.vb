@@ -292,6 +292,7 @@ Partial Public Class entry_actual_of_sales_item
         If f.ListView1.Items.Count <> 0 Then
             f.ListView1.Items(0).Selected = True
         End If
+        conn.Close()
         f.ShowDialog()
         ' An empty value means nothing was chosen, and the row is left unchanged.
         If f.value <> "" Then
@@ -316,6 +317,7 @@ Partial Public Class entry_actual_of_sales_item
             ListView1.SelectedItems(0).SubItems.Item(8).Text = "0"
 
         End If
+        f.Dispose()
     End Function
 
     Public Function product_list_orig() As Boolean
@@ -406,7 +408,7 @@ Partial Public Class entry_actual_of_sales_item
             ' Indexes 12, 9, 10 and 11 give the same
             ' category|installment|install_interval|interval_unit layout that the term lookup
             ' stores.
-            ListView1.SelectedItems(0).Tag = Split(f.value, "|")(12) & "|" & Split(f.value, "|")(9) & "|" & Split(f.value, "|")(10) & "|" & Split(f.value, "|")(11)
+            ListView1.SelectedItems(0).Tag = category_code(Split(f.value, "|")(12)) & "|" & Split(f.value, "|")(9) & "|" & Split(f.value, "|")(10) & "|" & Split(f.value, "|")(11)
             ListView1.SelectedItems(0).Text = Split(f.value, "|")(0)
             ListView1.SelectedItems(0).SubItems.Item(1).Text = Split(f.value, "|")(1)
 
@@ -425,6 +427,22 @@ Partial Public Class entry_actual_of_sales_item
             ListView1.SelectedItems(0).SubItems.Item(8).Text = Split(f.value, "|")(2)
 
         End If
+    End Function
+
+    ' Turns a category name shown in product_list_orig back into its category code.
+    Private Function category_code(ByVal name As String) As String
+        Select Case name
+            Case "Consumen"
+                Return "0"
+            Case "Coordinator"
+                Return "1"
+            Case "Dealer"
+                Return "2"
+            Case "Other"
+                Return "3"
+            Case Else
+                Return name
+        End Select
     End Function
 
 End Class
