@@ -71,6 +71,7 @@ Partial Public Class entry_actual_of_sales_item
 
 
         End If
+        listForm.Dispose()
     End Sub
 
     Private Sub ComboBox7_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ComboBox7.KeyPress
@@ -137,6 +138,7 @@ Partial Public Class entry_actual_of_sales_item
 
 
         End If
+        listForm.Dispose()
     End Sub
 
     Private Sub ComboBox8_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ComboBox8.KeyPress
@@ -201,6 +203,7 @@ Partial Public Class entry_actual_of_sales_item
 
 
         End If
+        listForm.Dispose()
     End Sub
 
 
@@ -269,6 +272,7 @@ Partial Public Class entry_actual_of_sales_item
 
 
         End If
+        listForm.Dispose()
     End Sub
 
     Private Sub ComboBox9_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ComboBox9.KeyPress
@@ -376,6 +380,7 @@ Partial Public Class entry_actual_of_sales_item
             Label18.Text = Split(listForm.value, "|")(3)
 
         End If
+        listForm.Dispose()
     End Sub
 
     Private Sub ComboBox1_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ComboBox1.KeyPress
@@ -391,7 +396,7 @@ Partial Public Class entry_actual_of_sales_item
     Private Sub TextBox1_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
         If e.KeyChar = Chr(13) Then
             DateTimePicker1.Focus()
-        ElseIf e.KeyChar < "'" Then
+        ElseIf e.KeyChar < "'" AndAlso e.KeyChar <> Chr(8) AndAlso e.KeyChar <> " " Then
             Beep()
             e.KeyChar = Chr(0)
         End If
