@@ -155,10 +155,10 @@ Partial Public Class entry_actual_of_sales_item
                     TextBox1.Text = dt_reader.GetString("no_order") '' nomor buku customer ''
 
                     delivery_date = dt_reader.GetString("deli_date")
-                    DateTimePicker1.Value = Format(delivery_date, "dd/MM/yyyy")
+                    DateTimePicker1.Value = delivery_date
 
                     delivery_date = dt_reader.GetString("order_date")
-                    DateTimePicker2.Value = Format(delivery_date, "dd/MM/yyyy")
+                    DateTimePicker2.Value = delivery_date
 
                     ComboBox1.Text = dt_reader.GetString("customer_code")
                     ComboBox2.Text = dt_reader.GetString("asm_code")
@@ -261,6 +261,7 @@ Partial Public Class entry_actual_of_sales_item
                     ' The clicked cell's column is found by matching sub-item Tags on the selected
                     ' row. Only the first match is used.
                     If HTI.SubItem.Tag = lvi.SubItems(coll).Tag Then
+                        If coll = 1 Or coll = 2 Or coll = 4 Or coll = 5 Or coll = ListView1.SelectedItems(0).SubItems.Count - 2 Or coll = ListView1.SelectedItems(0).SubItems.Count - 1 Then Exit Sub
                         selCol = coll
                         If (selCol = 0) Then
 jml:
@@ -373,7 +374,7 @@ jml:
             End If
         ElseIf e.KeyCode = Keys.Left Then
             '' ke kiri ''
-            If Me.TextBox42.Bounds.X = 2 Then
+            If Me.TextBox42.Bounds.X = 2 + ListView1.Left Then
                 Exit Sub
             ElseIf selCol - 1 = 0 Then
                 Rect = Locate(ListView1.SelectedItems(0).Index, selCol - 1)
@@ -393,7 +394,7 @@ jml:
                 Me.TextBox42.Focus()
                 Me.TextBox42.SelectAll()
 
-                selCol = 1
+                selCol = 0
             ElseIf selCol - 1 = 2 Then
                 Rect = Locate(ListView1.SelectedItems(0).Index, selCol - 3)
                 HTI3 = ListView1.HitTest(Rect.X, Rect.Y)
@@ -441,7 +442,7 @@ jml:
             End If
         ElseIf e.KeyCode = Keys.Right Then
             '' ke kanan ''
-            If Me.TextBox42.Bounds.X = ListView1.SelectedItems(0).SubItems(ListView1.SelectedItems(0).SubItems.Count - 3).Bounds.X Then
+            If Me.TextBox42.Bounds.X = ListView1.Left + ListView1.SelectedItems(0).SubItems(ListView1.SelectedItems(0).SubItems.Count - 3).Bounds.X Then
                 Exit Sub
             ElseIf Me.TextBox42.Bounds.X = 2 And ListView1.SelectedItems(0).Tag = "" And ListView1.SelectedItems(0).SubItems(1).Text = "" Then
                 Exit Sub
