@@ -283,7 +283,7 @@ Partial Public Class entry_credit_notes_item
                         TextBox42.Visible = True
                         TextBox42.Focus()
                         TextBox42.SelectAll()
-                        selCol = 0
+                        selCol = 2
                     Loop
                     dr2.Close()
                     command2.Dispose()
@@ -399,6 +399,7 @@ Partial Public Class entry_credit_notes_item
         Loop
         dr2.Close()
         command2.Dispose()
+        connect.conn.Close()
         ' Items(0) exists only when the query returned rows.
         If list_data2.ListView1.Items.Count <> 0 Then
             list_data2.ListView1.Items(0).Selected = True
