@@ -380,7 +380,9 @@ Partial Public Class entry_post_verification_order
             limit_awal = limit_akhir - interval
         Else
             limit_akhir = jumlah_record
-            limit_awal = limit_awal + interval
+            If limit_awal + interval < jumlah_record Then
+                limit_awal = limit_awal + interval
+            End If
         End If
         execute_commandsql(commandsql_umum & " limit " & limit_awal & "," & interval, "select", "")
         execute_commandsql(commandsql_umumqount, "navigasi", "")
