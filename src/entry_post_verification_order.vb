@@ -385,9 +385,9 @@ Partial Public Class entry_post_verification_order
                             next1.Enabled = True
                             last1.Enabled = True
                         Else
-                            ' On the last full page nothing follows, so only backward navigation
-                            ' stays on.
-                            If jumlah_record = limit_akhir Then
+                            ' On the last page, full or partly filled, nothing follows, so only
+                            ' backward navigation stays on.
+                            If jumlah_record <= limit_akhir Then
                                 first1.Enabled = True
                                 previous1.Enabled = True
                                 next1.Enabled = False
