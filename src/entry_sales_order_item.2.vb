@@ -261,6 +261,7 @@ Partial Public Class entry_sales_order_item
         If Not list_data1.ListView1.Items.Count = 0 Then
             list_data1.ListView1.Items(0).Selected = True
         End If
+        conn.Close()
         list_data1.ShowDialog()
         ' An empty value means nothing was picked, and the row is left as it was.
         If Not list_data1.value = "" Then
@@ -283,6 +284,7 @@ Partial Public Class entry_sales_order_item
             ListView1.SelectedItems(0).SubItems(7).Text = "0"
             ListView1.SelectedItems(0).SubItems(8).Text = "0"
         End If
+        list_data1.Dispose()
     End Function
 
     ''' <summary>
