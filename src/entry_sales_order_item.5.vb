@@ -32,6 +32,7 @@ Partial Public Class entry_sales_order_item
         str_canvas = "select *from sales_canvas order by canvas_code"
         masuk_canvas = New MySqlCommand(str_canvas, conn)
         dr_canvas = masuk_canvas.ExecuteReader
+        Try
         hitung_canvas = 0
         Do While dr_canvas.Read
             item = list_canvas.ListView1.Items.Add(dr_canvas.GetString("canvas_code"))
@@ -48,9 +49,11 @@ Partial Public Class entry_sales_order_item
             End If
             hitung_canvas = hitung_canvas + 1
         Loop
+        Finally
         dr_canvas.Close()
         masuk_canvas.Dispose()
         conn.Close()
+        End Try
         If list_canvas.ListView1.Items.Count <> 0 Then
             ' The first row is preselected only when the list has rows.
             list_canvas.ListView1.Items(0).Selected = True
@@ -201,7 +204,7 @@ Partial Public Class entry_sales_order_item
         If execute_commandsql(create_vc, "count", "") <> 0 Then
             Dim get_id_canvas As MySqlCommand
             Dim getir_canvas As String
-            Dim id_canvas As MySqlDataReader
+            Dim id_canvas As MySqlDataReader = Nothing
             ' Unlike the list lookup, this opens the connection only when it is not already open.
             ' It is closed again after the read.
             If conn.State <> ConnectionState.Open Then
@@ -210,13 +213,16 @@ Partial Public Class entry_sales_order_item
             getir_canvas = "select *from sales_canvas order by canvas_code asc"
             get_id_canvas = New MySqlCommand(getir_canvas, conn)
             ComboBox1.Items.Clear()
+            Try
             id_canvas = get_id_canvas.ExecuteReader
             Do While id_canvas.Read
                 ComboBox1.Items.Add(id_canvas.GetString("canvas_code"))
             Loop
-            id_canvas.Close()
+            Finally
+            If id_canvas IsNot Nothing Then id_canvas.Close()
             get_id_canvas.Dispose()
             conn.Close()
+            End Try
         Else
             ComboBox1.Items.Clear()
         End If
