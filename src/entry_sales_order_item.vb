@@ -125,6 +125,7 @@ Partial Public Class entry_sales_order_item
         Label27.Text = kode_branc
         If konek_database() = True Then
             connect.conn.Open()
+            Try
 
             DateTimePicker1.Value = Now
             DateTimePicker1.Visible = True
@@ -170,11 +171,11 @@ Partial Public Class entry_sales_order_item
                     id = Split(Me.Tag, "|")(1)
                     TextBox1.Text = dt_reader.GetString("no_order")
                     tgl_skrg = dt_reader.GetString("deli_date")
-                    ' The stored date passes through a dd/MM/yyyy string before reaching the
-                    ' picker, so it is parsed back using the current culture's date order.
-                    DateTimePicker1.Value = Format(tgl_skrg, "dd/MM/yyyy")
+                    ' The stored date is given to the picker as a Date, with no intermediate
+                    ' dd/MM/yyyy string to be parsed back.
+                    DateTimePicker1.Value = tgl_skrg
                     tgl_skrg = dt_reader.GetString("order_date")
-                    DateTimePicker2.Value = Format(tgl_skrg, "dd/MM/yyyy")
+                    DateTimePicker2.Value = tgl_skrg
                     TextBox2.Text = dt_reader.GetString("customer_code")
                     ComboBox2.Text = dt_reader.GetString("asm_code")
                     ComboBox6.Text = dt_reader.GetString("tm_code")
@@ -201,7 +202,6 @@ Partial Public Class entry_sales_order_item
                 Label14.Text = Split(tm_detail2(ComboBox6.Text), "|")(1)
                 Label22.Text = Split(db_detail2(ComboBox7.Text), "|")(1)
                 Label23.Text = Split(pd_detail2(ComboBox8.Text), "|")(1)
-                Label23.Text = Split(canvas_detail(ComboBox1.Text), "|")(1)
                 Label29.Text = Split(twoinone_detail2(ComboBox9.Text), "|")(1)
                 Label24.Text = Split(canvas_detail(ComboBox1.Text), "|")(1)
                 'Menampilkan data pada tabel entry_sales_order_item
@@ -242,8 +242,11 @@ Partial Public Class entry_sales_order_item
                 '-------------------------------------------------------------------
                 button = 2 '2 untuk edit
             End If
+            Finally
+            If dt_reader IsNot Nothing AndAlso Not dt_reader.IsClosed Then dt_reader.Close()
             ' The connection is closed here whether or not an order was loaded for editing.
             connect.conn.Close()
+            End Try
         Else
             MsgBox("Loss Connection", vbInformation, "Information")
             connect_database.ShowDialog()
@@ -275,6 +278,7 @@ Partial Public Class entry_sales_order_item
                     ' The clicked column is found by matching SubItem.Tag values, so each subitem
                     ' in a row needs its own distinct Tag for selCol to come out right.
                     If lvSubHitTest.SubItem.Tag = itm.SubItems(i).Tag Then
+                        If i = 1 Or i = 2 Or i = 4 Or i = 5 Or i = ListView1.SelectedItems(0).SubItems.Count - 2 Or i = ListView1.SelectedItems(0).SubItems.Count - 1 Then Exit Sub
                         selCol = i
                         If selCol = 0 Then  'kolom no product
 TB1:
@@ -379,7 +383,7 @@ TB1:
             Me.TextBox42.Focus()
             selCol = 0
         ElseIf e.KeyCode = Keys.Left Then
-            If Me.TextBox42.Bounds.X = 2 Then Exit Sub
+            If Me.TextBox42.Bounds.X = Me.ListView1.Left + 2 Then Exit Sub
             If selCol - 1 = 0 Then
                 Dim lRect As Rectangle
                 lRect = Locate(Me.ListView1.SelectedItems(0).Index, selCol - 1)
@@ -397,7 +401,7 @@ TB1:
                 Me.TextBox42.BringToFront()
                 Me.TextBox42.Focus()
                 Me.TextBox42.SelectAll()
-                selCol = 1
+                selCol = 0
             ElseIf selCol - 1 = 2 Then
                 Dim lRect As Rectangle
                 lRect = Locate(Me.ListView1.SelectedItems(0).Index, selCol - 3)
@@ -447,10 +451,10 @@ TB1:
         ElseIf e.KeyCode = Keys.Right Then
             ' Right stops once the editor's X equals that of column Count-3; with the nine columns
             ' filled in Load, that is column 6.
-            If Me.TextBox42.Bounds.X = ListView1.SelectedItems(0).SubItems(ListView1.SelectedItems(0).SubItems.Count - 3).Bounds.X Then Exit Sub
+            If Me.TextBox42.Bounds.X = ListView1.Left + ListView1.SelectedItems(0).SubItems(ListView1.SelectedItems(0).SubItems.Count - 3).Bounds.X Then Exit Sub
             ' On an empty row, Right is ignored from the product code column, so a product must be
             ' entered before other cells are reached.
-            If Me.TextBox42.Bounds.X = 2 And ListView1.SelectedItems(0).Tag = "" And ListView1.SelectedItems(0).SubItems(1).Text = "" Then Exit Sub
+            If Me.TextBox42.Bounds.X = ListView1.Left + 2 And ListView1.SelectedItems(0).Tag = "" And ListView1.SelectedItems(0).SubItems(1).Text = "" Then Exit Sub
             ' From column 0, Right jumps straight to column 3 (quantity), passing the read-only
             ' name and VAT columns 1 and 2.
             If selCol = 0 Then
