@@ -294,6 +294,7 @@ Partial Public Class entry_sales_order_item_lama_vat
         If list_data1.ListView1.Items.Count <> 0 Then
             list_data1.ListView1.Items(0).Selected = True
         End If
+        connect.conn.Close()
 
         list_data1.ShowDialog()
 
@@ -320,6 +321,7 @@ Partial Public Class entry_sales_order_item_lama_vat
             ListView1.SelectedItems(0).SubItems(7).Text = "0"
             ListView1.SelectedItems(0).SubItems(8).Text = "0"
         End If
+        list_data1.Dispose()
     End Function
 
 
