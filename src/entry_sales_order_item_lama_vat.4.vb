@@ -49,7 +49,8 @@ generate_nomor:
                             If conn.State <> ConnectionState.Open Then
                                 conn.Open()
                             End If
-                            Dim sqlCmd1 As New MySqlCommand("INSERT INTO entry_sales_order_item (nomor,no_urut,product_code,product_name,vat,quantity,unit,taxable,code_term,unit_price,total,category) VALUES (@nomor,@no_urut,@product_code,@product_name,@vat,@quantity,@unit,@taxable,@code_term,@unit_price,@total,@category)", conn)
+                            Try
+                            Using sqlCmd1 As New MySqlCommand("INSERT INTO entry_sales_order_item (nomor,no_urut,product_code,product_name,vat,quantity,unit,taxable,code_term,unit_price,total,category) VALUES (@nomor,@no_urut,@product_code,@product_name,@vat,@quantity,@unit,@taxable,@code_term,@unit_price,@total,@category)", conn)
                             ' This must build the same key as the header insert above, or the
                             ' items end up under a nomor with no header.
                             sqlCmd1.Parameters.Add("@nomor", MySqlDbType.VarChar, 50).Value = Str(nomor) & Microsoft.VisualBasic.Day(Now) & Month(Now) & Year(Now) & TextBox1.Text
@@ -67,7 +68,10 @@ generate_nomor:
                             sqlCmd1.Parameters.Add("@total", MySqlDbType.Decimal, 10).Value = Replace(ListView1.Items(i).SubItems(8).Text, ".", "")
                             sqlCmd1.Parameters.Add("@category", MySqlDbType.VarChar, 30).Value = ListView1.Items(i).Tag
                             sqlCmd1.ExecuteNonQuery()
+                            End Using
+                            Finally
                             conn.Close()
+                            End Try
                         End If
                     Next
                     logging("add data entry sales order [" & TextBox1.Text & "," & ComboBox1.Text & "]")
@@ -105,7 +109,8 @@ generate_nomor:
                         If conn.State <> ConnectionState.Open Then
                             conn.Open()
                         End If
-                        Dim sqlCmd1 As New MySqlCommand("INSERT INTO entry_sales_order_item (nomor,no_urut,product_code,product_name,vat,quantity,unit,taxable,code_term,unit_price,total,category) VALUES (@nomor,@no_urut,@product_code,@product_name,@vat,@quantity,@unit,@taxable,@code_term,@unit_price,@total,@category)", conn)
+                        Try
+                        Using sqlCmd1 As New MySqlCommand("INSERT INTO entry_sales_order_item (nomor,no_urut,product_code,product_name,vat,quantity,unit,taxable,code_term,unit_price,total,category) VALUES (@nomor,@no_urut,@product_code,@product_name,@vat,@quantity,@unit,@taxable,@code_term,@unit_price,@total,@category)", conn)
                         sqlCmd1.Parameters.Add("@nomor", MySqlDbType.VarChar, 50).Value = Split(Tag, "|")(1)
                         sqlCmd1.Parameters.Add("@no_urut", MySqlDbType.Int16, 11).Value = i + 1
                         sqlCmd1.Parameters.Add("@product_code", MySqlDbType.VarChar, 30).Value = ListView1.Items(i).Text
@@ -119,12 +124,15 @@ generate_nomor:
                         sqlCmd1.Parameters.Add("@total", MySqlDbType.Decimal, 10).Value = Replace(ListView1.Items(i).SubItems(8).Text, ".", "")
                         sqlCmd1.Parameters.Add("@category", MySqlDbType.VarChar, 30).Value = ListView1.Items(i).Tag
                         sqlCmd1.ExecuteNonQuery()
+                        End Using
+                        Finally
                         conn.Close()
+                        End Try
                     End If
                 Next
                 ' After an edit, the next save inserts a new order.
                 Me.button = 1
-                logging("edit data entry sales order [" & TextBox1.Text & "," & ComboBox1.Text & "] and Old data [" & ListView1.SelectedItems(0).Text & "]")
+                logging("edit data entry sales order [" & TextBox1.Text & "," & ComboBox1.Text & "] and Old data [" & If(ListView1.SelectedItems.Count > 0, ListView1.SelectedItems(0).Text, "") & "]")
                 If Split(Menu_Utama.ButtonItem13.Tag, "|")(0) = "0" Then
                     Me.Close()
                 End If
