@@ -110,6 +110,7 @@ Public Class export_data
                     waitscreen.ShowWaitScreen("Please Wait ")
                     ' Opened only after konek_database has succeeded. Every statement below runs
                     ' on this one connection in order.
+                    Try
                     conn.Open()
 
                     ' Each staging table is truncated before it is filled, so a second export
@@ -664,7 +665,12 @@ Public Class export_data
 
                     ' The connection is closed before the dump, which opens its own session with
                     ' the stored credentials.
-                    conn.Close()
+                    Catch
+                        waitscreen.CloseWaitScreen()
+                        Throw
+                    Finally
+                        conn.Close()
+                    End Try
 
                     Dim StartInfo As New ProcessStartInfo
                     ' mysqldump.exe is expected in the application folder. The name is appended
@@ -677,19 +683,26 @@ Public Class export_data
                     ' C:\Data\ExportDataBaseJKT.sql.
                     StartInfo.Arguments = "--user=" & username_lokal & " --password=" & password_lokal & " --host=" & server_lokal & " --port=" & port_lokal & " --databases direct_selling --tables billing_tampung billing_detail_tampung billing_pra_tampung customer_tampung customer_sub_tampung entry_actual_of_sales_tampung entry_actual_of_sales_item_tampung entry_collection_tampung entry_collection_item_tampung entry_credit_notes_tampung entry_credit_notes_item_tampung entry_credit_notes_detail_tampung entry_deliveryman_assignment_tampung entry_lembar_hasil_inkaso_tampung entry_lembar_hasil_inkaso_item_tampung entry_post_verification_order_tampung entry_sales_order_tampung entry_sales_order_item_tampung entry_verificator_assignment_tampung entry_inventory_transactions_tampung entry_inventory_transactions_item_tampung nomor_bank_tampung master_cabang_tampung piutang_tampung sales_asm_tampung sales_canvas_tampung sales_db_tampung sales_pd_tampung sales_tm_tampung sales_twoinone_tampung operation_collector_tampung operation_coordinator_tampung operation_spv_tampung operation_verificator_tampung deliveryman_tampung helper_tampung warehouse_tampung truck_tampung inventory_product_tampung collection_target_key_tampung outstanding_collection_lock_tampung outstanding_collection_detail_lock_tampung -r """ & FolderBrowserDialog1.SelectedPath & "/ExportDataBase" & Label3.Text & ".sql"""
                     StartInfo.WindowStyle = ProcessWindowStyle.Normal
-                    Process.Start(StartInfo)
+                    Dim dump As Process = Process.Start(StartInfo)
 
                     ' Process.Start returns at once, so the end of the dump is found by polling
                     ' the process list every 5 seconds. The loop ends only when no process whose
                     ' name starts with "mysqldump" is left, including ones not started by this
-                    ' form. The dump's exit code is never read, so the success message below
-                    ' follows any finished dump.
+                    ' form. The dump's exit code is read after the loop, and a non-zero code is
+                    ' reported as a failed export.
                     Do While Not IsProcessRunning("mysqldump") = False
                         Threading.Thread.Sleep(5000)
                     Loop
 
+                    dump.WaitForExit()
                     waitscreen.CloseWaitScreen()
                     waitscreen = Nothing
+
+                    If dump.ExitCode <> 0 Then
+                        MsgBox("Export Database Failed", MsgBoxStyle.Information, "Konfirmasi Data")
+                        logging("Export Database [Failed]")
+                        Exit Sub
+                    End If
 
                     MsgBox("Export Database Success", MsgBoxStyle.Information, "Konfirmasi Data")
                     logging("Export database [Success]")
