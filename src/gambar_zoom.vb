@@ -2,13 +2,14 @@ Imports System.IO
 
 Public Class gambar_zoom
     Private path_temp As String
+    Private ukuran_awal As Size
     Private Sub gambar_zoom_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
         On Error Resume Next
-        Directory.Delete(path_temp & "\tataitem_foto.BMP", True)
+        File.Delete(path_temp & "\tataitem_foto.BMP")
     End Sub
     Private Sub gambar_zoom_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         On Error Resume Next
-        Directory.Delete(path_temp & "\tataitem_foto.BMP", True)
+        File.Delete(path_temp & "\tataitem_foto.BMP")
     End Sub
 
     ''' <summary>
@@ -17,6 +18,7 @@ Public Class gambar_zoom
     ''' </summary>
     Private Sub gambar_zoom_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         path_temp = System.IO.Path.GetTempPath
+        ukuran_awal = PictureBox1.Size
         PictureBox1.SizeMode = PictureBoxSizeMode.StretchImage
     End Sub
 
@@ -33,6 +35,7 @@ Public Class gambar_zoom
     Private Sub ButtonX1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles stretch.Click
         PictureBox1.Refresh()
         PictureBox1.SizeMode = PictureBoxSizeMode.StretchImage
+        PictureBox1.Size = ukuran_awal
         stretch.Visible = False
         normal.Visible = True
     End Sub
@@ -44,6 +47,7 @@ Public Class gambar_zoom
         If kondisi = True Then
             PictureBox1.Refresh()
             PictureBox1.SizeMode = PictureBoxSizeMode.StretchImage
+            PictureBox1.Size = ukuran_awal
             stretch.Visible = False
             normal.Visible = True
         ElseIf kondisi = False Then
