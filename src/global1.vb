@@ -1905,6 +1905,8 @@ Module global1
                 ' most once.
                 format_nomor_inv = format_nomor_urut2(reader.GetString("nomor") + 1)
             Loop
+            reader.Close()
+            cmd.Dispose()
         End If
         conn2.Close()
         cek_invoice = format_nomor_inv
@@ -2135,11 +2137,16 @@ Module global1
 
         If Not conn2.State = ConnectionState.Open Then conn2.Open()
 
-        ' Only the action text has its apostrophes doubled, so a quote inside it stays within the
-        ' string literal. The time is this machine's local clock, formatted by toSQLDate. The IP
+        ' Every value is passed as a parameter, so quotes inside the action text are stored as
+        ' written. The time is this machine's local clock, formatted by toSQLDate. The IP
         ' field may hold several addresses, because GetIPv4Address joins all of them.
-        sql = "insert into log_admin (tanggal,admin_id,action,note,IP_mac) values ('" & toSQLDate(Now) & "','" & Split(Menu_Utama.Tag, "|")(0) & "','" & Replace(action1, "'", "''") & "','Remote from : " & Net.Dns.GetHostName() & "','" & GetIPv4Address() & "')"
+        sql = "insert into log_admin (tanggal,admin_id,action,note,IP_mac) values (@tanggal,@admin_id,@action,@note,@ip)"
         cmd = New MySqlCommand(sql, conn2)
+        cmd.Parameters.AddWithValue("@tanggal", toSQLDate(Now))
+        cmd.Parameters.AddWithValue("@admin_id", Split(Menu_Utama.Tag, "|")(0))
+        cmd.Parameters.AddWithValue("@action", action1)
+        cmd.Parameters.AddWithValue("@note", "Remote from : " & Net.Dns.GetHostName())
+        cmd.Parameters.AddWithValue("@ip", GetIPv4Address())
         ' ExecuteReader runs the insert. The reader is closed at once because an insert returns no
         ' rows, and it must be closed before conn2 is.
         reader = cmd.ExecuteReader()
