@@ -84,16 +84,24 @@ Public Class import_data_deposit
                 If konek_database() = True Then
                     Dim tunggu As New Class_splash
                     tunggu.ShowWaitScreen("Please Wait ")
-                    Dim importInfo As New System.Diagnostics.ProcessStartInfo("C:\vansql\mysql\bin\mysql.exe", "--user=root --password=YOUR_DB_PASSWORD " & QuoteArgument("--host=" & server_lokal) & " " & QuoteArgument("--port=" & port_lokal) & " direct_selling")
+                    Dim importProcess As System.Diagnostics.Process = Nothing
+                    Try
+                    Dim importInfo As New System.Diagnostics.ProcessStartInfo("C:\vansql\mysql\bin\mysql.exe", QuoteArgument("--user=" & username_lokal) & " " & QuoteArgument("--host=" & server_lokal) & " " & QuoteArgument("--port=" & port_lokal) & " direct_selling")
                     importInfo.UseShellExecute = False
                     importInfo.RedirectStandardInput = True
-                    Dim importProcess As System.Diagnostics.Process = System.Diagnostics.Process.Start(importInfo)
-                    Using dumpStream As FileStream = File.OpenRead(OpenFileDialog1.FileName)
+                    importInfo.EnvironmentVariables("MYSQL_PWD") = password_lokal
+                    importProcess = System.Diagnostics.Process.Start(importInfo)
+                    Using dumpStream As FileStream = File.OpenRead(myFile.FullName)
                         dumpStream.CopyTo(importProcess.StandardInput.BaseStream)
                     End Using
                     importProcess.StandardInput.Close()
+                    importProcess.WaitForExit()
+                    If importProcess.ExitCode <> 0 Then
+                        logging("import database [Failed]")
+                        MsgBox("import Failed, Please check the file again", MsgBoxStyle.Information, "Konfirmasi Data")
+                        Exit Sub
+                    End If
                     logging("import database [Success]")
-                    System.Threading.Thread.Sleep(50000)
                     If conn.State = ConnectionState.Open Then
                     Else
                         conn.Open()
@@ -222,6 +230,14 @@ Public Class import_data_deposit
                     MsgBox("Import Database Deposit Success", MsgBoxStyle.Information, "Konfirmasi Data")
                     logging("Import database Deposit [Success]")
                     Me.Dispose()
+                    Finally
+                        If reader_setoran_bank_checking IsNot Nothing AndAlso Not reader_setoran_bank_checking.IsClosed Then reader_setoran_bank_checking.Close()
+                        If reader_tampung_setoran_bank_checking IsNot Nothing AndAlso Not reader_tampung_setoran_bank_checking.IsClosed Then reader_tampung_setoran_bank_checking.Close()
+                        conn2.Close()
+                        conn.Close()
+                        If importProcess IsNot Nothing Then importProcess.Dispose()
+                        If tunggu IsNot Nothing Then tunggu.CloseWaitScreen()
+                    End Try
                 Else
                     MsgBox("import Failed, Please check the connection to server", MsgBoxStyle.Information, "Konfirmasi Data")
                     logging("import database deposit [Failed]")
