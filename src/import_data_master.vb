@@ -143,7 +143,10 @@ Public Class import_data_master
                     Dim splashScreen As Class_splash
                     splashScreen = New Class_splash
                     splashScreen.ShowWaitScreen("Please Wait ")
-                    Dim psi As New ProcessStartInfo("C:\vansql\mysql\bin\mysql.exe", "--user=root --password=YOUR_DB_PASSWORD --host=" & KutipArgumen(server_lokal) & " --port=" & KutipArgumen(port_lokal) & " direct_selling")
+                    Try
+                    Dim gagal As Boolean = False
+                    Dim psi As New ProcessStartInfo("C:\vansql\mysql\bin\mysql.exe", "--user=" & KutipArgumen(username_lokal) & " --host=" & KutipArgumen(server_lokal) & " --port=" & KutipArgumen(port_lokal) & " direct_selling")
+                    psi.EnvironmentVariables("MYSQL_PWD") = password_lokal
                     psi.UseShellExecute = False
                     psi.RedirectStandardInput = True
                     Using proses As Process = Process.Start(psi)
@@ -155,9 +158,18 @@ Public Class import_data_master
                             ' keeps waiting for input and WaitForExit never returns.
                             proses.StandardInput.Close()
                         Catch ex As System.IO.IOException
+                            gagal = True
                         End Try
                         proses.WaitForExit()
+                        If proses.ExitCode <> 0 Then
+                            gagal = True
+                        End If
                     End Using
+                    If gagal Then
+                        MsgBox("Import Database Master Failed", MsgBoxStyle.Information, "Konfirmasi Data")
+                        logging("import database [Failed]")
+                        Exit Sub
+                    End If
                     logging("import database [Success]")
                     ' This blocks the UI thread for 50 seconds while the wait screen is shown.
                     Threading.Thread.Sleep(50000)
@@ -340,6 +352,18 @@ Public Class import_data_master
                     ' The form closes only after every table has been refreshed. The error paths
                     ' leave it open.
                     Me.Dispose()
+                    Finally
+                        If splashScreen IsNot Nothing Then
+                            splashScreen.CloseWaitScreen()
+                            splashScreen = Nothing
+                        End If
+                        If conn.State <> ConnectionState.Closed Then
+                            conn.Close()
+                        End If
+                        If conn2.State <> ConnectionState.Closed Then
+                            conn2.Close()
+                        End If
+                    End Try
                 Else
                     MsgBox("import Failed, Please check the connection to server", MsgBoxStyle.Information, "Konfirmasi Data")
                     logging("import database master [Failed]")
