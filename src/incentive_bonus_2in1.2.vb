@@ -30,7 +30,7 @@ Partial Public Class incentive_bonus_2in1
         ' Counting first means the distinct list is read only when the table has rows. Only in
         ' that case can Items(0) be taken as the default. An empty table leaves the combo empty
         ' with no default text.
-        If execute_commandsql(sqlstring, "count", "") <> 0 Then
+        If Val(execute_commandsql(sqlstring, "count", "")) <> 0 Then
             ' execute_commandsql closed the connection just before this point, so it has to be
             ' opened again for the reader.
             If connect.conn.State = ConnectionState.Open Then
@@ -54,7 +54,7 @@ Partial Public Class incentive_bonus_2in1
         End If
         ComboBox6.Items.Clear()
         sqlstring = "select count(*) from scheme_incentive_lain_2in1"
-        If execute_commandsql(sqlstring, "count", "") <> 0 Then
+        If Val(execute_commandsql(sqlstring, "count", "")) <> 0 Then
             If connect.conn.State = ConnectionState.Open Then
             Else
                 connect.conn.Open()
@@ -76,7 +76,7 @@ Partial Public Class incentive_bonus_2in1
         End If
         ComboBox7.Items.Clear()
         sqlstring = "select count(*) from scheme_bonus_2in1 "
-        If execute_commandsql(sqlstring, "count", "") <> 0 Then
+        If Val(execute_commandsql(sqlstring, "count", "")) <> 0 Then
             If connect.conn.State = ConnectionState.Open Then
             Else
                 connect.conn.Open()
@@ -98,7 +98,7 @@ Partial Public Class incentive_bonus_2in1
         End If
         ComboBox9.Items.Clear()
         sqlstring = "select count(*) from scheme_bonus_semester_2in1 "
-        If execute_commandsql(sqlstring, "count", "") <> 0 Then
+        If Val(execute_commandsql(sqlstring, "count", "")) <> 0 Then
             If connect.conn.State = ConnectionState.Open Then
             Else
                 connect.conn.Open()
@@ -120,7 +120,7 @@ Partial Public Class incentive_bonus_2in1
         End If
         ComboBox10.Items.Clear()
         sqlstring = "select count(*) from scheme_bonus_year_2in1 "
-        If execute_commandsql(sqlstring, "count", "") <> 0 Then
+        If Val(execute_commandsql(sqlstring, "count", "")) <> 0 Then
             If connect.conn.State = ConnectionState.Open Then
             Else
                 connect.conn.Open()
@@ -145,7 +145,7 @@ Partial Public Class incentive_bonus_2in1
         Dim combo_twoinone As Byte = 1
         ComboBox1.Items.Clear()
         sqlstring = "select count(*) from sales_twoinone "
-        If execute_commandsql(sqlstring, "count", "") <> 0 Then
+        If Val(execute_commandsql(sqlstring, "count", "")) <> 0 Then
             If connect.conn.State = ConnectionState.Open Then
             Else
                 connect.conn.Open()
@@ -282,8 +282,8 @@ Partial Public Class incentive_bonus_2in1
                         Else
                             first1.Enabled = True
                             previous1.Enabled = True
-                            next1.Enabled = True
-                            last1.Enabled = True
+                            next1.Enabled = False
+                            last1.Enabled = False
                         End If
                     ElseIf jumlah_record > limit_akhir Then
                         ToolStripLabel1.Text = CStr(limit_awal + 1) & " - " & CStr(limit_akhir) & " dari " & CStr(jumlah_record)
