@@ -163,7 +163,9 @@ Partial Public Class incentive_bonus_2in1
 
         Else
             limit_akhir = jumlah_record
-            limit_awal = limit_awal + interval
+            If limit_awal + interval < jumlah_record Then
+                limit_awal = limit_awal + interval
+            End If
         End If
 
         Dim commandsql As String = commandsql_umum & " limit " & limit_awal & "," & interval
@@ -186,9 +188,9 @@ Partial Public Class incentive_bonus_2in1
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
         If jumlah_record - interval > 0 Then
             ' This jumps to the start of the final partial page. For example, 47 records with
-            ' interval 10 gives offset 47 - 7 = 40. limit_akhir (47) is passed as the row count,
-            ' and MySQL returns only the 7 rows that remain.
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            ' interval 10 gives offset 47 - 6 - 1 = 40 (50 records give 40 too). limit_akhir (47)
+            ' is passed as the row count, and MySQL returns only the 7 rows that remain.
+            limit_awal = jumlah_record - ((jumlah_record - 1) Mod interval) - 1
         Else
             limit_awal = 0
         End If
