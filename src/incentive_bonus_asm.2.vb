@@ -86,7 +86,7 @@ Partial Public Class incentive_bonus_asm
                             previous1.Enabled = False
                             next1.Enabled = True
                             last1.Enabled = True
-                        ElseIf jumlah_record = limit_akhir Then
+                        ElseIf jumlah_record <= limit_akhir Then
                             first1.Enabled = True
                             previous1.Enabled = True
                             next1.Enabled = False
