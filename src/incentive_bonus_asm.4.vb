@@ -212,9 +212,9 @@ Partial Public Class incentive_bonus_asm
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
 
         ' interval must be nonzero here, since Mod by zero throws. With 47 records and interval 10
-        ' the offset becomes 47 - 7 = 40, the start of the last partial page.
+        ' the offset becomes 47 - 6 - 1 = 40, the start of the last partial page.
         If (jumlah_record - interval) > 0 Then
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = jumlah_record - ((jumlah_record - 1) Mod interval) - 1
 
         Else
             limit_awal = 0
