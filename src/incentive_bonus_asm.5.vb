@@ -944,10 +944,14 @@ lompat10:
                     sql2 = "select * from scheme_bonus_tm where bonus_number = @bonus_number and acuan_nilai_tertinggi = '1' and sampai_achievement <= @achievement"
                     c2 = New MySqlCommand(sql2, conn2)
                     c2.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                    ' Achievement is divided by target directly here. A zero target gives
-                    ' Infinity, or NaN when net sales are also zero, and NaN passes none of the
-                    ' tier comparisons.
-                    c2.Parameters.AddWithValue("@achievement", total_cn / target * 100)
+                    ' Achievement is net sales as a percentage of target. A zero target would
+                    ' give Infinity, or NaN when net sales are also zero, so for this query net
+                    ' sales * 100 is passed instead.
+                    If target = 0 Then
+                        c2.Parameters.AddWithValue("@achievement", total_cn * 100)
+                    Else
+                        c2.Parameters.AddWithValue("@achievement", total_cn / target * 100)
+                    End If
                     reader2 = c2.ExecuteReader
 
                     If reader2.Read Then
@@ -963,7 +967,7 @@ lompat10:
                         Else
                             item.SubItems.Add(format_currency(reader2.GetString("bonus")))
                             item.SubItems.Add(format_currency(reader2.GetString("bonus_prestasi")))
-                            item.SubItems.Add("")
+                            item.SubItems.Add(format_currency(reader2.GetString("bonus_extra")))
                             item.SubItems.Add("")
                             item.SubItems.Add("")
                             item.SubItems.Add("")
