@@ -218,6 +218,7 @@ Partial Public Class incentive_bonus_asm
                 ComboBox1.Items.Add(reader.GetString("asm_code"))
                 If no = 1 Then
                     Label2.Text = reader.GetString("asm_name")
+                    no += 1
                 End If
             Loop
             reader.Close()
