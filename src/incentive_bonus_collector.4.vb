@@ -190,10 +190,10 @@ Partial Public Class incentive_bonus_collector
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
         Dim commandsql As String
 
-        ' The last page starts at the largest multiple of interval within the total, e.g. 47
+        ' The last page starts at the largest multiple of interval below the total, e.g. 47
         ' records with interval 10 give offset 40 and a last page of 7 rows.
         If (jumlah_record - interval) > 0 Then
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = ((jumlah_record - 1) \ interval) * interval
         Else
             limit_awal = 0
         End If
