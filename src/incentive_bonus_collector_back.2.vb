@@ -98,7 +98,7 @@ Partial Public Class incentive_bonus_collector_back
                                     next1.Enabled = True
                                     last1.Enabled = True
                                 Else
-                                    If jumlah_record = limit_akhir Then
+                                    If jumlah_record <= limit_akhir Then
                                         first1.Enabled = True
                                         previous1.Enabled = True
                                         next1.Enabled = False
