@@ -149,7 +149,9 @@ Partial Public Class incentive_bonus_collector_back
             limit_awal = limit_akhir - interval
         Else
             limit_akhir = jumlah_record
-            limit_awal = limit_awal + interval
+            If limit_awal + interval < jumlah_record Then
+                limit_awal = limit_awal + interval
+            End If
         End If
         Dim awal As String = commandsql_umum & " limit " & limit_awal & "," & interval
         execute_commandsql(awal, "select", "")
@@ -165,9 +167,9 @@ Partial Public Class incentive_bonus_collector_back
     End Sub
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
         If jumlah_record - interval > 0 Then
-            ' This rounds down to the start of the last full page. With 25 records and interval
-            ' 10, the offset is 25 - 5 = 20.
-            limit_awal = jumlah_record - jumlah_record Mod interval
+            ' This finds the start of the last page. With 25 records and interval
+            ' 10, the offset is 25 - 4 - 1 = 20, and with 30 records it is also 20.
+            limit_awal = jumlah_record - ((jumlah_record - 1) Mod interval) - 1
         Else
             limit_awal = 0
         End If
