@@ -192,7 +192,9 @@ Partial Public Class incentive_bonus_demo
             execute_commandsql(commandsql_umumqount, "navigasi", "")
         Else
             limit_akhir = jumlah_record
-            limit_awal = limit_awal + interval
+            If (limit_awal + interval) < jumlah_record Then
+                limit_awal = limit_awal + interval
+            End If
 
             Dim commandsql_tampil As String
             commandsql_tampil = commandsql_umum & " limit " & limit_awal & "," & interval
@@ -218,9 +220,9 @@ Partial Public Class incentive_bonus_demo
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
         If (jumlah_record - interval) > 0 Then
 
-            ' Starts the last page at the last multiple of interval. For example, 45 records with
-            ' interval 10 give offset 40. An interval of 0 raises DivideByZeroException here.
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            ' Starts the last page at the last multiple of interval below jumlah_record. For example,
+            ' 45 records with interval 10 give offset 40. An interval of 0 raises DivideByZeroException here.
+            limit_awal = ((jumlah_record - 1) \ interval) * interval
         Else
             limit_awal = 0
         End If
