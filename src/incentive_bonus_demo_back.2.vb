@@ -23,7 +23,7 @@ Partial Public Class incentive_bonus_demo_back
         ComboBox5.Items.Clear()
         ' The count check is what allows Items(0) below: it runs only when the table has at least
         ' one row, so the list is not empty.
-        If execute_commandsql("select count(*) from scheme_incentive_demo ", "count", "") <> 0 Then
+        If Val(execute_commandsql("select count(*) from scheme_incentive_demo ", "count", "")) <> 0 Then
             ' Open is called only on a closed connection, because opening an already open one
             ' throws. execute_commandsql closes conn before it returns, so it is usually closed
             ' here.
@@ -55,7 +55,7 @@ Partial Public Class incentive_bonus_demo_back
         End If
 
         ComboBox6.Items.Clear()
-        If execute_commandsql("select count(*) from scheme_incentive_lain_demo", "count", "") <> 0 Then
+        If Val(execute_commandsql("select count(*) from scheme_incentive_lain_demo", "count", "")) <> 0 Then
             If conn.State = ConnectionState.Open Then
 
 
@@ -84,7 +84,7 @@ Partial Public Class incentive_bonus_demo_back
         End If
 
         ComboBox7.Items.Clear()
-        If execute_commandsql("select count(*) from scheme_bonus_demo ", "count", "") <> 0 Then
+        If Val(execute_commandsql("select count(*) from scheme_bonus_demo ", "count", "")) <> 0 Then
             If conn.State = ConnectionState.Open Then
 
 
@@ -114,7 +114,7 @@ Partial Public Class incentive_bonus_demo_back
 
 
         ComboBox8.Items.Clear()
-        If execute_commandsql("select count(*) from scheme_bonus_triwulan_demo ", "count", "") <> 0 Then
+        If Val(execute_commandsql("select count(*) from scheme_bonus_triwulan_demo ", "count", "")) <> 0 Then
             If conn.State = ConnectionState.Open Then
             Else
                 conn.Open()
@@ -141,7 +141,7 @@ Partial Public Class incentive_bonus_demo_back
         End If
 
         ComboBox9.Items.Clear()
-        If execute_commandsql("select count(*) from scheme_bonus_semester_demo ", "count", "") <> 0 Then
+        If Val(execute_commandsql("select count(*) from scheme_bonus_semester_demo ", "count", "")) <> 0 Then
             If conn.State = ConnectionState.Open Then
             Else
                 conn.Open()
@@ -168,7 +168,7 @@ Partial Public Class incentive_bonus_demo_back
         End If
 
         ComboBox10.Items.Clear()
-        If execute_commandsql("select count(*) from scheme_bonus_year_demo ", "count", "") <> 0 Then
+        If Val(execute_commandsql("select count(*) from scheme_bonus_year_demo ", "count", "")) <> 0 Then
             If conn.State = ConnectionState.Open Then
             Else
                 conn.Open()
@@ -198,7 +198,7 @@ Partial Public Class incentive_bonus_demo_back
         Dim no As Byte
         no = 1
         ComboBox1.Items.Clear()
-        If execute_commandsql("select count(*) from sales_pd ", "count", "") <> 0 Then
+        If Val(execute_commandsql("select count(*) from sales_pd ", "count", "")) <> 0 Then
             If conn.State = ConnectionState.Open Then
 
             Else
@@ -220,6 +220,7 @@ Partial Public Class incentive_bonus_demo_back
                 ComboBox1.Items.Add(reader.GetString("kode_pd"))
                 If no = 1 Then
                     Label2.Text = reader.GetString("nama_pd")
+                    no = 0
 
                 End If
 
@@ -346,8 +347,8 @@ Partial Public Class incentive_bonus_demo_back
                             Else
                                 first1.Enabled = True
                                 previous1.Enabled = True
-                                next1.Enabled = True
-                                last1.Enabled = True
+                                next1.Enabled = False
+                                last1.Enabled = False
 
                             End If
 
