@@ -194,7 +194,7 @@ Partial Public Class incentive_bonus_demo_back
         If jumlah_record - interval > 0 Then
             ' With 47 records and a page size of 10 this gives offset 40, so the last page starts
             ' on a whole-page boundary and shows the 7 leftover rows.
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = jumlah_record - 1 - ((jumlah_record - 1) Mod interval)
         Else
             limit_awal = 0
         End If
