@@ -32,7 +32,7 @@ Partial Public Class incentive_bonus_demo_booker
         query = "select count(*) from scheme_incentive_demo_booker "
         ' Reading the distinct numbers is skipped when the table is empty, which leaves the box
         ' with no items.
-        If execute_commandsql(query, "count", "") <> 0 Then
+        If Val(execute_commandsql(query, "count", "")) <> 0 Then
             ' execute_commandsql closes conn before returning, so the connection must be opened
             ' again before this reader runs.
             If conn.State = ConnectionState.Open Then
@@ -64,7 +64,7 @@ Partial Public Class incentive_bonus_demo_booker
         End If
         ComboBox6.Items.Clear()
         query = "select count(*) from scheme_incentive_lain_demo_booker"
-        If execute_commandsql(query, "count", "") <> 0 Then
+        If Val(execute_commandsql(query, "count", "")) <> 0 Then
             If conn.State = ConnectionState.Open Then
             Else
                 conn.Open()
@@ -90,7 +90,7 @@ Partial Public Class incentive_bonus_demo_booker
         End If
         ComboBox7.Items.Clear()
         query = "select count(*) from scheme_bonus_demo_booker "
-        If execute_commandsql(query, "count", "") <> 0 Then
+        If Val(execute_commandsql(query, "count", "")) <> 0 Then
             If conn.State = ConnectionState.Open Then
             Else
                 conn.Open()
@@ -117,7 +117,7 @@ Partial Public Class incentive_bonus_demo_booker
         End If
         ComboBox8.Items.Clear()
         query = "select count(*) from scheme_bonus_triwulan_demo_booker "
-        If execute_commandsql(query, "count", "") <> 0 Then
+        If Val(execute_commandsql(query, "count", "")) <> 0 Then
             If conn.State = ConnectionState.Open Then
             Else
                 conn.Open()
@@ -144,7 +144,7 @@ Partial Public Class incentive_bonus_demo_booker
         End If
         ComboBox9.Items.Clear()
         query = "select count(*) from scheme_bonus_semester_demo_booker "
-        If execute_commandsql(query, "count", "") <> 0 Then
+        If Val(execute_commandsql(query, "count", "")) <> 0 Then
             If conn.State = ConnectionState.Open Then
             Else
                 conn.Open()
@@ -171,7 +171,7 @@ Partial Public Class incentive_bonus_demo_booker
         End If
         ComboBox10.Items.Clear()
         query = "select count(*) from scheme_bonus_year_demo_booker "
-        If execute_commandsql(query, "count", "") <> 0 Then
+        If Val(execute_commandsql(query, "count", "")) <> 0 Then
             If conn.State = ConnectionState.Open Then
             Else
                 conn.Open()
@@ -201,7 +201,7 @@ Partial Public Class incentive_bonus_demo_booker
         k = 1
         ComboBox1.Items.Clear()
         query = "select count(*) from sales_db"
-        If execute_commandsql(query, "count", "") <> 0 Then
+        If Val(execute_commandsql(query, "count", "")) <> 0 Then
 
             If conn.State = ConnectionState.Open Then
             Else
@@ -218,6 +218,7 @@ Partial Public Class incentive_bonus_demo_booker
                 ComboBox1.Items.Add(myReader.GetString("kode_db"))
                 If k = 1 Then
                     Label2.Text = myReader.GetString("nama_db")
+                    k = 0
                 End If
 
             End While
@@ -347,8 +348,8 @@ Partial Public Class incentive_bonus_demo_booker
                         Else
                             first1.Enabled = True
                             previous1.Enabled = True
-                            next1.Enabled = True
-                            last1.Enabled = True
+                            next1.Enabled = False
+                            last1.Enabled = False
                         End If
 
                     ElseIf jumlah_record > limit_akhir Then
