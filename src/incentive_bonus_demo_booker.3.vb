@@ -182,9 +182,9 @@ Partial Public Class incentive_bonus_demo_booker
 
     Private Sub last1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles last1.Click
         If jumlah_record - interval > 0 Then
-            ' This rounds the total down to the start of the last partial page. For example, 47
+            ' This rounds the total down to the start of the last page. For example, 47
             ' records with a page size of 10 give offset 40.
-            limit_awal = jumlah_record - ((jumlah_record Mod interval))
+            limit_awal = jumlah_record - (((jumlah_record - 1) Mod interval) + 1)
         Else
             limit_awal = 0
         End If
