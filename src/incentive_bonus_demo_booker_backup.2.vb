@@ -18,7 +18,7 @@ Partial Public Class incentive_bonus_demo_booker_backup
 
         ComboBox5.Items.Clear()
         Dim sql As String = "select count(*) from scheme_incentive_demo_booker "
-        If Not (execute_commandsql(sql, "count", "") = 0) Then
+        If Not (Val(execute_commandsql(sql, "count", "")) = 0) Then
 
             ' execute_commandsql closes conn before it returns, so the connection is normally
             ' reopened here.
@@ -51,7 +51,7 @@ Partial Public Class incentive_bonus_demo_booker_backup
 
         ComboBox6.Items.Clear()
         sql = "select count(*) from scheme_incentive_lain_demo_booker"
-        If Not (execute_commandsql(sql, "count", "") = 0) Then
+        If Not (Val(execute_commandsql(sql, "count", "")) = 0) Then
 
             If conn.State = ConnectionState.Open Then
             Else
@@ -81,7 +81,7 @@ Partial Public Class incentive_bonus_demo_booker_backup
 
         ComboBox7.Items.Clear()
         sql = "select count(*) from scheme_bonus_demo_booker "
-        If Not (execute_commandsql(sql, "count", "") = 0) Then
+        If Not (Val(execute_commandsql(sql, "count", "")) = 0) Then
 
             If conn.State = ConnectionState.Open Then
             Else
@@ -111,7 +111,7 @@ Partial Public Class incentive_bonus_demo_booker_backup
 
         ComboBox8.Items.Clear()
         sql = "select count(*) from scheme_bonus_triwulan_demo_booker "
-        If Not (execute_commandsql(sql, "count", "") = 0) Then
+        If Not (Val(execute_commandsql(sql, "count", "")) = 0) Then
 
             If conn.State = ConnectionState.Open Then
             Else
@@ -139,7 +139,7 @@ Partial Public Class incentive_bonus_demo_booker_backup
 
         ComboBox9.Items.Clear()
         sql = "select count(*) from scheme_bonus_semester_demo_booker "
-        If Not (execute_commandsql(sql, "count", "") = 0) Then
+        If Not (Val(execute_commandsql(sql, "count", "")) = 0) Then
 
             If conn.State = ConnectionState.Open Then
             Else
@@ -167,7 +167,7 @@ Partial Public Class incentive_bonus_demo_booker_backup
 
         ComboBox10.Items.Clear()
         sql = "select count(*) from scheme_bonus_year_demo_booker "
-        If Not (execute_commandsql(sql, "count", "") = 0) Then
+        If Not (Val(execute_commandsql(sql, "count", "")) = 0) Then
 
             If conn.State = ConnectionState.Open Then
             Else
@@ -197,7 +197,7 @@ Partial Public Class incentive_bonus_demo_booker_backup
         i = 1
         ComboBox1.Items.Clear()
         sql = "select count(*) from sales_db "
-        If Not (execute_commandsql(sql, "count", "") = 0) Then
+        If Not (Val(execute_commandsql(sql, "count", "")) = 0) Then
 
             If conn.State = ConnectionState.Open Then
             Else
@@ -348,8 +348,8 @@ Partial Public Class incentive_bonus_demo_booker_backup
                         Else
                             first1.Enabled = True
                             previous1.Enabled = True
-                            next1.Enabled = True
-                            last1.Enabled = True
+                            next1.Enabled = False
+                            last1.Enabled = False
                         End If
                     ElseIf jumlah_record > limit_akhir Then
                         ' Example with interval 10, limit_awal 10, limit_akhir 20 and 25 rows: the
