@@ -30,7 +30,7 @@ Partial Public Class incentive_bonus_tm
         Dim sql As String = "select count(*) from scheme_incentive_tm "
         ' Only a non-empty table is queried for its distinct numbers; an empty table leaves the
         ' list empty with no default text.
-        If execute_commandsql(sql, "count", "") <> 0 Then
+        If Val(execute_commandsql(sql, "count", "")) <> 0 Then
             ' The count call above closes conn before returning, so it has to be reopened before
             ' the reader runs.
             If conn.State = ConnectionState.Open Then Else conn.Open()
@@ -58,7 +58,7 @@ Partial Public Class incentive_bonus_tm
 
         ComboBox7.Items.Clear()
         sql = "select count(*) from scheme_bonus_tm "
-        If execute_commandsql(sql, "count", "") <> 0 Then
+        If Val(execute_commandsql(sql, "count", "")) <> 0 Then
             If conn.State = ConnectionState.Open Then Else conn.Open()
 
             Dim rd As MySql.Data.MySqlClient.MySqlDataReader
@@ -82,7 +82,7 @@ Partial Public Class incentive_bonus_tm
 
         ComboBox10.Items.Clear()
         sql = "select count(*) from scheme_bonus_year_tm "
-        If execute_commandsql(sql, "count", "") <> 0 Then
+        If Val(execute_commandsql(sql, "count", "")) <> 0 Then
             If conn.State = ConnectionState.Open Then Else conn.Open()
 
             Dim rd As MySql.Data.MySqlClient.MySqlDataReader
@@ -108,7 +108,7 @@ Partial Public Class incentive_bonus_tm
         i = 1
         ComboBox1.Items.Clear()
         sql = "select count(*) from sales_tm "
-        If execute_commandsql(sql, "count", "") <> 0 Then
+        If Val(execute_commandsql(sql, "count", "")) <> 0 Then
             If conn.State = ConnectionState.Open Then Else conn.Open()
 
             Dim rd As MySql.Data.MySqlClient.MySqlDataReader
@@ -120,7 +120,7 @@ Partial Public Class incentive_bonus_tm
             ComboBox1.Items.Add("all")
             While rd.Read()
                 ComboBox1.Items.Add(rd.GetString("kode_tm"))
-                If i = 1 Then Label2.Text = rd.GetString("nama_tm")
+                If i = 1 Then Label2.Text = rd.GetString("nama_tm") : i = 2
             End While
             rd.Close()
             cmd.Dispose()
@@ -242,7 +242,7 @@ Partial Public Class incentive_bonus_tm
                             previous1.Enabled = False
                             next1.Enabled = True
                             last1.Enabled = True
-                        ElseIf jumlah_record = limit_akhir Then
+                        ElseIf jumlah_record <= limit_akhir Then
                             first1.Enabled = True
                             previous1.Enabled = True
                             next1.Enabled = False
