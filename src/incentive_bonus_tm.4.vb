@@ -159,7 +159,9 @@ Partial Public Class incentive_bonus_tm
             limit_awal = limit_akhir - interval
         Else
             limit_akhir = jumlah_record
-            limit_awal = limit_awal + interval
+            If limit_awal + interval < jumlah_record Then
+                limit_awal = limit_awal + interval
+            End If
         End If
         Dim commandsql As String = commandsql_umum & " limit " & limit_awal & "," & interval
         execute_commandsql(commandsql, "select", "")
@@ -179,9 +181,13 @@ Partial Public Class incentive_bonus_tm
 
         If jumlah_record - interval > 0 Then
             ' On the last page the offset is the total rounded down to a multiple of interval: 25
-            ' records with an interval of 10 gives 25 - 5 = 20. An interval of 0 throws
+            ' records with an interval of 10 gives 25 - 5 = 20, and an exact multiple steps back
+            ' one page (30 gives 20). An interval of 0 throws
             ' DivideByZeroException here whenever there are any records.
             sisa_bagi_jumlah_record_dengan_interval = jumlah_record - (jumlah_record Mod interval)
+            If sisa_bagi_jumlah_record_dengan_interval = jumlah_record Then
+                sisa_bagi_jumlah_record_dengan_interval = sisa_bagi_jumlah_record_dengan_interval - interval
+            End If
             limit_awal = sisa_bagi_jumlah_record_dengan_interval
         Else
             limit_awal = 0
