@@ -135,7 +135,7 @@ Public Class incentive_bonus_verifikator
         commandsql = "select count(*) from scheme_incentive_verifikator_sp_verifikasi "
         ' A count above zero is checked before reading distinct numbers. That guarantees Items(0)
         ' exists when the first entry is selected below.
-        If execute_commandsql(commandsql, "count", "") <> 0 Then
+        If Val(execute_commandsql(commandsql, "count", "")) <> 0 Then
             ' execute_commandsql leaves conn closed, so it has to be opened again here.
             If conn.State = ConnectionState.Open Then
             Else
@@ -164,7 +164,7 @@ Public Class incentive_bonus_verifikator
         '---------------------------------------------------------ComboBox 6-------------------------------------------------------------
         ComboBox6.Items.Clear()
         commandsql = "select count(*) from scheme_incentive_verifikator_collection"
-        If execute_commandsql(commandsql, "count", "") <> 0 Then
+        If Val(execute_commandsql(commandsql, "count", "")) <> 0 Then
             If conn.State = ConnectionState.Open Then
             Else
                 conn.Open()
@@ -190,7 +190,7 @@ Public Class incentive_bonus_verifikator
         '---------------------------------------------------------ComboBox 7-------------------------------------------------------------
         ComboBox7.Items.Clear()
         commandsql = "select count(*) from scheme_bonus_verifikator "
-        If execute_commandsql(commandsql, "count", "") <> 0 Then
+        If Val(execute_commandsql(commandsql, "count", "")) <> 0 Then
             If conn.State = ConnectionState.Open Then
             Else
                 conn.Open()
@@ -218,7 +218,7 @@ Public Class incentive_bonus_verifikator
         i = 1
         ComboBox1.Items.Clear()
         commandsql = "select count(*) from operation_verificator "
-        If execute_commandsql(commandsql, "count", "") <> 0 Then    '' bukan eror database dan ada record pada database
+        If Val(execute_commandsql(commandsql, "count", "")) <> 0 Then    '' bukan eror database dan ada record pada database
             If conn.State = ConnectionState.Open Then
             Else
                 conn.Open()
@@ -398,7 +398,7 @@ Public Class incentive_bonus_verifikator
                             previous1.Enabled = False
                             next1.Enabled = True
                             last1.Enabled = True
-                        ElseIf jumlah_record = limit_akhir Then
+                        ElseIf jumlah_record <= limit_akhir Then
                             first1.Enabled = True
                             previous1.Enabled = True
                             next1.Enabled = False
@@ -503,6 +503,7 @@ Public Class incentive_bonus_verifikator
         Dim sub_item As String = ""
         Dim item_key As String = ""
         Dim item_value As String = ""
+        Try
         ListView1.Items.Clear()
         ListView2.Items.Clear()
 
@@ -2257,6 +2258,11 @@ Public Class incentive_bonus_verifikator
                 ListView2.Items(i).SubItems(9).Text = format_currency(hasil)
             Next
         End If
+        Finally
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            If reader2 IsNot Nothing AndAlso Not reader2.IsClosed Then reader2.Close()
+            If reader3 IsNot Nothing AndAlso Not reader3.IsClosed Then reader3.Close()
+        End Try
 
     End Sub
 
@@ -2450,13 +2456,13 @@ Public Class incentive_bonus_verifikator
     End Sub
 
     ''' <summary>
-    ''' The offset rounds the count down to a multiple of the page size. For example, 250 rows gives
-    ''' 250 - 50 = 200. The row count passed is jumlah_record, and MySQL returns only the rows that
-    ''' remain after the offset.
+    ''' The offset is the start of the last page, a multiple of the page size below the count. For
+    ''' example, 250 rows gives 200, and 200 rows gives 100. The row count passed is jumlah_record,
+    ''' and MySQL returns only the rows that remain after the offset.
     ''' </summary>
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
         If (jumlah_record - interval) > 0 Then
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = ((jumlah_record - 1) \ interval) * interval
         Else
             limit_awal = 0
         End If
@@ -2591,7 +2597,7 @@ Public Class incentive_bonus_verifikator
         Dim reader As MySqlDataReader
         Dim i As Integer
         hasil = ""
-        commandsql = "select distinct b.product_code from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.deli_date >= '" & toSQLDate(starting_date) & "' and a.deli_date <= '" & toSQLDate(ending_date) & "')"
+        commandsql = "select distinct b.product_code from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.deli_date >= '" & toSQLDate(starting_date) & "' and a.deli_date <= '" & toSQLDate(ending_date) & "'"
         Dim command As New MySqlCommand(commandsql, conn)
         reader = command.ExecuteReader
         i = 0
@@ -2619,7 +2625,7 @@ Public Class incentive_bonus_verifikator
         Dim reader As MySqlDataReader
         Dim i As Integer
         hasil = ""
-        commandsql = "select distinct b.product_code from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.deli_date >= '" & toSQLDate(starting_date) & "' and a.deli_date <= '" & toSQLDate(ending_date) & "')"
+        commandsql = "select distinct b.product_code from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.deli_date >= '" & toSQLDate(starting_date) & "' and a.deli_date <= '" & toSQLDate(ending_date) & "'"
         Dim command As New MySqlCommand(commandsql, conn)
         reader = command.ExecuteReader
         i = 0
