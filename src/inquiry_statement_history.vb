@@ -51,7 +51,7 @@ Public Class inquiry_statement_history
                                "where a.nomor = b.nomor and b.invoice_number = '" & MySqlHelper.EscapeString(Split(Me.Tag, "|")(0)) & "' and b.kwitansi_number = '" & MySqlHelper.EscapeString(Split(Me.Tag, "|")(1)) & "' and b.installment = '" & MySqlHelper.EscapeString(Split(Me.Tag, "|")(2)) & "'"
         ' The function returns text such as " 3", which is turned into a number for this
         ' comparison.
-        If execute_commandsql(commandsql_umumqount, "count", "") > 0 Then
+        If Val(execute_commandsql(commandsql_umumqount, "count", "")) > 0 Then
 
             commandsql_umum = "select * from entry_collection a, entry_collection_item b " & _
                               "where a.nomor = b.nomor and b.invoice_number = '" & MySqlHelper.EscapeString(Split(Me.Tag, "|")(0)) & "' and b.kwitansi_number = '" & MySqlHelper.EscapeString(Split(Me.Tag, "|")(1)) & "' and b.installment = '" & MySqlHelper.EscapeString(Split(Me.Tag, "|")(2)) & "'"
@@ -73,7 +73,7 @@ Public Class inquiry_statement_history
             commandsql_umumqount = "select count(*) from entry_collection_backup a, entry_collection_item_backup b " & _
                                "where a.nomor = b.nomor and b.invoice_number = '" & MySqlHelper.EscapeString(Split(Me.Tag, "|")(0)) & "' and b.kwitansi_number = '" & MySqlHelper.EscapeString(Split(Me.Tag, "|")(1)) & "' and b.installment = '" & MySqlHelper.EscapeString(Split(Me.Tag, "|")(2)) & "'"
 
-            If execute_commandsql(commandsql_umumqount, "count", "") > 0 Then
+            If Val(execute_commandsql(commandsql_umumqount, "count", "")) > 0 Then
                 commandsql_umum = "select * from entry_collection_backup a, entry_collection_item_backup b " & _
                                    "where a.nomor = b.nomor and b.invoice_number = '" & MySqlHelper.EscapeString(Split(Me.Tag, "|")(0)) & "' and b.kwitansi_number = '" & MySqlHelper.EscapeString(Split(Me.Tag, "|")(1)) & "' and b.installment = '" & MySqlHelper.EscapeString(Split(Me.Tag, "|")(2)) & "'"
                 Dim sql_command As String = commandsql_umum & " limit " & limit_awal & "," & interval
@@ -91,7 +91,7 @@ Public Class inquiry_statement_history
         commandsql_umumqount = "select count(*) from entry_credit_notes a, entry_credit_notes_detail b " & _
                               "where a.nomor = b.nomor and b.invoice_number = '" & MySqlHelper.EscapeString(Split(Me.Tag, "|")(0)) & "'  and b.installment = '" & MySqlHelper.EscapeString(Split(Me.Tag, "|")(2)) & "'"
 
-        If execute_commandsql3(commandsql_umumqount, "count", "") > 0 Then
+        If Val(execute_commandsql3(commandsql_umumqount, "count", "")) > 0 Then
 
             commandsql_umum = "select * from entry_credit_notes a, entry_credit_notes_detail b " & _
                               "where a.nomor = b.nomor and b.invoice_number = '" & MySqlHelper.EscapeString(Split(Me.Tag, "|")(0)) & "' and b.installment = '" & MySqlHelper.EscapeString(Split(Me.Tag, "|")(2)) & "'"
@@ -108,7 +108,7 @@ Public Class inquiry_statement_history
         Else
             commandsql_umumqount = "select count(*) from entry_credit_notes_backup a, entry_credit_notes_detail_backup b " & _
                               "where a.nomor = b.nomor and b.invoice_number = '" & MySqlHelper.EscapeString(Split(Me.Tag, "|")(0)) & "' and b.installment = '" & MySqlHelper.EscapeString(Split(Me.Tag, "|")(2)) & "'"
-            If execute_commandsql3(commandsql_umumqount, "count", "") > 0 Then
+            If Val(execute_commandsql3(commandsql_umumqount, "count", "")) > 0 Then
 
                 commandsql_umum = "select * from entry_credit_notes_backup a, entry_credit_notes_detail_backup b " & _
                                   "where a.nomor = b.nomor and b.invoice_number = '" & MySqlHelper.EscapeString(Split(Me.Tag, "|")(0)) & "'  and b.installment = '" & MySqlHelper.EscapeString(Split(Me.Tag, "|")(2)) & "'"
@@ -351,7 +351,7 @@ Public Class inquiry_statement_history
             Select Case jenis_query
                 Case "select"
                     reader = command.ExecuteReader
-                    z = 0 ' jumlah record
+                    z = ListView1.Items.Count ' jumlah record
 
                     While reader.Read()
                         Dim d As Date
@@ -495,7 +495,7 @@ Public Class inquiry_statement_history
             Select Case jenis_query
                 Case "select"
                     reader = command.ExecuteReader
-                    z = 0 ' jumlah record
+                    z = ListView2.Items.Count ' jumlah record
 
                     While reader.Read()
                         Dim d As Date
