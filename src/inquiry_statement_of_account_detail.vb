@@ -441,8 +441,8 @@ Public Class inquiry_statement_of_account_detail
 
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
         If jumlah_record - interval > 0 Then
-            ' Example: 2500 rows give offset 2500 - 500 = 2000, showing rows 2001 to 2500.
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            ' Example: 2500 rows give offset 2000, showing rows 2001 to 2500.
+            limit_awal = ((jumlah_record - 1) \ interval) * interval
         Else
             limit_awal = 0
         End If
@@ -673,6 +673,10 @@ Public Class inquiry_statement_of_account_detail
         respone_ = MsgBox("Are you sure this record will be print of the next bill?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Information")
         ' 7 is the No result of MsgBox, so cancelling leaves before the wait screen opens.
         If respone_ = 7 Then
+            Exit Sub
+        End If
+        If ListView1.Items.Count = 0 Then
+            MsgBox("No next bill , No Action !!! ", MsgBoxStyle.Information, "Information")
             Exit Sub
         End If
         tahun_bulan = ""
