@@ -40,17 +40,21 @@ Public Class invoice_number
             Label2.Visible = True
             ComboBox1.Visible = True
             Dim baris As Integer = 0
-            conn.Open()
-            query32 = "select *from master_cabang"
-            cmd22 = New MySqlCommand(query32, conn)
-            ComboBox1.Items.Clear()
-            reader22 = cmd22.ExecuteReader
-            While reader22.Read
-                ComboBox1.Items.Add(reader22.GetString("nama_cabang"))
-            End While
-            reader22.Close()
-            cmd22.Dispose()
-            conn.Close()
+            Try
+                conn.Open()
+                query32 = "select *from master_cabang"
+                cmd22 = New MySqlCommand(query32, conn)
+                ComboBox1.Items.Clear()
+                reader22 = cmd22.ExecuteReader
+                While reader22.Read
+                    ComboBox1.Items.Add(reader22.GetString("nama_cabang"))
+                End While
+                reader22.Close()
+                cmd22.Dispose()
+            Finally
+                If reader22 IsNot Nothing Then reader22.Close()
+                conn.Close()
+            End Try
             ' A freshly filled DropDownList has no selection, so the branch code starts empty.
             If ComboBox1.Text = "" Then
                 kode_branc = ""
@@ -78,19 +82,23 @@ Public Class invoice_number
         If ComboBox1.Text = "" Then
             kode_branc = ""
         Else
-            conn.Open()
-            query32 = "select *from master_cabang where nama_cabang = @nama_cabang"
-            cmd22 = New MySqlCommand(query32, conn)
-            cmd22.Parameters.AddWithValue("@nama_cabang", ComboBox1.Text)
-            reader22 = cmd22.ExecuteReader
-            While reader22.Read
-                ' If several rows share the name, the last row's code wins. If none match, the
-                ' previous code is kept.
-                kode_branc = reader22.GetString("kode_cabang")
-            End While
-            reader22.Close()
-            cmd22.Dispose()
-            conn.Close()
+            Try
+                conn.Open()
+                query32 = "select *from master_cabang where nama_cabang = @nama_cabang"
+                cmd22 = New MySqlCommand(query32, conn)
+                cmd22.Parameters.AddWithValue("@nama_cabang", ComboBox1.Text)
+                reader22 = cmd22.ExecuteReader
+                While reader22.Read
+                    ' If several rows share the name, the last row's code wins. If none match, the
+                    ' previous code is kept.
+                    kode_branc = reader22.GetString("kode_cabang")
+                End While
+                reader22.Close()
+                cmd22.Dispose()
+            Finally
+                If reader22 IsNot Nothing Then reader22.Close()
+                conn.Close()
+            End Try
         End If
     End Sub
 End Class
