@@ -222,6 +222,7 @@ Public Class isi_kwitansi
                 ' This deletes every row in the table, not just the one on screen.
                 sqlquery = "delete from isi_kwitansi "
                 If execute_commandsql(sqlquery, "delete", "") = "done" Then
+                    instansi_text_kosong()
                     refreshall()
                     MsgBox("Record Sudah Terhapus", MsgBoxStyle.Information, "Konfirmasi")
                 Else
@@ -236,7 +237,9 @@ Public Class isi_kwitansi
             MsgBox("Maaf Record Tidak Ada", MsgBoxStyle.Information, "Konfirmasi Data ")
         End If
 
-        execute_commandsql(commandsql_umumqount, "navigasi", "")
+        If commandsql_umumqount <> "" Then
+            execute_commandsql(commandsql_umumqount, "navigasi", "")
+        End If
 
     End Sub
     Private Sub refresh1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles refresh1.Click
@@ -262,6 +265,7 @@ Public Class isi_kwitansi
         instansi_text_kosong()
         instansi_Active_True()
         refreshall()
+        autorisasi_user()
 
     End Sub
 
@@ -303,6 +307,7 @@ Public Class isi_kwitansi
         instansi_text_kosong()
         instansi_Active_True()
         refreshall()
+        autorisasi_user()
 
     End Sub
 
