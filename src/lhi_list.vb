@@ -211,7 +211,7 @@ Public Class lhi_list
     End Function
 
     Private Function hitung_entry_collection(ByVal nomor_lhi As String, ByVal nomor As String) As String
-        Dim my_Command As MySqlCommand
+        Dim my_Command As MySqlCommand, jumlah_entry As Integer
         hitung_entry_collection = ""
         conn.Close()
         If konek_database() = True Then
@@ -221,11 +221,11 @@ Public Class lhi_list
             my_Command = New MySqlCommand("select count(*) from entry_collection where status_LHI = '0' and nomor_lhi = @nomor_lhi and nomor = @nomor limit 1", conn)
             my_Command.Parameters.AddWithValue("@nomor_lhi", nomor_lhi)
             my_Command.Parameters.AddWithValue("@nomor", nomor)
-            ' This overwrites jumlah_record, the total the paging buttons rely on.
-            jumlah_record = my_Command.ExecuteScalar
+            ' A local count, so jumlah_record, the total the paging buttons rely on, stays intact.
+            jumlah_entry = my_Command.ExecuteScalar
             ' Str puts a leading space on non-negative numbers, e.g. " 0". Callers compare the
             ' result with 0 as a number, not as text.
-            hitung_entry_collection = Str(jumlah_record)
+            hitung_entry_collection = Str(jumlah_entry)
             my_Command.Dispose()
             conn.Close()
             conn2.Close()
@@ -339,9 +339,9 @@ Public Class lhi_list
 
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
         If (jumlah_record - interval) > 0 Then
-            ' The last page starts at the highest full page boundary. With 250 records and
-            ' interval 100, it starts at offset 250 - 50 = 200.
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            ' The last page starts at the highest page boundary below the total. With 250 records
+            ' and interval 100, it starts at offset 200.
+            limit_awal = ((jumlah_record - 1) \ interval) * interval
         Else
             limit_awal = 0
         End If
