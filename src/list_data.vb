@@ -69,9 +69,9 @@ Public Class list_data
         For baris = mulai_baris To ListView1.Items.Count - 1
             For J = 0 To ListView1.Columns.Count - 1
                 If J = 0 Then
-                    ' Like treats *, ?, # and [ in the search text as wildcards. LCase on both
+                    ' The search text is matched literally as a substring. LCase on both
                     ' sides makes the match case-insensitive.
-                    If LCase(ListView1.Items(baris).Text) Like "*" & LCase(TextBox33.Text) & "*" Then
+                    If LCase(ListView1.Items(baris).Text).Contains(LCase(TextBox33.Text)) Then
                         ListView1.Items.Item(baris).Selected = True
                         ListView1.Focus()
                         Me.KeyPreview = True
@@ -85,7 +85,7 @@ Public Class list_data
                         Exit For
                     End If
                 Else
-                    If LCase(ListView1.Items(baris).SubItems(J).Text) Like "*" & LCase(TextBox33.Text) & "*" Then
+                    If LCase(ListView1.Items(baris).SubItems(J).Text).Contains(LCase(TextBox33.Text)) Then
                         ListView1.Items.Item(baris).Selected = True
                         ListView1.Focus()
                         Me.KeyPreview = True
