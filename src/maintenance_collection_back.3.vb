@@ -155,7 +155,7 @@ Partial Public Class maintenance_collection_back
 
     ''' <summary>
     ''' Collector picker for the first set, filtered by ComboBox7, the Tags of ComboBox8 and
-    ''' ComboBox9, and coordinator ComboBox10. The choice goes to ComboBox11 and Label12.
+    ''' ComboBox9, and coordinator ComboBox10. The choice goes to ComboBox11 and Label21.
     ''' </summary>
     Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
         conn.Close()
@@ -211,7 +211,7 @@ Partial Public Class maintenance_collection_back
         If x_data.value <> "" Then
             ComboBox11.Text = Split(x_data.value, "|")(0)
             ComboBox11.Tag = Split(x_data.value, "|")(1)
-            Label12.Text = Split(x_data.value, "|")(1)
+            Label21.Text = Split(x_data.value, "|")(1)
         End If
     End Sub
 
