@@ -155,6 +155,7 @@ Partial Public Class maintenance_collection_back
             End While
             dr.Close()
             cmd.Dispose()
+            conn.Close()
             If .ListView1.Items.Count = 0 Then
             Else
                 ' Preselects the first row so the dialog opens with a selection. This is skipped
@@ -389,6 +390,7 @@ Partial Public Class maintenance_collection_back
             End While
             dr.Close()
             cmd.Dispose()
+            conn.Close()
             If .ListView1.Items.Count = 0 Then
             Else
                 .ListView1.Items(0).Selected = True
@@ -508,6 +510,7 @@ Partial Public Class maintenance_collection_back
             End While
             dr.Close()
             cmd.Dispose()
+            conn.Close()
             If .ListView1.Items.Count = 0 Then
             Else
                 .ListView1.Items(0).Selected = True
@@ -565,9 +568,11 @@ Partial Public Class maintenance_collection_back
             ComboBox8.Items.Clear()
         Else
             Dim dr As MySqlDataReader
-            ' Opened without checking state. The open-only-when-closed check used by the other
-            ' list loaders is absent here.
-            conn.Open()
+            ' Opened only when closed, as in the other list loaders.
+            If conn.State = ConnectionState.Open Then
+            Else
+                conn.Open()
+            End If
             perintah = "select *from master_provinsi order by nama_provinsi asc"
             cmd = New MySqlCommand(perintah, conn)
             ComboBox8.Items.Clear()
@@ -642,6 +647,7 @@ Partial Public Class maintenance_collection_back
             End While
             dr.Close()
             cmd.Dispose()
+            conn.Close()
             If .ListView1.Items.Count = 0 Then
             Else
                 .ListView1.Items(0).Selected = True
@@ -698,7 +704,10 @@ Partial Public Class maintenance_collection_back
             ComboBox13.Items.Clear()
         Else
             Dim dr As MySqlDataReader
-            conn.Open()
+            If conn.State = ConnectionState.Open Then
+            Else
+                conn.Open()
+            End If
             perintah = "select *from master_provinsi order by nama_provinsi asc"
             cmd = New MySqlCommand(perintah, conn)
             ComboBox13.Items.Clear()
