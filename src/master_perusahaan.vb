@@ -41,9 +41,10 @@ Public Class master_perusahaan
     End Function
     Public Function autorisasi_user() As Boolean
         'jika isi adalah "0" berarti user tidak berhak melakukan perubahan pada konfigurasi
-        'jadi fungsi ubah disable
+        'jadi fungsi ubah dan hapus disable
         If Split(CStr(Menu_Utama.ButtonItem17.Tag), "|")(0) = "0" Then
             ubah.Enabled = False
+            hapus.Enabled = False
 
         Else
             ubah.Enabled = True
@@ -95,17 +96,21 @@ Public Class master_perusahaan
             cmd = New MySqlCommand(commandsql, connect.conn)
             Select Case jenis_query
                 Case "select"
-                    reader = cmd.ExecuteReader()
-                    i = 0
-                    ' With several rows the last one read wins; with no rows the text boxes keep
-                    ' whatever they held before.
-                    While reader.Read()
-                        TextBox1.Text = reader.GetString(0)
-                        TextBox2.Text = reader.GetString(1)
-                        TextBox3.Text = reader.GetString(2)
-                    End While
-                    reader.Close()
-                    cmd.Dispose()
+                    Try
+                        reader = cmd.ExecuteReader()
+                        i = 0
+                        ' With several rows the last one read wins; with no rows the text boxes keep
+                        ' whatever they held before.
+                        While reader.Read()
+                            TextBox1.Text = reader.GetString(0)
+                            TextBox2.Text = reader.GetString(1)
+                            TextBox3.Text = reader.GetString(2)
+                        End While
+                    Finally
+                        If reader IsNot Nothing Then reader.Close()
+                        cmd.Dispose()
+                        connect.conn.Close()
+                    End Try
                     hasil = "done"
                 Case "count"
                     jumlah_record = CInt(cmd.ExecuteScalar())
@@ -184,7 +189,7 @@ Public Class master_perusahaan
             tambah.Enabled = True
             MsgBox("Maaf Record Tidak Ada", MsgBoxStyle.Information, "Konfirmasi Data ")
         End If
-        execute_commandsql(commandsql_umumqount, "navigasi", "")
+        If Not String.IsNullOrEmpty(commandsql_umumqount) Then execute_commandsql(commandsql_umumqount, "navigasi", "")
     End Sub
 
     Private Sub refresh1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles refresh1.Click
