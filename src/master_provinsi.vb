@@ -497,7 +497,10 @@ Public Class master_provinsi
                 ' A province whose code appears in master_kabupaten cannot be deleted.
                 commandsql = "select count(*) from master_kabupaten where kode_provinsi = '" & MySqlHelper.EscapeString(ListView1.SelectedItems(0).Text) & "'"
                 ' The count comes back as a numeric string and is compared with 0 as a number.
-                If execute_commandsql(commandsql, "count", "") <> 0 Then
+                Dim hasil_cek As String = execute_commandsql(commandsql, "count", "")
+                If hasil_cek = "fail" Then
+                    MsgBox("Record can not be removed", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Information")
+                ElseIf hasil_cek <> 0 Then
                     MsgBox("Record can not be removed, because record still in used", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Information")
                 Else
 
@@ -631,9 +634,9 @@ Public Class master_provinsi
 
         If jumlah_record - interval > 0 Then
 
-            ' Starts the last page at the last multiple of interval: 250 rows give an offset of
-            ' 200.
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            ' Starts the last page at the last multiple of interval below the total: 250 rows give
+            ' an offset of 200 and 200 rows give 100.
+            limit_awal = ((jumlah_record - 1) \ interval) * interval
         Else
             limit_awal = 0
         End If
