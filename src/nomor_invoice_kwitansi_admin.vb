@@ -334,14 +334,13 @@ Public Class nomor_invoice_kwitansi_admin
         ListView1.Clear()
         Call DataGrid_datafield()
         Dim jml_data As String
-        commandsql_umum = "select * from master_cabang order by nomor asc "
+        ' Reuses the queries Load built, so a branch user still sees only his own branch.
         jml_data = execute_commandsql(commandsql_umum & " limit " & limit_awal & "," & interval, "select", "")
         If jml_data = "done" Then
         Else
             Return False
         End If
         Call autorisasi_user()
-        commandsql_umumqount = "select count(*) from master_cabang order by nomor asc"
         execute_commandsql(commandsql_umumqount, "navigasi", "")
         Return True
     End Function
