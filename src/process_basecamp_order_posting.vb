@@ -186,12 +186,13 @@ Public Class process_basecamp_order_posting
                     jumlah_record = command.ExecuteScalar
 
                     ' This branch is reached when the offset is at or past the record count, for
-                    ' example after the last rows of a later page were posted. All paging buttons
-                    ' are disabled and the label shows the count three times.
+                    ' example after the last rows of a later page were posted. Next and last are
+                    ' disabled, first and previous stay enabled while the offset is above 0, and
+                    ' the label shows the count three times.
                     If jumlah_record <= limit_awal Then
                         ToolStripLabel4.Text = jumlah_record & " - " & jumlah_record & " dari " & jumlah_record
-                        first1.Enabled = False
-                        previous1.Enabled = False
+                        first1.Enabled = limit_awal > 0
+                        previous1.Enabled = limit_awal > 0
                         next1.Enabled = False
                         last1.Enabled = False
 
@@ -613,7 +614,7 @@ Public Class process_basecamp_order_posting
             limit_awal = limit_akhir - interval
         Else
             limit_akhir = jumlah_record
-            limit_awal = limit_awal + interval
+            If limit_awal + interval < jumlah_record Then limit_awal = limit_awal + interval
         End If
 
         Dim commandsql_umum_limited As String = commandsql_umum & " limit " & limit_awal & "," & interval
