@@ -38,10 +38,10 @@ Partial Public Class process_billing_pra_posting
             reject.Enabled = False
             cancel1.Enabled = False
         Else
-            yes1.Enabled = True
-            yestoall1.Enabled = True
-            reject.Enabled = True
-            cancel1.Enabled = True
+            yes1.Enabled = ListView1.Items.Count > 0
+            yestoall1.Enabled = ListView1.Items.Count > 0
+            reject.Enabled = ListView1.Items.Count > 0
+            cancel1.Enabled = ListView1.Items.Count > 0
         End If
     End Function
 
@@ -272,8 +272,8 @@ Partial Public Class process_billing_pra_posting
                         Else
                             first1.Enabled = True
                             previous1.Enabled = True
-                            next1.Enabled = True
-                            last1.Enabled = True
+                            next1.Enabled = False
+                            last1.Enabled = False
                         End If
                     ElseIf jumlah_record > limit_akhir Then
                         ToolStripLabel4.Text = (limit_awal + 1) & " - " & limit_akhir & " dari " & jumlah_record
