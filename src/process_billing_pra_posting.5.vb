@@ -45,6 +45,7 @@ Partial Public Class process_billing_pra_posting
                 install_interval = 0
                 var_status = False
                 disk_nominal1 = 0
+                detail_no_kwitansi = ListView1.Items(item).SubItems(1).Text
                 ' The last column holds the sales order number, and every table written in this
                 ' loop is keyed by it.
                 sqlku = "update billing_pra set status_billing = '1' where nomor_sales_order = '" & sqlEscape(ListView1.Items(item).SubItems(ListView1.Columns.Count - 1).Text) & "'"
@@ -296,19 +297,19 @@ Partial Public Class process_billing_pra_posting
                                         If ListView1.Items(item).SubItems(31).Text = "00/00/0000" Or ListView1.Items(item).SubItems(31).Text = "9998-12-31" Then
                                             ' With no base date set, later lines step from today
                                             ' in months, whatever the interval unit.
-                                            Tgl_DUE = Date.Parse(DateTime.Now).AddMonths((install_interval / 30) * (h1 - 2))
+                                            Tgl_DUE = Date.Parse(DateTime.Now).AddMonths((install_interval / 30) * (h1 - 1))
                                         Else
                                             If install_interval Mod 30 = 0 Then
-                                                Tgl_DUE = Date.Parse(ListView1.Items(item).SubItems(31).Text).AddMonths((install_interval / 30) * (h1 - 2))
+                                                Tgl_DUE = Date.Parse(ListView1.Items(item).SubItems(31).Text).AddMonths((install_interval / 30) * (h1 - 1))
                                             Else
-                                                Tgl_DUE = Date.Parse(ListView1.Items(item).SubItems(31).Text).AddDays(install_interval * (h1 - 2))
+                                                Tgl_DUE = Date.Parse(ListView1.Items(item).SubItems(31).Text).AddDays(install_interval * (h1 - 1))
                                             End If
                                         End If
                                     Else
                                         If install_interval Mod 30 = 0 Then
-                                            Tgl_DUE = Date.Parse(ListView1.Items(item).SubItems(32).Text).AddMonths((install_interval / 30) * (h1 - 2))
+                                            Tgl_DUE = Date.Parse(ListView1.Items(item).SubItems(32).Text).AddMonths((install_interval / 30) * (h1 - 1))
                                         Else
-                                            Tgl_DUE = Date.Parse(ListView1.Items(item).SubItems(32).Text).AddDays(install_interval * (h1 - 2))
+                                            Tgl_DUE = Date.Parse(ListView1.Items(item).SubItems(32).Text).AddDays(install_interval * (h1 - 1))
                                         End If
                                     End If
                                 Else
