@@ -218,22 +218,20 @@ Partial Public Class process_billing_pra_posting
                         command.Dispose()
 
 
-                        SPVCode = ListView1.Items(i).SubItems(27).Text
-                        CoordinatorCode = ListView1.Items(i).SubItems(28).Text
-                        VerifierCode = ListView1.Items(i).SubItems(29).Text
-                        CollectorCode = ListView1.Items(i).SubItems(30).Text
-                        customercode = ListView1.Items(i).SubItems(1).Text
-                        ASMCode = ListView1.Items(i).SubItems(21).Text
-                        TMCode = ListView1.Items(i).SubItems(22).Text
-                        DBCode = ListView1.Items(i).SubItems(23).Text
-                        TwoinoneCode = ListView1.Items(i).SubItems(24).Text
-                        PDCode = ListView1.Items(i).SubItems(25).Text
-                        CanvasCode = ListView1.Items(i).SubItems(26).Text
-
-
                         is_item_found_in_actual = True
                     End If
                     conn2.Close()
+                    SPVCode = ListView1.Items(i).SubItems(27).Text
+                    CoordinatorCode = ListView1.Items(i).SubItems(28).Text
+                    VerifierCode = ListView1.Items(i).SubItems(29).Text
+                    CollectorCode = ListView1.Items(i).SubItems(30).Text
+                    customercode = ListView1.Items(i).SubItems(1).Text
+                    ASMCode = ListView1.Items(i).SubItems(21).Text
+                    TMCode = ListView1.Items(i).SubItems(22).Text
+                    DBCode = ListView1.Items(i).SubItems(23).Text
+                    TwoinoneCode = ListView1.Items(i).SubItems(24).Text
+                    PDCode = ListView1.Items(i).SubItems(25).Text
+                    CanvasCode = ListView1.Items(i).SubItems(26).Text
                     'billing
                     query = "insert into billing (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,dp,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa) values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10,'0','',@p11,@p12,@p13,@p14," & counter_for_rate & ",@p15,@p16,@p17,@p18,@p19,@p20)"
                     ' Values bind positionally to @p0 through @p20. Thousands separators (".") are
@@ -270,7 +268,7 @@ Partial Public Class process_billing_pra_posting
                                 ' column 31, else today.
                                 If ListView1.Items(i).SubItems(6).Text = "00/00/0000" Then
                                     If ListView1.Items(i).SubItems(32).Text = "00/00/0000" Or ListView1.Items(i).SubItems(32).Text = "9998-12-31" Then
-                                        If ListView1.Items(i).SubItems(31).Text = "00/00/0000" Or ListView1.Items(i).SubItems(18).Text = "9998-12-31" Then
+                                        If ListView1.Items(i).SubItems(31).Text = "00/00/0000" Or ListView1.Items(i).SubItems(31).Text = "9998-12-31" Then
                                             tgl_jatuh_tempo_baru = Date.Parse(Date.Now)
                                         Else
                                             tgl_jatuh_tempo_baru = Date.Parse(ListView1.Items(i).SubItems(31).Text)
@@ -294,7 +292,7 @@ Partial Public Class process_billing_pra_posting
                                 ' period after column 32 or column 31, or 30 days after today.
                                 If ListView1.Items(i).SubItems(7).Text = "00/00/0000" Then
                                     If ListView1.Items(i).SubItems(32).Text = "00/00/0000" Or ListView1.Items(i).SubItems(32).Text = "9998-12-31" Then
-                                        If ListView1.Items(i).SubItems(31).Text = "00/00/0000" Or ListView1.Items(i).SubItems(18).Text = "9998-12-31" Then
+                                        If ListView1.Items(i).SubItems(31).Text = "00/00/0000" Or ListView1.Items(i).SubItems(31).Text = "9998-12-31" Then
                                             tgl_awal = Date.Parse(Date.Now())
                                             tgl_jatuh_tempo_baru = tgl_awal.AddDays(30)
                                         ElseIf counter_limit Mod 30 = 0 Then
@@ -319,26 +317,30 @@ Partial Public Class process_billing_pra_posting
                             Else
                                 If ListView1.Items(i).SubItems(7).Text = "00/00/0000" Then
                                     If ListView1.Items(i).SubItems(32).Text = "00/00/0000" Or ListView1.Items(i).SubItems(32).Text = "9998-12-31" Then
-                                        If ListView1.Items(i).SubItems(31).Text = "00/00/0000" Or ListView1.Items(i).SubItems(18).Text = "9998-12-31" Then
+                                        If ListView1.Items(i).SubItems(31).Text = "00/00/0000" Or ListView1.Items(i).SubItems(31).Text = "9998-12-31" Then
                                             tgl_awal = Date.Parse(Date.Now())
-                                            tgl_jatuh_tempo_baru = tgl_awal.AddMonths(counter_limit / 30 * (counterdays - 2))
+                                            If counter_limit Mod 30 = 0 Then
+                                                tgl_jatuh_tempo_baru = tgl_awal.AddMonths(counter_limit / 30 * (counterdays - 1))
+                                            Else
+                                                tgl_jatuh_tempo_baru = tgl_awal.AddDays(30 + counter_limit * (counterdays - 2))
+                                            End If
                                         ElseIf counter_limit Mod 30 = 0 Then
                                             tgl_awal = Date.Parse(ListView1.Items(i).SubItems(31).Text)
                                             ' From the third installment on, the offset grows by
                                             ' one period each time, counted from the base date.
-                                            ' With counter_limit 30, installment 4 falls two
+                                            ' With counter_limit 30, installment 4 falls three
                                             ' months after the base.
-                                            tgl_jatuh_tempo_baru = tgl_awal.AddMonths(counter_limit / 30 * (counterdays - 2))
+                                            tgl_jatuh_tempo_baru = tgl_awal.AddMonths(counter_limit / 30 * (counterdays - 1))
                                         Else
                                             tgl_awal = Date.Parse(ListView1.Items(i).SubItems(31).Text)
-                                            tgl_jatuh_tempo_baru = tgl_awal.AddDays(counter_limit * (counterdays - 2))
+                                            tgl_jatuh_tempo_baru = tgl_awal.AddDays(counter_limit * (counterdays - 1))
                                         End If
                                     ElseIf counter_limit Mod 30 = 0 Then
                                         tgl_awal = Date.Parse(ListView1.Items(i).SubItems(32).Text)
-                                        tgl_jatuh_tempo_baru = tgl_awal.AddMonths(counter_limit / 30 * (counterdays - 2))
+                                        tgl_jatuh_tempo_baru = tgl_awal.AddMonths(counter_limit / 30 * (counterdays - 1))
                                     Else
                                         tgl_awal = Date.Parse(ListView1.Items(i).SubItems(32).Text)
-                                        tgl_jatuh_tempo_baru = tgl_awal.AddDays(counter_limit * (counterdays - 2))
+                                        tgl_jatuh_tempo_baru = tgl_awal.AddDays(counter_limit * (counterdays - 1))
                                     End If
                                 Else
                                     ' When column 7 is set, later due dates count periods from it.
