@@ -668,16 +668,16 @@ Public Class process_collection_posting
         Return True
     End Function
     ''' <summary>
-    ''' Fails with kode_cek_bank 1 when cell 9 or cell 10 of the row is blank, or when cell 10 reads
+    ''' Fails with kode_cek_bank 1 when cell 7 or cell 8 of the row is blank, or when cell 8 reads
     ''' 00/00/0000. Any other text passes.
     ''' </summary>
     Function pengecekan_bank_number(ByVal colom As Integer) As Boolean
 
-        If ListView1.Items(colom).SubItems(9).Text = "" Or String.IsNullOrEmpty(ListView1.Items(colom).SubItems(9).Text) = True Then
+        If ListView1.Items(colom).SubItems(7).Text = "" Or String.IsNullOrEmpty(ListView1.Items(colom).SubItems(7).Text) = True Then
             cek_valid = False
             kode_cek_bank = 1
             Return False
-        ElseIf ListView1.Items(colom).SubItems(10).Text = "" Or ListView1.Items(colom).SubItems(10).Text = "00/00/0000" Or String.IsNullOrEmpty(ListView1.Items(colom).SubItems(10).Text) = True Then
+        ElseIf ListView1.Items(colom).SubItems(8).Text = "" Or ListView1.Items(colom).SubItems(8).Text = "00/00/0000" Or String.IsNullOrEmpty(ListView1.Items(colom).SubItems(8).Text) = True Then
             cek_valid = False
             kode_cek_bank = 1
             Return False
@@ -1043,7 +1043,7 @@ Public Class process_collection_posting
 
             ' Example with interval 100: 250 rows give limit_awal 200, showing rows 201 to 250.
             ' limit_akhir is passed as the row count, and MySQL returns only the rows that remain.
-            limit_awal = jumlah_record - jumlah_record Mod interval
+            limit_awal = ((jumlah_record - 1) \ interval) * interval
         Else
             limit_awal = 0
         End If
