@@ -397,6 +397,7 @@ Public Class process_collection_posting_back
         End If
         Dim form_Splash As New Class_splash
         form_Splash.ShowWaitScreen("Please Wait ")
+        Try
 
         ' cek_bank records a failure on any checked row. Failed rows are skipped, passing rows are
         ' still posted, and one message at the end covers all failures.
@@ -566,8 +567,12 @@ Public Class process_collection_posting_back
         global1.logging("approve yes for data process collection posting [" & logging & "]")
         refreshall()
 
-        form_Splash.CloseWaitScreen()
-        form_Splash = Nothing
+        Finally
+            form_Splash.CloseWaitScreen()
+            form_Splash = Nothing
+            conn.Close()
+            conn2.Close()
+        End Try
 
     End Sub
     Public Function toSQLDate(ByVal dateInput) As Object
@@ -651,17 +656,17 @@ Public Class process_collection_posting_back
         Return True
     End Function
     ''' <summary>
-    ''' On failure sets cek_valid to False and kode_cek_bank to 1. A row passes only when subitems 9
-    ''' and 10 are non-empty and subitem 10 is not "00/00/0000". Callers read cek_valid, not the
+    ''' On failure sets cek_valid to False and kode_cek_bank to 1. A row passes only when subitems 7
+    ''' and 8 are non-empty and subitem 8 is not "00/00/0000". Callers read cek_valid, not the
     ''' return value.
     ''' </summary>
     Public Function pengecekan_bank_number(ByVal colom As Integer) As Boolean
-        If ListView1.Items(colom).SubItems(9).Text = "" Or String.IsNullOrEmpty(ListView1.Items(colom).SubItems(9).Text) Then
+        If ListView1.Items(colom).SubItems(7).Text = "" Or String.IsNullOrEmpty(ListView1.Items(colom).SubItems(7).Text) Then
             cek_valid = False
             kode_cek_bank = 1
             Return False
         End If
-        If ListView1.Items(colom).SubItems(10).Text = "" Or ListView1.Items(colom).SubItems(10).Text = "00/00/0000" Or String.IsNullOrEmpty(ListView1.Items(colom).SubItems(10).Text) Then
+        If ListView1.Items(colom).SubItems(8).Text = "" Or ListView1.Items(colom).SubItems(8).Text = "00/00/0000" Or String.IsNullOrEmpty(ListView1.Items(colom).SubItems(8).Text) Then
             cek_valid = False
             kode_cek_bank = 1
             Return False
@@ -1016,7 +1021,7 @@ Public Class process_collection_posting_back
         If jumlah_record - interval > 0 Then
             ' Example: 250 records give limit_awal = 250 - 50 = 200, the start of the last partial
             ' page.
-            limit_awal = jumlah_record - jumlah_record Mod interval
+            limit_awal = jumlah_record - ((jumlah_record - 1) Mod interval + 1)
         Else
             limit_awal = 0
         End If
@@ -1217,7 +1222,7 @@ Public Class process_collection_posting_back
 
         Dim nilaitxt1 As String
 
-        Dim nilai As Integer
+        Dim nilai As Long
 
         ' Empty text comes back unchanged, non-numeric text becomes "0", and "0" is returned as
         ' is.
@@ -1236,8 +1241,7 @@ Public Class process_collection_posting_back
 
             ElseIf nilaitxt <> "0" Then
 
-                ' Commas are removed and the value is truncated to an Integer, so amounts above
-                ' 2,147,483,647 raise an OverflowException.
+                ' Commas are removed and the value is truncated to a whole number.
                 nilai = Int(Replace(nilaitxt, ",", ""))
 
                 ' "##,#" groups thousands with the current culture's separator; for example,
