@@ -132,7 +132,7 @@ Public Class process_delivery_assignment_posting
         Dim result As String = ""
 
         Dim myCommand As MySqlCommand
-        Dim dr As MySqlDataReader
+        Dim dr As MySqlDataReader = Nothing
         Dim commandsql_insert_log As String = ""
 
         conn.Close()
@@ -141,6 +141,7 @@ Public Class process_delivery_assignment_posting
 
             myCommand = New MySqlCommand(commandsql, conn)
 
+            Try
             Select Case jenis_query
                 Case "select"
                     Dim tgl2 As Date
@@ -291,8 +292,11 @@ Public Class process_delivery_assignment_posting
                     result = "done"
             End Select
 
-            conn.Close()
-            conn2.Close()
+            Finally
+                If dr IsNot Nothing Then dr.Close()
+                conn.Close()
+                conn2.Close()
+            End Try
 
         Else
             result = "fail"
@@ -391,19 +395,16 @@ Public Class process_delivery_assignment_posting
         For i = 0 To ListView1.Items.Count - 1
             If ListView1.Items(i).Checked = True Then
 
-                commandsql = "update entry_deliveryman_assignment set status_deliveryman_assignment = '1' where nomor_sales_order = '" & MySqlHelper.EscapeString(ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text) & "'"
-                execute_commandsql(commandsql, "update", "")
-
                 If ListView1.Items(i).SubItems(5).Text = "00/00/0000" Then
                     tgl22 = Date.Parse("9998-12-31")
                 Else
-                    tgl22 = Date.Parse(ListView1.Items(i).SubItems(5).Text)
+                    tgl22 = Date.ParseExact(ListView1.Items(i).SubItems(5).Text, "dd/MM/yyyy", System.Globalization.CultureInfo.CurrentCulture)
                 End If
 
                 If ListView1.Items(i).SubItems(6).Text = "00/00/0000" Then
                     tgl23 = Date.Parse("9998-12-31")
                 Else
-                    tgl23 = Date.Parse(ListView1.Items(i).SubItems(6).Text)
+                    tgl23 = Date.ParseExact(ListView1.Items(i).SubItems(6).Text, "dd/MM/yyyy", System.Globalization.CultureInfo.CurrentCulture)
                 End If
 
                 nomorsales_delivery = sp_detail(ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text)
@@ -416,6 +417,9 @@ Public Class process_delivery_assignment_posting
 
 
                 execute_commandsql(commandsql, "insert", "")
+
+                commandsql = "update entry_deliveryman_assignment set status_deliveryman_assignment = '1' where nomor_sales_order = '" & MySqlHelper.EscapeString(ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text) & "'"
+                execute_commandsql(commandsql, "update", "")
 
                 proses = proses & " " & ListView1.Items(i).Text
             End If
@@ -493,6 +497,12 @@ Public Class process_delivery_assignment_posting
         commandsql = commandsql_umum & " limit " & limit_awal & "," & interval
 
         If execute_commandsql(commandsql, "select", "") = "done" Then
+            If ListView1.Items.Count = 0 And limit_awal > 0 Then
+                limit_awal = 0
+                limit_akhir = interval
+                commandsql = commandsql_umum & " limit " & limit_awal & "," & interval
+                execute_commandsql(commandsql, "select", "")
+            End If
         Else
             Return False
         End If
@@ -527,24 +537,19 @@ Public Class process_delivery_assignment_posting
 
         waitscreen.ShowWaitScreen("Please Wait ")
 
-        If select_nomor_all <> "" Then
-            commandsql = "update entry_deliveryman_assignment set status_deliveryman_assignment = '1' where " & select_nomor_all
-            execute_commandsql(commandsql, "update", "")
-        End If
-
         For i = 0 To ListView1.Items.Count - 1
 
 
             If ListView1.Items(i).SubItems(5).Text = "00/00/0000" Then
                 tgl22 = Date.Parse("9998-12-31")
             Else
-                tgl22 = Date.Parse(ListView1.Items(i).SubItems(5).Text)
+                tgl22 = Date.ParseExact(ListView1.Items(i).SubItems(5).Text, "dd/MM/yyyy", System.Globalization.CultureInfo.CurrentCulture)
             End If
 
             If ListView1.Items(i).SubItems(6).Text = "00/00/0000" Then
                 tgl23 = Date.Parse("9998-12-31")
             Else
-                tgl23 = Date.Parse(ListView1.Items(i).SubItems(6).Text)
+                tgl23 = Date.ParseExact(ListView1.Items(i).SubItems(6).Text, "dd/MM/yyyy", System.Globalization.CultureInfo.CurrentCulture)
             End If
 
 
@@ -558,6 +563,9 @@ Public Class process_delivery_assignment_posting
 
 
             execute_commandsql(commandsql, "insert", "")
+
+            commandsql = "update entry_deliveryman_assignment set status_deliveryman_assignment = '1' where nomor_sales_order = '" & MySqlHelper.EscapeString(ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text) & "'"
+            execute_commandsql(commandsql, "update", "")
 
             proses = proses & " " & ListView1.Items(i).Text
 
