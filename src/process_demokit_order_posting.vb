@@ -137,8 +137,6 @@ Public Class process_demokit_order_posting
                         ' Tag holds nomor, the key every update uses. Ticked rows are matched by
                         ' this tag, not by the visible No Order.
                         item.Tag = read.GetString("nomor")
-
-                        ListView1.Items(i).Tag = read.GetString("nomor")
                         ' Builds one OR chain of keys, e.g. nomor = 'A' or nomor = 'B', which
                         ' yestoall1_Click uses as its where clause. Every value goes through
                         ' escape_sql before it joins the string.
@@ -173,8 +171,8 @@ Public Class process_demokit_order_posting
                     ' buttons enabled.
                     If jumlah_record <= limit_awal Then
                         ToolStripLabel4.Text = jumlah_record & " - " & jumlah_record & " dari " & jumlah_record
-                        first1.Enabled = False
-                        previous1.Enabled = False
+                        first1.Enabled = (limit_awal > 0)
+                        previous1.Enabled = (limit_awal > 0)
                         next1.Enabled = False
                         last1.Enabled = False
                     Else
@@ -364,8 +362,9 @@ Public Class process_demokit_order_posting
                 ' cancelled. Only '0' rows are listed. Now.Date has no time part, so action_date
                 ' always ends in 00:00:00.
                 commandsql_update = "update entry_demokit_order set status_demokit_order = '1', action_date = '" & toSQLDate(Now.Date) & "' where nomor = '" & escape_sql(ListView1.Items(i).Tag) & "'"
-                execute_commandsql(commandsql_update, "update", "")
-                pesan_posting = pesan_posting & " " & ListView1.Items(i).Text
+                If execute_commandsql(commandsql_update, "update", "") = "done" Then
+                    pesan_posting = pesan_posting & " " & ListView1.Items(i).Text
+                End If
             End If
         Next
         logging("approve yes for data process demokit order posting [" & pesan_posting & "]")
@@ -472,7 +471,11 @@ Public Class process_demokit_order_posting
         ' bare "where" from being sent.
         If select_nomor_all <> "" Then
             commandsql_update = "update entry_demokit_order set status_demokit_order = '1', action_date = '" & Me.toSQLDate(Now.Date) & "' where " & select_nomor_all
-            execute_commandsql(commandsql_update, "update", "")
+            If execute_commandsql(commandsql_update, "update", "") = "done" Then
+                For i = 0 To ListView1.Items.Count - 1
+                    pesan_posting = pesan_posting & " " & ListView1.Items(i).Text
+                Next
+            End If
         End If
 
         logging("approve yes to all for data process demokit order posting [" & pesan_posting & "]")
@@ -487,9 +490,9 @@ Public Class process_demokit_order_posting
 
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
         Dim commandsql_limit As String
-        ' Jumps to the last partial page. With 250 rows, limit_awal becomes 250 - 50 = 200.
+        ' Jumps to the last page. With 250 rows limit_awal becomes 200, and with 200 rows it becomes 100.
         If jumlah_record - interval > 0 Then
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = ((jumlah_record - 1) \ interval) * interval
         Else
             limit_awal = 0
         End If
