@@ -198,7 +198,7 @@ Public Class process_post_verification_order_posting
                         ' collector code and a real veri date. This is the same rule the posting
                         ' loops and ItemChecked apply. The "Yes To All" bulk update uses this list
                         ' as its WHERE clause.
-                        If r = 0 Then
+                        If select_nomor_all = "" Then
                             If datareader.GetString("collector_code") = "" Or x.Year = 9998 Then
 
                             Else
@@ -238,8 +238,8 @@ Public Class process_post_verification_order_posting
                     ' four buttons.
                     If jumlah_record <= limit_awal Then
                         ToolStripLabel4.Text = jumlah_record & " - " & jumlah_record & " dari " & jumlah_record
-                        first1.Enabled = False
-                        previous1.Enabled = False
+                        first1.Enabled = (limit_awal > 0)
+                        previous1.Enabled = (limit_awal > 0)
                         next1.Enabled = False
                         last1.Enabled = False
                     ElseIf jumlah_record <= interval Then
@@ -609,7 +609,7 @@ Public Class process_post_verification_order_posting
     ''' </summary>
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
         If jumlah_record - interval > 0 Then
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = ((jumlah_record - 1) \ interval) * interval
         Else
             limit_awal = 0
         End If
@@ -769,11 +769,11 @@ Public Class process_post_verification_order_posting
     ''' date, so the user learns why before posting.
     ''' </summary>
     Private Sub ListView1_ItemChecked(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckedEventArgs) Handles ListView1.ItemChecked
-        If ListView1.SelectedItems.Count = 0 Then
+        If e.Item.Checked = False Then
             Exit Sub
         End If
 
-        If ListView1.SelectedItems(0).SubItems(5).Text = "" Or ListView1.SelectedItems(0).SubItems(6).Text = "" Or ListView1.SelectedItems(0).SubItems(6).Text = "00/00/0000" Then
+        If e.Item.SubItems(5).Text = "" Or e.Item.SubItems(6).Text = "" Or e.Item.SubItems(6).Text = "00/00/0000" Then
 
             MsgBox("Sorry this item cannot be posted, please check of veri date or collector code", MsgBoxStyle.Information, "Information")
             e.Item.Checked = False
