@@ -224,8 +224,8 @@ Public Class process_sales_order_posting
                     ' dari 250" and next and last are disabled.
                     If jumlah_record <= limit_awal Then
                         ToolStripLabel4.Text = jumlah_record & " - " & jumlah_record & " dari " & jumlah_record
-                        first1.Enabled = False
-                        previous1.Enabled = False
+                        first1.Enabled = limit_awal > 0
+                        previous1.Enabled = limit_awal > 0
                         next1.Enabled = False
                         last1.Enabled = False
                     ElseIf jumlah_record <= interval Then
@@ -417,7 +417,7 @@ Public Class process_sales_order_posting
 
                     ' Column 2 holds the order date as shown in the list. Both veri_date and
                     ' sp_date take this date, and deli_date takes column 1.
-                    dd = Date.Parse(ListView1.Items.Item(counter).SubItems(2).Text)
+                    dd = Date.ParseExact(ListView1.Items.Item(counter).SubItems(2).Text, "dd/MM/yyyy", Globalization.CultureInfo.CurrentCulture)
 
                     ' The supervisor, coordinator, verificator and note fields start empty, and
                     ' status_verificator starts at '0'.
@@ -437,8 +437,8 @@ Public Class process_sales_order_posting
                                                                                      MySqlHelper.EscapeString(ListView1.Items.Item(counter).SubItems(13).Text) & "','" & _
                                                                                      MySqlHelper.EscapeString(ListView1.Items.Item(counter).SubItems(14).Text) & "','" & _
                                                                                      MySqlHelper.EscapeString(ListView1.Items.Item(counter).SubItems(15).Text) & "','" & _
-                                                                                     toSQLDate(Date.Parse(ListView1.Items.Item(counter).SubItems(1).Text)) & "','" & _
-                                                                                     toSQLDate(Date.Parse(ListView1.Items.Item(counter).SubItems(2).Text)) & "','" & _
+                                                                                     toSQLDate(Date.ParseExact(ListView1.Items.Item(counter).SubItems(1).Text, "dd/MM/yyyy", Globalization.CultureInfo.CurrentCulture)) & "','" & _
+                                                                                     toSQLDate(Date.ParseExact(ListView1.Items.Item(counter).SubItems(2).Text, "dd/MM/yyyy", Globalization.CultureInfo.CurrentCulture)) & "','" & _
                                                                                      MySqlHelper.EscapeString(ListView1.Items.Item(counter).SubItems(16).Text) & "')"
 
                     execute_commandsql(sql, "insert", "")
@@ -613,11 +613,11 @@ Public Class process_sales_order_posting
 
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
         Dim sql As String
-        ' Jumps to the last partial page. For 250 records: 250 - (250 Mod 100) = 200. The row
+        ' Jumps to the last page. For 250 records: (249 \ 100) * 100 = 200. The row
         ' count passed is jumlah_record, and MySQL simply returns whatever rows remain after the
         ' offset.
         If jumlah_record - interval > 0 Then
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = ((jumlah_record - 1) \ interval) * interval
         Else
             limit_awal = 0
         End If
