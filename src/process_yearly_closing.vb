@@ -320,8 +320,8 @@ Public Class process_yearly_closing
         End If
 
         Dim a As Integer
-        ' The already-closed check only looks at rows now loaded in the list, which is the current
-        ' page of at most "interval" rows. It compares the branch column and the year column.
+        ' The already-closed check first looks at rows now loaded in the list, then asks the
+        ' database. It compares the branch column and the year column.
         If ListView1.Items.Count <> 0 Then
             For a = 0 To ListView1.Items.Count - 1
 
@@ -331,6 +331,15 @@ Public Class process_yearly_closing
                 End If
 
             Next
+            If Not cek1 Then
+                If conn.State <> ConnectionState.Open Then conn.Open()
+                Dim cekcmd As New MySqlCommand("select count(*) from piutang where cabang = @cabang and akhir_tahun = @tahun", conn)
+                cekcmd.Parameters.AddWithValue("@cabang", kode_branc)
+                cekcmd.Parameters.AddWithValue("@tahun", CStr(Year(Now) - 1))
+                cek1 = CInt(cekcmd.ExecuteScalar()) > 0
+                cekcmd.Dispose()
+                conn.Close()
+            End If
             If cek1 Then
                 MsgBox(Year(Now()) - 1 & " have been closed ", vbInformation + vbOKOnly, "Information")
                 Exit Sub
@@ -360,15 +369,16 @@ Public Class process_yearly_closing
             mycommand.Dispose()
             conn.Close()
             Dim day_now As Date = Date.Parse(Now)
-            queryc = "insert into piutang (tanggal,akhir_tahun,total_piutang,cabang) values ('" & toSQLDate(day_now) & "','" & Year(Now) - 1 & "'," & total & ",'" & MySqlHelper.EscapeString(kode_branc) & "')"
+            Dim rgen As New Random
+            nomor_piutang = kode_branc & "-" & Str(rgen.Next) & Microsoft.VisualBasic.Day(Now) & Month(Now) & Year(Now) & Hour(Now) & Minute(Now) & Second(Now)
+            queryc = "insert into piutang (nomor, tanggal,akhir_tahun,total_piutang,cabang) values ('" & MySqlHelper.EscapeString(nomor_piutang) & "','" & toSQLDate(day_now) & "','" & Year(Now) - 1 & "'," & total.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",'" & MySqlHelper.EscapeString(kode_branc) & "')"
             execute_commandsql(queryc, "insert", "")
             Call logging("approve process yearly closing [" & Year(Now) - 1 & "]")
             refreshall()
             baru.CloseWaitScreen()
             baru = Nothing
         Else
-            ' This path runs when the list is empty. It is the only one that builds a "nomor" for
-            ' the insert; the insert above leaves that column out.
+            ' This path runs when the list is empty.
             Dim total As Double = 0
             Dim baru As New Class_splash
             baru.ShowWaitScreen("Please Wait ")
@@ -396,7 +406,7 @@ Public Class process_yearly_closing
             ' 'X-%'" filter find the row.
             nomor_piutang = kode_branc & "-" & Str(ran) & Microsoft.VisualBasic.Day(Now) & Month(Now) & Year(Now) & Hour(Now) & Minute(Now) & Second(Now)
             Dim day_now As Date = Date.Parse(Now)
-            queryc = "insert into piutang (nomor, tanggal,akhir_tahun,total_piutang,cabang) values ('" & MySqlHelper.EscapeString(nomor_piutang) & "','" & toSQLDate(day_now) & "','" & Year(Now) - 1 & "'," & total & ",'" & MySqlHelper.EscapeString(kode_branc) & "')"
+            queryc = "insert into piutang (nomor, tanggal,akhir_tahun,total_piutang,cabang) values ('" & MySqlHelper.EscapeString(nomor_piutang) & "','" & toSQLDate(day_now) & "','" & Year(Now) - 1 & "'," & total.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",'" & MySqlHelper.EscapeString(kode_branc) & "')"
             execute_commandsql(queryc, "insert", "")
             Call logging("approve process yearly closing [" & Year(Now) - 1 & "]")
             refreshall()
@@ -461,8 +471,8 @@ Public Class process_yearly_closing
     End Function
 
     ''' <summary>
-    ''' Always lists every branch, whatever kode_branc holds, and keeps the current limit_awal page
-    ''' offset.
+    ''' Lists every branch for an ADM user, otherwise only the user's branch, and keeps the current
+    ''' limit_awal page offset.
     ''' </summary>
     Function refreshall()
         Dim hasil_query As String = ""
@@ -471,12 +481,20 @@ Public Class process_yearly_closing
         ListView1.Clear()
         DataGrid_datafield()
 
-        commandsql_umum = "select * from piutang  order by akhir_tahun asc"
+        If Menu_Utama.ToolStripStatusLabel5.Tag = "ADM" Then
+            commandsql_umum = "select * from piutang  order by akhir_tahun asc"
+        Else
+            commandsql_umum = "select * from piutang where nomor like '" & MySqlHelper.EscapeString(kode_branc) & "-%' order by akhir_tahun asc"
+        End If
 
         commandsql_umum_limit = commandsql_umum & " limit " & limit_awal & "," & interval
         If execute_commandsql(commandsql_umum_limit, "select", "") = "done" Then
             piutang_Active_True()
-            commandsql_umumqount = "select count(*)  from piutang  order by akhir_tahun asc"
+            If Menu_Utama.ToolStripStatusLabel5.Tag = "ADM" Then
+                commandsql_umumqount = "select count(*)  from piutang  order by akhir_tahun asc"
+            Else
+                commandsql_umumqount = "select count(*) from piutang where nomor like '" & MySqlHelper.EscapeString(kode_branc) & "-%' order by akhir_tahun asc"
+            End If
             execute_commandsql(commandsql_umumqount, "navigasi", "")
             Return True
         Else
@@ -488,12 +506,12 @@ Public Class process_yearly_closing
 
 
     ''' <summary>
-    ''' With 250 rows and interval 100, limit_awal = 250 - 50 = 200 and limit_akhir = 250. LIMIT
+    ''' With 250 rows and interval 100, limit_awal = 200 and limit_akhir = 250. LIMIT
     ''' 200,250 then returns the last 50 rows.
     ''' </summary>
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
         If jumlah_record - interval > 0 Then
-            limit_awal = jumlah_record - jumlah_record Mod interval
+            limit_awal = ((jumlah_record - 1) \ interval) * interval
         Else
             limit_awal = 0
         End If
