@@ -289,7 +289,7 @@ Public Class product_list
             TextBox33.Focus()
             TextBox33.SelectAll()
         ElseIf e.KeyChar = Chr(13) Then
-
+            e.Handled = True
             'ENTER
             If ListView1.Items.Count = 0 Then Me.Close() : Me.Dispose() : Exit Sub
             If ListView1.SelectedItems.Count = 0 Then Me.Close() : Me.Dispose() : Exit Sub
@@ -364,9 +364,9 @@ Public Class product_list
             commandsql_umumqount = "select count(*) from product"
         End If
 
-        ' The count comes back as text such as " 12", which VB converts to a number for this
+        ' The count comes back as text such as " 12", which Val converts to a number for this
         ' comparison.
-        If execute_commandsql(commandsql_umumqount, "count", "") > 0 Then
+        If Val(execute_commandsql(commandsql_umumqount, "count", "")) > 0 Then
 
             If Me.Tag = "entry_sales_order" Then
                 commandsql_umum = "select * from product where product_code like @nilai_cari order by product_name asc"
@@ -410,8 +410,8 @@ Public Class product_list
     End Sub
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
         If jumlah_record - interval > 0 Then
-            ' Offset of the last partial page: 250 rows give 250 - 50 = 200.
-            limit_awal = jumlah_record - jumlah_record Mod interval
+            ' Offset of the last page: 250 rows give 249 - 49 = 200.
+            limit_awal = (jumlah_record - 1) - (jumlah_record - 1) Mod interval
         Else
             limit_awal = 0
         End If
