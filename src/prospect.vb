@@ -124,6 +124,7 @@ Public Class prospect
             End If
             MySqlDataReader.Close()
             sqlcommand.Dispose()
+            conn.Close()
         End If
         ComboBox2.Items.Clear()
         ' Only memos of type Demo Booking are offered. Saves always write RIC_Type 'Demo Booking'.
@@ -144,6 +145,7 @@ Public Class prospect
             End If
             MySqlDataReader2.Close()
             sqlcommand2.Dispose()
+            conn.Close()
         Else
             Me.ComboBox2.Items.Clear()
             Me.TextBox5.Text = ""
@@ -622,7 +624,7 @@ Public Class prospect
         If jumlah_record - interval > 0 Then
             ' Jumps to the start of the last partial page. For 250 records the offset is 250 - 50
             ' = 200.
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = jumlah_record - (((jumlah_record - 1) Mod interval) + 1)
         Else
             limit_awal = 0
         End If
@@ -841,7 +843,7 @@ Public Class prospect
             Exit Sub
         End If
         If Me.button = 2 Then
-            If ComboBox2.Text <> ListView1.SelectedItems(0).SubItems(5).Text Then
+            If ComboBox2.Text <> ListView1.SelectedItems(0).SubItems(6).Text Then
                 commandsql = "select count(*) from memo where memo_code = '" & MySqlHelper.EscapeString(ComboBox2.Text) & "'"
                 If execute_commandsql(commandsql, "count", "") <> 0 Then
                     conn.Open()
@@ -861,7 +863,7 @@ Public Class prospect
                     TextBox5.Text = ""
                 End If
             Else
-                TextBox5.Text = ListView1.SelectedItems(0).SubItems(6).Text
+                TextBox5.Text = ListView1.SelectedItems(0).SubItems(7).Text
             End If
         ElseIf Me.button = 1 Then
             commandsql = "select count(*) from memo where memo_code = '" & MySqlHelper.EscapeString(ComboBox2.Text) & "'"
@@ -903,6 +905,7 @@ Public Class prospect
             End While
             MySqlDataReader.Close()
             sqlcommand.Dispose()
+            conn.Close()
         End If
     End Sub
 
@@ -976,6 +979,7 @@ Public Class prospect
         End While
         MySqlDataReader.Close()
         SqlCommand.Dispose()
+        conn.Close()
 
         If memo.ListView1.Items.Count <> 0 Then
             ' The first row is preselected so the picker opens with a choice.
