@@ -470,7 +470,7 @@ Public Class report_actual_of_sales
         Else
             If Not Split(cek_combobox("2"), "|")(0) = "" Then
                 cek_search += " and " & Split(cek_combobox("2"), "|")(0)
-                cek_search2 += " and " & Split(cek_combobox("2"), "|")(1)
+                cek_search2 = tambah_kondisi(cek_search2, Split(cek_combobox("2"), "|")(1))
             End If
         End If
 
@@ -493,20 +493,20 @@ Public Class report_actual_of_sales
                 cek_search = cek_search & " deli_date >= '" & Me.toSQLDate(DateTimePicker1.Value.Date) & "' and deli_date <= '" & Me.toSQLDate(DateTimePicker2.Value.Date) & "'"
                 ' A matching Crystal condition is built next to each SQL condition. The report
                 ' receives cek_search2 while the list on screen uses cek_search.
-                cek_search2 = cek_search2 & " {entry_actual_of_sales.deli_date} >= CDate('" & Me.toSQLDate(DateTimePicker1.Value.Date) & "') and {entry_actual_of_sales.deli_date} <= CDate('" & Me.toSQLDate(DateTimePicker2.Value.Date) & "')"
+                cek_search2 = tambah_kondisi(cek_search2, "{entry_actual_of_sales.deli_date} >= CDate('" & Me.toSQLDate(DateTimePicker1.Value.Date) & "') and {entry_actual_of_sales.deli_date} <= CDate('" & Me.toSQLDate(DateTimePicker2.Value.Date) & "')")
             Else
                 cek_search = cek_search & " and deli_date >= '" & Me.toSQLDate(DateTimePicker1.Value.Date) & "' and deli_date <= '" & Me.toSQLDate(DateTimePicker2.Value.Date) & "'"
-                cek_search2 = cek_search2 & " and {entry_actual_of_sales.deli_date} >= CDate('" & Me.toSQLDate(DateTimePicker1.Value.Date) & "') and {entry_actual_of_sales.deli_date} <= CDate('" & Me.toSQLDate(DateTimePicker2.Value.Date) & "')"
+                cek_search2 = tambah_kondisi(cek_search2, "{entry_actual_of_sales.deli_date} >= CDate('" & Me.toSQLDate(DateTimePicker1.Value.Date) & "') and {entry_actual_of_sales.deli_date} <= CDate('" & Me.toSQLDate(DateTimePicker2.Value.Date) & "')")
             End If
         End If
 
         If ToolStripComboBox1.Tag <> 4 Then
             If cek_search = "" Then
                 cek_search = cek_search & " status_actual_of_sales = '" & ToolStripComboBox1.Tag & "'"
-                cek_search2 = cek_search2 & " {entry_actual_of_sales.status_actual_of_sales} = '" & ToolStripComboBox1.Tag & "'"
+                cek_search2 = tambah_kondisi(cek_search2, "{entry_actual_of_sales.status_actual_of_sales} = '" & ToolStripComboBox1.Tag & "'")
             Else
                 cek_search = cek_search & " and status_actual_of_sales = '" & ToolStripComboBox1.Tag & "'"
-                cek_search2 = cek_search2 & " and {entry_actual_of_sales.status_actual_of_sales} = '" & ToolStripComboBox1.Tag & "'"
+                cek_search2 = tambah_kondisi(cek_search2, "{entry_actual_of_sales.status_actual_of_sales} = '" & ToolStripComboBox1.Tag & "'")
             End If
         End If
 
@@ -516,10 +516,10 @@ Public Class report_actual_of_sales
                 cek_search = cek_search & " nomor_sales_order like '" & kode_branc & "-%'"
                 ' In the Crystal formula "*" follows the branch code directly, without the hyphen
                 ' the SQL pattern requires.
-                cek_search2 = cek_search2 & " {entry_actual_of_sales.nomor_sales_order} like '" & kode_branc & "*'"
+                cek_search2 = tambah_kondisi(cek_search2, "{entry_actual_of_sales.nomor_sales_order} like '" & kode_branc & "*'")
             Else
                 cek_search = cek_search & " and nomor_sales_order like '" & kode_branc & "-%'"
-                cek_search2 = cek_search2 & " and {entry_actual_of_sales.nomor_sales_order} like '" & kode_branc & "*'"
+                cek_search2 = tambah_kondisi(cek_search2, "{entry_actual_of_sales.nomor_sales_order} like '" & kode_branc & "*'")
             End If
         End If
 
@@ -649,9 +649,9 @@ Public Class report_actual_of_sales
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
         Dim commandsql As String
         If jumlah_record - interval > 0 Then
-            ' Jumps to the start of the final partial page. With 250 rows: 250 - (250 Mod 100) =
+            ' Jumps to the start of the final page. With 250 rows: ((250 - 1) \ 100) * 100 =
             ' 200, so the query asks for rows from offset 200.
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = ((jumlah_record - 1) \ interval) * interval
         Else
             limit_awal = 0
         End If
@@ -768,6 +768,10 @@ Public Class report_actual_of_sales
 
                         End If
 
+                        If strWhere <> "" Then
+                            strWhere = "(" & strWhere & ")"
+                            strWhere2 = "(" & strWhere2 & ")"
+                        End If
                     End If
                 End If
             Case "2"
@@ -811,11 +815,11 @@ Public Class report_actual_of_sales
 
                         If (LCase("Accept") Like "*" & LCase(TextBox2.Text) & "*") Then
                             If strWhere = "" Then
-                                strWhere = "status_actual_of_sales = '2'"
-                                strWhere2 = "{entry_actual_of_sales.status_actual_of_sales} = '2'"
+                                strWhere = "status_actual_of_sales = '1'"
+                                strWhere2 = "{entry_actual_of_sales.status_actual_of_sales} = '1'"
                             Else
-                                strWhere = strWhere & " or status_actual_of_sales = '2'"
-                                strWhere2 = strWhere2 & " or {entry_actual_of_sales.status_actual_of_sales} = '2'"
+                                strWhere = strWhere & " or status_actual_of_sales = '1'"
+                                strWhere2 = strWhere2 & " or {entry_actual_of_sales.status_actual_of_sales} = '1'"
                             End If
                         End If
 
@@ -856,6 +860,10 @@ Public Class report_actual_of_sales
 
                         End If
 
+                        If strWhere <> "" Then
+                            strWhere = "(" & strWhere & ")"
+                            strWhere2 = "(" & strWhere2 & ")"
+                        End If
                     End If
                 End If
         End Select
@@ -1021,6 +1029,12 @@ Public Class report_actual_of_sales
 
         End If
     End Sub
+    Private Function tambah_kondisi(ByVal kondisi As String, ByVal tambahan As String) As String
+        If tambahan = "" Then Return kondisi
+        If kondisi = "" Then Return tambahan
+        Return kondisi & " and " & tambahan
+    End Function
+
     Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
 
     End Sub
