@@ -41,7 +41,7 @@ Partial Public Class report_collection_analysis
             ' and an end of 40, this gives an end of 45 and an offset of 40, so the query returns
             ' rows 41 to 45.
             limit_akhir = jumlah_record
-            limit_awal = limit_awal + interval
+            If limit_awal + interval < jumlah_record Then limit_awal = limit_awal + interval
         End If
 
         'Read Data
@@ -73,6 +73,7 @@ Partial Public Class report_collection_analysis
             ' 20, the offset is 45 - 5 = 40. The row count passed to LIMIT is the whole total, so
             ' every remaining row is returned.
             limit_awal = jumlah_record - (jumlah_record Mod interval)
+            If limit_awal = jumlah_record Then limit_awal = limit_awal - interval
         Else
             limit_awal = 0
         End If
