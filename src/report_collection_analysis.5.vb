@@ -39,6 +39,7 @@ Partial Public Class report_collection_analysis
             perekl = " and a.nomor_sales_order like '" & cabang & "-%'"
         End If
         conn.Open()
+        Try
 
         sqlquery = "truncate outstanding_collection_detail"
         command = New MySqlCommand(sqlquery, conn)
@@ -125,7 +126,9 @@ Partial Public Class report_collection_analysis
         myReader.Close()
         command.Dispose()
 
-        conn.Close()
+        Finally
+            conn.Close()
+        End Try
 
         Return True
     End Function
@@ -169,7 +172,11 @@ Partial Public Class report_collection_analysis
                         itermax = ListView1.Items.Count - 1
                         For iter2 = iter To itermax
                             query = "insert into collection_target_key (month,year,collector_code, collector_name, invoice_number, total, category , jml_kwt, jml_acc,cabang) values ('" & MySqlHelper.EscapeString(ListView1.Items(iter2).Text) & "','" & MySqlHelper.EscapeString(ListView1.Items(iter2).SubItems(1).Text) & "','" & MySqlHelper.EscapeString(ListView1.Items(iter2).SubItems(2).Text) & "','" & MySqlHelper.EscapeString(ListView1.Items(iter2).SubItems(3).Text) & "','" & MySqlHelper.EscapeString(ListView1.Items(iter2).SubItems(4).Text) & "','" & MySqlHelper.EscapeString(Replace(ListView1.Items(iter2).SubItems(8).Text, ".", "")) & "','" & MySqlHelper.EscapeString(ListView1.Items(iter2).SubItems(5).Text) & "','" & MySqlHelper.EscapeString(Replace(ListView1.Items(iter2).SubItems(6).Text, ".", "")) & "','" & MySqlHelper.EscapeString(Replace(ListView1.Items(iter2).SubItems(7).Text, ".", "")) & "','" & MySqlHelper.EscapeString(If(kode_branc, "")) & "')"
-                            execute_commandsql(query, "insert", "")
+                            If execute_commandsql(query, "insert", "") = "fail" Then
+                                splash.CloseWaitScreen()
+                                MsgBox("Failed, Data could not be locked", MsgBoxStyle.Information, "Information")
+                                Exit Sub
+                            End If
                         Next
 
                         outstanding_lock(TextBox3.Text, ComboBox2.Text, kode_branc)
