@@ -27,7 +27,9 @@ Partial Public Class report_collection_analysis_back
             limit_awal = limit_akhir - interval
         Else
             limit_akhir = jumlah_record
-            limit_awal = limit_awal + interval
+            If limit_awal + interval < jumlah_record Then
+                limit_awal = limit_awal + interval
+            End If
         End If
         execute_commandsql(commandsql_umum + " limit " + CStr(limit_awal) + "," + CStr(interval), "select", "")
         execute_commandsql(commandsql_umumqount, "navigasi", "")
@@ -42,8 +44,8 @@ Partial Public Class report_collection_analysis_back
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
         If jumlah_record - interval > 0 Then
             ' This starts at the last partial page. For example, 45 records with an interval of 20
-            ' give an offset of 45 - 5 = 40. Interval must be nonzero here, or Mod throws.
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            ' give an offset of (44 \ 20) * 20 = 40. Interval must be nonzero here, or \ throws.
+            limit_awal = ((jumlah_record - 1) \ interval) * interval
         Else
             limit_awal = 0
         End If
