@@ -250,8 +250,8 @@ Partial Public Class report_collection_analysis_back2
                         Else
                             first1.Enabled = True
                             previous1.Enabled = True
-                            next1.Enabled = True
-                            last1.Enabled = True
+                            next1.Enabled = False
+                            last1.Enabled = False
                         End If
                     ElseIf jumlah_record > limit_akhir Then
                         ' More records remain beyond this page. With limit_awal = 20, limit_akhir
@@ -300,7 +300,7 @@ Partial Public Class report_collection_analysis_back2
     ''' An empty string is returned unchanged. Non-numeric text and "0" both become "0".
     ''' </summary>
     Public Function format_currency(ByVal nilaitxt As String) As String
-        Dim nilai, nilaisementara As Integer
+        Dim nilai, nilaisementara As Long
         Dim nilaidesimal As String
         If Len(nilaitxt) > 0 Then
             ' A leading dot causes every dot to be removed, so ".5" becomes "5". Len > 0 above
@@ -312,7 +312,7 @@ Partial Public Class report_collection_analysis_back2
                 nilaitxt = "0"
             Else
                 ' Commas are stripped and Int rounds down, so "1,234.9" becomes 1234 and -1.5
-                ' becomes -2. Values above Integer.MaxValue (2,147,483,647) do not fit in nilai.
+                ' becomes -2. Values above Long.MaxValue do not fit in nilai.
                 nilai = Int(Replace(nilaitxt, ",", "", 1, -1, CompareMethod.Binary))
                 nilaisementara = nilai
                 ' The group separator follows the current culture. 1234567 gives "1,234,567" under
