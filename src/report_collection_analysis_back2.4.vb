@@ -35,7 +35,7 @@ Partial Public Class report_collection_analysis_back2
             limit_awal = limit_akhir - interval
         Else
             limit_akhir = jumlah_record
-            limit_awal += interval
+            If limit_awal + interval < jumlah_record Then limit_awal += interval
         End If
         Dim commandsql_primary As String = commandsql_umum & " limit " & limit_awal & "," & interval
         Execute_commandsql(commandsql_primary, "select", "")
@@ -53,10 +53,10 @@ Partial Public Class report_collection_analysis_back2
     End Sub
 
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
-        ' The offset is the start of the partial last page: 45 rows in pages of 20 gives 45 - 5 =
-        ' 40. With no more rows than one page, the offset is 0.
+        ' The offset is the start of the last page: 45 rows in pages of 20 gives 40, and 40 rows
+        ' gives 20. With no more rows than one page, the offset is 0.
         If jumlah_record - interval > 0 Then
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = ((jumlah_record - 1) \ interval) * interval
         Else
             limit_awal = 0
         End If
