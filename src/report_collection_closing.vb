@@ -521,10 +521,10 @@ Public Class report_collection_closing
                 praquery &= " nomor like '" & MySql.Data.MySqlClient.MySqlHelper.EscapeString(kode_branc) & "-%'"
                 ' Formula text goes through formula_teks, which doubles single quotes. SQL text
                 ' goes through MySqlHelper.EscapeString.
-                kriteria &= " {entry_collection.nomor} like '" & formula_teks(kode_branc) & "*'"
+                kriteria &= " {entry_collection.nomor} like '" & formula_teks(kode_branc) & "-*'"
             Else
                 praquery &= " and nomor like '" & MySql.Data.MySqlClient.MySqlHelper.EscapeString(kode_branc) & "-%'"
-                kriteria &= " and {entry_collection.nomor} like '" & formula_teks(kode_branc) & "*'"
+                kriteria &= " and {entry_collection.nomor} like '" & formula_teks(kode_branc) & "-*'"
             End If
         End If
         DataGrid_datafield()
@@ -634,7 +634,7 @@ Public Class report_collection_closing
         ' records with interval 100 give limit_awal 200. With interval records or fewer it falls
         ' back to the first page.
         If jumlah_record - interval > 0 Then
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = (jumlah_record - 1) - ((jumlah_record - 1) Mod interval)
         Else
             limit_awal = 0
         End If
@@ -707,6 +707,10 @@ Public Class report_collection_closing
                                     kriteria &= " or {entry_collection.status_LHI} = '4'"
                                 End If
                             End If
+                            If praquery <> "" Then
+                                praquery = "(" & praquery & ")"
+                                kriteria = "(" & kriteria & ")"
+                            End If
                     End Select
 
                 End If
@@ -727,11 +731,11 @@ Public Class report_collection_closing
                             End If
                             If LCase("Accept") Like "*" & LCase(TextBox2.Text) & "*" Then
                                 If praquery = "" Then
-                                    praquery = "status_LHI = '2'"
-                                    kriteria = "{entry_collection.status_LHI} = '2'"
+                                    praquery = "status_LHI = '1'"
+                                    kriteria = "{entry_collection.status_LHI} = '1'"
                                 Else
-                                    praquery &= " or status_LHI = '2'"
-                                    kriteria &= " or {entry_collection.status_LHI} = '2'"
+                                    praquery &= " or status_LHI = '1'"
+                                    kriteria &= " or {entry_collection.status_LHI} = '1'"
                                 End If
                             End If
                             If LCase("Reject") Like "*" & LCase(TextBox2.Text) & "*" Then
@@ -760,6 +764,10 @@ Public Class report_collection_closing
                                     praquery &= " or status_LHI = '4'"
                                     kriteria &= " or {entry_collection.status_LHI} = '4'"
                                 End If
+                            End If
+                            If praquery <> "" Then
+                                praquery = "(" & praquery & ")"
+                                kriteria = "(" & kriteria & ")"
                             End If
                     End Select
 
