@@ -499,10 +499,10 @@ Public Class report_credit_notes
             If syntax_where = "" Then
                 syntax_where = syntax_where & " nomor like '" & kode_branc & "-%'"
                 ' The Crystal pattern uses * as its wildcard.
-                syntax_where_crystal = syntax_where_crystal & " {entry_credit_notes.nomor} like '" & kode_branc & "*'"
+                syntax_where_crystal = syntax_where_crystal & " {entry_credit_notes.nomor} like '" & kode_branc & "-*'"
             Else
                 syntax_where = syntax_where & " and nomor like '" & kode_branc & "-%'"
-                syntax_where_crystal = syntax_where_crystal & " and {entry_credit_notes.nomor} like '" & kode_branc & "*'"
+                syntax_where_crystal = syntax_where_crystal & " and {entry_credit_notes.nomor} like '" & kode_branc & "-*'"
             End If
         End If
         DataGrid_datafield()
@@ -716,7 +716,7 @@ Public Class report_credit_notes
                             where = "spv_code like '%" & MySqlHelper.EscapeString(TextBox1.Text) & "%'"
                             where_crystal = "{entry_credit_notes.spv_code} like '*" & Replace(TextBox1.Text, "'", "''") & "*'"
                         Case "SPV Name"
-                            where = "spv_code = any (select canvas_code from operation_spv where spv_name like '%" & MySqlHelper.EscapeString(TextBox1.Text) & "%')"
+                            where = "spv_code = any (select spv_code from operation_spv where spv_name like '%" & MySqlHelper.EscapeString(TextBox1.Text) & "%')"
                         Case "Coordinator Code"
                             where = "coordinator_code like '%" & MySqlHelper.EscapeString(TextBox1.Text) & "%'"
                             where_crystal = "{entry_credit_notes.coordinator_code} like '*" & Replace(TextBox1.Text, "'", "''") & "*'"
@@ -789,7 +789,7 @@ Public Class report_credit_notes
                             where = "spv_code like '%" & MySqlHelper.EscapeString(TextBox2.Text) & "%'"
                             where_crystal = "{entry_credit_notes.spv_code} like '*" & Replace(TextBox2.Text, "'", "''") & "*'"
                         Case "SPV Name"
-                            where = "spv_code = any (select canvas_code from operation_spv where spv_name like '%" & MySqlHelper.EscapeString(TextBox2.Text) & "%')"
+                            where = "spv_code = any (select spv_code from operation_spv where spv_name like '%" & MySqlHelper.EscapeString(TextBox2.Text) & "%')"
                         Case "Coordinator Code"
                             where = "coordinator_code like '%" & MySqlHelper.EscapeString(TextBox2.Text) & "%'"
                             where_crystal = "{entry_credit_notes.coordinator_code} like '*" & Replace(TextBox2.Text, "'", "''") & "*'"
