@@ -407,7 +407,11 @@ Public Class report_deliveryman_assignment
 
         ElseIf Split(cek_combobox("2"), "|")(0) <> "" Then
             where_mysql = where_mysql & " and " & Split(cek_combobox("2"), "|")(0)
-            where_mysql2 = where_mysql2 & " and " & Split(cek_combobox("2"), "|")(1)
+            If where_mysql2 = "" Then
+                where_mysql2 = Split(cek_combobox("2"), "|")(1)
+            ElseIf Split(cek_combobox("2"), "|")(1) <> "" Then
+                where_mysql2 = where_mysql2 & " and " & Split(cek_combobox("2"), "|")(1)
+            End If
         End If
         If DateTimePicker1.Checked And DateTimePicker2.Checked = True Then
             If (DateTimePicker1.Value <> DateTimePicker2.Value) Then
@@ -429,7 +433,7 @@ Public Class report_deliveryman_assignment
                 where_mysql2 = where_mysql2 & " {entry_deliveryman_assignment.deli_date} >= CDate('" & toSQLDate(DateTimePicker1.Value.Date) & "') and {entry_deliveryman_assignment.deli_date} <= CDate('" & toSQLDate(DateTimePicker2.Value.Date) & "')"
             Else
                 where_mysql = where_mysql & " and deli_date >= '" & toSQLDate(DateTimePicker1.Value.Date) & "' and deli_date <= '" & toSQLDate(DateTimePicker2.Value.Date) & "'"
-                where_mysql2 = where_mysql2 & " and {entry_deliveryman_assignment.deli_date} >= CDate('" & toSQLDate(DateTimePicker1.Value.Date) & "') and {entry_deliveryman_assignment.deli_date} <= CDate('" & toSQLDate(DateTimePicker2.Value.Date) & "')"
+                where_mysql2 = where_mysql2 & If(where_mysql2 = "", " ", " and ") & "{entry_deliveryman_assignment.deli_date} >= CDate('" & toSQLDate(DateTimePicker1.Value.Date) & "') and {entry_deliveryman_assignment.deli_date} <= CDate('" & toSQLDate(DateTimePicker2.Value.Date) & "')"
             End If
         End If
 
@@ -439,7 +443,7 @@ Public Class report_deliveryman_assignment
                 where_mysql2 = where_mysql2 & " {entry_deliveryman_assignment.status_deliveryman_assignment} = '" & ToolStripComboBox1.Tag & "'"
             Else
                 where_mysql = where_mysql & " and status_deliveryman_assignment = '" & ToolStripComboBox1.Tag & "'"
-                where_mysql2 = where_mysql2 & " and {entry_deliveryman_assignment.status_deliveryman_assignment} = '" & ToolStripComboBox1.Tag & "'"
+                where_mysql2 = where_mysql2 & If(where_mysql2 = "", " ", " and ") & "{entry_deliveryman_assignment.status_deliveryman_assignment} = '" & ToolStripComboBox1.Tag & "'"
             End If
         End If
         If kode_branc <> "" Then
@@ -449,7 +453,7 @@ Public Class report_deliveryman_assignment
                 where_mysql2 = where_mysql2 & " {entry_deliveryman_assignment.nomor_sales_order} like '" & kode_branc & "*'"
             Else
                 where_mysql = where_mysql & " and nomor_sales_order like '" & kode_branc & "-%'"
-                where_mysql2 = where_mysql2 & " and {entry_deliveryman_assignment.nomor_sales_order} like '" & kode_branc & "*'"
+                where_mysql2 = where_mysql2 & If(where_mysql2 = "", " ", " and ") & "{entry_deliveryman_assignment.nomor_sales_order} like '" & kode_branc & "*'"
             End If
         End If
         DataGrid_datafield()
@@ -549,11 +553,11 @@ Public Class report_deliveryman_assignment
         execute_commandsql(commandsql_umumqount, "navigasi", "")
     End Sub
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
-        ' Start of the last partial page. For 250 rows, 250 - (250 Mod 100) = 200. The second
+        ' Start of the last partial page. For 250 rows, 249 - (249 Mod 100) = 200. The second
         ' LIMIT value is a row count, not an end index, so passing the total returns all remaining
         ' rows.
         If jumlah_record - interval > 0 Then
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = jumlah_record - 1 - ((jumlah_record - 1) Mod interval)
         Else
             limit_awal = 0
         End If
@@ -690,11 +694,11 @@ Public Class report_deliveryman_assignment
                             End If
                             If LCase("Accept") Like "*" & LCase(TextBox2.Text) & "*" Then
                                 If where_mysql = "" Then
-                                    where_mysql = "status_deliveryman_assignment = '2'"
-                                    where_mysql2 = "{entry_deliveryman_assignment.status_deliveryman_assignment} = '2'"
+                                    where_mysql = "status_deliveryman_assignment = '1'"
+                                    where_mysql2 = "{entry_deliveryman_assignment.status_deliveryman_assignment} = '1'"
                                 Else
-                                    where_mysql = where_mysql & " or status_deliveryman_assignment = '2'"
-                                    where_mysql2 = where_mysql2 & " or {entry_deliveryman_assignment.status_deliveryman_assignment} = '2'"
+                                    where_mysql = where_mysql & " or status_deliveryman_assignment = '1'"
+                                    where_mysql2 = where_mysql2 & " or {entry_deliveryman_assignment.status_deliveryman_assignment} = '1'"
                                 End If
 
                             End If
