@@ -1155,7 +1155,7 @@ Public Class report_inventory_product
                     End If
                     ' This is a Crystal record selection formula. It uses * as the wildcard where
                     ' the SQL uses %, so "W1" matches any warehouse code containing W1.
-                    qstring = "{inventory_product_tampung.warehouse_code} like '*" & TextBox33.Text & "*' "
+                    qstring = "{inventory_product_tampung.warehouse_code} like '*" & TextBox33.Text.Replace("'", "''").Replace("|", "?") & "*' "
                     ' form_cetak.Tag carries "|"-separated fields: title, report file path,
                     ' selection formula, the value 4 and the date range text. The dates travel
                     ' only as display text here. The quantities were already filtered by date when
@@ -1170,7 +1170,7 @@ Public Class report_inventory_product
                     commandsql_umum = "select * from inventory_product where warehouse_code like '%" & MySqlHelper.EscapeString(TextBox33.Text) & "%' order by warehouse_code, product_code asc "
                     commandsql1 = commandsql_umum & " limit " & limit_awal & "," & interval
                     If execute_commandsql(commandsql1, "select", "") = "done" Then
-                        qstring = "{inventory_product.warehouse_code} like '*" & TextBox33.Text & "*' "
+                        qstring = "{inventory_product.warehouse_code} like '*" & TextBox33.Text.Replace("'", "''").Replace("|", "?") & "*' "
                     Else
                     End If
 
