@@ -279,7 +279,7 @@ Public Class report_inventory_product_2
         commandsql_umum = "select * from inventory_product order by warehouse_code asc"
         Dim commandsql As String
         Me.Tag = ""
-        Me.KeyPreview = False
+        Me.KeyPreview = True
         ' MySQL LIMIT takes the offset first, then the row count.
         commandsql = commandsql_umum & " limit " & limit_awal & "," & interval
         If execute_commandsql(commandsql, "select", "") = "done" Then
@@ -304,11 +304,11 @@ Public Class report_inventory_product_2
     End Sub
 
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
-        ' The last page starts at the count rounded down to a multiple of interval, e.g. 250 rows
-        ' gives 250 - 50 = 200. The row count passed is the whole count, and MySQL returns only
-        ' the rows that remain.
+        ' The last page starts at the last multiple of interval below the count, e.g. 250 rows
+        ' gives 200 and 200 rows gives 100. The row count passed is the whole count, and MySQL
+        ' returns only the rows that remain.
         If jumlah_record - interval > 0 Then
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = ((jumlah_record - 1) \ interval) * interval
         Else
             limit_awal = 0
         End If
@@ -407,7 +407,7 @@ Public Class report_inventory_product_2
                     ' leading space, and the comparison with 0 converts it back to a number. A
                     ' zero count leaves the cleared list empty. execute_commandsql closes conn
                     ' before returning, which is why conn is reopened just below.
-                    If execute_commandsql(commandsql_count, "count", "") <> 0 Then
+                    If Val(execute_commandsql(commandsql_count, "count", "")) <> 0 Then
                         If conn.State = ConnectionState.Open Then
 
                         Else
@@ -654,6 +654,16 @@ Public Class report_inventory_product_2
                                 string_khusus = " where a.no_document = b.no_document " & string_khusus
                             End If
 
+                            commandsql_where_and = "select sum(quantity) as count_product from entry_inventory_transactions a, entry_inventory_transactions_item b " & string_khusus & " and b.product_code = @product_code and type_of_document = 'Out lain2' group by b.product_code "
+                            command_vgz2 = New MySqlCommand(commandsql_where_and, conn2)
+                            command_vgz2.Parameters.AddWithValue("@product_code", green_code)
+                            reader_vgz2 = command_vgz2.ExecuteReader
+                            While reader_vgz2.Read
+                                jumlah_out = reader_vgz2.GetString("count_product")
+                            End While
+                            reader_vgz2.Close()
+                            command_vgz2.Dispose()
+
                             ' Here the total is the stored qty_total of the listed
                             ' inventory_product row, not derived from the period sums shown beside
                             ' it. cetak_Click computes the total from those sums instead.
@@ -774,7 +784,7 @@ Public Class report_inventory_product_2
                     End If
                     Dim commandsql_count, commandsql As String
                     commandsql_count = "select count(*) from inventory_product where warehouse_code like '%" & MySqlHelper.EscapeString(TextBox33.Text) & "%' "
-                    If execute_commandsql(commandsql_count, "count", "") <> 0 Then
+                    If Val(execute_commandsql(commandsql_count, "count", "")) <> 0 Then
                         If conn.State = ConnectionState.Open Then
 
                         Else
