@@ -335,7 +335,7 @@ Public Class report_inventory_transaction_2
 
         ' Same filter as the select. Its result sets jumlah_record and the navigation label
         ' through the navigasi case.
-        commandsql_umumqount = "select count(*) from entry_actual_of_sales a, entry_actual_of_sales_item b " & query & " group by b.product_code "
+        commandsql_umumqount = "select count(distinct b.product_code) from entry_actual_of_sales a, entry_actual_of_sales_item b " & query
         execute_commandsql(commandsql_umumqount, "navigasi", "")
 
 
@@ -446,7 +446,7 @@ Public Class report_inventory_transaction_2
         If execute_commandsql(commandsql, "select", "") = "done" Then
         End If
 
-        commandsql_umumqount = "select count(*) from entry_actual_of_sales a, entry_actual_of_sales_item b " & query & " group by b.product_code "
+        commandsql_umumqount = "select count(distinct b.product_code) from entry_actual_of_sales a, entry_actual_of_sales_item b " & query
         execute_commandsql(commandsql_umumqount, "navigasi", "")
 
         displayformulaEntity = displayformula
@@ -507,9 +507,9 @@ Public Class report_inventory_transaction_2
 
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
         If jumlah_record - interval > 0 Then
-            ' Last page offset drops the partial remainder from the total. With 250 records and a
-            ' page of 100 this gives 250 - 50 = 200, so the last page shows rows 201 to 250.
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            ' Last page offset is the start of the page holding the final record. With 250 records
+            ' and a page of 100 this gives 200, so the last page shows rows 201 to 250.
+            limit_awal = ((jumlah_record - 1) \ interval) * interval
         Else
             limit_awal = 0
         End If
