@@ -175,7 +175,7 @@ Partial Public Class incentive_bonus_collector
         Dim data_combo As MySql.Data.MySqlClient.MySqlDataReader
 
         'cek apakah ada data di mysql table
-        jumlah_data_incentive = execute_commandsql("select count(*) from scheme_incentive_collector ", "count", "")
+        jumlah_data_incentive = Val(execute_commandsql("select count(*) from scheme_incentive_collector ", "count", ""))
         ' The count check keeps the reader from running on an empty table, so Items(0) below
         ' always has a row to read. With no rows, the picker stays empty and its Text is left
         ' unchanged.
@@ -202,7 +202,7 @@ Partial Public Class incentive_bonus_collector
 
         ComboBox6.Items.Clear()
         'cek apakah ada data di mysql table
-        jumlah_data_incentive = execute_commandsql("select count(*) from scheme_incentive_collector_lain", "count", "")
+        jumlah_data_incentive = Val(execute_commandsql("select count(*) from scheme_incentive_collector_lain", "count", ""))
         If Not jumlah_data_incentive = 0 Then
             'jika ada data dalam table
             If Not conn.State = ConnectionState.Open Then conn.Open()
@@ -224,7 +224,7 @@ Partial Public Class incentive_bonus_collector
 
         ComboBox7.Items.Clear()
         'cek apakah ada data di mysql table
-        jumlah_data_incentive = execute_commandsql("select count(*) from scheme_bonus_collector ", "count", "")
+        jumlah_data_incentive = Val(execute_commandsql("select count(*) from scheme_bonus_collector ", "count", ""))
         If Not jumlah_data_incentive = 0 Then
             'jika ada data dalam table
             If Not conn.State = ConnectionState.Open Then conn.Open()
@@ -247,7 +247,7 @@ Partial Public Class incentive_bonus_collector
         i = 1
         ComboBox1.Items.Clear()
         'cek apakah ada data di mysql table
-        jumlah_data_incentive = execute_commandsql("select count(*) from operation_collector ", "count", "")
+        jumlah_data_incentive = Val(execute_commandsql("select count(*) from operation_collector ", "count", ""))
         If Not jumlah_data_incentive = 0 Then
             'jika ada data dalam table
             If Not conn.State = ConnectionState.Open Then conn.Open()
