@@ -1732,7 +1732,7 @@ Public Class report_sales_analysis_backup
 
         'ditampilkan terlebih dahulu distinct data berdasarkan interval dari nomor sales order berdasarkan entry sales order dan record aktual
         perintah = "select distinct b.product_code from entry_sales_order a,entry_actual_of_sales_item b where b.nomor = a.nomor" & _
-                   " and a.deli_date >= '" & toSQLDate(starting_date) & "' and a.deli_date <= '" & toSQLDate(ending_date) & "')"
+                   " and a.deli_date >= '" & toSQLDate(starting_date) & "' and a.deli_date <= '" & toSQLDate(ending_date) & "'"
 
 
         command = New MySqlCommand(perintah, conn)
@@ -1766,7 +1766,7 @@ Public Class report_sales_analysis_backup
 
         'ditampilkan terlebih dahulu distinct data berdasarkan interval dari nomor sales order berdasarkan entry sales order dan record aktual
         perintah = "select distinct b.product_code from entry_sales_order a,entry_actual_of_sales_item b where b.nomor = a.nomor" & _
-                   " and a.deli_date >= '" & toSQLDate(starting_date) & "' and a.deli_date <= '" & toSQLDate(ending_date) & "')"
+                   " and a.deli_date >= '" & toSQLDate(starting_date) & "' and a.deli_date <= '" & toSQLDate(ending_date) & "'"
 
         command = New MySqlCommand(perintah, conn)
         read = command.ExecuteReader
