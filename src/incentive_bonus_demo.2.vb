@@ -47,7 +47,7 @@ Partial Public Class incentive_bonus_demo
         command_sql = "select count(*) from scheme_incentive_demo "
         ' Counts first so an empty table leaves the box empty without opening a reader. The count
         ' call closes conn, hence the reopen below.
-        If (execute_commandsql(command_sql, "count", "") <> 0) Then
+        If (Val(execute_commandsql(command_sql, "count", "")) <> 0) Then
 
             If (conn.State <> ConnectionState.Open) Then
                 conn.Open()
@@ -76,7 +76,7 @@ Partial Public Class incentive_bonus_demo
         'incentive lain
         ComboBox6.Items.Clear()
         command_sql = "select count(*) from scheme_incentive_lain_demo"
-        If (execute_commandsql(command_sql, "count", "") <> 0) Then
+        If (Val(execute_commandsql(command_sql, "count", "")) <> 0) Then
 
             If (conn.State <> ConnectionState.Open) Then
                 conn.Open()
@@ -103,7 +103,7 @@ Partial Public Class incentive_bonus_demo
         'bonus
         ComboBox7.Items.Clear()
         command_sql = "select count(*) from scheme_bonus_demo "
-        If (execute_commandsql(command_sql, "count", "") <> 0) Then
+        If (Val(execute_commandsql(command_sql, "count", "")) <> 0) Then
 
             If (conn.State <> ConnectionState.Open) Then
                 conn.Open()
@@ -130,7 +130,7 @@ Partial Public Class incentive_bonus_demo
         'bonus triwulan
         ComboBox8.Items.Clear()
         command_sql = "select count(*) from scheme_bonus_triwulan_demo "
-        If (execute_commandsql(command_sql, "count", "") <> 0) Then
+        If (Val(execute_commandsql(command_sql, "count", "")) <> 0) Then
 
             If (conn.State <> ConnectionState.Open) Then
                 conn.Open()
@@ -157,7 +157,7 @@ Partial Public Class incentive_bonus_demo
         'bonus semester
         ComboBox9.Items.Clear()
         command_sql = "select count(*) from scheme_bonus_semester_demo "
-        If (execute_commandsql(command_sql, "count", "") <> 0) Then
+        If (Val(execute_commandsql(command_sql, "count", "")) <> 0) Then
 
             If (conn.State <> ConnectionState.Open) Then
                 conn.Open()
@@ -184,7 +184,7 @@ Partial Public Class incentive_bonus_demo
         'bonus tahunan
         ComboBox10.Items.Clear()
         command_sql = "select count(*) from scheme_bonus_year_demo "
-        If (execute_commandsql(command_sql, "count", "") <> 0) Then
+        If (Val(execute_commandsql(command_sql, "count", "")) <> 0) Then
 
             If (conn.State <> ConnectionState.Open) Then
                 conn.Open()
@@ -212,7 +212,7 @@ Partial Public Class incentive_bonus_demo
         'product directer
         ComboBox1.Items.Clear()
         command_sql = "select count(*) from sales_pd "
-        If (execute_commandsql(command_sql, "count", "") <> 0) Then
+        If (Val(execute_commandsql(command_sql, "count", "")) <> 0) Then
 
             If (conn.State <> ConnectionState.Open) Then
                 conn.Open()
