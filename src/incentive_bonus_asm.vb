@@ -162,7 +162,7 @@ Partial Public Class incentive_bonus_asm
         sql = "select count(*) from scheme_bonus_asm "
         ' The distinct query runs only when the table has rows. Otherwise the list stays empty and
         ' nothing is preselected.
-        If execute_commandsql(sql, "count", "") <> 0 Then
+        If Val(execute_commandsql(sql, "count", "")) <> 0 Then
             ' Each block closes its reader and connection before the next one, because the
             ' connection allows only one open reader at a time.
             If conn.State <> ConnectionState.Open Then conn.Open()
@@ -185,7 +185,7 @@ Partial Public Class incentive_bonus_asm
 
         ComboBox10.Items.Clear()
         sql = "select count(*) from scheme_bonus_year_asm "
-        If execute_commandsql(sql, "count", "") <> 0 Then
+        If Val(execute_commandsql(sql, "count", "")) <> 0 Then
             If conn.State <> ConnectionState.Open Then conn.Open()
             query = "select distinct(bonus_number) from scheme_bonus_year_asm "
             sqlcommand = New MySqlCommand(query, conn)
@@ -206,7 +206,7 @@ Partial Public Class incentive_bonus_asm
         Dim no As Byte = 1
         ComboBox1.Items.Clear()
         sql = "select count(*) from sales_asm "
-        If execute_commandsql(sql, "count", "") <> 0 Then
+        If Val(execute_commandsql(sql, "count", "")) <> 0 Then
             If conn.State <> ConnectionState.Open Then conn.Open()
             query = "select *from sales_asm order by asm_code"
             sqlcommand = New MySqlCommand(query, conn)
@@ -233,7 +233,7 @@ Partial Public Class incentive_bonus_asm
 
         ComboBox2.Items.Clear()
         sql = "select count(*) from scheme_bonus_tm_target "
-        If execute_commandsql(sql, "count", "") <> 0 Then
+        If Val(execute_commandsql(sql, "count", "")) <> 0 Then
             If conn.State <> ConnectionState.Open Then conn.Open()
             ' Unlike the other lists, no target scheme is preselected here.
             query = "select *from scheme_bonus_tm_target "
