@@ -228,6 +228,7 @@ Partial Public Class incentive_bonus_demo
                 ComboBox1.Items.Add(reader.GetString("kode_pd"))
                 If (i = 1) Then
                     Label2.Text = reader.GetString("nama_pd")
+                    i = 0
                 End If
             End While
             reader.Close()
