@@ -484,6 +484,30 @@ Public Class IncentiveTests
         Assert.Equal({"40.000", "40.000"}, Ringkas(f, "T21-ASM2").Where(Function(c, i) i = 4 OrElse i = 13).ToArray())
     End Sub
 
+    ' A S M, Process by Period for one manager (the list's code is taken as the TM code): T22-TM1
+    ' sells 600.000 in March 2025; the bonus scheme T22-TB has no target row (target 0) and one
+    ' highest-reference tier reached at 100: bonus 90.000, bonus extra 5.000. The row shows both, as
+    ' the all-managers path does.
+    <Fact> Public Sub IncentiveBonusAsm_ProcessByPeriod_OneManagerWithoutTarget()
+        For Each t In {"sales_asm where asm_code", "sales_tm where kode_tm", "entry_actual_of_sales where nomor_sales_order", "entry_actual_of_sales_item where nomor", "scheme_bonus_tm_target where bonus_number", "scheme_bonus_asm where bonus_number", "scheme_bonus_tm where bonus_number"}
+            Exec("delete from " & t & " like 'T22-%'")
+        Next
+        Exec("insert into scheme_bonus_tm_target (bonus_number, bonus) values ('T22-AT', 500000)")
+        Exec("insert into scheme_bonus_tm (bonus_number, acuan_nilai_tertinggi, sampai_achievement, bonus, bonus_extra) values ('T22-TB', 1, 100, 90000, 5000)")
+        Exec("insert into scheme_bonus_asm (bonus_number) values ('T22-TB')")
+        Exec("insert into sales_asm (asm_code, asm_name) values ('T22-TM1', 'TM T22')")
+        Exec("insert into sales_tm (kode_tm, nama_tm) values ('T22-TM1', 'TM T22')")
+        Exec("insert into entry_actual_of_sales (nomor_sales_order, deli_date, status_actual_of_sales, tm_code) values ('T22-TM1-SO', '2025-03-10', '1', 'T22-TM1')")
+        Exec("insert into entry_actual_of_sales_item (nomor, total) values ('T22-TM1-SO', 600000)")
+        Dim f = OpenFromMenu(Of ZalneLia.incentive_bonus_asm)(AdminMenu().ButtonItem136)
+        Isi(f, "CheckBox3=1", "ComboBox1=T22-TM1", "ComboBox2=T22-AT", "ComboBox7=T22-TB")
+        f.DateTimePicker1.Value = New Date(2025, 3, 1)
+        f.DateTimePicker2.Value = New Date(2025, 3, 31)
+        Klik(f, "Button3")
+        Dim row = f.ListView1.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "T22-TM1")
+        Assert.Equal({"600.000", "90.000", "0", "5.000"}, row.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Skip(3).Take(4).Select(Function(c) c.Text).ToArray())
+    End Sub
+
     ' Delivery Product, March 2025: T21-DL1 delivered 3 + 2 = 5 products at 1.500 a product:
     ' summary "Bonus " and Total 7.500 (not the rate 1.500).
     <Fact> Public Sub IncentiveBonusDelivery_Process_SummaryTakesTheBonus()
