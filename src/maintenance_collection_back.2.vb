@@ -4,8 +4,8 @@ Partial Public Class maintenance_collection_back
     Inherits System.Windows.Forms.Form
 
     Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button14.Click
-        ' Opening a connection that is already open throws, so it is closed first. The connection
-        ' is still open when this method returns, because it is not closed after the dialog.
+        ' Opening a connection that is already open throws, so it is closed first, and closed
+        ' again once the list is read.
         conn.Close()
         Dim command1 As MySqlCommand
         Dim sql1 As String
@@ -56,6 +56,7 @@ Partial Public Class maintenance_collection_back
         End While
         reader1.Close()
         command1.Dispose()
+        conn.Close()
 
         'otomatis pilih index pertama
         If frm_list1.ListView1.Items.Count <> 0 Then frm_list1.ListView1.Items(0).Selected = True
@@ -205,6 +206,7 @@ Partial Public Class maintenance_collection_back
         End While
         reader1.Close()
         command1.Dispose()
+        conn.Close()
 
         'otomatis pilih index pertama
         If frm_list1.ListView1.Items.Count <> 0 Then frm_list1.ListView1.Items(0).Selected = True
@@ -335,6 +337,7 @@ Partial Public Class maintenance_collection_back
         End While
         reader1.Close()
         command1.Dispose()
+        conn.Close()
 
         'otomatis pilih index pertama
         If frm_list1.ListView1.Items.Count <> 0 Then frm_list1.ListView1.Items(0).Selected = True
@@ -466,6 +469,7 @@ Partial Public Class maintenance_collection_back
         End While
         reader1.Close()
         command1.Dispose()
+        conn.Close()
 
         'otomatis pilih index pertama
         If frm_list1.ListView1.Items.Count <> 0 Then frm_list1.ListView1.Items(0).Selected = True
