@@ -58,6 +58,7 @@ Partial Public Class maintenance_collection_back
         Loop
         rd.Close()
         cmd.Dispose()
+        conn.Close()
         ' An empty result opens the dialog with nothing selected.
         If x_data.ListView1.Items.Count <> 0 Then
             x_data.ListView1.Items(0).Selected = True
@@ -202,6 +203,7 @@ Partial Public Class maintenance_collection_back
         Loop
         rd.Close()
         cmd.Dispose()
+        conn.Close()
         If x_data.ListView1.Items.Count <> 0 Then
             x_data.ListView1.Items(0).Selected = True
         End If
@@ -327,6 +329,7 @@ Partial Public Class maintenance_collection_back
         Loop
         rd.Close()
         cmd.Dispose()
+        conn.Close()
         If x_data.ListView1.Items.Count <> 0 Then
             x_data.ListView1.Items(0).Selected = True
         End If
