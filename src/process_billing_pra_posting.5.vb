@@ -296,8 +296,12 @@ Partial Public Class process_billing_pra_posting
                                     If ListView1.Items(item).SubItems(32).Text = "00/00/0000" Or ListView1.Items(item).SubItems(32).Text = "9998-12-31" Then
                                         If ListView1.Items(item).SubItems(31).Text = "00/00/0000" Or ListView1.Items(item).SubItems(31).Text = "9998-12-31" Then
                                             ' With no base date set, later lines step from today
-                                            ' in months, whatever the interval unit.
-                                            Tgl_DUE = Date.Parse(DateTime.Now).AddMonths((install_interval / 30) * (h1 - 1))
+                                            ' in months, or in days after line 2 for other intervals.
+                                            If install_interval Mod 30 = 0 Then
+                                                Tgl_DUE = Date.Parse(DateTime.Now).AddMonths((install_interval / 30) * (h1 - 1))
+                                            Else
+                                                Tgl_DUE = Date.Parse(DateTime.Now).AddDays(30 + install_interval * (h1 - 2))
+                                            End If
                                         Else
                                             If install_interval Mod 30 = 0 Then
                                                 Tgl_DUE = Date.Parse(ListView1.Items(item).SubItems(31).Text).AddMonths((install_interval / 30) * (h1 - 1))
