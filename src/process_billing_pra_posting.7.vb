@@ -204,7 +204,6 @@ Partial Public Class process_billing_pra_posting
                 cordinator_vimo = ListView1.Items(i).SubItems.Item(30).Text
 
 
-                id_customer = ListView1.Items(i).SubItems.Item(1).Text
                 verificator_collector_vimo = ListView1.Items(i).SubItems.Item(21).Text
                 asm_vimo = ListView1.Items(i).SubItems.Item(22).Text
                 tm_db_vimo = ListView1.Items(i).SubItems.Item(23).Text
@@ -216,6 +215,7 @@ Partial Public Class process_billing_pra_posting
             End If
 
             conn2.Close()
+            id_customer = ListView1.Items(i).SubItems.Item(1).Text
 
             qerty = "insert into billing (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,dp,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa) values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10,'0','',@p11,@p12,@p13,@p14,@p15,@p16,@p17,@p18,@p19,@p20,@p21)"
             ' Amounts in columns 14 and 34 are stored with dots removed, so grouped text such as
@@ -253,7 +253,7 @@ Partial Public Class process_billing_pra_posting
                     If j = 1 Then
                         If ListView1.Items(i).SubItems.Item(6).Text = "00/00/0000" Then
                             If ListView1.Items(i).SubItems.Item(32).Text = "00/00/0000" Or ListView1.Items(i).SubItems.Item(32).Text = "9998-12-31" Then
-                                If ListView1.Items(i).SubItems.Item(31).Text = "00/00/0000" Or ListView1.Items(i).SubItems.Item(18).Text = "9998-12-31" Then
+                                If ListView1.Items(i).SubItems.Item(31).Text = "00/00/0000" Or ListView1.Items(i).SubItems.Item(31).Text = "9998-12-31" Then
                                     due_date2 = Date.Parse(Date.Now)
                                 Else
                                     due_date2 = Date.Parse(ListView1.Items(i).SubItems.Item(31).Text)
@@ -275,7 +275,7 @@ Partial Public Class process_billing_pra_posting
                     ElseIf j = 2 Then
                         If ListView1.Items(i).SubItems.Item(7).Text = "00/00/0000" Then
                             If ListView1.Items(i).SubItems.Item(32).Text = "00/00/0000" Or ListView1.Items(i).SubItems.Item(32).Text = "9998-12-31" Then
-                                If ListView1.Items(i).SubItems.Item(31).Text = "00/00/0000" Or ListView1.Items(i).SubItems.Item(18).Text = "9998-12-31" Then
+                                If ListView1.Items(i).SubItems.Item(31).Text = "00/00/0000" Or ListView1.Items(i).SubItems.Item(31).Text = "9998-12-31" Then
                                     tmp_due_date = Date.Parse(Date.Now)
                                     ' With no base date, installment 2 is due 30 days from today
                                     ' whatever the interval.
@@ -311,25 +311,29 @@ Partial Public Class process_billing_pra_posting
                     Else
                         If ListView1.Items(i).SubItems.Item(7).Text = "00/00/0000" Then
                             If ListView1.Items(i).SubItems.Item(32).Text = "00/00/0000" Or ListView1.Items(i).SubItems.Item(32).Text = "9998-12-31" Then
-                                If ListView1.Items(i).SubItems.Item(31).Text = "00/00/0000" Or ListView1.Items(i).SubItems.Item(18).Text = "9998-12-31" Then
+                                If ListView1.Items(i).SubItems.Item(31).Text = "00/00/0000" Or ListView1.Items(i).SubItems.Item(31).Text = "9998-12-31" Then
                                     tmp_due_date = Date.Parse(Date.Now)
-                                    due_date2 = tmp_due_date.AddMonths((sum_jatuhtempo / 30) * (j - 2))
+                                    If sum_jatuhtempo Mod 30 = 0 Then
+                                        due_date2 = tmp_due_date.AddMonths((sum_jatuhtempo / 30) * (j - 1))
+                                    Else
+                                        due_date2 = tmp_due_date.AddDays(30 + sum_jatuhtempo * (j - 2))
+                                    End If
                                 Else
                                     If sum_jatuhtempo Mod 30 = 0 Then
                                         tmp_due_date = Date.Parse(ListView1.Items(i).SubItems.Item(31).Text)
-                                        due_date2 = tmp_due_date.AddMonths((sum_jatuhtempo / 30) * (j - 2))
+                                        due_date2 = tmp_due_date.AddMonths((sum_jatuhtempo / 30) * (j - 1))
                                     Else
                                         tmp_due_date = Date.Parse(ListView1.Items(i).SubItems.Item(31).Text)
-                                        due_date2 = tmp_due_date.AddDays(sum_jatuhtempo * (j - 2))
+                                        due_date2 = tmp_due_date.AddDays(sum_jatuhtempo * (j - 1))
                                     End If
                                 End If
                             Else
                                 If sum_jatuhtempo Mod 30 = 0 Then
                                     tmp_due_date = Date.Parse(ListView1.Items(i).SubItems.Item(32).Text)
-                                    due_date2 = tmp_due_date.AddMonths((sum_jatuhtempo / 30) * (j - 2))
+                                    due_date2 = tmp_due_date.AddMonths((sum_jatuhtempo / 30) * (j - 1))
                                 Else
                                     tmp_due_date = Date.Parse(ListView1.Items(i).SubItems.Item(32).Text)
-                                    due_date2 = tmp_due_date.AddDays(sum_jatuhtempo * (j - 2))
+                                    due_date2 = tmp_due_date.AddDays(sum_jatuhtempo * (j - 1))
                                 End If
                             End If
 
