@@ -196,7 +196,6 @@ Partial Public Class process_billing_pra_posting
                     coordinatorcode = ListView1.Items(itemListView).SubItems(28).Text
                     verifcode = ListView1.Items(itemListView).SubItems(29).Text
                     colcode = ListView1.Items(itemListView).SubItems(30).Text
-                    no_order = ListView1.Items(itemListView).SubItems(1).Text
                     asmcode = ListView1.Items(itemListView).SubItems(21).Text
                     tmcode = ListView1.Items(itemListView).SubItems(22).Text
                     dbcode = ListView1.Items(itemListView).SubItems(23).Text
@@ -207,6 +206,7 @@ Partial Public Class process_billing_pra_posting
                 End If
                 ' conn2 is closed for each order and reopened by the next order's count query.
                 conn2.Close()
+                no_order = ListView1.Items(itemListView).SubItems(1).Text
                 ' The billing header is written even when the order has no item rows. In that case
                 ' total_installment is 1 and no billing_detail rows follow, since printed stays
                 ' False.
@@ -285,27 +285,31 @@ Partial Public Class process_billing_pra_posting
                                 If ListView1.Items(itemListView).SubItems(32).Text = "00/00/0000" Or ListView1.Items(itemListView).SubItems(32).Text = "9998-12-31" Then
                                     If ListView1.Items(itemListView).SubItems(31).Text = "00/00/0000" Or ListView1.Items(itemListView).SubItems(31).Text = "9998-12-31" Then
                                         tgl = Date.Parse(Date.Now)
-                                        ' Later rows are offset by (k - 2) intervals from the
-                                        ' base, so row 3 sits one interval after it. When column 7
+                                        ' Later rows are offset by (k - 1) intervals from the
+                                        ' base, so row 3 sits one interval after row 2. When column 7
                                         ' is set, row 2 is column 7 itself and row 3 is one
                                         ' interval later.
-                                        addDues = tgl.AddMonths(addDays / 30 * (k - 2))
+                                        If addDays Mod 30 = 0 Then
+                                            addDues = tgl.AddMonths(addDays / 30 * (k - 1))
+                                        Else
+                                            addDues = tgl.AddDays(30 + addDays * (k - 2))
+                                        End If
                                     Else
                                         If addDays Mod 30 = 0 Then
                                             tgl = Date.Parse(ListView1.Items(itemListView).SubItems(31).Text)
-                                            addDues = tgl.AddMonths(addDays / 30 * (k - 2))
+                                            addDues = tgl.AddMonths(addDays / 30 * (k - 1))
                                         Else
                                             tgl = Date.Parse(ListView1.Items(itemListView).SubItems(31).Text)
-                                            addDues = tgl.AddDays(addDays * (k - 2))
+                                            addDues = tgl.AddDays(addDays * (k - 1))
                                         End If
                                     End If
                                 Else
                                     If addDays Mod 30 = 0 Then
                                         tgl = Date.Parse(ListView1.Items(itemListView).SubItems(32).Text)
-                                        addDues = tgl.AddMonths(addDays / 30 * (k - 2))
+                                        addDues = tgl.AddMonths(addDays / 30 * (k - 1))
                                     Else
                                         tgl = Date.Parse(ListView1.Items(itemListView).SubItems(32).Text)
-                                        addDues = tgl.AddDays(addDays * (k - 2))
+                                        addDues = tgl.AddDays(addDays * (k - 1))
                                     End If
                                 End If
                             Else
