@@ -150,6 +150,12 @@ Public Class CollectionTests : Implements IDisposable
         Assert.Contains("Please check bank number/bank date and kwitansi/collector and amount of pay", Post("T14C-LHI"))
         Assert.Equal(500000.0, CDbl(Scalar("select balance from billing_detail where kuitansi_number = 'T14C-KW2'")))
         Assert.Equal("0", Scalar("select status_LHI from entry_collection where nomor_lhi = 'T14C-LHI'"))
+        ' a sheet without its bank number is not posted
+        Billing("T14E", "T14-COL")
+        Collection("T14E", "T14-COL", 500000)
+        Exec("update entry_collection set bank_number = '' where nomor_lhi = 'T14E-LHI'")
+        Assert.Contains("Please check bank number/bank date and kwitansi/collector and amount of pay", Post("T14E-LHI"))
+        Assert.Equal(500000.0, CDbl(Scalar("select balance from billing_detail where kuitansi_number = 'T14E-KW2'")))
     End Sub
 
     Private Shared Function OpenDeposits(item As Object) As setoran_bank_checking
