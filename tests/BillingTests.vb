@@ -66,6 +66,11 @@ Public Class BillingTests
                      "4|" & d(3) & "|300000|300000|0|Tiga Ratus Ribu|Empat", rows)
         ' stock: the product, the set and the set's parts (2 sets x 3)
         Assert.Equal("T13-P1 9 1,T13-P3 24 6,T13-SET 8 2", Scalar("select group_concat(concat(product_code, ' ', qty_total, ' ', qty_penjualan) order by product_code) from inventory_product where warehouse_code = 'T13-WH'"))
+        ' without a due date the instalments after the first fall a month apart from the verification date
+        nomor = Penjualan("102")
+        Exec("update billing_pra set due_date = '9998-12-31' where nomor_sales_order = @p0", nomor)
+        Posting(nomor)
+        Assert.Equal(String.Join(",", Enumerable.Range(0, 4).Select(Function(m) Format(Today.AddMonths(m), "yyyy-MM-dd"))), Scalar("select group_concat(date_format(due_date, '%Y-%m-%d') order by installment) from billing_detail where nomor_sales_order = @p0", nomor))
     End Sub
 
     ' the Approve Kwitansi screen's Yes for branch JKT over the due dates from today to three months on,
