@@ -287,9 +287,9 @@ Public Class term_list
         Else
             commandsql_umumqount = "select count(*) from price_list where product_code = '" & MySqlHelper.EscapeString(entry_sales_order_item.ListView1.SelectedItems(0).Text) & "'"
         End If
-        ' The count comes back through Str as text such as " 3" and is converted implicitly for
-        ' the comparison with zero.
-        If execute_commandsql(commandsql_umumqount, "count", "") > 0 Then
+        ' The count comes back through Str as text such as " 3", or "fail" without a connection,
+        ' and Val turns it into a number for the comparison with zero.
+        If Val(execute_commandsql(commandsql_umumqount, "count", "")) > 0 Then
             'query bawah grid
             If Me.Tag = "entry_sales_order" Then
                 commandsql_umum = "select * from price_list where term_code = '" & MySqlHelper.EscapeString(entry_sales_order_item.TextBox42.Text) & "' and product_code = '" & MySqlHelper.EscapeString(entry_sales_order_item.ListView1.SelectedItems(0).Text) & "'"
