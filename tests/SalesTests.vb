@@ -145,6 +145,32 @@ Public Class SalesTests
         End Using
     End Sub
 
+    <Fact> Public Sub SalesOrder_EditUnderAMonthFirstCulture_KeepsTheDates()
+        SeedOrder("JKT-T12-ED2", "0")
+        Exec("update entry_sales_order set deli_date = '2026-03-25', order_date = '2026-03-24' where nomor = 'JKT-T12-ED2'")
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Try
+            Using mb As New MsgBoxCatcher()
+                Dim list = OpenFromMenu(Of entry_sales_order)(AdminMenu().ButtonItem13)
+                Row(list.ListView1, "JKT-T12-ED2").Selected = True
+                Dim deli, order As Date
+                WhenShown("entry_sales_order_item", Sub(x)
+                    Dim f = CType(x, entry_sales_order_item)
+                    deli = f.DateTimePicker1.Value.Date
+                    order = f.DateTimePicker2.Value.Date
+                    f.Close()
+                End Sub)
+                list.ubah.PerformClick()
+                Rethrow()
+                Assert.Equal(New Date(2026, 3, 25), deli)
+                Assert.Equal(New Date(2026, 3, 24), order)
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
     <Fact> Public Sub SalesOrder_WithoutCustomerOrLines_IsRefused()
         Exec("delete from entry_sales_order where no_order = 'T12-SO2'")
         Using mb As New MsgBoxCatcher()
