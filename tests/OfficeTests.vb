@@ -161,6 +161,13 @@ Public Class OfficeTests
         End Try
     End Sub
 
+    <Fact> Public Sub MenuSwitch_DisposesTheScreenItLeaves()
+        Dim page = OpenFromMenu(Of ZalneLia.master_perusahaan)(AdminMenu().ButtonItem17)
+        Dim nextPage = OpenFromMenu(Of ZalneLia.isi_kwitansi)(AdminMenu().ButtonItem264)
+        Assert.True(page.IsDisposed)
+        Assert.False(nextPage.IsDisposed)
+    End Sub
+
     <Fact> Public Sub ContentOfKwitansi_Edited()
         Dim kolom = "concat(judul_kwitansi, '#', nama_penanggung_jawab, '#', note, '#', kota_penerbitan_kwitansi, '#', note2)"
         Dim lama = Split(CStr(Scalar("select " & kolom & " from isi_kwitansi")), "#")
