@@ -553,7 +553,7 @@ Public Class sales_twoinone_new
                     commandsql = "select count(*) from entry_sales_order where twoinone_code = '" & MySqlHelper.EscapeString(ListView1.SelectedItems(0).Text) & "'"
                     ' A code still referenced by entry_sales_order blocks deletion. This check
                     ' matches by code, while the delete below matches by nomor.
-                    If execute_commandsql(commandsql, "count", "") <> 0 Then
+                    If Val(execute_commandsql(commandsql, "count", "")) <> 0 Then
                         MsgBox("Record can not be removed, because record still in used", MsgBoxStyle.Information, "Information")
                     Else
                         commandsql = "delete from sales_twoinone where nomor = " & Int(id)
