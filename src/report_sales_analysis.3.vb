@@ -131,7 +131,7 @@ Partial Public Class report_sales_analysis
             sql_cek_cabang = "select count(*) from master_cabang where kode_cabang = '" & MySqlHelper.EscapeString(kode_branc) & "'"
             ' The row is read only when master_cabang has the branch. Otherwise rate_pcs keeps
             ' "0".
-            If execute_commandsql(sql_cek_cabang, "count", "") <> 0 Then
+            If Val(execute_commandsql(sql_cek_cabang, "count", "")) <> 0 Then
 
                 ' execute_commandsql may leave the connection in either state, so it is opened
                 ' here only if it is not already open. Opening an open MySqlConnection throws.
