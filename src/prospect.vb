@@ -105,7 +105,7 @@ Public Class prospect
         End If
         ComboBox1.Items.Clear()
         Dim commandsql As String = "select count(*) from area"
-        If execute_commandsql(commandsql, "count", "") <> 0 Then
+        If Val(execute_commandsql(commandsql, "count", "")) <> 0 Then
             conn.Open()
             ' Only the first 100 area codes are listed. Other codes can still be typed and are
             ' checked against the area table on LostFocus.
@@ -129,7 +129,7 @@ Public Class prospect
         ComboBox2.Items.Clear()
         ' Only memos of type Demo Booking are offered. Saves always write RIC_Type 'Demo Booking'.
         commandsql = "select count(*) from memo where RIC_Type = 'Demo Booking'"
-        If execute_commandsql(commandsql, "count", "") <> 0 Then
+        If Val(execute_commandsql(commandsql, "count", "")) <> 0 Then
             conn.Open()
             Dim commandsql2 As String = "select *from memo where RIC_Type = 'Demo Booking' order by memo_code asc"
             Dim sqlcommand2 As New MySqlCommand(commandsql2, conn)
@@ -504,7 +504,7 @@ Public Class prospect
             ' A prospect whose code appears as a customer's location_code cannot be deleted.
             commandsql = "select count(*) from customer where location_code = '" & MySqlHelper.EscapeString(ListView1.SelectedItems(0).SubItems(1).Text) & "'"
 
-            If execute_commandsql(commandsql, "count", "") <> 0 Then
+            If Val(execute_commandsql(commandsql, "count", "")) <> 0 Then
                 MsgBox("Record can not be removed, because record still in used", vbInformation, "Information")
             Else
                 commandsql = "delete from prospect where nomor = " & Int(id)
@@ -820,7 +820,7 @@ Public Class prospect
         If Me.button = 2 Then
             If ComboBox1.Text <> ListView1.SelectedItems(0).SubItems(2).Text Then
                 commandsql = "select count(*) from area where area_code = '" & MySqlHelper.EscapeString(ComboBox1.Text) & "'"
-                If execute_commandsql(commandsql, "count", "") <> 0 Then
+                If Val(execute_commandsql(commandsql, "count", "")) <> 0 Then
                 Else
                     ComboBox1.Text = ""
                 End If
@@ -829,7 +829,7 @@ Public Class prospect
             End If
         ElseIf Me.button = 1 Then
             commandsql = "select count(*) from area where area_code = '" & MySqlHelper.EscapeString(ComboBox1.Text) & "'"
-            If execute_commandsql(commandsql, "count", "") <> 0 Then
+            If Val(execute_commandsql(commandsql, "count", "")) <> 0 Then
             Else
                 ComboBox1.Text = ""
             End If
@@ -845,7 +845,7 @@ Public Class prospect
         If Me.button = 2 Then
             If ComboBox2.Text <> ListView1.SelectedItems(0).SubItems(6).Text Then
                 commandsql = "select count(*) from memo where memo_code = '" & MySqlHelper.EscapeString(ComboBox2.Text) & "'"
-                If execute_commandsql(commandsql, "count", "") <> 0 Then
+                If Val(execute_commandsql(commandsql, "count", "")) <> 0 Then
                     conn.Open()
                     Dim commandsql1 As String
                     Dim sqlcommand As MySqlCommand
@@ -867,7 +867,7 @@ Public Class prospect
             End If
         ElseIf Me.button = 1 Then
             commandsql = "select count(*) from memo where memo_code = '" & MySqlHelper.EscapeString(ComboBox2.Text) & "'"
-            If execute_commandsql(commandsql, "count", "") <> 0 Then
+            If Val(execute_commandsql(commandsql, "count", "")) <> 0 Then
                 conn.Open()
                 Dim commandsql1 As String
                 Dim sqlcommand As MySqlCommand
@@ -893,7 +893,7 @@ Public Class prospect
     Private Sub ComboBox2_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox2.SelectedIndexChanged
         Dim commandsql As String
         commandsql = "select count(*) from memo where memo_code = '" & MySqlHelper.EscapeString(ComboBox2.Text) & "'"
-        If execute_commandsql(commandsql, "count", "") <> 0 Then
+        If Val(execute_commandsql(commandsql, "count", "")) <> 0 Then
             conn.Open()
             Dim commandsql1 As String
             Dim sqlcommand As MySqlCommand
