@@ -201,7 +201,7 @@ Partial Public Class entry_sales_order_item
         create_vc = "select count(*) from sales_canvas "
         ' The count runs first. When the table is empty, the drop-down is left cleared and no
         ' reader is opened.
-        If execute_commandsql(create_vc, "count", "") <> 0 Then
+        If Val(execute_commandsql(create_vc, "count", "")) <> 0 Then
             Dim get_id_canvas As MySqlCommand
             Dim getir_canvas As String
             Dim id_canvas As MySqlDataReader = Nothing
