@@ -92,7 +92,7 @@ Partial Public Class area
         Dim myReader As MySqlDataReader
 
         sqlexe = "select count(*) from master_provinsi"
-        If execute_commandsql(sqlexe, "count", "") <> 0 Then
+        If Val(execute_commandsql(sqlexe, "count", "")) <> 0 Then
             ' execute_commandsql always closes conn before it returns, so it has to be opened
             ' again here.
             conn.Open()
@@ -117,7 +117,7 @@ Partial Public Class area
         ComboBox2.Items.Clear()
 
         sqlexe = "select count(*) from master_kabupaten where kode_provinsi = '" & sql_aman(ComboBox1.Tag) & "'"
-        If execute_commandsql(sqlexe, "count", "") <> 0 Then
+        If Val(execute_commandsql(sqlexe, "count", "")) <> 0 Then
             conn.Open()
             cmdsql = "select *from master_kabupaten where kode_provinsi = '" & sql_aman(ComboBox1.Tag) & "' order by nama_kabupaten asc"
             cmd = New MySqlCommand(cmdsql, conn)
@@ -141,7 +141,7 @@ Partial Public Class area
         ComboBox3.Items.Clear()
 
         sqlexe = "select count(*) from master_kecamatan where kode_provinsi = '" & sql_aman(ComboBox1.Tag) & "' and kode_kabupaten = '" & sql_aman(ComboBox2.Tag) & "'"
-        If execute_commandsql(sqlexe, "count", "") <> 0 Then
+        If Val(execute_commandsql(sqlexe, "count", "")) <> 0 Then
             conn.Open()
             cmdsql = "select *from master_kecamatan where kode_provinsi = '" & sql_aman(ComboBox1.Tag) & "' and kode_kabupaten = '" & sql_aman(ComboBox2.Tag) & "' order by nama_kecamatan asc"
             cmd = New MySqlCommand(cmdsql, conn)
@@ -168,7 +168,7 @@ Partial Public Class area
 
         sqlexe = "select count(*) from master_desa where kode_provinsi = '" & sql_aman(ComboBox1.Tag) & "' and kode_kabupaten = '" & sql_aman(ComboBox2.Tag) & "' and kode_kecamatan = '" & sql_aman(ComboBox3.Tag) & "'"
 
-        If execute_commandsql(sqlexe, "count", "") <> 0 Then
+        If Val(execute_commandsql(sqlexe, "count", "")) <> 0 Then
             conn.Open()
             cmdsql = "select *from master_desa where kode_provinsi = '" & sql_aman(ComboBox1.Tag) & "' and kode_kabupaten = '" & sql_aman(ComboBox2.Tag) & "' and kode_kecamatan = '" & sql_aman(ComboBox3.Tag) & "' order by nama_desa asc"
             cmd = New MySqlCommand(cmdsql, conn)
@@ -193,7 +193,7 @@ Partial Public Class area
         ComboBox5.Items.Clear()
 
         sqlexe = "select count(*) from price_list "
-        If execute_commandsql(sqlexe, "count", "") <> 0 Then
+        If Val(execute_commandsql(sqlexe, "count", "")) <> 0 Then
             conn.Open()
 
             ' One price list number can appear on many price_list rows, so only distinct numbers
