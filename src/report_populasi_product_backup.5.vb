@@ -13,7 +13,7 @@ Partial Public Class report_populasi_product_backup
         ' under another province does not match. The count runs first, and the code is read only
         ' when at least one row exists.
         sqlstring = "select count(*) from master_kabupaten where nama_kabupaten = '" & MySqlHelper.EscapeString(ComboBox7.Text) & "' and kode_provinsi = '" & ComboBox8.Tag & "'"
-        If execute_commandsql(sqlstring, "count", "") <> 0 Then
+        If Val(execute_commandsql(sqlstring, "count", "")) <> 0 Then
             conn.Open()
             ' With duplicate names in one province, limit 1 keeps a single row's code, and no
             ' ordering decides which one. The Tag holds this code, and every lower-level query
@@ -31,7 +31,7 @@ Partial Public Class report_populasi_product_backup
             ComboBox6.Items.Clear()
             ComboBox6.Text = ""
             sqlstring = "select count(*) from master_kecamatan where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "'"
-            If execute_commandsql(sqlstring, "count", "") <> 0 Then
+            If Val(execute_commandsql(sqlstring, "count", "")) <> 0 Then
                 conn.Open()
                 ' The list is sorted by name, and it stays empty when the regency has no
                 ' districts.
@@ -73,7 +73,7 @@ Partial Public Class report_populasi_product_backup
         ComboBox6.Text = ""
         Dim sqlstring As String
         sqlstring = "select count(*) from master_kecamatan where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "'"
-        If execute_commandsql(sqlstring, "count", "") <> 0 Then
+        If Val(execute_commandsql(sqlstring, "count", "")) <> 0 Then
             conn.Open()
             Dim sqlcommand As MySqlCommand
             Dim sqlreader As MySqlDataReader
@@ -94,7 +94,7 @@ Partial Public Class report_populasi_product_backup
         ComboBox4.Text = ""
 
         sqlstring = "select count(*) from master_desa where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "'"
-        If execute_commandsql(sqlstring, "count", "") <> 0 Then
+        If Val(execute_commandsql(sqlstring, "count", "")) <> 0 Then
             conn.Open()
             Dim sqlcommand As MySqlCommand
             Dim sqlreader As MySqlDataReader
@@ -212,7 +212,7 @@ Partial Public Class report_populasi_product_backup
         Dim sqlstring As String
         Dim sqlreader As MySqlDataReader
         sqlstring = "select count(*) from master_kecamatan where kode_kabupaten = '" & ComboBox7.Tag & "' and kode_provinsi = '" & ComboBox8.Tag & "' and nama_kecamatan = '" & MySqlHelper.EscapeString(ComboBox6.Text) & "'"
-        If execute_commandsql(sqlstring, "count", "") <> 0 Then
+        If Val(execute_commandsql(sqlstring, "count", "")) <> 0 Then
             conn.Open()
             sqlstring = "select *from master_kecamatan where kode_kabupaten = '" & ComboBox7.Tag & "' and kode_provinsi = '" & ComboBox8.Tag & "' and nama_kecamatan = '" & MySqlHelper.EscapeString(ComboBox6.Text) & "' limit 1"
             sqlcommand = New MySqlCommand(sqlstring, conn)
@@ -226,7 +226,7 @@ Partial Public Class report_populasi_product_backup
             ComboBox4.Items.Clear()
             ComboBox4.Text = ""
             sqlstring = "select count(*) from master_desa where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "'"
-            If execute_commandsql(sqlstring, "count", "") <> 0 Then
+            If Val(execute_commandsql(sqlstring, "count", "")) <> 0 Then
                 conn.Open()
                 sqlstring = "select *from master_desa where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan= '" & ComboBox6.Tag & "' order by nama_desa asc"
                 sqlcommand = New MySqlCommand(sqlstring, conn)
@@ -253,7 +253,7 @@ Partial Public Class report_populasi_product_backup
         Dim sqlstring As String
 
         sqlstring = "select count(*) from master_desa where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "'"
-        If execute_commandsql(sqlstring, "count", "") <> 0 Then
+        If Val(execute_commandsql(sqlstring, "count", "")) <> 0 Then
             conn.Open()
             Dim sqlcommand As MySqlCommand
             Dim sqlreader As MySqlDataReader
@@ -365,7 +365,7 @@ Partial Public Class report_populasi_product_backup
         ' The village name is matched under all three parent codes, so a name shared by villages
         ' in other districts does not pick up their code.
         sqlstring = "select count(*) from master_desa where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "' and nama_desa = '" & MySqlHelper.EscapeString(ComboBox4.Text) & "'"
-        If execute_commandsql(sqlstring, "count", "") <> 0 Then
+        If Val(execute_commandsql(sqlstring, "count", "")) <> 0 Then
             conn.Open()
             sqlstring = "select *from master_desa where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "' and nama_desa = '" & MySqlHelper.EscapeString(ComboBox4.Text) & "' limit 1"
             sqlcommand = New MySqlCommand(sqlstring, conn)
