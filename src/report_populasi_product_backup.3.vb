@@ -109,7 +109,7 @@ Partial Public Class report_populasi_product_backup
         Dim jenis_tax As Char = "0" 'pajak ya atau tidak
         If kode_branc <> "" Then
             SQLquery = "select count(*) from master_cabang where kode_cabang = '" & kode_branc & "'"
-            If execute_commandsql(SQLquery, "count", "") <> 0 Then
+            If Val(execute_commandsql(SQLquery, "count", "")) <> 0 Then
                 If connect.conn.State <> ConnectionState.Open Then
                     connect.conn.Open()
                 End If
