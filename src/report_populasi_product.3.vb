@@ -120,7 +120,7 @@ Partial Public Class report_populasi_product
         If kode_branc <> "" Then
             Dim perintah3 As String = "select count(*) from master_cabang where kode_cabang = '" & kode_branc & "'"
 
-            If execute_commandsql(perintah3, "count", "") <> 0 Then
+            If Val(execute_commandsql(perintah3, "count", "")) <> 0 Then
                 If conn.State = ConnectionState.Open Then
                 Else
                     conn.Open()
