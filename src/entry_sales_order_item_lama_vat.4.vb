@@ -26,7 +26,7 @@ generate_nomor:
                     ' day 11 of month 2 both give "112". A new random number is drawn until no
                     ' header row has the key.
                     Dim query As String = "select *from entry_sales_order where nomor = '" & Str(nomor) & Microsoft.VisualBasic.Day(Now) & Month(Now) & Year(Now) & MySqlHelper.EscapeString(TextBox1.Text) & "' limit 1"
-                    If execute_commandsql(query, "count", "") <> 0 Then
+                    If Val(execute_commandsql(query, "count", "")) <> 0 Then
                         GoTo generate_nomor
                     End If
                     ' diskon takes the percentage box. The dots are stripped from the net total
@@ -288,7 +288,7 @@ generate_nomor:
         Dim query As String = "select count(*) from master_provinsi"
         ' The list is refilled from master_provinsi, sorted by name, on every mouse down. With no
         ' rows it stays empty.
-        If execute_commandsql(query, "count", "") <> 0 Then
+        If Val(execute_commandsql(query, "count", "")) <> 0 Then
             conn.Open()
             Dim sql = "select *from master_provinsi order by nama_provinsi asc"
             Dim cmd As New MySqlCommand(sql, conn)
