@@ -392,7 +392,7 @@ Partial Public Class report_populasi_product
         ' The name is escaped because it is concatenated into the count query. The later lookup
         ' passes it as a parameter instead.
         Commandsql = "select count(*) from master_provinsi where nama_provinsi = '" & MySqlHelper.EscapeString(ComboBox8.Text) & "'"
-        If execute_commandsql(Commandsql, "count", "") <> 0 Then
+        If Val(execute_commandsql(Commandsql, "count", "")) <> 0 Then
             conn.Open()
             SQL_pro = "select *from master_provinsi where nama_provinsi = @nama_provinsi limit 1"
             DA_pro = New MySql.Data.MySqlClient.MySqlCommand(SQL_pro, conn)
@@ -410,7 +410,7 @@ Partial Public Class report_populasi_product
             ' pickers are emptied before the regencies are reloaded.
             ComboBox7.Items.Clear() : ComboBox7.Text = ""
             Commandsql = "select count(*) from master_kabupaten where kode_provinsi = '" & ComboBox8.Tag & "'"
-            If execute_commandsql(Commandsql, "count", "") <> 0 Then
+            If Val(execute_commandsql(Commandsql, "count", "")) <> 0 Then
 
                 conn.Open()
                 SQL_pro = "select *from master_kabupaten where kode_provinsi = '" & ComboBox8.Tag & "' order by nama_kabupaten asc"
@@ -446,7 +446,7 @@ Partial Public Class report_populasi_product
         ' instead of showing stale names.
         ComboBox7.Text = "" : ComboBox7.Items.Clear()
         Commandsql = "select count(*) from master_kabupaten where kode_provinsi = '" & ComboBox8.Tag & "'"
-        If execute_commandsql(Commandsql, "count", "") <> 0 Then
+        If Val(execute_commandsql(Commandsql, "count", "")) <> 0 Then
 
             conn.Open()
             SQL_pro = "select *from master_kabupaten where kode_provinsi = '" & ComboBox8.Tag & "' order by nama_kabupaten asc"
@@ -463,7 +463,7 @@ Partial Public Class report_populasi_product
         ComboBox6.Items.Clear() : ComboBox6.Text = ""
 
         Commandsql = "select count(*) from master_kecamatan where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "'"
-        If execute_commandsql(Commandsql, "count", "") <> 0 Then
+        If Val(execute_commandsql(Commandsql, "count", "")) <> 0 Then
 
             conn.Open()
             SQL_pro = "select *from master_kecamatan where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' order by nama_kecamatan asc"
@@ -480,7 +480,7 @@ Partial Public Class report_populasi_product
         ComboBox4.Items.Clear() : ComboBox4.Text = ""
 
         Commandsql = "select count(*) from master_desa where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "'"
-        If execute_commandsql(Commandsql, "count", "") <> 0 Then
+        If Val(execute_commandsql(Commandsql, "count", "")) <> 0 Then
 
             conn.Open()
             SQL_pro = "select *from master_desa where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "' order by nama_desa asc"
