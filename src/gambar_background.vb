@@ -73,7 +73,7 @@ Public Class gambar_background
         Dim str As String
         str = "select count(*) from master_background where username = @username"
 
-        If execute_commandsql(str, "count", "") <> 0 Then
+        If Val(execute_commandsql(str, "count", "")) <> 0 Then
             tambah_foto.Enabled = False
             ubah_foto.Enabled = True
             hapus_foto.Enabled = True
@@ -333,7 +333,7 @@ ErrorHandler:
 
         Dim str As String
         str = "select count(*) from master_background where username = @username"
-        If execute_commandsql(str, "count", "") <> 0 Then
+        If Val(execute_commandsql(str, "count", "")) <> 0 Then
             foto_active_true()
             conn.Close()
             If konek_database() = True Then
