@@ -113,7 +113,7 @@ Partial Public Class maintenance_collection_back
         ' value is escaped. The same filter is passed as a parameter below. When the count is zero
         ' the list is left empty.
         cek = "select count(*) from master_kabupaten where kode_provinsi = '" & MySqlHelper.EscapeString(CStr(ComboBox8.Tag)) & "'"
-        If execute_commandsql(cek, "count", "") <> 0 Then
+        If Val(execute_commandsql(cek, "count", "")) <> 0 Then
             ' The connection may still be open from a lookup dialog, so it is opened only when
             ' closed.
             If conn.State <> ConnectionState.Open Then
@@ -255,7 +255,7 @@ Partial Public Class maintenance_collection_back
 
         Dim cek As String
         cek = "select count(*) from master_kabupaten where kode_provinsi = '" & MySqlHelper.EscapeString(CStr(ComboBox13.Tag)) & "'"
-        If execute_commandsql(cek, "count", "") <> 0 Then
+        If Val(execute_commandsql(cek, "count", "")) <> 0 Then
             If conn.State <> ConnectionState.Open Then
                 conn.Open() 'start connection
             End If
@@ -387,7 +387,7 @@ Partial Public Class maintenance_collection_back
         ' All three must be set or the count is zero.
         cek = "select count(*) from operation_coordinator where kode_spv = '" & MySqlHelper.EscapeString(ComboBox7.Text) & "' and " & _
         "kode_provinsi = '" & MySqlHelper.EscapeString(CStr(ComboBox8.Tag)) & "' and kode_kabupaten = '" & MySqlHelper.EscapeString(CStr(ComboBox9.Tag)) & "'"
-        If execute_commandsql(cek, "count", "") <> 0 Then
+        If Val(execute_commandsql(cek, "count", "")) <> 0 Then
             If conn.State <> ConnectionState.Open Then
                 conn.Open() 'start connection
             End If
@@ -520,7 +520,7 @@ Partial Public Class maintenance_collection_back
         Dim cek As String
         cek = "select count(*) from operation_coordinator where kode_spv = '" & MySqlHelper.EscapeString(ComboBox12.Text) & "' and " & _
         "kode_provinsi = '" & MySqlHelper.EscapeString(CStr(ComboBox13.Tag)) & "' and kode_kabupaten = '" & MySqlHelper.EscapeString(CStr(ComboBox15.Tag)) & "'"
-        If execute_commandsql(cek, "count", "") <> 0 Then
+        If Val(execute_commandsql(cek, "count", "")) <> 0 Then
             If conn.State <> ConnectionState.Open Then
                 conn.Open() 'start connection
             End If
