@@ -142,7 +142,7 @@ Public Class incentive_bonus_coordinator
         ' non-negative number, for example " 3". The comparison with 0 still converts it to a
         ' number. The list is read only when at least one scheme row exists, so Items(0) below
         ' always exists.
-        If execute_commandsql(q1, "count", "") <> 0 Then
+        If Val(execute_commandsql(q1, "count", "")) <> 0 Then
             ' execute_commandsql closes conn before it returns, so conn is reopened here. This
             ' reader runs only after the count call, which has gone through konek_database first.
             If connect.conn.State = ConnectionState.Open Then
@@ -174,7 +174,7 @@ Public Class incentive_bonus_coordinator
         Dim no As Byte = 1
         ComboBox1.Items.Clear()
         Dim q_count As String = "select count(*) from operation_coordinator "
-        If execute_commandsql(q_count, "count", "") <> 0 Then
+        If Val(execute_commandsql(q_count, "count", "")) <> 0 Then
             If connect.conn.State = ConnectionState.Open Then
 
             Else
