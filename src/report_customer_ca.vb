@@ -92,7 +92,7 @@ Public Class report_customer_ca
         Dim sql_jml, data_baca As String
         Dim commandbranch As MySqlCommand
         sql_jml = "select count(*) from master_provinsi"
-        If execute_commandsql(sql_jml, "count", "") <> 0 Then
+        If Val(execute_commandsql(sql_jml, "count", "")) <> 0 Then
 
             conn.Open()
             data_baca = "select *from master_provinsi order by nama_provinsi asc"
@@ -840,7 +840,7 @@ Public Class report_customer_ca
             Exit Sub
         End If
         sql_jml = "select count(*) from master_provinsi where nama_provinsi = '" & MySqlHelper.EscapeString(ComboBox8.Text) & "'"
-        If execute_commandsql(sql_jml, "count", "") <> 0 Then
+        If Val(execute_commandsql(sql_jml, "count", "")) <> 0 Then
             conn.Open()
             data_baca = "select *from master_provinsi where nama_provinsi = '" & MySqlHelper.EscapeString(ComboBox8.Text) & "' limit 1"
             command1 = New MySqlCommand(data_baca, conn)
@@ -858,7 +858,7 @@ Public Class report_customer_ca
             ComboBox7.Text = ""
             sql_jml = "select count(*) from master_kabupaten where kode_provinsi = '" & ComboBox8.Tag & "'"
 
-            If execute_commandsql(sql_jml, "count", "") <> 0 Then
+            If Val(execute_commandsql(sql_jml, "count", "")) <> 0 Then
                 conn.Open()
                 data_baca = "select *from master_kabupaten where kode_provinsi = '" & ComboBox8.Tag & "' order by nama_kabupaten asc"
                 command1 = New MySqlCommand(data_baca, conn)
@@ -939,7 +939,7 @@ Public Class report_customer_ca
             Exit Sub
         End If
         sql_jml = "select count(*) from master_provinsi where nama_provinsi = '" & MySqlHelper.EscapeString(ComboBox8.Text) & "'"
-        If execute_commandsql(sql_jml, "count", "") <> 0 Then
+        If Val(execute_commandsql(sql_jml, "count", "")) <> 0 Then
             conn.Open()
             data_baca = "select *from master_provinsi where nama_provinsi = '" & MySqlHelper.EscapeString(ComboBox8.Text) & "' limit 1"
             command1 = New MySqlCommand(data_baca, conn)
@@ -957,7 +957,7 @@ Public Class report_customer_ca
             ComboBox7.Text = ""
             sql_jml = "select count(*) from master_kabupaten where kode_provinsi = '" & ComboBox8.Tag & "'"
 
-            If execute_commandsql(sql_jml, "count", "") <> 0 Then
+            If Val(execute_commandsql(sql_jml, "count", "")) <> 0 Then
                 conn.Open()
                 data_baca = "select *from master_kabupaten where kode_provinsi = '" & ComboBox8.Tag & "' order by nama_kabupaten asc"
                 command1 = New MySqlCommand(data_baca, conn)
@@ -1006,7 +1006,7 @@ Public Class report_customer_ca
         ComboBox7.Items.Clear()
         sql_jml = "select count(*) from master_kabupaten where kode_provinsi = '" & ComboBox8.Tag & "'"
 
-        If execute_commandsql(sql_jml, "count", "") <> 0 Then
+        If Val(execute_commandsql(sql_jml, "count", "")) <> 0 Then
             conn.Open()
             data_baca = "select *from master_kabupaten where kode_provinsi = '" & ComboBox8.Tag & "' order by nama_kabupaten asc"
             command1 = New MySqlCommand(data_baca, conn)
@@ -1024,7 +1024,7 @@ Public Class report_customer_ca
         ComboBox6.Text = ""
         sql_jml = "select count(*) from master_kecamatan where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "'"
 
-        If execute_commandsql(sql_jml, "count", "") <> 0 Then
+        If Val(execute_commandsql(sql_jml, "count", "")) <> 0 Then
             conn.Open()
             data_baca = "select *from master_kecamatan where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' order by nama_kecamatan asc"
             command1 = New MySqlCommand(data_baca, conn)
@@ -1040,7 +1040,7 @@ Public Class report_customer_ca
         ComboBox4.Text = ""
         sql_jml = "select count(*) from master_desa where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "'"
 
-        If execute_commandsql(sql_jml, "count", "") <> 0 Then
+        If Val(execute_commandsql(sql_jml, "count", "")) <> 0 Then
             conn.Open()
             data_baca = "select *from master_desa where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "' order by nama_desa asc"
             command1 = New MySqlCommand(data_baca, conn)
@@ -1147,7 +1147,7 @@ Public Class report_customer_ca
             Exit Sub
         End If
         sql_jml = "select count(*) from master_kabupaten where nama_kabupaten = '" & MySqlHelper.EscapeString(ComboBox7.Text) & "' and kode_provinsi = '" & ComboBox8.Tag & "'"
-        If execute_commandsql(sql_jml, "count", "") <> 0 Then
+        If Val(execute_commandsql(sql_jml, "count", "")) <> 0 Then
             conn.Open()
             data_baca = "select *from master_kabupaten where nama_kabupaten = '" & MySqlHelper.EscapeString(ComboBox7.Text) & "' and kode_provinsi = '" & ComboBox8.Tag & "' limit 1"
             command1 = New MySqlCommand(data_baca, conn)
@@ -1163,7 +1163,7 @@ Public Class report_customer_ca
             ComboBox6.Text = ""
             sql_jml = "select count(*) from master_kecamatan where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "'"
 
-            If execute_commandsql(sql_jml, "count", "") <> 0 Then
+            If Val(execute_commandsql(sql_jml, "count", "")) <> 0 Then
                 conn.Open()
                 data_baca = "select *from master_kecamatan where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' order by nama_kecamatan asc"
                 command1 = New MySqlCommand(data_baca, conn)
@@ -1204,7 +1204,7 @@ Public Class report_customer_ca
         ComboBox6.Text = ""
         sql_jml = "select count(*) from master_kecamatan where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "'"
 
-        If execute_commandsql(sql_jml, "count", "") <> 0 Then
+        If Val(execute_commandsql(sql_jml, "count", "")) <> 0 Then
             conn.Open()
             data_baca = "select *from master_kecamatan where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' order by nama_kecamatan asc"
             command1 = New MySqlCommand(data_baca, conn)
@@ -1220,7 +1220,7 @@ Public Class report_customer_ca
         ComboBox4.Text = ""
         sql_jml = "select count(*) from master_desa where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "'"
 
-        If execute_commandsql(sql_jml, "count", "") <> 0 Then
+        If Val(execute_commandsql(sql_jml, "count", "")) <> 0 Then
             conn.Open()
             data_baca = "select *from master_desa where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "' order by nama_desa asc"
             command1 = New MySqlCommand(data_baca, conn)
@@ -1330,7 +1330,7 @@ Public Class report_customer_ca
             Exit Sub
         End If
         sql_jml = "select count(*) from master_kecamatan where kode_kabupaten = '" & ComboBox7.Tag & "' and kode_provinsi = '" & ComboBox8.Tag & "' and nama_kecamatan = '" & MySqlHelper.EscapeString(ComboBox6.Text) & "'"
-        If execute_commandsql(sql_jml, "count", "") <> 0 Then
+        If Val(execute_commandsql(sql_jml, "count", "")) <> 0 Then
             conn.Open()
             data_baca = "select *from master_kecamatan where kode_kabupaten = '" & ComboBox7.Tag & "' and kode_provinsi = '" & ComboBox8.Tag & "' and nama_kecamatan = '" & MySqlHelper.EscapeString(ComboBox6.Text) & "' limit 1"
             command1 = New MySqlCommand(data_baca, conn)
@@ -1347,7 +1347,7 @@ Public Class report_customer_ca
 
             sql_jml = "select count(*) from master_desa where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "'"
 
-            If execute_commandsql(sql_jml, "count", "") <> 0 Then
+            If Val(execute_commandsql(sql_jml, "count", "")) <> 0 Then
                 conn.Open()
                 data_baca = "select *from master_desa where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan= '" & ComboBox6.Tag & "' order by nama_desa asc"
                 command1 = New MySqlCommand(data_baca, conn)
@@ -1376,7 +1376,7 @@ Public Class report_customer_ca
         ComboBox4.Text = ""
         sql_jml = "select count(*) from master_desa where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "'"
 
-        If execute_commandsql(sql_jml, "count", "") <> 0 Then
+        If Val(execute_commandsql(sql_jml, "count", "")) <> 0 Then
             conn.Open()
             data_baca = "select *from master_desa where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "' order by nama_desa asc"
             command1 = New MySqlCommand(data_baca, conn)
@@ -1485,7 +1485,7 @@ Public Class report_customer_ca
             Exit Sub
         End If
         sql_jml = "select count(*) from master_desa where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "' and nama_desa = '" & MySqlHelper.EscapeString(ComboBox4.Text) & "'"
-        If execute_commandsql(sql_jml, "count", "") <> 0 Then
+        If Val(execute_commandsql(sql_jml, "count", "")) <> 0 Then
             conn.Open()
             data_baca = "select *from master_desa where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "' and nama_desa = '" & MySqlHelper.EscapeString(ComboBox4.Text) & "'" & _
                         " limit 1"
