@@ -425,7 +425,7 @@ Public Class report_inventory_product
                     ' In "count" mode execute_commandsql returns Str(n), for example " 12", which
                     ' converts back to a number for this test. A zero count leaves the list empty
                     ' with headers only.
-                    If execute_commandsql(jumlah, "count", "") <> 0 Then
+                    If Val(execute_commandsql(jumlah, "count", "")) <> 0 Then
                         ' execute_commandsql closes conn before it returns, so conn is reopened
                         ' here for the row reader.
                         If Not conn.State = ConnectionState.Open Then
@@ -838,7 +838,7 @@ Public Class report_inventory_product
 
                     jumlah = "select count(*) from inventory_product where warehouse_code like '%" & MySqlHelper.EscapeString(TextBox33.Text) & "%' "
 
-                    If execute_commandsql(jumlah, "count", "") <> 0 Then
+                    If Val(execute_commandsql(jumlah, "count", "")) <> 0 Then
                         If Not conn.State = ConnectionState.Open Then
                             conn.Open()
                         End If
