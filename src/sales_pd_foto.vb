@@ -68,7 +68,7 @@ Public Class sales_pd_foto
         Dim commandsql As String
         commandsql = "select count(*) from flora_kecamatan_foto where nomor_identitas = '" & MySqlHelper.EscapeString(nomor_pengikat1) & "' order by nomor asc"
 
-        If execute_commandsql(commandsql, "count", "") <> 0 Then
+        If Val(execute_commandsql(commandsql, "count", "")) <> 0 Then
             ubah_foto.Enabled = True
             hapus_foto.Enabled = True
             simpan_gambar1.Enabled = True
@@ -240,7 +240,7 @@ label_error:
             If execute_commandsql(commandsql, "delete", "") = "done" Then Else Exit Sub
 
             commandsql = "select count(*) from flora_kecamatan_foto where  nomor_identitas = '" & MySqlHelper.EscapeString(nomor_pengikat1) & "' order by nomor asc"
-            If execute_commandsql(commandsql, "count", "") <> 0 Then
+            If Val(execute_commandsql(commandsql, "count", "")) <> 0 Then
                 PictureBox1.Tag = 0
                 tampil_foto()
             Else
@@ -385,7 +385,7 @@ label_error:
         Dim commandsql As String
         commandsql = "select count(*) from flora_kecamatan_foto where  nomor_identitas = '" & MySqlHelper.EscapeString(nomor_pengikat1) & "'  order by nomor asc"
 
-        If execute_commandsql(commandsql, "count", "") <> 0 Then
+        If Val(execute_commandsql(commandsql, "count", "")) <> 0 Then
             foto_active_true()
             conn.Close()
             If konek_database() = True Then
