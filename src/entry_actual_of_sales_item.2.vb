@@ -53,7 +53,7 @@ Partial Public Class entry_actual_of_sales_item
                 "e.product_code = d.product_code and c.area_code ='" & MySqlHelper.EscapeString(Mid(ComboBox1.Tag, 1, Len(ComboBox1.Tag) - 6)) & "' and d.product_code = '" & MySqlHelper.EscapeString(TextBox42.Text) & "' and d.valid_sales = 'Y'  "
                 ' Only a positive count of sellable price-list rows loads the product. Otherwise
                 ' the pick list is offered.
-                If execute_commandsql(commandsql_umumqount, "count", "") > 0 Then
+                If Val(execute_commandsql(commandsql_umumqount, "count", "")) > 0 Then
                     ' Open throws on a connection that is already open. Closing first lets Open
                     ' succeed whatever state execute_commandsql left it in.
                     conn.Close()
@@ -134,7 +134,7 @@ Partial Public Class entry_actual_of_sales_item
                 commandsql_umumqount = "select count(*) from area c,price_list d,product e,term f where d.price_list_number = c.price_list and f.term_code = d.term_code and e.product_code = d.product_code " & _
                     "and c.area_code = '" & MySqlHelper.EscapeString(Mid(ComboBox1.Tag, 1, Len(ComboBox1.Tag) - 6)) & "' and e.product_code = '" & MySqlHelper.EscapeString(ListView1.SelectedItems(0).Text) & "' and f.term_code = '" & MySqlHelper.EscapeString(TextBox42.Text) & "'"
                 ' Only a positive count loads the term. Otherwise the term list is offered.
-                If execute_commandsql(commandsql_umumqount, "count", "") > 0 Then
+                If Val(execute_commandsql(commandsql_umumqount, "count", "")) > 0 Then
                     ' Open throws on a connection that is already open. Closing first lets Open
                     ' succeed whatever state execute_commandsql left it in.
                     conn.Close()
