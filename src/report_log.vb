@@ -438,7 +438,7 @@ Public Class report_log
             pilih = MsgBox("Are you sure ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Information")
             If pilih = 7 Then Exit Sub
             sqlquery = "select count(*) from log_admin "
-            If Not execute_commandsql(sqlquery, "count", "") = 0 Then
+            If Not Val(execute_commandsql(sqlquery, "count", "")) = 0 Then
                 sqlquery = "delete from log_admin"
                 If execute_commandsql(sqlquery, "delete", "") = "done" Then
                     ListView1.Items.Clear()
