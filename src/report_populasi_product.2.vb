@@ -41,7 +41,7 @@ Partial Public Class report_populasi_product
         QUERY_PROVINSI = "select count(*) from master_provinsi"
         ' The count comes back as text from Str; comparing it with 0 converts it back to a number,
         ' so the leading space Str adds does not matter.
-        If Not execute_commandsql(QUERY_PROVINSI, "count", "") = 0 Then
+        If Not Val(execute_commandsql(QUERY_PROVINSI, "count", "")) = 0 Then
             ' execute_commandsql closed the connection, so it is reopened before reading
             ' provinces.
             connect.conn.Open()
