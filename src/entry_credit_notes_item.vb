@@ -243,7 +243,7 @@ Partial Public Class entry_credit_notes_item
                 ' If the invoice has no sale lines, the row is cleared (except its code text) and
                 ' the picker opens instead of a lookup.
                 commandsql_umumqount = "select count(*) from entry_actual_of_sales_item where nomor ='" & MySqlHelper.EscapeString(Split(TextBox4.Tag, "|")(0)) & "' "
-                If execute_commandsql(commandsql_umumqount, "count", "") > 0 Then
+                If Val(execute_commandsql(commandsql_umumqount, "count", "")) > 0 Then
                     Dim command2 As MySqlCommand
                     Dim sql2 As String
                     Dim dr2 As MySqlDataReader
