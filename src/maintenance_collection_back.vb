@@ -69,7 +69,7 @@ Partial Public Class maintenance_collection_back
         query = "select count(*) from operation_collector where  kode_coordinator = '" & MySqlHelper.EscapeString(ComboBox4.Text) & "' and kode_spv = '" & MySqlHelper.EscapeString(ComboBox3.Text) & "' and kode_provinsi = '" & MySqlHelper.EscapeString(ComboBox1.Tag & "") & "' and kode_kabupaten = '" & MySqlHelper.EscapeString(ComboBox2.Tag & "") & "'"
 
 
-        If execute_commandsql(query, "count", "") = 0 Then
+        If Val(execute_commandsql(query, "count", "")) = 0 Then
             ComboBox5.Items.Clear()
         Else
 
@@ -234,7 +234,7 @@ Partial Public Class maintenance_collection_back
         query = "select count(*) from customer limit 1"
 
 
-        If execute_commandsql(query, "count", "") = 0 Then
+        If Val(execute_commandsql(query, "count", "")) = 0 Then
             ComboBox6.Items.Clear()
         Else
 
@@ -318,7 +318,7 @@ Partial Public Class maintenance_collection_back
         query = "select count(*) from operation_spv"
 
 
-        If execute_commandsql(query, "count", "") = 0 Then
+        If Val(execute_commandsql(query, "count", "")) = 0 Then
             ComboBox7.Items.Clear()
         Else
 
@@ -442,7 +442,7 @@ Partial Public Class maintenance_collection_back
         query = "select count(*) from operation_spv"
 
 
-        If execute_commandsql(query, "count", "") = 0 Then
+        If Val(execute_commandsql(query, "count", "")) = 0 Then
             ComboBox12.Items.Clear()
         Else
 
@@ -564,7 +564,7 @@ Partial Public Class maintenance_collection_back
         Dim query As String
         query = "select count(*) from master_provinsi"
 
-        If execute_commandsql(query, "count", "") = 0 Then
+        If Val(execute_commandsql(query, "count", "")) = 0 Then
             ComboBox8.Items.Clear()
         Else
             Dim dr As MySqlDataReader
@@ -700,7 +700,7 @@ Partial Public Class maintenance_collection_back
         Dim query As String
         query = "select count(*) from master_provinsi"
 
-        If execute_commandsql(query, "count", "") = 0 Then
+        If Val(execute_commandsql(query, "count", "")) = 0 Then
             ComboBox13.Items.Clear()
         Else
             Dim dr As MySqlDataReader
