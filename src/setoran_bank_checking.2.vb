@@ -43,7 +43,7 @@ Partial Public Class setoran_bank_checking
                     ' A deposit already used by a bank number must stay, so cancellation needs a
                     ' count of zero.
                     hasil = "select count(*) from nomor_bank where no_deposit = '" & MySqlHelper.EscapeString(ListView1.SelectedItems(0).Text) & "'"
-                    If execute_commandsql(hasil, "count", "") = 0 Then
+                    If Val(execute_commandsql(hasil, "count", "")) = 0 Then
 
                         ' Status '2' marks the row canceled. The row is found by sequence number,
                         ' branch and amount. The amount has its dots stripped, so "1.500.000" is
@@ -185,7 +185,7 @@ restart1:
                     no_nomor = Split(ComboBox2.Text, " - ")(0) & "-" & Str(a) & Microsoft.VisualBasic.Day(Microsoft.VisualBasic.Now) & Microsoft.VisualBasic.Month(Microsoft.VisualBasic.Now) & Microsoft.VisualBasic.Year(Microsoft.VisualBasic.Now) & Microsoft.VisualBasic.Hour(Microsoft.VisualBasic.Now) & Microsoft.VisualBasic.Minute(Microsoft.VisualBasic.Now) & Microsoft.VisualBasic.Second(Microsoft.VisualBasic.Now) & Replace(TextBox2.Text, ".", "")
 
                     hasil = "select *from setoran_bank_checking where nomor = '" & MySqlHelper.EscapeString(no_nomor) & "' limit 1"
-                    If execute_commandsql(hasil, "count", "") = 0 Then
+                    If Val(execute_commandsql(hasil, "count", "")) = 0 Then
 
                     Else
                         ' Draws again from the same Random until no existing row has this nomor,
@@ -225,7 +225,7 @@ restart2:
                         no_nomor = Split(ComboBox2.Text, " - ")(0) & "-" & Str(a) & Microsoft.VisualBasic.Day(Microsoft.VisualBasic.Now) & Microsoft.VisualBasic.Month(Microsoft.VisualBasic.Now) & Microsoft.VisualBasic.Year(Microsoft.VisualBasic.Now) & Microsoft.VisualBasic.Hour(Microsoft.VisualBasic.Now) & Microsoft.VisualBasic.Minute(Microsoft.VisualBasic.Now) & Microsoft.VisualBasic.Second(Microsoft.VisualBasic.Now) & Replace(TextBox2.Text, ".", "")
 
                         hasil = "select *from setoran_bank_checking where nomor = '" & MySqlHelper.EscapeString(no_nomor) & "' limit 1"
-                        If execute_commandsql(hasil, "count", "") = 0 Then
+                        If Val(execute_commandsql(hasil, "count", "")) = 0 Then
 
                         Else
                             GoTo restart2
