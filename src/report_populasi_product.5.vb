@@ -105,7 +105,7 @@ Partial Public Class report_populasi_product
             ' is in ComboBox8.Tag. The count runs before any reader is opened.
             sqlcount = "select count(*) from master_kabupaten where nama_kabupaten = '" & sql_text(ComboBox7.Text) & "' and kode_provinsi = '" & sql_text(ComboBox8.Tag) & "'"
 
-            If execute_commandsql(sqlcount, "count", "") = 0 Then
+            If Val(execute_commandsql(sqlcount, "count", "")) = 0 Then
                 ' On no match, kabupaten, kecamatan and village are all reset, with "0" in each
                 ' Tag as the cleared mark, so no lower list keeps codes from an old parent.
                 ComboBox7.Text = ""
@@ -134,7 +134,7 @@ Partial Public Class report_populasi_product
 
                 sqlcount = "select count(*) from master_kecamatan where kode_provinsi = '" & sql_text(ComboBox8.Tag) & "' and kode_kabupaten = '" & sql_text(ComboBox7.Tag) & "'"
                 ' With no kecamatan rows the list stays empty after the clear above.
-                If execute_commandsql(sqlcount, "count", "") = 0 Then
+                If Val(execute_commandsql(sqlcount, "count", "")) = 0 Then
 
                 Else
                     conn.Open()
@@ -169,7 +169,7 @@ Partial Public Class report_populasi_product
         Dim reader As MySqlDataReader
         sqlcount = "select count(*) from master_kecamatan where kode_provinsi = '" & sql_text(ComboBox8.Tag) & "' and kode_kabupaten = '" & sql_text(ComboBox7.Tag) & "'"
 
-        If execute_commandsql(sqlcount, "count", "") = 0 Then
+        If Val(execute_commandsql(sqlcount, "count", "")) = 0 Then
 
         Else
             conn.Open()
@@ -187,7 +187,7 @@ Partial Public Class report_populasi_product
         ComboBox4.Text = ""
 
         sqlcount = "select count(*) from master_desa where kode_provinsi = '" & sql_text(ComboBox8.Tag) & "' and kode_kabupaten = '" & sql_text(ComboBox7.Tag) & "' and kode_kecamatan = '" & sql_text(ComboBox6.Tag) & "'"
-        If execute_commandsql(sqlcount, "count", "") = 0 Then
+        If Val(execute_commandsql(sqlcount, "count", "")) = 0 Then
 
         Else
             conn.Open()
@@ -292,7 +292,7 @@ Partial Public Class report_populasi_product
             ' miss clears only this field and leaves the village list as it was.
             sqlcount = "select count(*) from master_kecamatan where kode_kabupaten = '" & sql_text(ComboBox7.Tag) & "' and kode_provinsi = '" & sql_text(ComboBox8.Tag) & "' and nama_kecamatan = '" & sql_text(ComboBox6.Text) & "'"
 
-            If execute_commandsql(sqlcount, "count", "") = 0 Then
+            If Val(execute_commandsql(sqlcount, "count", "")) = 0 Then
                 ComboBox6.Text = ""
                 ComboBox6.Tag = "0"
             Else
@@ -313,7 +313,7 @@ Partial Public Class report_populasi_product
                 ComboBox4.Text = ""
 
                 sqlcount = "select count(*) from master_desa where kode_provinsi = '" & sql_text(ComboBox8.Tag) & "' and kode_kabupaten = '" & sql_text(ComboBox7.Tag) & "' and kode_kecamatan = '" & sql_text(ComboBox6.Tag) & "'"
-                If execute_commandsql(sqlcount, "count", "") = 0 Then
+                If Val(execute_commandsql(sqlcount, "count", "")) = 0 Then
 
                 Else
                     conn.Open()
@@ -345,7 +345,7 @@ Partial Public Class report_populasi_product
         Dim reader As MySqlDataReader
         sqlcount = "select count(*) from master_desa where kode_provinsi = '" & sql_text(ComboBox8.Tag) & "' and kode_kabupaten = '" & sql_text(ComboBox7.Tag) & "' and kode_kecamatan = '" & sql_text(ComboBox6.Tag) & "'"
 
-        If execute_commandsql(sqlcount, "count", "") = 0 Then
+        If Val(execute_commandsql(sqlcount, "count", "")) = 0 Then
 
         Else
             conn.Open()
@@ -451,7 +451,7 @@ Partial Public Class report_populasi_product
             ' Villages are checked against all three parent codes. A miss clears the text and sets
             ' the Tag to empty, not "0" as the higher levels do.
             sqlcount = "select count(*) from master_desa where kode_provinsi = '" & sql_text(ComboBox8.Tag) & "' and kode_kabupaten = '" & sql_text(ComboBox7.Tag) & "' and kode_kecamatan = '" & sql_text(ComboBox6.Tag) & "' and nama_desa = '" & sql_text(ComboBox4.Text) & "'"
-            If execute_commandsql(sqlcount, "count", "") = 0 Then
+            If Val(execute_commandsql(sqlcount, "count", "")) = 0 Then
                 ComboBox4.Text = ""
                 ComboBox4.Tag = ""
             Else
