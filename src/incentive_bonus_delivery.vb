@@ -147,7 +147,7 @@ Private Sub laporan_Load(ByVal sender As System.Object, ByVal e As System.EventA
         ' The count comes back as Str text with a leading space, e.g. " 4", and comparing with 0
         ' converts it to a number. The list is read only when the table has rows, so Items(0)
         ' below exists.
-        If execute_commandsql(count_datas, "count", "") = 0 Then
+        If Val(execute_commandsql(count_datas, "count", "")) = 0 Then
             ComboBox5.Items.Clear()
         Else
             ' execute_commandsql closes conn when it finishes, so it is reopened here.
@@ -178,7 +178,7 @@ Private Sub laporan_Load(ByVal sender As System.Object, ByVal e As System.EventA
         ComboBox1.Items.Clear()
 
         count_datas = "select count(*) from deliveryman "
-        If execute_commandsql(count_datas, "count", "") = 0 Then
+        If Val(execute_commandsql(count_datas, "count", "")) = 0 Then
             ComboBox1.Items.Clear()
         Else
             If conn.State <> ConnectionState.Open Then
