@@ -142,7 +142,7 @@ Public Function konek_database() As Boolean
 
         ' execute_commandsql closes the connection before it returns, so it has to be opened again
         ' on the next line before the reader runs.
-        If Not execute_commandsql(commandsql, "count", "") = 0 Then
+        If Not Val(execute_commandsql(commandsql, "count", "")) = 0 Then
             conn.Open()
             commandsql = "select distinct(incentive_number) from scheme_incentive_canvas order by incentive_number asc"
             cmd = New MySqlCommand(commandsql, conn)
