@@ -53,7 +53,7 @@ Partial Public Class entry_sales_order_item_lama_vat
                     ' Enter on column 0 checks that the typed code is on the price list of the
                     ' customer's area before the row is filled.
                     commandsql_umumqount = "select count(*) from area c,price_list d,product e where d.price_list_number = c.price_list and e.product_code = d.product_code and c.area_code ='" & Mid(ComboBox1.Tag, 1, Len(ComboBox1.Tag) - 6) & "' and d.product_code = '" & MySqlHelper.EscapeString(TextBox42.Text) & "' "
-                    If execute_commandsql(commandsql_umumqount, "count", "") > 0 Then
+                    If Val(execute_commandsql(commandsql_umumqount, "count", "")) > 0 Then
                         ' Close comes before Open because opening an already open connection
                         ' throws.
                         connect.conn.Close()
@@ -129,7 +129,7 @@ Partial Public Class entry_sales_order_item_lama_vat
                     ' A term is accepted only if the price list links it to this area and to the
                     ' product already in column 0.
                     commandsql_umumqount = "select count(*) from area c,price_list d,product e,term f where d.price_list_number = c.price_list and f.term_code = d.term_code and e.product_code = d.product_code and c.area_code = '" & Mid(ComboBox1.Tag, 1, Len(ComboBox1.Tag) - 6) & "' and e.product_code = '" & MySqlHelper.EscapeString(ListView1.SelectedItems(0).Text) & "' and f.term_code = '" & MySqlHelper.EscapeString(TextBox42.Text) & "'"
-                    If execute_commandsql(commandsql_umumqount, "count", "") > 0 Then
+                    If Val(execute_commandsql(commandsql_umumqount, "count", "")) > 0 Then
                         connect.conn.Close()
                         connect.conn.Open()
 
