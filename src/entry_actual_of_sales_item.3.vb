@@ -389,7 +389,7 @@ Partial Public Class entry_actual_of_sales_item
                     "and d.product_code = '" & MySqlHelper.EscapeString(TextBox42.Text) & "' " & _
                     " and d.valid_sales = 'Y'"
                     ' When nothing saleable matches, the row is cleared but keeps the typed code.
-                    If execute_commandsql(commandsql_umumqount, "count", "") = 0 Then
+                    If Val(execute_commandsql(commandsql_umumqount, "count", "")) = 0 Then
                         ListView1.SelectedItems(0).Tag = ""
                         ListView1.SelectedItems(0).Text = TextBox42.Text
                         ListView1.SelectedItems(0).SubItems(1).Text = ""
@@ -446,7 +446,7 @@ Partial Public Class entry_actual_of_sales_item
 
                 ' A zero result for this area, product and term clears the price and amount but
                 ' keeps the typed term code.
-                If execute_commandsql(commandsql_umumqount, "count", "") = 0 Then
+                If Val(execute_commandsql(commandsql_umumqount, "count", "")) = 0 Then
                     ListView1.SelectedItems(0).Tag = ""
                     ListView1.SelectedItems(0).SubItems(6).Text = TextBox42.Text
                     ListView1.SelectedItems(0).SubItems(7).Text = ""
