@@ -46,7 +46,7 @@ Partial Public Class entry_sales_order_item
             If TextBox42.Bounds.X = ListView1.SelectedItems(0).Bounds.X + 2 Then
                 'Product
                 commandsql_umumqount = "select count(*) from area c,price_list d,product e where d.price_list_number = c.price_list and e.product_code = d.product_code and c.area_code ='" & MySqlHelper.EscapeString(Mid(TextBox2.Tag, 1, Len(TextBox2.Tag) - 6)) & "' and d.product_code = '" & MySqlHelper.EscapeString(TextBox42.Text) & "'  and d.valid_sales = 'Y' "
-                If execute_commandsql(commandsql_umumqount, "count", "") > 0 Then
+                If Val(execute_commandsql(commandsql_umumqount, "count", "")) > 0 Then
                     ' The connection is closed and reopened so the reader runs on a freshly opened
                     ' connection.
                     conn.Close()
@@ -116,7 +116,7 @@ Partial Public Class entry_sales_order_item
                 commandsql_umumqount = "select count(*) from area c,price_list d,product e,term f where d.price_list_number = c.price_list and f.term_code = d.term_code and e.product_code = d.product_code and c.area_code = '" & MySqlHelper.EscapeString(Mid(TextBox2.Tag, 1, Len(TextBox2.Tag) - 6)) & "' and e.product_code = '" & MySqlHelper.EscapeString(ListView1.SelectedItems(0).Text) & "' and f.term_code = '" & MySqlHelper.EscapeString(TextBox42.Text) & "'"
                 ' The term is checked against the product already in column 0, so a term is
                 ' accepted only for the row's current product.
-                If execute_commandsql(commandsql_umumqount, "count", "") > 0 Then
+                If Val(execute_commandsql(commandsql_umumqount, "count", "")) > 0 Then
                     conn.Close()
                     conn.Open()
                     Dim commandsql As String = "select c.area_code,d.price_list_number,d.term_code,f.term_name,f.installment,f.install_interval,f.interval_unit,d.price,d.category,e.type_product from area c,price_list d,product e,term f where d.price_list_number = c.price_list and f.term_code = d.term_code and e.product_code = d.product_code and c.area_code = @area_code and e.product_code = @product_code and f.term_code = @term_code"
