@@ -37,7 +37,7 @@ Partial Public Class entry_sales_order_item
                     ' entry_sales_order row has this nomor.
                     nomor = kode_branc & "-" & Str(bilR) & Microsoft.VisualBasic.Day(Now) & Month(Now) & Year(Now) & Hour(Now) & Minute(Now) & Second(Now) & TextBox1.Text
                     sql = "select *from entry_sales_order where nomor = '" & MySqlHelper.EscapeString(nomor) & "' limit 1"
-                Loop Until execute_commandsql(sql, "count", "") = 0
+                Loop Until Val(execute_commandsql(sql, "count", "")) = 0
 
                 ' Dots are stripped before Val, because Val stops at the second dot. "1.250.000"
                 ' becomes 1250000, while Val("1.250.000") alone gives 1.25.
