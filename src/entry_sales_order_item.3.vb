@@ -366,7 +366,7 @@ Partial Public Class entry_sales_order_item
                 ' A code with no sale-valid price list entry for the area keeps the typed text but
                 ' loses its term, price and amount. A valid code leaves the row untouched here.
                 commandsql_umumqount = "select count(*) from area c,price_list d,product e where d.price_list_number = c.price_list and e.product_code = d.product_code and c.area_code ='" & MySqlHelper.EscapeString(Mid(TextBox2.Tag, 1, Len(TextBox2.Tag) - 6)) & "' and d.product_code = '" & MySqlHelper.EscapeString(TextBox42.Text) & "' and d.valid_sales = 'Y' "
-                If execute_commandsql(commandsql_umumqount, "count", "") = 0 Then
+                If Val(execute_commandsql(commandsql_umumqount, "count", "")) = 0 Then
                     ListView1.SelectedItems(0).Tag = ""
                     ListView1.SelectedItems(0).Text = TextBox42.Text
                     ListView1.SelectedItems(0).SubItems(1).Text = ""
@@ -415,7 +415,7 @@ Partial Public Class entry_sales_order_item
                 "where d.price_list_number = c.price_list and f.term_code = d.term_code and " & _
                 "e.product_code = d.product_code and c.area_code = '" & MySqlHelper.EscapeString(Mid(TextBox2.Tag, 1, Len(TextBox2.Tag) - 6)) & "' and e.product_code = '" & MySqlHelper.EscapeString(ListView1.SelectedItems(0).Text) & "' and f.term_code = '" & MySqlHelper.EscapeString(TextBox42.Text) & "'"
 
-            If execute_commandsql(commandsql_umumqount, "count", "") = 0 Then
+            If Val(execute_commandsql(commandsql_umumqount, "count", "")) = 0 Then
                 ListView1.SelectedItems(0).Tag = ""
                 ListView1.SelectedItems(0).SubItems(6).Text = TextBox42.Text
                 ListView1.SelectedItems(0).SubItems(7).Text = ""
