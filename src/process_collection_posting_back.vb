@@ -248,8 +248,8 @@ Public Class process_collection_posting_back
                         Else
                             first1.Enabled = True
                             previous1.Enabled = True
-                            next1.Enabled = True
-                            last1.Enabled = True
+                            next1.Enabled = False
+                            last1.Enabled = False
                         End If
 
                     ElseIf jumlah_record > limit_akhir Then
