@@ -263,8 +263,8 @@ Public Class process_post_verification_order_posting
                         Else
                             first1.Enabled = True
                             previous1.Enabled = True
-                            next1.Enabled = True
-                            last1.Enabled = True
+                            next1.Enabled = False
+                            last1.Enabled = False
                         End If
                     ElseIf jumlah_record > limit_akhir Then
                         ' Covers every page before the last. The end shown is limit_akhir, not the
