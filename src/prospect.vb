@@ -366,8 +366,8 @@ Public Class prospect
                         Else
                             first1.Enabled = True
                             previous1.Enabled = True
-                            next1.Enabled = True
-                            last1.Enabled = True
+                            next1.Enabled = False
+                            last1.Enabled = False
                         End If
                     ElseIf jumlah_record > limit_akhir Then
                         ' The label reads "first - last dari total". Offset 100 with limit_akhir
