@@ -268,8 +268,8 @@ Public Class report_credit_notes
                         Else
                             first1.Enabled = True
                             previous1.Enabled = True
-                            next1.Enabled = True
-                            last1.Enabled = True
+                            next1.Enabled = False
+                            last1.Enabled = False
                         End If
                     ElseIf jumlah_record > limit_akhir Then
                         ' More rows lie beyond limit_akhir, so next and last stay enabled.
