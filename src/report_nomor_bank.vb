@@ -231,8 +231,8 @@ Public Class report_nomor_bank
                         Else
                             first1.Enabled = True
                             previous1.Enabled = True
-                            next1.Enabled = True
-                            last1.Enabled = True
+                            next1.Enabled = False
+                            last1.Enabled = False
                         End If
 
                     ElseIf jumlah_record > limit_akhir Then
