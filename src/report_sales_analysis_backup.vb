@@ -331,8 +331,8 @@ Public Class report_sales_analysis_backup
 
                             first1.Enabled = True
                             previous1.Enabled = True
-                            next1.Enabled = True
-                            last1.Enabled = True
+                            next1.Enabled = False
+                            last1.Enabled = False
 
                         End If
 
