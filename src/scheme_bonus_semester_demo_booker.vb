@@ -357,8 +357,8 @@ Public Class scheme_bonus_semester_demo_booker
                         Else
                             first1.Enabled = True
                             previous1.Enabled = True
-                            next1.Enabled = True
-                            last1.Enabled = True
+                            next1.Enabled = False
+                            last1.Enabled = False
                         End If
                     ElseIf jumlah_record > limit_akhir Then
                         ' Past the current page's end, the label shows the page bounds and not the
