@@ -713,12 +713,12 @@ Public Class report_actual_of_sales
 
                         ' Each status whose name contains the typed text, case-insensitively, is
                         ' OR-ed in. Typing "e" selects 0, 1, 2 and 3, but not 4.
-                        If (LCase("Process") Like "*" & LCase(TextBox1.Text) & "*") Then
+                        If (LCase("Process").Contains(LCase(TextBox1.Text))) Then
                             strWhere = " status_actual_of_sales = '0'"
                             strWhere2 = "{entry_actual_of_sales.status_actual_of_sales} = '0'"
                         End If
 
-                        If (LCase("Accept") Like "*" & LCase(TextBox1.Text) & "*") Then
+                        If (LCase("Accept").Contains(LCase(TextBox1.Text))) Then
                             If strWhere = "" Then
                                 strWhere = "status_actual_of_sales = '1'"
                                 strWhere2 = "{entry_actual_of_sales.status_actual_of_sales} = '1'"
@@ -728,7 +728,7 @@ Public Class report_actual_of_sales
                             End If
                         End If
 
-                        If (LCase("Reject") Like "*" & LCase(TextBox1.Text) & "*") Then
+                        If (LCase("Reject").Contains(LCase(TextBox1.Text))) Then
 
                             If strWhere = "" Then
                                 strWhere = "status_actual_of_sales = '2'"
@@ -742,7 +742,7 @@ Public Class report_actual_of_sales
 
                         End If
 
-                        If (LCase("Cancel") Like "*" & LCase(TextBox1.Text) & "*") Then
+                        If (LCase("Cancel").Contains(LCase(TextBox1.Text))) Then
 
                             If strWhere = "" Then
                                 strWhere = "status_actual_of_sales = '3'"
@@ -754,7 +754,7 @@ Public Class report_actual_of_sales
 
                         End If
 
-                        If (LCase("Posting") Like "*" & LCase(TextBox1.Text) & "*") Then
+                        If (LCase("Posting").Contains(LCase(TextBox1.Text))) Then
 
                             If strWhere = "" Then
                                 strWhere = "status_actual_of_sales = '4'"
@@ -808,12 +808,12 @@ Public Class report_actual_of_sales
                         strWhere2 = "{entry_actual_of_sales.no_ro} like '*" & Replace(TextBox2.Text, "'", "''") & "*'"
                     ElseIf combo = "SP Status" Then
 
-                        If (LCase("Process") Like "*" & LCase(TextBox2.Text) & "*") Then
+                        If (LCase("Process").Contains(LCase(TextBox2.Text))) Then
                             strWhere = " status_actual_of_sales = '0'"
                             strWhere2 = "{entry_actual_of_sales.status_actual_of_sales} = '0'"
                         End If
 
-                        If (LCase("Accept") Like "*" & LCase(TextBox2.Text) & "*") Then
+                        If (LCase("Accept").Contains(LCase(TextBox2.Text))) Then
                             If strWhere = "" Then
                                 strWhere = "status_actual_of_sales = '1'"
                                 strWhere2 = "{entry_actual_of_sales.status_actual_of_sales} = '1'"
@@ -823,7 +823,7 @@ Public Class report_actual_of_sales
                             End If
                         End If
 
-                        If (LCase("Reject") Like "*" & LCase(TextBox2.Text) & "*") Then
+                        If (LCase("Reject").Contains(LCase(TextBox2.Text))) Then
 
                             If strWhere = "" Then
                                 strWhere = "status_actual_of_sales = '2'"
@@ -835,7 +835,7 @@ Public Class report_actual_of_sales
 
                         End If
 
-                        If (LCase("Cancel") Like "*" & LCase(TextBox2.Text) & "*") Then
+                        If (LCase("Cancel").Contains(LCase(TextBox2.Text))) Then
 
                             If strWhere = "" Then
                                 strWhere = "status_actual_of_sales = '3'"
@@ -847,7 +847,7 @@ Public Class report_actual_of_sales
 
                         End If
 
-                        If (LCase("Posting") Like "*" & LCase(TextBox2.Text) & "*") Then
+                        If (LCase("Posting").Contains(LCase(TextBox2.Text))) Then
 
                             If strWhere = "" Then
                                 strWhere = "status_actual_of_sales = '4'"
