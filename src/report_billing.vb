@@ -703,11 +703,11 @@ Public Class report_billing
                         syarat = "dp_receipt like '%" & MySqlHelper.EscapeString(TextBox1.Text) & "%'"
                         crystal = "{billing.dp_receipt} like '*" & Replace(TextBox1.Text, "'", "''") & "*'"
                     ElseIf combo = "SP Status" Then
-                        If LCase("Process") Like "*" & LCase(TextBox1.Text) & "*" Then
+                        If LCase("Process").Contains(LCase(TextBox1.Text)) Then
                             syarat = " status_billing = '0'"
                             crystal = "{billing.status_billing} = '0'"
                         End If
-                        If LCase("Accept") Like "*" & LCase(TextBox1.Text) & "*" Then
+                        If LCase("Accept").Contains(LCase(TextBox1.Text)) Then
                             If syarat = "" Then
                                 syarat = "status_billing = '1'"
                                 crystal = "{billing.status_billing} = '1'"
@@ -717,7 +717,7 @@ Public Class report_billing
                             End If
 
                         End If
-                        If LCase("Reject") Like "*" & LCase(TextBox1.Text) & "*" Then
+                        If LCase("Reject").Contains(LCase(TextBox1.Text)) Then
                             If syarat = "" Then
                                 syarat = "status_billing = '2'"
                                 crystal = "{billing.status_billing} = '2'"
@@ -727,7 +727,7 @@ Public Class report_billing
                             End If
 
                         End If
-                        If LCase("Cancel") Like "*" & LCase(TextBox1.Text) & "*" Then
+                        If LCase("Cancel").Contains(LCase(TextBox1.Text)) Then
                             If syarat = "" Then
                                 syarat = "status_billing = '3'"
                                 crystal = "{billing.status_billing} = '3'"
@@ -736,7 +736,7 @@ Public Class report_billing
                                 crystal = crystal & " or {billing.status_billing} = '3'"
                             End If
                         End If
-                        If LCase("Posting") Like "*" & LCase(TextBox1.Text) & "*" Then
+                        If LCase("Posting").Contains(LCase(TextBox1.Text)) Then
                             If syarat = "" Then
                                 syarat = "status_billing = '4'"
                                 crystal = "{billing.status_billing} = '4'"
@@ -785,11 +785,11 @@ Public Class report_billing
                         syarat = "dp_receipt like '%" & MySqlHelper.EscapeString(TextBox2.Text) & "%'"
                         crystal = "{billing.dp_receipt} like '*" & Replace(TextBox2.Text, "'", "''") & "*'"
                     ElseIf combo = "SP Status" Then
-                        If LCase("Process") Like "*" & LCase(TextBox2.Text) & "*" Then
+                        If LCase("Process").Contains(LCase(TextBox2.Text)) Then
                             syarat = " status_billing = '0'"
                             crystal = "{billing.status_billing} = '0'"
                         End If
-                        If LCase("Accept") Like "*" & LCase(TextBox2.Text) & "*" Then
+                        If LCase("Accept").Contains(LCase(TextBox2.Text)) Then
                             If syarat = "" Then
                                 syarat = "status_billing = '2'"
                                 crystal = "{billing.status_billing} = '2'"
@@ -798,7 +798,7 @@ Public Class report_billing
                                 crystal = crystal & " or {billing.status_billing} = '2'"
                             End If
                         End If
-                        If LCase("Reject") Like "*" & LCase(TextBox2.Text) & "*" Then
+                        If LCase("Reject").Contains(LCase(TextBox2.Text)) Then
                             If syarat = "" Then
                                 syarat = "status_billing = '2'"
                                 crystal = "{billing.status_billing} = '2'"
@@ -807,7 +807,7 @@ Public Class report_billing
                                 crystal = crystal & " or {billing.status_billing} = '2'"
                             End If
                         End If
-                        If LCase("Cancel") Like "*" & LCase(TextBox2.Text) & "*" Then
+                        If LCase("Cancel").Contains(LCase(TextBox2.Text)) Then
                             If syarat = "" Then
                                 syarat = "status_billing = '3'"
                                 crystal = "{billing.status_billing} = '3'"
@@ -816,7 +816,7 @@ Public Class report_billing
                                 crystal = crystal & " or {billing.status_billing} = '3'"
                             End If
                         End If
-                        If LCase("Posting") Like "*" & LCase(TextBox2.Text) & "*" Then
+                        If LCase("Posting").Contains(LCase(TextBox2.Text)) Then
                             If syarat = "" Then
                                 syarat = "status_billing = '4'"
                                 crystal = "{billing.status_billing} = '4'"
