@@ -696,11 +696,11 @@ Public Class report_billing_process
                         hasil_cr = "{billing_pra.dp_receipt} like '*" & Replace(TextBox1.Text, "'", "''") & "*'"
                     ElseIf temp1 = "SP Status" Then
 
-                        If LCase("Process") Like "*" & LCase(TextBox1.Text) & "*" Then
+                        If LCase("Process").Contains(LCase(TextBox1.Text)) Then
                             hasil = " status_billing = '0'"
                             hasil_cr = "{billing_pra.status_billing} = '0'"
                         End If
-                        If LCase("Accept") Like "*" & LCase(TextBox1.Text) & "*" Then
+                        If LCase("Accept").Contains(LCase(TextBox1.Text)) Then
                             If hasil = "" Then
                                 hasil = "status_billing = '1'"
                                 hasil_cr = "{billing_pra.status_billing} = '1'"
@@ -709,7 +709,7 @@ Public Class report_billing_process
                                 hasil_cr &= " or {billing_pra.status_billing} = '1'"
                             End If
                         End If
-                        If LCase("Reject") Like "*" & LCase(TextBox1.Text) & "*" Then
+                        If LCase("Reject").Contains(LCase(TextBox1.Text)) Then
                             If hasil = "" Then
                                 hasil = "status_billing = '2'"
                                 hasil_cr = "{billing_pra.status_billing} = '2'"
@@ -718,7 +718,7 @@ Public Class report_billing_process
                                 hasil_cr &= " or {billing_pra.status_billing} = '2'"
                             End If
                         End If
-                        If LCase("Cancel") Like "*" & LCase(TextBox1.Text) & "*" Then
+                        If LCase("Cancel").Contains(LCase(TextBox1.Text)) Then
                             If hasil = "" Then
                                 hasil = "status_billing = '3'"
                                 hasil_cr = "{billing_pra.status_billing} = '3'"
@@ -727,7 +727,7 @@ Public Class report_billing_process
                                 hasil_cr &= " or {billing_pra.status_billing} = '3'"
                             End If
                         End If
-                        If LCase("Posting") Like "*" & LCase(TextBox1.Text) & "*" Then
+                        If LCase("Posting").Contains(LCase(TextBox1.Text)) Then
                             If hasil = "" Then
                                 hasil = "status_billing = '4'"
                                 hasil_cr = "{billing_pra.status_billing} = '4'"
@@ -777,11 +777,11 @@ Public Class report_billing_process
                         hasil_cr = "{billing_pra.dp_receipt} like '*" & Replace(TextBox2.Text, "'", "''") & "*'"
                     ElseIf temp2 = "SP Status" Then
 
-                        If LCase("Process") Like "*" & LCase(TextBox2.Text) & "*" Then
+                        If LCase("Process").Contains(LCase(TextBox2.Text)) Then
                             hasil = " status_billing = '0'"
                             hasil_cr = "{billing_pra.status_billing} = '0'"
                         End If
-                        If LCase("Accept") Like "*" & LCase(TextBox2.Text) & "*" Then
+                        If LCase("Accept").Contains(LCase(TextBox2.Text)) Then
                             If hasil = "" Then
                                 hasil = "status_billing = '2'"
                                 hasil_cr = "{billing_pra.status_billing} = '2'"
@@ -790,7 +790,7 @@ Public Class report_billing_process
                                 hasil_cr &= " or {billing_pra.status_billing} = '2'"
                             End If
                         End If
-                        If LCase("Reject") Like "*" & LCase(TextBox2.Text) & "*" Then
+                        If LCase("Reject").Contains(LCase(TextBox2.Text)) Then
                             If hasil = "" Then
                                 hasil = "status_billing = '2'"
                                 hasil_cr = "{billing_pra.status_billing} = '2'"
@@ -799,7 +799,7 @@ Public Class report_billing_process
                                 hasil_cr &= " or {billing_pra.status_billing} = '2'"
                             End If
                         End If
-                        If LCase("Cancel") Like "*" & LCase(TextBox2.Text) & "*" Then
+                        If LCase("Cancel").Contains(LCase(TextBox2.Text)) Then
                             If hasil = "" Then
                                 hasil = "status_billing = '3'"
                                 hasil_cr = "{billing_pra.status_billing} = '3'"
@@ -808,7 +808,7 @@ Public Class report_billing_process
                                 hasil_cr &= " or {billing_pra.status_billing} = '3'"
                             End If
                         End If
-                        If LCase("Posting") Like "*" & LCase(TextBox2.Text) & "*" Then
+                        If LCase("Posting").Contains(LCase(TextBox2.Text)) Then
                             If hasil = "" Then
                                 hasil = "status_billing = '4'"
                                 hasil_cr = "{billing_pra.status_billing} = '4'"
