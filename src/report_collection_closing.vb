@@ -667,11 +667,11 @@ Public Class report_collection_closing
                             praquery = "collector_code like '%" & MySql.Data.MySqlClient.MySqlHelper.EscapeString(TextBox1.Text) & "%'"
                             kriteria = "{entry_collection.collector_code} like '*" & formula_teks(TextBox1.Text) & "*'"
                         Case "LHI Status"
-                            If LCase("Process") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Process").Contains(LCase(TextBox1.Text)) Then
                                 praquery = " status_LHI = '0'"
                                 kriteria = "{entry_collection.status_LHI} = '0'"
                             End If
-                            If LCase("Accept") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Accept").Contains(LCase(TextBox1.Text)) Then
                                 If praquery = "" Then
                                     praquery = "status_LHI = '1'"
                                     kriteria = "{entry_collection.status_LHI} = '1'"
@@ -680,7 +680,7 @@ Public Class report_collection_closing
                                     kriteria &= " or {entry_collection.status_LHI} = '1'"
                                 End If
                             End If
-                            If LCase("Reject") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Reject").Contains(LCase(TextBox1.Text)) Then
                                 If praquery = "" Then
                                     praquery = "status_LHI = '2'"
                                     kriteria = "{entry_collection.status_LHI} = '2'"
@@ -689,7 +689,7 @@ Public Class report_collection_closing
                                     kriteria &= " or {entry_collection.status_LHI} = '2'"
                                 End If
                             End If
-                            If LCase("Cancel") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Cancel").Contains(LCase(TextBox1.Text)) Then
                                 If praquery = "" Then
                                     praquery = "status_LHI = '3'"
                                     kriteria = "{entry_collection.status_LHI} = '3'"
@@ -698,7 +698,7 @@ Public Class report_collection_closing
                                     kriteria &= " or {entry_collection.status_LHI} = '3'"
                                 End If
                             End If
-                            If LCase("Posting") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Posting").Contains(LCase(TextBox1.Text)) Then
                                 If praquery = "" Then
                                     praquery = "status_LHI = '4'"
                                     kriteria = "{entry_collection.status_LHI} = '4'"
@@ -725,11 +725,11 @@ Public Class report_collection_closing
                             praquery = "collector_code like '%" & MySql.Data.MySqlClient.MySqlHelper.EscapeString(TextBox2.Text) & "%'"
                             kriteria = "{entry_collection.collector_code} like '*" & formula_teks(TextBox2.Text) & "*'"
                         Case "SP Status"
-                            If LCase("Process") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Process").Contains(LCase(TextBox2.Text)) Then
                                 praquery = " status_LHI = '0'"
                                 kriteria = "{entry_collection.status_LHI} = '0'"
                             End If
-                            If LCase("Accept") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Accept").Contains(LCase(TextBox2.Text)) Then
                                 If praquery = "" Then
                                     praquery = "status_LHI = '1'"
                                     kriteria = "{entry_collection.status_LHI} = '1'"
@@ -738,7 +738,7 @@ Public Class report_collection_closing
                                     kriteria &= " or {entry_collection.status_LHI} = '1'"
                                 End If
                             End If
-                            If LCase("Reject") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Reject").Contains(LCase(TextBox2.Text)) Then
                                 If praquery = "" Then
                                     praquery = "status_LHI = '2'"
                                     kriteria = "{entry_collection.status_LHI} = '2'"
@@ -747,7 +747,7 @@ Public Class report_collection_closing
                                     kriteria &= " or {entry_collection.status_LHI} = '2'"
                                 End If
                             End If
-                            If LCase("Cancel") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Cancel").Contains(LCase(TextBox2.Text)) Then
                                 If praquery = "" Then
                                     praquery = "status_LHI = '3'"
                                     kriteria = "{entry_collection.status_LHI} = '3'"
@@ -756,7 +756,7 @@ Public Class report_collection_closing
                                     kriteria &= " or {entry_collection.status_LHI} = '3'"
                                 End If
                             End If
-                            If LCase("Posting") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Posting").Contains(LCase(TextBox2.Text)) Then
                                 If praquery = "" Then
                                     praquery = "status_LHI = '4'"
                                     kriteria = "{entry_collection.status_LHI} = '4'"
