@@ -610,12 +610,12 @@ Public Class report_deliveryman_assignment
                             where_mysql = "no_ro like '%" & MySqlHelper.EscapeString(TextBox1.Text) & "%'"
                             where_mysql2 = "{entry_deliveryman_assignment.no_ro} like '*" & TextBox1.Text & "*'"
                         Case "SP Status"
-                            If LCase("Process") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Process").Contains(LCase(TextBox1.Text)) Then
                                 where_mysql = " status_deliveryman_assignment = '0'"
                                 where_mysql2 = "{entry_deliveryman_assignment.status_deliveryman_assignment} = '0'"
 
                             End If
-                            If LCase("Accept") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Accept").Contains(LCase(TextBox1.Text)) Then
                                 If where_mysql = "" Then
                                     where_mysql = "status_deliveryman_assignment = '1'"
                                     where_mysql2 = "{entry_deliveryman_assignment.status_deliveryman_assignment} = '1'"
@@ -625,7 +625,7 @@ Public Class report_deliveryman_assignment
                                 End If
 
                             End If
-                            If LCase("Reject") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Reject").Contains(LCase(TextBox1.Text)) Then
                                 If where_mysql = "" Then
                                     where_mysql = "status_deliveryman_assignment = '2'"
                                     where_mysql2 = "{entry_deliveryman_assignment.status_deliveryman_assignment} = '2'"
@@ -635,7 +635,7 @@ Public Class report_deliveryman_assignment
                                 End If
 
                             End If
-                            If LCase("Cancel") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Cancel").Contains(LCase(TextBox1.Text)) Then
                                 If where_mysql = "" Then
                                     where_mysql = "status_deliveryman_assignment = '3'"
                                     where_mysql2 = "{entry_deliveryman_assignment.status_deliveryman_assignment} = '3'"
@@ -646,7 +646,7 @@ Public Class report_deliveryman_assignment
 
                             End If
 
-                            If LCase("Posting") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Posting").Contains(LCase(TextBox1.Text)) Then
                                 If where_mysql = "" Then
                                     where_mysql = "status_deliveryman_assignment = '4'"
                                     where_mysql2 = "{entry_deliveryman_assignment.status_deliveryman_assignment} = '4'"
@@ -687,12 +687,12 @@ Public Class report_deliveryman_assignment
                             where_mysql = "no_ro like '%" & MySqlHelper.EscapeString(TextBox2.Text) & "%'"
                             where_mysql2 = "{entry_deliveryman_assignment.no_ro} like '*" & TextBox2.Text & "*'"
                         Case "SP Status"
-                            If LCase("Process") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Process").Contains(LCase(TextBox2.Text)) Then
                                 where_mysql = " status_deliveryman_assignment = '0'"
                                 where_mysql2 = "{entry_deliveryman_assignment.status_deliveryman_assignment} = '0'"
 
                             End If
-                            If LCase("Accept") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Accept").Contains(LCase(TextBox2.Text)) Then
                                 If where_mysql = "" Then
                                     where_mysql = "status_deliveryman_assignment = '1'"
                                     where_mysql2 = "{entry_deliveryman_assignment.status_deliveryman_assignment} = '1'"
@@ -702,7 +702,7 @@ Public Class report_deliveryman_assignment
                                 End If
 
                             End If
-                            If LCase("Reject") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Reject").Contains(LCase(TextBox2.Text)) Then
                                 If where_mysql = "" Then
                                     where_mysql = "status_deliveryman_assignment = '2'"
                                     where_mysql2 = "{entry_deliveryman_assignment.status_deliveryman_assignment} = '2'"
@@ -712,7 +712,7 @@ Public Class report_deliveryman_assignment
                                 End If
 
                             End If
-                            If LCase("Cancel") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Cancel").Contains(LCase(TextBox2.Text)) Then
                                 If where_mysql = "" Then
                                     where_mysql = "status_deliveryman_assignment = '3'"
                                     where_mysql2 = "{entry_deliveryman_assignment.status_deliveryman_assignment} = '3'"
@@ -723,7 +723,7 @@ Public Class report_deliveryman_assignment
 
                             End If
 
-                            If LCase("Posting") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Posting").Contains(LCase(TextBox2.Text)) Then
                                 If where_mysql = "" Then
                                     where_mysql = "status_deliveryman_assignment = '4'"
                                     where_mysql2 = "{entry_deliveryman_assignment.status_deliveryman_assignment} = '4'"
