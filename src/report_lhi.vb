@@ -633,12 +633,12 @@ Public Class report_lhi
                             ' Matches the typed text case-insensitively against every status name
                             ' and ORs together all codes that match. Typing "ce" matches Process,
                             ' Accept and Cancel, giving status 0, 1 and 3.
-                            If LCase("Process") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Process").Contains(LCase(TextBox1.Text)) Then
                                 hasil = " status_LHI = '0'"
                                 hasil2 = "{entry_lembar_hasil_inkaso.status_LHI} = '0'"
 
                             End If
-                            If LCase("Accept") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Accept").Contains(LCase(TextBox1.Text)) Then
                                 If hasil = "" Then
                                     hasil = "status_LHI = '1'"
                                     hasil2 = "{entry_lembar_hasil_inkaso.status_LHI} = '1'"
@@ -649,7 +649,7 @@ Public Class report_lhi
                                 End If
 
                             End If
-                            If LCase("Reject") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Reject").Contains(LCase(TextBox1.Text)) Then
                                 If hasil = "" Then
                                     hasil = "status_LHI = '2'"
                                     hasil2 = "{entry_lembar_hasil_inkaso.status_LHI} = '2'"
@@ -661,7 +661,7 @@ Public Class report_lhi
 
                             End If
 
-                            If LCase("Cancel") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Cancel").Contains(LCase(TextBox1.Text)) Then
                                 If hasil = "" Then
                                     hasil = "status_LHI = '3'"
                                     hasil2 = "{entry_lembar_hasil_inkaso.status_LHI} = '3'"
@@ -673,7 +673,7 @@ Public Class report_lhi
 
                             End If
 
-                            If LCase("Posting") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Posting").Contains(LCase(TextBox1.Text)) Then
                                 If hasil = "" Then
                                     hasil = "status_LHI = '4'"
                                     hasil2 = "{entry_lembar_hasil_inkaso.status_LHI} = '4'"
@@ -703,12 +703,12 @@ Public Class report_lhi
 
                         Case "SP Status"
 
-                            If LCase("Process") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Process").Contains(LCase(TextBox2.Text)) Then
                                 hasil = " status_LHI = '0'"
                                 hasil2 = "{entry_lembar_hasil_inkaso.status_LHI} = '0'"
 
                             End If
-                            If LCase("Accept") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Accept").Contains(LCase(TextBox2.Text)) Then
                                 If hasil = "" Then
                                     hasil = "status_LHI = '2'"
                                     hasil2 = "{entry_lembar_hasil_inkaso.status_LHI} = '2'"
@@ -719,7 +719,7 @@ Public Class report_lhi
                                 End If
 
                             End If
-                            If LCase("Reject") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Reject").Contains(LCase(TextBox2.Text)) Then
                                 If hasil = "" Then
                                     hasil = "status_LHI = '2'"
                                     hasil2 = "{entry_lembar_hasil_inkaso.status_LHI} = '2'"
@@ -731,7 +731,7 @@ Public Class report_lhi
 
                             End If
 
-                            If LCase("Cancel") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Cancel").Contains(LCase(TextBox2.Text)) Then
                                 If hasil = "" Then
                                     hasil = "status_LHI = '3'"
                                     hasil2 = "{entry_lembar_hasil_inkaso.status_LHI} = '3'"
@@ -743,7 +743,7 @@ Public Class report_lhi
 
                             End If
 
-                            If LCase("Posting") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Posting").Contains(LCase(TextBox2.Text)) Then
                                 If hasil = "" Then
                                     hasil = "status_LHI = '4'"
                                     hasil2 = "{entry_lembar_hasil_inkaso.status_LHI} = '4'"
