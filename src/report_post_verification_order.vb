@@ -653,11 +653,11 @@ Public Class report_post_verification_order
                             ' The typed text is matched as a substring of each status word, and
                             ' every hit is ORed in. Example: "ce" matches Process, Accept and
                             ' Cancel, giving codes 0, 1 and 3.
-                            If LCase("Process") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Process").Contains(LCase(TextBox1.Text)) Then
                                 kalimat = " status_post_verificator = '0'"
                                 kalimat2 = "{entry_post_verification_order.status_post_verificator} = '0'"
                             End If
-                            If LCase("Accept") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Accept").Contains(LCase(TextBox1.Text)) Then
                                 If kalimat = "" Then
                                     kalimat = "status_post_verificator = '1'"
                                     kalimat2 = "{entry_post_verification_order.status_post_verificator} = '1'"
@@ -668,7 +668,7 @@ Public Class report_post_verification_order
                                 End If
 
                             End If
-                            If LCase("Reject") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Reject").Contains(LCase(TextBox1.Text)) Then
                                 If kalimat = "" Then
                                     kalimat = "status_post_verificator = '2'"
                                     kalimat2 = "{entry_post_verification_order.status_post_verificator} = '2'"
@@ -678,7 +678,7 @@ Public Class report_post_verification_order
                                 End If
 
                             End If
-                            If LCase("Cancel") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Cancel").Contains(LCase(TextBox1.Text)) Then
                                 If kalimat = "" Then
                                     kalimat = "status_post_verificator = '3'"
                                     kalimat2 = "{entry_post_verification_order.status_post_verificator} = '3'"
@@ -688,7 +688,7 @@ Public Class report_post_verification_order
                                 End If
 
                             End If
-                            If LCase("Posting") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Posting").Contains(LCase(TextBox1.Text)) Then
                                 If kalimat = "" Then
                                     kalimat = "status_post_verificator = '4'"
                                     kalimat2 = "{entry_post_verification_order.status_post_verificator} = '4'"
@@ -723,11 +723,11 @@ Public Class report_post_verification_order
                         Case "Verificator Name"
                             kalimat = "verificator_code = any (select kode_verificator from operation_verificator where nama_verificator like '%" & MySqlHelper.EscapeString(TextBox2.Text) & "%')"
                         Case "SP Status"
-                            If LCase("Process") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Process").Contains(LCase(TextBox2.Text)) Then
                                 kalimat = " status_post_verificator = '0'"
                                 kalimat2 = "{entry_post_verification_order.status_post_verificator} = '0'"
                             End If
-                            If LCase("Accept") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Accept").Contains(LCase(TextBox2.Text)) Then
                                 If kalimat = "" Then
                                     kalimat = "status_post_verificator = '2'"
                                     kalimat2 = "{entry_post_verification_order.status_post_verificator} = '2'"
@@ -737,7 +737,7 @@ Public Class report_post_verification_order
                                 End If
 
                             End If
-                            If LCase("Reject") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Reject").Contains(LCase(TextBox2.Text)) Then
                                 If kalimat = "" Then
                                     kalimat = "status_post_verificator = '2'"
                                     kalimat2 = "{entry_post_verification_order.status_post_verificator} = '2'"
@@ -747,7 +747,7 @@ Public Class report_post_verification_order
                                 End If
 
                             End If
-                            If LCase("Cancel") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Cancel").Contains(LCase(TextBox2.Text)) Then
                                 If kalimat = "" Then
                                     kalimat = "status_post_verificator = '3'"
                                     kalimat2 = "{entry_post_verification_order.status_post_verificator} = '3'"
@@ -757,7 +757,7 @@ Public Class report_post_verification_order
                                 End If
 
                             End If
-                            If LCase("Posting") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Posting").Contains(LCase(TextBox2.Text)) Then
                                 If kalimat = "" Then
                                     kalimat = "status_post_verificator = '4'"
                                     kalimat2 = "{entry_post_verification_order.status_post_verificator} = '4'"
