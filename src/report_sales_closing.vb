@@ -708,11 +708,11 @@ Public Class report_sales_closing
                         Case "SP Status"
                             ' Every status label containing the typed text adds an OR'ed code.
                             ' "ce" matches Process, Accept and Cancel, giving codes 0, 1 and 3.
-                            If LCase("Process") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Process").Contains(LCase(TextBox1.Text)) Then
                                 kondisi = " status_sales_order = '0'"
                                 kondisi2 = "{entry_sales_order.status_sales_order} = '0'"
                             End If
-                            If LCase("Accept") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Accept").Contains(LCase(TextBox1.Text)) Then
                                 If kondisi = "" Then
                                     kondisi = "status_sales_order = '1'"
                                     kondisi2 = "{entry_sales_order.status_sales_order} = '1'"
@@ -721,7 +721,7 @@ Public Class report_sales_closing
                                     kondisi2 = kondisi2 & " or {entry_sales_order.status_sales_order} = '1'"
                                 End If
                             End If
-                            If LCase("Reject") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Reject").Contains(LCase(TextBox1.Text)) Then
                                 If kondisi = "" Then
                                     kondisi = "status_sales_order = '2'"
                                     kondisi2 = "{entry_sales_order.status_sales_order} = '2'"
@@ -730,7 +730,7 @@ Public Class report_sales_closing
                                     kondisi2 = kondisi2 & " or {entry_sales_order.status_sales_order} = '2'"
                                 End If
                             End If
-                            If LCase("Cancel") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Cancel").Contains(LCase(TextBox1.Text)) Then
                                 If kondisi = "" Then
                                     kondisi = "status_sales_order = '3'"
                                     kondisi2 = "{entry_sales_order.status_sales_order} = '3'"
@@ -739,7 +739,7 @@ Public Class report_sales_closing
                                     kondisi2 = kondisi2 & " or {entry_sales_order.status_sales_order} = '3'"
                                 End If
                             End If
-                            If LCase("Posting") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Posting").Contains(LCase(TextBox1.Text)) Then
                                 If kondisi = "" Then
                                     kondisi = "status_sales_order = '4'"
                                     kondisi2 = "{entry_sales_order.status_sales_order} = '4'"
@@ -803,11 +803,11 @@ Public Class report_sales_closing
                         Case "PD Name"
                             kondisi = "pd_code = any (select kode_pd from sales_pd where nama_pd like '%" & MySqlHelper.EscapeString(TextBox2.Text) & "%')"
                         Case "SP Status"
-                            If LCase("Process") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Process").Contains(LCase(TextBox2.Text)) Then
                                 kondisi = " status_sales_order = '0'"
                                 kondisi2 = "{entry_sales_order.status_sales_order} = '0'"
                             End If
-                            If LCase("Accept") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Accept").Contains(LCase(TextBox2.Text)) Then
                                 If kondisi = "" Then
                                     kondisi = "status_sales_order = '1'"
                                     kondisi2 = "{entry_sales_order.status_sales_order} = '1'"
@@ -816,7 +816,7 @@ Public Class report_sales_closing
                                     kondisi2 = kondisi2 & " or {entry_sales_order.status_sales_order} = '1'"
                                 End If
                             End If
-                            If LCase("Reject") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Reject").Contains(LCase(TextBox2.Text)) Then
                                 If kondisi = "" Then
                                     kondisi = "status_sales_order = '2'"
                                     kondisi2 = "{entry_sales_order.status_sales_order} = '2'"
@@ -825,7 +825,7 @@ Public Class report_sales_closing
                                     kondisi2 = kondisi2 & " or {entry_sales_order.status_sales_order} = '2'"
                                 End If
                             End If
-                            If LCase("Cancel") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Cancel").Contains(LCase(TextBox2.Text)) Then
                                 If kondisi = "" Then
                                     kondisi = "status_sales_order = '3'"
                                     kondisi2 = "{entry_sales_order.status_sales_order} = '3'"
@@ -834,7 +834,7 @@ Public Class report_sales_closing
                                     kondisi2 = kondisi2 & " or {entry_sales_order.status_sales_order} = '3'"
                                 End If
                             End If
-                            If LCase("Posting") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Posting").Contains(LCase(TextBox2.Text)) Then
                                 If kondisi = "" Then
                                     kondisi = "status_sales_order = '4'"
                                     kondisi2 = "{entry_sales_order.status_sales_order} = '4'"
