@@ -751,11 +751,11 @@ Public Class report_sales_order
                         custom_where_cari = "pd_code = any (select kode_pd from sales_pd where nama_pd like '%" & aman_sql(TextBox1.Text) & "%')"
                     ElseIf cari_combobox_here = "SP Status" Then
 
-                        If LCase("Process") Like "*" & LCase(TextBox1.Text) & "*" Then
+                        If LCase("Process").Contains(LCase(TextBox1.Text)) Then
                             custom_where_cari = " status_sales_order = '0'"
                             custom_where_cetak = "{entry_sales_order.status_sales_order} = '0'"
                         End If
-                        If LCase("Accept") Like "*" & LCase(TextBox1.Text) & "*" Then
+                        If LCase("Accept").Contains(LCase(TextBox1.Text)) Then
                             If custom_where_cari = "" Then
                                 custom_where_cari = "status_sales_order = '1'"
                                 custom_where_cetak = "{entry_sales_order.status_sales_order} = '1'"
@@ -765,7 +765,7 @@ Public Class report_sales_order
                             End If
                         End If
 
-                        If LCase("Reject") Like "*" & LCase(TextBox1.Text) & "*" Then
+                        If LCase("Reject").Contains(LCase(TextBox1.Text)) Then
                             If custom_where_cari = "" Then
                                 custom_where_cari = "status_sales_order = '2'"
                                 custom_where_cetak = "{entry_sales_order.status_sales_order} = '2'"
@@ -774,7 +774,7 @@ Public Class report_sales_order
                                 custom_where_cetak = custom_where_cetak & " or {entry_sales_order.status_sales_order} = '2'"
                             End If
                         End If
-                        If LCase("Cancel") Like "*" & LCase(TextBox1.Text) & "*" Then
+                        If LCase("Cancel").Contains(LCase(TextBox1.Text)) Then
                             If custom_where_cari = "" Then
                                 custom_where_cari = "status_sales_order = '3'"
                                 custom_where_cetak = "{entry_sales_order.status_sales_order} = '3'"
@@ -783,7 +783,7 @@ Public Class report_sales_order
                                 custom_where_cetak = custom_where_cetak & " or {entry_sales_order.status_sales_order} = '3'"
                             End If
                         End If
-                        If LCase("Posting") Like "*" & LCase(TextBox1.Text) & "*" Then
+                        If LCase("Posting").Contains(LCase(TextBox1.Text)) Then
                             If custom_where_cari = "" Then
                                 custom_where_cari = "status_sales_order = '4'"
                                 custom_where_cetak = "{entry_sales_order.status_sales_order} = '4'"
@@ -843,11 +843,11 @@ Public Class report_sales_order
                         custom_where_cari = "pd_code = any (select kode_pd from sales_pd where nama_pd like '%" & aman_sql(TextBox2.Text) & "%')"
                     ElseIf cari_combobox_here = "SP Status" Then
 
-                        If LCase("Process") Like "*" & LCase(TextBox2.Text) & "*" Then
+                        If LCase("Process").Contains(LCase(TextBox2.Text)) Then
                             custom_where_cari = " status_sales_order = '0'"
                             custom_where_cetak = "{entry_sales_order.status_sales_order} = '0'"
                         End If
-                        If LCase("Accept") Like "*" & LCase(TextBox2.Text) & "*" Then
+                        If LCase("Accept").Contains(LCase(TextBox2.Text)) Then
                             If custom_where_cari = "" Then
                                 custom_where_cari = "status_sales_order = '1'"
                                 custom_where_cetak = "{entry_sales_order.status_sales_order} = '1'"
@@ -856,7 +856,7 @@ Public Class report_sales_order
                                 custom_where_cetak = custom_where_cetak & " or {entry_sales_order.status_sales_order} = '1'"
                             End If
                         End If
-                        If LCase("Reject") Like "*" & LCase(TextBox2.Text) & "*" Then
+                        If LCase("Reject").Contains(LCase(TextBox2.Text)) Then
                             If custom_where_cari = "" Then
                                 custom_where_cari = "status_sales_order = '2'"
                                 custom_where_cetak = "{entry_sales_order.status_sales_order} = '2'"
@@ -865,7 +865,7 @@ Public Class report_sales_order
                                 custom_where_cetak = custom_where_cetak & " or {entry_sales_order.status_sales_order} = '2'"
                             End If
                         End If
-                        If LCase("Cancel") Like "*" & LCase(TextBox2.Text) & "*" Then
+                        If LCase("Cancel").Contains(LCase(TextBox2.Text)) Then
                             If custom_where_cari = "" Then
                                 custom_where_cari = "status_sales_order = '3'"
                                 custom_where_cetak = "{entry_sales_order.status_sales_order} = '3'"
@@ -874,7 +874,7 @@ Public Class report_sales_order
                                 custom_where_cetak = custom_where_cetak & " or {entry_sales_order.status_sales_order} = '3'"
                             End If
                         End If
-                        If LCase("Posting") Like "*" & LCase(TextBox2.Text) & "*" Then
+                        If LCase("Posting").Contains(LCase(TextBox2.Text)) Then
                             If custom_where_cari = "" Then
                                 custom_where_cari = "status_sales_order = '4'"
                                 custom_where_cetak = "{entry_sales_order.status_sales_order} = '4'"
