@@ -663,13 +663,13 @@ Public Class report_verificator_assignment
                             result = "verificator_code = any (select kode_verificator from operation_verificator where nama_verificator like '%" & escape_sql(TextBox1.Text) & "%')"
                         Case "SP Status"
                            
-                            If LCase("Process") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Process").Contains(LCase(TextBox1.Text)) Then
 
                                 result = " status_verificator = '0'"
                                 result2 = "{entry_verificator_assignment.status_verificator} = '0'"
                             End If
 
-                            If LCase("Accept") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Accept").Contains(LCase(TextBox1.Text)) Then
                                 If result = "" Then
                                     result = "status_verificator = '1'"
                                     result2 = "{entry_verificator_assignment.status_verificator} = '1'"
@@ -679,7 +679,7 @@ Public Class report_verificator_assignment
                                 End If
 
                             End If
-                            If LCase("Reject") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Reject").Contains(LCase(TextBox1.Text)) Then
                                 If result = "" Then
                                     result = "status_verificator = '2'"
                                     result2 = "{entry_verificator_assignment.status_verificator} = '2'"
@@ -689,7 +689,7 @@ Public Class report_verificator_assignment
                                 End If
 
                             End If
-                            If LCase("Cancel") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Cancel").Contains(LCase(TextBox1.Text)) Then
                                 If result = "" Then
                                     result = "status_verificator = '3'"
                                     result2 = "{entry_verificator_assignment.status_verificator} = '3'"
@@ -699,7 +699,7 @@ Public Class report_verificator_assignment
                                 End If
 
                             End If
-                            If LCase("Posting") Like "*" & LCase(TextBox1.Text) & "*" Then
+                            If LCase("Posting").Contains(LCase(TextBox1.Text)) Then
                                 If result = "" Then
                                     result = "status_verificator = '4'"
                                     result2 = "{entry_verificator_assignment.status_verificator} = '4'"
@@ -743,13 +743,13 @@ Public Class report_verificator_assignment
                             result = "verificator_code = any (select kode_verificator from operation_verificator where nama_verificator like '%" & escape_sql(TextBox2.Text) & "%')"
                         Case "SP Status"
 
-                            If LCase("Process") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Process").Contains(LCase(TextBox2.Text)) Then
 
                                 result = " status_verificator = '0'"
                                 result2 = "{entry_verificator_assignment.status_verificator} = '0'"
                             End If
 
-                            If LCase("Accept") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Accept").Contains(LCase(TextBox2.Text)) Then
                                 If result = "" Then
                                     result = "status_verificator = '2'"
                                     result2 = "{entry_verificator_assignment.status_verificator} = '2'"
@@ -759,7 +759,7 @@ Public Class report_verificator_assignment
                                 End If
 
                             End If
-                            If LCase("Reject") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Reject").Contains(LCase(TextBox2.Text)) Then
                                 If result = "" Then
                                     result = "status_verificator = '2'"
                                     result2 = "{entry_verificator_assignment.status_verificator} = '2'"
@@ -769,7 +769,7 @@ Public Class report_verificator_assignment
                                 End If
 
                             End If
-                            If LCase("Cancel") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Cancel").Contains(LCase(TextBox2.Text)) Then
                                 If result = "" Then
                                     result = "status_verificator = '3'"
                                     result2 = "{entry_verificator_assignment.status_verificator} = '3'"
@@ -779,7 +779,7 @@ Public Class report_verificator_assignment
                                 End If
 
                             End If
-                            If LCase("Posting") Like "*" & LCase(TextBox2.Text) & "*" Then
+                            If LCase("Posting").Contains(LCase(TextBox2.Text)) Then
                                 If result = "" Then
                                     result = "status_verificator = '4'"
                                     result2 = "{entry_verificator_assignment.status_verificator} = '4'"
