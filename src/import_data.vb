@@ -115,35 +115,42 @@ Public Class import_data
                 If konek_database() = True Then
                     Dim obj_class_import = New Class_splash
                     obj_class_import.ShowWaitScreen("Please Wait ")
-                    ' Only host and port come from the connection file. User and database are
-                    ' fixed in the arguments. Each value passes through QuoteArgument, so a space
-                    ' or quote in it stays a single argument to mysql.exe.
-                    Dim psi As New ProcessStartInfo("C:\vansql\mysql\bin\mysql.exe", "--user=root --password=YOUR_DB_PASSWORD --host=" & QuoteArgument(server_lokal) & " --port=" & QuoteArgument(port_lokal) & " direct_selling")
+                    ' User, host and port come from the connection file, and the password goes
+                    ' through MYSQL_PWD, not the command line. Each value passes through
+                    ' QuoteArgument, so a space or quote in it stays a single argument to mysql.exe.
+                    Dim gagal As Boolean = False
+                    Dim psi As New ProcessStartInfo("C:\vansql\mysql\bin\mysql.exe", "--user=" & QuoteArgument(username_lokal) & " --host=" & QuoteArgument(server_lokal) & " --port=" & QuoteArgument(port_lokal) & " direct_selling")
+                    psi.EnvironmentVariables("MYSQL_PWD") = password_lokal
                     psi.UseShellExecute = False
                     psi.RedirectStandardInput = True
                     psi.WindowStyle = ProcessWindowStyle.Normal
                     Using proc As Process = Process.Start(psi)
                         Try
-                            ' Reads OpenFileDialog1.FileName, not TextBox1. The file streamed is
-                            ' whatever the dialog last selected; TextBox1 is only checked for
-                            ' existence above. Bytes are copied raw, so the file's encoding
-                            ' reaches mysql unchanged.
-                            Using input As IO.FileStream = IO.File.OpenRead(OpenFileDialog1.FileName)
+                            ' Reads the file checked above. Bytes are copied raw, so the file's
+                            ' encoding reaches mysql unchanged.
+                            Using input As IO.FileStream = IO.File.OpenRead(di.FullName)
                                 input.CopyTo(proc.StandardInput.BaseStream)
                             End Using
                             ' Closing standard input gives mysql end of file. Without it mysql
                             ' keeps waiting for input and WaitForExit never returns.
                             proc.StandardInput.Close()
                         Catch ex As IO.IOException
+                            gagal = True
                         End Try
                         ' Blocks the UI thread until mysql exits. The wait screen shown above is
                         ' the only feedback while this runs.
                         proc.WaitForExit()
+                        If proc.ExitCode <> 0 Then
+                            gagal = True
+                        End If
                     End Using
+                    If gagal Then
+                        obj_class_import.CloseWaitScreen()
+                        MsgBox("import Failed, Please check the file again", MsgBoxStyle.Information, "Konfirmasi Data")
+                        logging("import database [Failed]")
+                        Exit Sub
+                    End If
                     logging("import database [Success]")
-                    ' Pauses the UI thread for 50,000 ms (50 seconds) after mysql has already
-                    ' exited, before any staging table is read.
-                    System.Threading.Thread.Sleep(50000)
                     If conn.State <> ConnectionState.Open Then
                         conn.Open()
                     End If
