@@ -171,8 +171,6 @@ Public Class import_data_master
                         Exit Sub
                     End If
                     logging("import database [Success]")
-                    ' This blocks the UI thread for 50 seconds while the wait screen is shown.
-                    Threading.Thread.Sleep(50000)
                     If conn.State <> ConnectionState.Open Then
                         conn.Open()
                     End If
