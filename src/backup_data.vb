@@ -80,15 +80,22 @@ Public Class backup_data
 
                     processInfo.WindowStyle = ProcessWindowStyle.Hidden
 
-                    Process.Start(processInfo)
+                    Dim dump As Process = Process.Start(processInfo)
                     Dim wait As New Class_splash
                     wait.ShowWaitScreen("Please Wait ")
                     Do While (IsProcessRunning("mysqldump") = True)
 
 
                     Loop
+                    dump.WaitForExit()
                     wait.CloseWaitScreen()
                     wait = Nothing
+
+                    If dump.ExitCode <> 0 Then
+                        MsgBox("Backup Database Failed", MsgBoxStyle.Information, "Konfirmasi Data")
+                        logging("Backup database [Failed]")
+                        Exit Sub
+                    End If
 
                     xMsgInfo = "Backup Database Success"
                     MsgBox(xMsgInfo, MsgBoxStyle.Information, "Konfirmasi Data")
@@ -163,13 +170,20 @@ Public Class backup_data
 
                     processInfo.WindowStyle = ProcessWindowStyle.Hidden
 
-                    Process.Start(processInfo)
+                    Dim dump As Process = Process.Start(processInfo)
                     Dim wait As New Class_splash
                     wait.ShowWaitScreen("Please Wait ")
                     Do While (IsProcessRunning("mysqldump") = True)
 
 
                     Loop
+                    dump.WaitForExit()
+                    If dump.ExitCode <> 0 Then
+                        wait.CloseWaitScreen()
+                        MsgBox("Backup Database Failed", MsgBoxStyle.Information, "Konfirmasi Data")
+                        logging("Backup database [Failed]")
+                        Exit Sub
+                    End If
 
                     If ftp_ad = "" Or ftp_ad = "|||" Then
                         wait.CloseWaitScreen()
