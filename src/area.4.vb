@@ -130,6 +130,7 @@ Partial Public Class area
             combo(n).Text = Split(frm.value, "|")(1)
             pilih_wilayah(n)
         End If
+        frm.Dispose()
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
