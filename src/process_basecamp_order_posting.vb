@@ -148,8 +148,6 @@ Public Class process_basecamp_order_posting
                         item.SubItems.Add(Reader.GetString("canvas_code"))
                         item.Tag = Reader.GetString("nomor")
 
-                        ListView1.Items(i).Tag = Reader.GetString("nomor")
-
 
                         If i = 0 Then
                             ' Only the rows loaded on the current page go into this OR-chain, so
