@@ -189,8 +189,6 @@ Public Class process_inventory_transactions_posting
                         ' The Tag holds no_document; the detail button passes it to the detail
                         ' form.
                         item.Tag = reader.GetString("no_document")
-                        ' i counts from 0 after Items.Clear, so Items(i) is the same row as item.
-                        ListView1.Items(i).Tag = reader.GetString("no_document")
                         ' Even rows are tinted, odd rows white; ColumnClick repaints the same
                         ' pattern after sorting.
                         If i Mod 2 = 0 Then
