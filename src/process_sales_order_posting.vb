@@ -192,7 +192,6 @@ Public Class process_sales_order_posting
                         item.SubItems.Add(dtreader.GetString("dp"))
                         item.SubItems.Add(dtreader.GetString("nomor"))
                         item.Tag = dtreader.GetString("nomor")
-                        ListView1.Items.Item(counter).Tag = dtreader.GetString("nomor")
                         If counter = 0 Then
                             ' Builds an OR list of every nomor on the loaded page, used by Yes To
                             ' All. Two rows A and B give " nomor = 'A'  or nomor = 'B' ".
