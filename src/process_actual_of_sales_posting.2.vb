@@ -268,13 +268,13 @@ Partial Public Class process_actual_of_sales_posting
 
                     ' The label reads "first - last dari total". With interval 20, limit_awal 20,
                     ' limit_akhir 40 and 55 rows, the last branch shows "21 - 40 dari 55" with all
-                    ' buttons on. With 0 rows, this branch shows "0 - 0 dari 0" and turns every
-                    ' button off.
+                    ' buttons on. With 0 rows, this branch shows "0 - 0 dari 0" and turns next and last
+                    ' off; first and previous stay on while limit_awal is above 0.
                     If jumlah_record <= limit_awal Then
                         ToolStripLabel4.Text = jumlah_record & " - " & jumlah_record & " dari " & jumlah_record
 
-                        first1.Enabled = False
-                        previous1.Enabled = False
+                        first1.Enabled = limit_awal > 0
+                        previous1.Enabled = limit_awal > 0
                         next1.Enabled = False
                         last1.Enabled = False
                     ElseIf jumlah_record <= interval Then
