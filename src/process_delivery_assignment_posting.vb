@@ -231,8 +231,8 @@ Public Class process_delivery_assignment_posting
                     jumlah_record = myCommand.ExecuteScalar
                     If jumlah_record <= limit_awal Then
                         ToolStripLabel4.Text = jumlah_record & " - " & jumlah_record & " dari " & jumlah_record
-                        first1.Enabled = False
-                        previous1.Enabled = False
+                        first1.Enabled = limit_awal > 0
+                        previous1.Enabled = limit_awal > 0
                         next1.Enabled = False
                         last1.Enabled = False
 
