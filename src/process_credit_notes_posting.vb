@@ -191,8 +191,8 @@ Public Class process_credit_notes_posting
                     ' rows shows "101 - 200 dari 250".
                     If jumlah_record <= limit_awal Then
                         ToolStripLabel4.Text = jumlah_record & " - " & jumlah_record & " dari " & jumlah_record
-                        first1.Enabled = False
-                        previous1.Enabled = False
+                        first1.Enabled = limit_awal > 0
+                        previous1.Enabled = limit_awal > 0
                         next1.Enabled = False
                         last1.Enabled = False
                     ElseIf jumlah_record <= interval Then
