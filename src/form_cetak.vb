@@ -237,4 +237,14 @@ Public Class form_cetak
         ' Tag (the incentive screens) must not reload this one.
         Me.Tag = ""
     End Sub
+
+    Private Sub form_cetak_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        ' Every print hands in a new report, so the one shown is closed and released here; the viewer
+        ' keeps what it shows until the next print replaces it.
+        Dim rpt As ReportDocument = TryCast(Me.CrystalReportViewer2.ReportSource, ReportDocument)
+        If rpt IsNot Nothing Then
+            rpt.Close()
+            rpt.Dispose()
+        End If
+    End Sub
 End Class

@@ -54,6 +54,11 @@ Namespace CrystalDecisions.CrystalReports.Engine
                 Return _dataDefinition
             End Get
         End Property
+
+        ' Lets go of the data that SetDataSource kept.
+        Public Sub Close()
+            Data = Nothing
+        End Sub
     End Class
 
     ' Base of the report classes compiled into the program (area_cetak, incentive_*_cetak ...).
