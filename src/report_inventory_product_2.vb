@@ -1077,7 +1077,7 @@ Public Class report_inventory_product_2
                         Next
                         conn.Close()
                     End If
-                    commandsql_umum2 = "{inventory_product_tampung.warehouse_code} like '*" & TextBox33.Text & "*' "
+                    commandsql_umum2 = "{inventory_product_tampung.warehouse_code} like '*" & TextBox33.Text.Replace("'", "''").Replace("|", "?") & "*' "
                     ' The Tag is pipe-separated: title, report file path, Crystal selection
                     ' formula, a number and the period text. The search text enters the formula
                     ' with * as the wildcard on both sides.
@@ -1091,7 +1091,7 @@ Public Class report_inventory_product_2
                         ' commandsql_umum2 is only set when the select ran; otherwise the report
                         ' gets an empty selection formula. This undated print reads
                         ' inventory_product directly, with no period.
-                        commandsql_umum2 = "{inventory_product.warehouse_code} like '*" & TextBox33.Text & "*' "
+                        commandsql_umum2 = "{inventory_product.warehouse_code} like '*" & TextBox33.Text.Replace("'", "''").Replace("|", "?") & "*' "
                     End If
                     commandsql_umumqount = "select count(*) from inventory_product where warehouse_code like '%" & MySqlHelper.EscapeString(TextBox33.Text) & "%' order by warehouse_code asc "
                     execute_commandsql(commandsql_umumqount, "navigasi", "")
