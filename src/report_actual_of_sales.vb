@@ -514,12 +514,11 @@ Public Class report_actual_of_sales
         If Not kode_branc = "" Then
             If cek_search = "" Then
                 cek_search = cek_search & " nomor_sales_order like '" & kode_branc & "-%'"
-                ' In the Crystal formula "*" follows the branch code directly, without the hyphen
-                ' the SQL pattern requires.
-                cek_search2 = tambah_kondisi(cek_search2, "{entry_actual_of_sales.nomor_sales_order} like '" & kode_branc & "*'")
+                ' In the Crystal formula "-*" follows the branch code, as "-%" in the SQL pattern.
+                cek_search2 = tambah_kondisi(cek_search2, "{entry_actual_of_sales.nomor_sales_order} like '" & kode_branc & "-*'")
             Else
                 cek_search = cek_search & " and nomor_sales_order like '" & kode_branc & "-%'"
-                cek_search2 = tambah_kondisi(cek_search2, "{entry_actual_of_sales.nomor_sales_order} like '" & kode_branc & "*'")
+                cek_search2 = tambah_kondisi(cek_search2, "{entry_actual_of_sales.nomor_sales_order} like '" & kode_branc & "-*'")
             End If
         End If
 
