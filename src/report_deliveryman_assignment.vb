@@ -450,10 +450,10 @@ Public Class report_deliveryman_assignment
             If where_mysql = "" Then
                 where_mysql = where_mysql & " nomor_sales_order like '" & kode_branc & "-%'"
                 ' Crystal LIKE uses * as its wildcard where MySQL uses %.
-                where_mysql2 = where_mysql2 & " {entry_deliveryman_assignment.nomor_sales_order} like '" & kode_branc & "*'"
+                where_mysql2 = where_mysql2 & " {entry_deliveryman_assignment.nomor_sales_order} like '" & kode_branc & "-*'"
             Else
                 where_mysql = where_mysql & " and nomor_sales_order like '" & kode_branc & "-%'"
-                where_mysql2 = where_mysql2 & If(where_mysql2 = "", " ", " and ") & "{entry_deliveryman_assignment.nomor_sales_order} like '" & kode_branc & "*'"
+                where_mysql2 = where_mysql2 & If(where_mysql2 = "", " ", " and ") & "{entry_deliveryman_assignment.nomor_sales_order} like '" & kode_branc & "-*'"
             End If
         End If
         DataGrid_datafield()
