@@ -417,10 +417,10 @@ Public Class report_inventory_transaction_2
             If query = "" Then
                 query = query & " nomor_sales_order like '" + MySqlHelper.EscapeString(kode_branc) + "-%'"
                 ' In Crystal's like, * matches any text where MySQL uses %.
-                displayformula = displayformula & " {entry_actual_of_sales.nomor_sales_order} like '" + kode_branc + "*'"
+                displayformula = displayformula & " {entry_actual_of_sales.nomor_sales_order} like '" + kode_branc + "-*'"
             Else
                 query = query & " and nomor_sales_order like '" + MySqlHelper.EscapeString(kode_branc) + "-%'"
-                displayformula = displayformula & " and {entry_actual_of_sales.nomor_sales_order} like '" + kode_branc + "*'"
+                displayformula = displayformula & " and {entry_actual_of_sales.nomor_sales_order} like '" + kode_branc + "-*'"
             End If
         End If
 

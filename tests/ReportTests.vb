@@ -277,7 +277,7 @@ Public Class ReportTests
             it.Button2.PerformClick()
             Assert.Equal("T15-P1|Kompor T15|2", Rows(it.ListView1).Single(Function(r) r.StartsWith("T15-P1")))
             Assert.Contains("Report file: report_inventory_transaction_cetak.rpt", dl.Printed)
-            Assert.Contains("Selection formula:  {entry_actual_of_sales.status_actual_of_sales} = '1' and {entry_actual_of_sales.nomor_sales_order} like 'JKT*'", dl.Printed)
+            Assert.Contains("Selection formula:  {entry_actual_of_sales.status_actual_of_sales} = '1' and {entry_actual_of_sales.nomor_sales_order} like 'JKT-*'", dl.Printed)
             Assert.Contains("text100 = ZalneLia Cabang Jakarta", dl.Printed)
 
             Dim ip = CType(Open(menu.ButtonItem91), ZalneLia.process_inventory_transactions_posting)
