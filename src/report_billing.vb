@@ -506,10 +506,10 @@ Public Class report_billing
         If kode_branc <> "" Then
             If syarat = "" Then
                 syarat = syarat & " nomor_sales_order like '" & MySqlHelper.EscapeString(kode_branc) & "-%'"
-                syarat_crystal = syarat_crystal & " {billing.nomor_sales_order} like '" & kode_branc & "*'"
+                syarat_crystal = syarat_crystal & " {billing.nomor_sales_order} like '" & kode_branc & "-*'"
             Else
                 syarat = syarat & " and nomor_sales_order like '" & MySqlHelper.EscapeString(kode_branc) & "-%'"
-                syarat_crystal = syarat_crystal & " and {billing.nomor_sales_order} like '" & kode_branc & "*'"
+                syarat_crystal = syarat_crystal & " and {billing.nomor_sales_order} like '" & kode_branc & "-*'"
             End If
         End If
 
