@@ -511,12 +511,11 @@ Public Class report_billing_process
         If Not kode_branc = "" Then
             If pencarian = "" Then
                 pencarian &= " nomor_sales_order like '" & kode_branc & "-%'"
-                ' The Crystal pattern is the branch code followed by *, without the dash that the
-                ' SQL pattern requires.
-                pencarian_cr &= " {billing_pra.nomor_sales_order} like '" & kode_branc & "*'"
+                ' The Crystal pattern is the branch code followed by -*, as the SQL pattern's -%.
+                pencarian_cr &= " {billing_pra.nomor_sales_order} like '" & kode_branc & "-*'"
             Else
                 pencarian &= " and nomor_sales_order like '" & kode_branc & "-%'"
-                pencarian_cr &= " and {billing_pra.nomor_sales_order} like '" & kode_branc & "*'"
+                pencarian_cr &= " and {billing_pra.nomor_sales_order} like '" & kode_branc & "-*'"
             End If
         End If
 
