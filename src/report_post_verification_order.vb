@@ -478,10 +478,10 @@ Public Class report_post_verification_order
         If Not kode_branc = "" Then
             If pencarian = "" Then
                 pencarian += " nomor_sales_order like '" & kode_branc & "-%'"
-                pencarian2 += " {entry_post_verification_order.nomor_sales_order} like '" & kode_branc & "*'"
+                pencarian2 += " {entry_post_verification_order.nomor_sales_order} like '" & kode_branc & "-*'"
             Else
                 pencarian += " and nomor_sales_order like '" & kode_branc & "-%'"
-                pencarian2 += " and {entry_post_verification_order.nomor_sales_order} like '" & kode_branc & "*'"
+                pencarian2 += " and {entry_post_verification_order.nomor_sales_order} like '" & kode_branc & "-*'"
             End If
 
         End If
