@@ -551,10 +551,10 @@ Public Class report_sales_closing
         If kode_branc <> "" Then
             If filter = "" Then
                 filter = filter & " nomor like '" & kode_branc & "-%'"
-                a_where = a_where & " {entry_sales_order.nomor} like '" & kode_branc & "*'"
+                a_where = a_where & " {entry_sales_order.nomor} like '" & kode_branc & "-*'"
             Else
                 filter = filter & " and nomor like '" & kode_branc & "-%'"
-                a_where = a_where & " and {entry_sales_order.nomor} like '" & kode_branc & "*'"
+                a_where = a_where & " and {entry_sales_order.nomor} like '" & kode_branc & "-*'"
             End If
         End If
         DataGrid_datafield()
