@@ -533,12 +533,12 @@ Public Class report_sales_order
         If kode_branc <> "" Then
             If commandsql_cari = "" Then
                 commandsql_cari = commandsql_cari & " nomor like '" & kode_branc & "-%'"
-                ' The formula side matches the branch code followed by anything, using Crystal's *
-                ' wildcard.
-                commandsql_cari_cetak = commandsql_cari_cetak & " {entry_sales_order.nomor} like '" & kode_branc & "*'"
+                ' The formula side matches the branch code and a dash followed by anything, using
+                ' Crystal's * wildcard.
+                commandsql_cari_cetak = commandsql_cari_cetak & " {entry_sales_order.nomor} like '" & kode_branc & "-*'"
             Else
                 commandsql_cari = commandsql_cari & " and nomor like '" & kode_branc & "-%'"
-                commandsql_cari_cetak = commandsql_cari_cetak & " and {entry_sales_order.nomor} like '" & kode_branc & "*'"
+                commandsql_cari_cetak = commandsql_cari_cetak & " and {entry_sales_order.nomor} like '" & kode_branc & "-*'"
             End If
         End If
         DataGrid_datafield()
