@@ -483,10 +483,10 @@ Public Class report_verificator_assignment
             If filter_data = "" Then
                 filter_data = filter_data + " nomor_sales_order like '" & kode_branc & "-%'"
                 ' In the Crystal formula, * plays the part of the SQL % wildcard.
-                filter_mc = filter_mc + " {entry_verificator_assignment.nomor_sales_order} like '" & kode_branc & "*'"
+                filter_mc = filter_mc + " {entry_verificator_assignment.nomor_sales_order} like '" & kode_branc & "-*'"
             Else
                 filter_data = filter_data + " and nomor_sales_order like '" & kode_branc & "-%'"
-                filter_mc = filter_mc + " and {entry_verificator_assignment.nomor_sales_order} like '" & kode_branc & "*'"
+                filter_mc = filter_mc + " and {entry_verificator_assignment.nomor_sales_order} like '" & kode_branc & "-*'"
             End If
         End If
 
