@@ -428,10 +428,10 @@ Public Class tool_cek_dp
 
             If where = "" Then
                 where = where & " nomor_sales_order like '" & MySqlHelper.EscapeString(kode_branc) & "-%'"
-                whereselect = whereselect & " {billing_detail.nomor_sales_order} like '" & kode_branc & "*'"
+                whereselect = whereselect & " {billing_detail.nomor_sales_order} like '" & kode_branc & "-*'"
             Else
                 where = where & " and nomor_sales_order like '" & MySqlHelper.EscapeString(kode_branc) & "-%'"
-                whereselect = whereselect & " and {billing_detail.nomor_sales_order} like '" & kode_branc & "*'"
+                whereselect = whereselect & " and {billing_detail.nomor_sales_order} like '" & kode_branc & "-*'"
             End If
         End If
 
