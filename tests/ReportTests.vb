@@ -287,6 +287,22 @@ Public Class ReportTests
         End Using
     End Sub
 
+    ' Report > Inventory Transaction counts the products it lists, not the rows of the first product.
+    <Fact> Public Sub InventoryTransaction_CountsTheListedProducts()
+        ReportData.SalesFlow()
+        Exec("update entry_actual_of_sales set status_actual_of_sales = '1' where nomor_sales_order = 'JKT-T15-1'")
+        Exec("insert into entry_actual_of_sales_item (nomor, no_urut, product_code, product_name, quantity, unit_price, total) values ('JKT-T15-1', 2, 'T15-P2', 'Panci T15', 1, 100000, 100000)")
+        Using mb As New MsgBoxCatcher()
+            Dim it = CType(Open(AdminMenu().ButtonItem95), ZalneLia.report_inventory_transaction)
+            it.DateTimePicker1.Checked = True : it.DateTimePicker2.Checked = True
+            it.DateTimePicker1.Value = New Date(2031, 3, 12) : it.DateTimePicker2.Value = New Date(2031, 3, 12)
+            it.Button1.PerformClick()
+            Assert.Equal({"T15-P1|Kompor T15|2", "T15-P2|Panci T15|1"}, Rows(it.ListView1))
+            Assert.Equal("1 - 2 dari 2", it.ToolStripLabel1.Text)
+            Assert.Empty(mb.Seen)
+        End Using
+    End Sub
+
     ' Report > Closing Sales: the year lists its sales cut-off periods; the checked periods, or else the year,
     ' choose the orders; no year is refused.
     <Fact> Public Sub SalesClosing_PeriodsFromCutOffDateSales()
