@@ -281,7 +281,7 @@ Partial Public Class report_collection_analysis_back
     ''' returned unchanged.
     ''' </summary>
     Function format_currency(ByVal nilaitxt As String) As String
-        Dim c As Integer
+        Dim c As Long
         Dim nilai1 As String
         If Len(nilaitxt) > 0 Then
             ' Only when the text starts with "." are all dots removed. Example: ".250.000" becomes
@@ -294,8 +294,8 @@ Partial Public Class report_collection_analysis_back
                 nilaitxt = "0"
             Else
                 ' Commas are stripped and Int drops the fraction. Example: "1234.56" becomes 1234.
-                ' Values outside the Integer range throw OverflowException.
-                c = CInt(Int(Replace(nilaitxt, ",", "")))
+                ' Values outside the Long range throw OverflowException.
+                c = CLng(Int(Replace(nilaitxt, ",", "")))
                 ' With this pattern a value that truncates to 0 formats as empty text. Example:
                 ' "0.4" comes back as "".
                 nilai1 = c.ToString("##,#")
