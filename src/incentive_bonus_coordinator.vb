@@ -1617,11 +1617,11 @@ Public Class incentive_bonus_coordinator
         execute_commandsql(q2, "navigasi", "")
     End Sub
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
-        ' The last page starts at the total rounded down to a multiple of 100: with 250 records
-        ' the offset is 250 − 50 = 200. The count given to limit is the full total, 250, and MySQL
+        ' The last page starts at total - 1 rounded down to a multiple of 100: with 250 records
+        ' the offset is 249 − 49 = 200. The count given to limit is the full total, 250, and MySQL
         ' returns only the 50 rows that remain. With 100 records or fewer the offset is 0.
         If jumlah_record - interval > 0 Then
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = (jumlah_record - 1) - ((jumlah_record - 1) Mod interval)
         Else
             limit_awal = 0
         End If
