@@ -912,11 +912,11 @@ keluar:
     End Sub
 
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
-        ' The last page's offset is the total rounded down to a page boundary, so 250 rows give
-        ' 200. For an exact multiple such as 300 the Mod is 0 and the offset equals the total. The
+        ' The last page's offset is total - 1 rounded down to a page boundary, so 250 rows give
+        ' 200. For an exact multiple such as 300 it is 299 - 99 = 200, a full last page. The
         ' count passed is the total, which covers whatever lies beyond the offset.
         If jumlah_record - interval > 0 Then
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = (jumlah_record - 1) - ((jumlah_record - 1) Mod interval)
         Else
             limit_awal = 0
         End If
