@@ -473,7 +473,7 @@ Public Class process_approve_kwitansi
     Private Sub last1_Click(sender As Object, e As EventArgs) Handles last1.Click
         If jumlah_record - interval > 0 Then
             ' With 250 rows this gives offset 200 and shows rows 201–250.
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = (jumlah_record - 1) - ((jumlah_record - 1) Mod interval)
         Else
             limit_awal = 0
         End If
