@@ -633,11 +633,11 @@ Public Class report_billing
         execute_commandsql(commandsql_umumqount, "navigasi", "")
     End Sub
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
-        ' The offset for the last page is the count rounded down to a multiple of the page size,
+        ' The offset for the last page is count - 1 rounded down to a multiple of the page size,
         ' so 250 rows start at 200. The second LIMIT number here is a row count, not an end, and
         ' asking for 250 rows from offset 200 still returns only the 50 that remain.
         If jumlah_record - interval > 0 Then
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = (jumlah_record - 1) - ((jumlah_record - 1) Mod interval)
 
         Else
             limit_awal = 0
