@@ -621,14 +621,14 @@ Public Class report_billing_process
     End Sub
 
     ''' <summary>
-    ''' The last page starts at the total rounded down to a multiple of interval. For example, with
-    ''' 250 rows the offset is 250 - 50 = 200 and limit_akhir becomes 250. The row count in the
+    ''' The last page starts at total - 1 rounded down to a multiple of interval. For example, with
+    ''' 250 rows the offset is 249 - 49 = 200 and limit_akhir becomes 250. The row count in the
     ''' limit clause is the total, which takes in whatever remains after the offset.
     ''' </summary>
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
 
         If jumlah_record - interval > 0 Then
-            limit_awal = jumlah_record - jumlah_record Mod interval
+            limit_awal = (jumlah_record - 1) - ((jumlah_record - 1) Mod interval)
         Else
             limit_awal = 0
         End If
