@@ -673,7 +673,7 @@ Public Class report_customer_ca
         Dim datagrid_ As String
 
         If (jumlah_record - interval) > 0 Then
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = (jumlah_record - 1) - ((jumlah_record - 1) Mod interval)
         Else
             limit_awal = 0
         End If
