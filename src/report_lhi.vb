@@ -585,14 +585,14 @@ Public Class report_lhi
     End Sub
 
     ''' <summary>
-    ''' Jumps to the start of the last partial page: offset = total - (total Mod interval). For 250
-    ''' records that is 250 - 50 = 200. The row count passed to limit is the full total, which is at
-    ''' least the number of rows left, so rows 201 to 250 come back. With 100 records or fewer the
-    ''' offset is 0.
+    ''' Jumps to the start of the last page: offset = (total - 1) - ((total - 1) Mod interval).
+    ''' For 250 records that is 249 - 49 = 200. The row count passed to limit is the full total,
+    ''' which is at least the number of rows left, so rows 201 to 250 come back. With 100 records
+    ''' or fewer the offset is 0.
     ''' </summary>
     Private Sub last1_Click(sender As Object, e As EventArgs) Handles last1.Click
         If jumlah_record - interval > 0 Then
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = (jumlah_record - 1) - ((jumlah_record - 1) Mod interval)
         Else
             limit_awal = 0
 
