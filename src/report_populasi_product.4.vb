@@ -49,10 +49,10 @@ Partial Public Class report_populasi_product
     End Sub
 
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
-        ' Example with 25 records and interval 10: 25 Mod 10 is 5, so the page starts at row 20.
+        ' Example with 25 records and interval 10: 24 Mod 10 is 4, so the page starts at 24 - 4 = 20.
         ' interval must not be zero, because Mod by zero throws.
         If (jumlah_record - interval) > 0 Then
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = (jumlah_record - 1) - ((jumlah_record - 1) Mod interval)
         Else
             limit_awal = 0
         End If
