@@ -602,13 +602,13 @@ Public Class report_post_verification_order
     End Sub
 
     ''' <summary>
-    ''' Jumps to the page holding the leftover rows. Example: with 250 rows the offset is 250 - (250
+    ''' Jumps to the page holding the leftover rows. Example: with 250 rows the offset is 249 - (249
     ''' Mod 100) = 200 and limit_akhir is 250, so LIMIT 200,250 returns the last 50 rows. With 100
     ''' rows or fewer the offset is 0.
     ''' </summary>
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
         If jumlah_record - interval > 0 Then
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = (jumlah_record - 1) - ((jumlah_record - 1) Mod interval)
         Else
             limit_awal = 0
         End If
