@@ -67,11 +67,11 @@ Partial Public Class report_sales_analysis
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
         Dim commandsql As String
 
-        ' Offset of the last page is jumlah_record rounded down to a multiple of interval. For
-        ' example, 45 rows with interval 20 gives 45 - 5 = 40, which shows rows 41 to 45. interval
+        ' Offset of the last page is jumlah_record - 1 rounded down to a multiple of interval. For
+        ' example, 45 rows with interval 20 gives 44 - 4 = 40, which shows rows 41 to 45. interval
         ' must not be zero here or Mod throws.
         If (jumlah_record - interval) > 0 Then
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = (jumlah_record - 1) - ((jumlah_record - 1) Mod interval)
         Else
             limit_awal = 0
         End If
