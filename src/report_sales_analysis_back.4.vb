@@ -58,7 +58,7 @@ Partial Public Class report_sales_analysis_back
             ' The offset is the start of the last partial page, e.g. 47 rows with page size 10
             ' give offset 40. The count passed is the total, which only means "the rest" because
             ' LIMIT stops at the last row.
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = (jumlah_record - 1) - ((jumlah_record - 1) Mod interval)
         Else
             limit_awal = 0
         End If
