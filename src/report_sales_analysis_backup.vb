@@ -1468,8 +1468,8 @@ Public Class report_sales_analysis_backup
     End Sub
 
     ''' <summary>
-    ''' Jumps to the last page. The offset is the total rounded down to a multiple of interval: 250
-    ''' gives 250 - 50 = 200. The LIMIT count is the full total, which is never fewer than the rows
+    ''' Jumps to the last page. The offset is total - 1 rounded down to a multiple of interval: 250
+    ''' gives 249 - 49 = 200. The LIMIT count is the full total, which is never fewer than the rows
     ''' left, so MySQL returns every row from the offset to the end (50 here).
     ''' </summary>
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
@@ -1477,7 +1477,7 @@ Public Class report_sales_analysis_backup
         Dim command As String
         ' With interval rows or fewer, the last page starts at offset 0.
         If (jumlah_record - interval) > 0 Then
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = (jumlah_record - 1) - ((jumlah_record - 1) Mod interval)
         Else
             limit_awal = 0
         End If
