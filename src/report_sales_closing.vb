@@ -642,13 +642,13 @@ Public Class report_sales_closing
     End Sub
 
     ''' <summary>
-    ''' The offset is the count rounded down to a multiple of interval. With 250 rows and interval
+    ''' The offset is count - 1 rounded down to a multiple of interval. With 250 rows and interval
     ''' 100 it is 200. The row count passed is jumlah_record (250), and MySQL returns only the 50
     ''' that remain.
     ''' </summary>
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
         If jumlah_record - interval > 0 Then
-            limit_awal = (jumlah_record - (jumlah_record Mod interval))
+            limit_awal = (jumlah_record - 1) - ((jumlah_record - 1) Mod interval)
         Else
             limit_awal = 0
         End If
