@@ -484,7 +484,7 @@ Public Class report_setoran_bank_checking
         If jumlah_record - interval > 0 Then
             ' With 250 records this gives limit_awal 200. The query becomes "limit 200,250", which
             ' returns the last 50 rows.
-            limit_awal = jumlah_record - jumlah_record Mod interval
+            limit_awal = (jumlah_record - 1) - ((jumlah_record - 1) Mod interval)
         Else
             limit_awal = 0
         End If
