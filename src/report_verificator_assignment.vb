@@ -596,10 +596,10 @@ Public Class report_verificator_assignment
 
     Private Sub last1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles last1.Click
         If (jumlah_record - interval) > 0 Then
-            ' The offset drops the remainder of a partial last page: 250 rows gives 250 - 50 =
+            ' The offset is the start of the page holding the last row: 250 rows gives 249 - 49 =
             ' 200. The row count in the limit is then the total, and MySQL returns only the rows
             ' that remain.
-            limit_awal = (jumlah_record) - (jumlah_record Mod interval)
+            limit_awal = (jumlah_record - 1) - ((jumlah_record - 1) Mod interval)
         Else
             limit_awal = 0
         End If
