@@ -669,8 +669,8 @@ Public Class sales_twoinone_new
         If (jumlah_record - interval > 0) Then
             ' The second LIMIT number is a row count, not an end position, so passing
             ' jumlah_record still returns only the rows after limit_awal. With 250 records
-            ' limit_awal becomes 250 - 50 = 200, and the page shows rows 201 to 250.
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            ' limit_awal becomes 249 - 49 = 200, and the page shows rows 201 to 250.
+            limit_awal = (jumlah_record - 1) - ((jumlah_record - 1) Mod interval)
         Else
             limit_awal = 0
         End If
