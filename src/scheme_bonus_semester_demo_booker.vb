@@ -650,9 +650,9 @@ Public Class scheme_bonus_semester_demo_booker
     Private Sub last1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles last1.Click
         Dim commandsql As String
         If jumlah_record - interval > 0 Then
-            ' Jumps to the last partial page. Example: 250 rows gives 250 - (250 Mod 100) = 200,
+            ' Jumps to the last partial page. Example: 250 rows gives 249 - (249 Mod 100) = 200,
             ' showing rows 201 to 250.
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = (jumlah_record - 1) - ((jumlah_record - 1) Mod interval)
         Else
             limit_awal = 0
         End If
