@@ -132,7 +132,7 @@ Partial Public Class scheme_bonus_year_tm
             ' This is the offset of the last partial page. With 47 rows and interval 10 it is 40
             ' and shows 7 rows. The count of 47 asks for more rows than remain, and MySQL returns
             ' only the 7. An interval of 0 makes Mod throw DivideByZeroException.
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = (jumlah_record - 1) - ((jumlah_record - 1) Mod interval)
         Else
             limit_awal = 0
         End If
