@@ -641,10 +641,10 @@ Dim z As Integer
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
         Dim commandsql As String
 
-        ' Worked example for a total of 250: the offset becomes 250 - 50 = 200, and the page shows
+        ' Worked example for a total of 250: the offset becomes 249 - 49 = 200, and the page shows
         ' rows 201 to 250. A total of 100 or less goes back to offset 0.
         If (jumlah_record - interval) > 0 Then
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = (jumlah_record - 1) - ((jumlah_record - 1) Mod interval)
         Else
             limit_awal = 0
         End If
