@@ -272,7 +272,7 @@ restart2:
         If jumlah_record - interval > 0 Then
             ' Jumps to the start of the last partial page. With 47 records and 10 per page, the
             ' offset is 40.
-            limit_awal = jumlah_record - jumlah_record Mod interval
+            limit_awal = (jumlah_record - 1) - ((jumlah_record - 1) Mod interval)
         Else
             limit_awal = 0
         End If
