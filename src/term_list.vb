@@ -335,9 +335,9 @@ Public Class term_list
     End Sub
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
         If jumlah_record - interval > 0 Then
-            ' Example: with 250 rows and interval 100 the offset is 250 - 50 = 200, and the label
+            ' Example: with 250 rows and interval 100 the offset is 249 - 49 = 200, and the label
             ' reads 201 - 250 dari 250.
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = (jumlah_record - 1) - ((jumlah_record - 1) Mod interval)
         Else
             limit_awal = 0
         End If
