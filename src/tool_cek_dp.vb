@@ -548,11 +548,11 @@ Public Class tool_cek_dp
 
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
         Dim commandsql As String
-        ' The last page starts at the total minus the remainder; for 250 rows and a page size of
+        ' The last page starts at total - 1 minus its remainder; for 250 rows and a page size of
         ' 100 that is offset 200. The count argument is the full total, which is never fewer than
         ' the rows left, so LIMIT 200,250 returns the last 50.
         If jumlah_record - interval > 0 Then
-            limit_awal = jumlah_record - (jumlah_record Mod interval)
+            limit_awal = (jumlah_record - 1) - ((jumlah_record - 1) Mod interval)
         Else
             limit_awal = 0
         End If
