@@ -201,6 +201,12 @@ Public Class OfficeTests
         page.next1.PerformClick()
         Assert.Equal(1, page.ListView1.Items.Count)
         Assert.Equal("T10-page", page.ListView1.Items(0).SubItems(2).Text)
+        ' 200 rows, an exact multiple of the page: the last page holds rows 101 to 200
+        Exec("insert into log_admin (tanggal, admin_id, action) select now(), 'admin', 'T10-page' from seq_1_to_99")
+        page.Button1.PerformClick()
+        page.last1.PerformClick()
+        Assert.Equal(100, page.ListView1.Items.Count)
+        Assert.Equal("101 - 200 dari 200", page.ToolStripLabel1.Text)
         Dim printed As String = ""
         Dim viewer As Action(Of Form) = Sub(f)
                                             printed = CType(f, ZalneLia.form_cetak).CrystalReportViewer2.SummaryText
