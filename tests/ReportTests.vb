@@ -464,24 +464,11 @@ Public Class ReportTests
             Assert.Equal("1|2|3", CStr(Scalar("select group_concat(" & status & " order by nomor separator '|') from " & table & " where nomor like 'JKT-T15-O%'")))
             Assert.Equal(3L, CLng(Scalar("select count(*) from " & table & " where nomor like 'JKT-T15-O%' and action_date = curdate()")))
             Assert.DoesNotContain(Rows(lv), Function(r) r.StartsWith("T15-O"))
-        End Using
-    End Sub
-
-    ' After sorting the list by a column, the reload that follows Yes keeps each row's order: Cancel then
-    ' changes the order that was checked.
-    <Theory>
-    <InlineData(186, "entry_demokit_order", "status_demokit_order")>
-    <InlineData(188, "entry_basecamp_order", "status_basecamp_order")>
-    Public Sub OrderPosting_SortedList_ActsOnTheCheckedOrder(item As Integer, table As String, status As String)
-        Exec("delete from " & table & " where nomor like '%-T15-%'")
-        For Each n In {1, 2, 3}
-            Exec("insert into " & table & " (nomor, no_order, order_date, asm_code, tm_code, " & status & ") values (@p0, @p1, '2031-03-10', 'T15-ASM', 'T15-TM', '0')", "JKT-T15-O" & n, "T15-O" & n)
-        Next
-        Using mb As New MsgBoxCatcher()
-            Dim menu = AdminMenu()
-            Dim f = Open(If(item = 186, menu.ButtonItem186, menu.ButtonItem188))
-            Dim lv As ListView = Ctl(f, "ListView1")
-            Dim row = Function(no As String) lv.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = no)
+            ' After sorting the list by a column, the reload that follows Yes keeps each row's order: Cancel then
+            ' changes the order that was checked.
+            Exec("update " & table & " set " & status & " = '0' where nomor like 'JKT-T15-O%'")
+            f = Open(If(item = 186, menu.ButtonItem186, menu.ButtonItem188))
+            lv = Ctl(f, "ListView1")
             Dim click = Sub() lv.GetType().GetMethod("OnColumnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lv, {New ColumnClickEventArgs(0)})
             click() : click()
             row("T15-O1").Checked = True : Ctl(f, "yes1").PerformClick()
