@@ -55,9 +55,9 @@ Partial Public Class report_populasi_product
                         End If
                     End If
                 End If
-                kondisi_credit_date1 = toSQLDate(DateTimePicker1.Value.Date)
-                kondisi_credit_date2 = toSQLDate(DateTimePicker2.Value.Date)
             End If
+            kondisi_credit_date1 = toSQLDate(DateTimePicker1.Value.Date)
+            kondisi_credit_date2 = toSQLDate(DateTimePicker2.Value.Date)
         ElseIf Button6.Text = "Choice 2" Then
             If Replace(TextBox3.Text, " ", "") = "" Then
                 MsgBox("Please, Fill of Year", MsgBoxStyle.Information, "Information")
@@ -162,7 +162,7 @@ Partial Public Class report_populasi_product
                     If ComboBox7.Text = "" Then
                         clause_range_date = " group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
                     Else
-                        clause_range_date = " group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
+                        clause_range_date = " and a.kode_kabupaten = '" & ComboBox7.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
                         kondisi_where = " kode_kabupaten = '" & ComboBox7.Tag & "'"
                     End If
                 Else
@@ -256,6 +256,7 @@ Partial Public Class report_populasi_product
                         If ComboBox6.Text = "" Then
                             If ComboBox4.Text = "" Then
                                 clause_range_date = " and a.kode_provinsi = '" & ComboBox8.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
+                                kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "'"
                             Else
                                 clause_range_date = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_desa = '" & ComboBox4.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
                                 kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_desa = '" & ComboBox4.Tag & "'"
@@ -315,9 +316,9 @@ Partial Public Class report_populasi_product
         If Button6.Text = "Choice 1" Then
 
             If kondisi_where = "" Then
-                kondisi_where = " (deli_date > '" & kondisi_credit_date1 & "' and deli_date <= '" & kondisi_credit_date2 & "') "
+                kondisi_where = " (deli_date >= '" & kondisi_credit_date1 & "' and deli_date <= '" & kondisi_credit_date2 & "') "
             Else
-                kondisi_where = kondisi_where & " and (deli_date > '" & kondisi_credit_date1 & "' and deli_date <= '" & kondisi_credit_date2 & "') "
+                kondisi_where = kondisi_where & " and (deli_date >= '" & kondisi_credit_date1 & "' and deli_date <= '" & kondisi_credit_date2 & "') "
             End If
 
             perintah = "truncate population_product"
@@ -1248,9 +1249,9 @@ Partial Public Class report_populasi_product
 
 
                     If kondisi_where = "" Then
-                        kondisi_where = " (deli_date > '" & toSQLDate2(Split(cari_range, "|")(2)) & "' and deli_date <= '" & toSQLDate2(Split(cari_range, "|")(3)) & "') "
+                        kondisi_where = " (deli_date >= '" & toSQLDate2(Split(cari_range, "|")(2)) & "' and deli_date <= '" & toSQLDate2(Split(cari_range, "|")(3)) & "') "
                     Else
-                        kondisi_where = kondisi_where & " and (deli_date > '" & toSQLDate2(Split(cari_range, "|")(2)) & "' and deli_date <= '" & toSQLDate2(Split(cari_range, "|")(3)) & "') "
+                        kondisi_where = kondisi_where & " and (deli_date >= '" & toSQLDate2(Split(cari_range, "|")(2)) & "' and deli_date <= '" & toSQLDate2(Split(cari_range, "|")(3)) & "') "
                     End If
                     perintah = "truncate population_product"
                     cmd = New MySqlCommand(perintah, conn)
@@ -1416,11 +1417,11 @@ Partial Public Class report_populasi_product
         If kondisi_where <> "" Then
             kondisi_where = " where " & kondisi_where
         End If
-        commandsql_umum = "select * from entry_actual_of_sales " & kondisi_where & " order by no_order,deli_date asc "
+        commandsql_umum = "select * from " & actual_of_sales & " " & kondisi_where & " order by no_order,deli_date asc "
         perintah = commandsql_umum & " limit " & limit_awal & "," & interval
         If execute_commandsql(perintah, "select", "") = "done" Then
         End If
-        commandsql_umumqount = "select count(*) from entry_actual_of_sales " & kondisi_where & " order by no_order,deli_date asc "
+        commandsql_umumqount = "select count(*) from " & actual_of_sales & " " & kondisi_where & " order by no_order,deli_date asc "
         execute_commandsql(commandsql_umumqount, "navigasi", "")
         status_cetak = "1"
 
