@@ -162,6 +162,7 @@ Partial Public Class report_populasi_product
         ' held in ComboBox7.Tag at that moment.
         ComboBox6.Items.Clear()
         ComboBox6.Text = ""
+        ComboBox6.Tag = "0"
 
         Dim sqlcount As String
         Dim sql As String
