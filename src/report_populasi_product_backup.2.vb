@@ -122,7 +122,7 @@ Partial Public Class report_populasi_product_backup
                             next1.Enabled = True
                             last1.Enabled = True
                         Else
-                            If jumlah_record = limit_akhir Then
+                            If jumlah_record <= limit_akhir Then
                                 first1.Enabled = True
                                 previous1.Enabled = True
                                 next1.Enabled = False
