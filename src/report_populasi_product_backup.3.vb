@@ -46,9 +46,9 @@ Partial Public Class report_populasi_product_backup
                         End If
                     End If
                 End If
-                start_date_char = toSQLDate(DateTimePicker1.Value.Date)
-                end_date_char = toSQLDate(DateTimePicker2.Value.Date)
             End If
+            start_date_char = toSQLDate(DateTimePicker1.Value.Date)
+            end_date_char = toSQLDate(DateTimePicker2.Value.Date)
         ElseIf Button6.Text = "Choice 2" Then
             If Replace(TextBox3.Text, " ", "") = "" Then
                 MsgBox("Please, Fill of Year", vbInformation, "Information")
@@ -151,7 +151,7 @@ Partial Public Class report_populasi_product_backup
 
                     Else
 
-                        population_column_group = " group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
+                        population_column_group = " and a.kode_kabupaten = '" & ComboBox7.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
                         range_date = " kode_kabupaten = '" & ComboBox7.Tag & "'"
                     End If
                 ElseIf ComboBox7.Text = "" Then
@@ -258,6 +258,7 @@ Partial Public Class report_populasi_product_backup
                     If ComboBox6.Text = "" Then
                         If ComboBox4.Text = "" Then
                             population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
+                            range_date = " kode_provinsi = '" & ComboBox8.Tag & "'"
                         Else
 
                             population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_desa = '" & ComboBox4.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
@@ -306,10 +307,10 @@ Partial Public Class report_populasi_product_backup
         '################## WHERE QUERY DATE ################
         If Button6.Text = "Choice 1" Then
             If range_date = "" Then
-                range_date = " (deli_date > '" & start_date_char & "' and deli_date <= '" & end_date_char & "') "
+                range_date = " (deli_date >= '" & start_date_char & "' and deli_date <= '" & end_date_char & "') "
 
             Else
-                range_date = range_date & " and (deli_date > '" & start_date_char & "' and deli_date <= '" & end_date_char & "') "
+                range_date = range_date & " and (deli_date >= '" & start_date_char & "' and deli_date <= '" & end_date_char & "') "
 
             End If
             'truncate population_product
@@ -1073,9 +1074,9 @@ Partial Public Class report_populasi_product_backup
                     End If
 
                     If range_date = "" Then
-                        range_date = " (deli_date > '" & toSQLDate2(Split(dt_raw, "|")(2)) & "' and deli_date <= '" & toSQLDate2(Split(dt_raw, "|")(3)) & "') "
+                        range_date = " (deli_date >= '" & toSQLDate2(Split(dt_raw, "|")(2)) & "' and deli_date <= '" & toSQLDate2(Split(dt_raw, "|")(3)) & "') "
                     Else
-                        range_date = range_date & " and (deli_date > '" & toSQLDate2(Split(dt_raw, "|")(2)) & "' and deli_date <= '" & toSQLDate2(Split(dt_raw, "|")(3)) & "') "
+                        range_date = range_date & " and (deli_date >= '" & toSQLDate2(Split(dt_raw, "|")(2)) & "' and deli_date <= '" & toSQLDate2(Split(dt_raw, "|")(3)) & "') "
                     End If
 
                     'truncate population_product
