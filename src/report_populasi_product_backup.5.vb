@@ -30,6 +30,7 @@ Partial Public Class report_populasi_product_backup
             ' The district list is rebuilt for the newly resolved regency code.
             ComboBox6.Items.Clear()
             ComboBox6.Text = ""
+            ComboBox6.Tag = "0"
             sqlstring = "select count(*) from master_kecamatan where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "'"
             If Val(execute_commandsql(sqlstring, "count", "")) <> 0 Then
                 conn.Open()
@@ -198,7 +199,7 @@ Partial Public Class report_populasi_product_backup
 
     Private Sub ComboBox6_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ComboBox6.KeyPress
         ' This key opens the district lookup, and Enter moves to the village box.
-        If e.KeyChar = Chr(Keys.Oemtilde) Then
+        If e.KeyChar = "`"c OrElse e.KeyChar = "~"c Then
             Call Button4_Click(Nothing, Nothing)
             e.KeyChar = ""
         ElseIf e.KeyChar = Chr(13) Then
@@ -348,7 +349,7 @@ Partial Public Class report_populasi_product_backup
 
     Private Sub ComboBox4_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ComboBox4.KeyPress
         ' This key opens the village lookup, and Enter moves focus on to TextBox3.
-        If e.KeyChar = Chr(Keys.Oemtilde) Then
+        If e.KeyChar = "`"c OrElse e.KeyChar = "~"c Then
             Call Button5_Click(Nothing, Nothing)
             e.KeyChar = ""
         ElseIf e.KeyChar = Chr(13) Then
