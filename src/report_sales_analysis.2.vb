@@ -127,6 +127,13 @@ Partial Public Class report_sales_analysis
                             command_search = " pd_code = '" & search_text & "'"
                             group_by = " and a.pd_code = '" & search_text & "' group by a.pd_code,b.product_code"
                         End If
+                    Case "Canvas"
+                        If TextBox1.Text = "" Then
+                            group_by = " group by a.canvas_code,b.product_code"
+                        Else
+                            command_search = " canvas_code = '" & search_text & "'"
+                            group_by = " and a.canvas_code = '" & search_text & "' group by a.canvas_code,b.product_code"
+                        End If
                 End Select
             Case "Area"
                 Select Case ComboBox4.Text
@@ -160,6 +167,7 @@ Partial Public Class report_sales_analysis
             Case "Week 1"
                 If Split(config_date, "|")(4) = "" Then
                     MsgBox("end date of week 1 not configure yet", vbInformation, "Information")
+                    conn.Close()
                     Exit Sub
                 End If
                 If command_search = "" Then
@@ -170,6 +178,7 @@ Partial Public Class report_sales_analysis
             Case "Week 2"
                 If Split(config_date, "|")(4) = "" Or Split(config_date, "|")(5) = "" Then
                     MsgBox("end of week 1 or end date of week 2 not configure yet", vbInformation, "Information")
+                    conn.Close()
                     Exit Sub
                 End If
                 If command_search = "" Then
@@ -180,6 +189,7 @@ Partial Public Class report_sales_analysis
             Case "Week 3"
                 If Split(config_date, "|")(5) = "" Or Split(config_date, "|")(6) = "" Then
                     MsgBox("end date of week 2 or end date of week 3 not configure yet", vbInformation, "Information")
+                    conn.Close()
                     Exit Sub
                 End If
                 If command_search = "" Then
@@ -190,6 +200,7 @@ Partial Public Class report_sales_analysis
             Case "Week 4"
                 If Split(config_date, "|")(6) = "" Or Split(config_date, "|")(7) = "" Then
                     MsgBox("end date of week 3 or end date of week 4 not configure yet", vbInformation, "Information")
+                    conn.Close()
                     Exit Sub
                 End If
                 If command_search = "" Then
@@ -200,6 +211,7 @@ Partial Public Class report_sales_analysis
             Case "Week 5"
                 If Split(config_date, "|")(7) = "" Or Split(config_date, "|")(8) = "" Then
                     MsgBox("end date of week 4 or end date of week 5 not configure yet", vbInformation, "Information")
+                    conn.Close()
                     Exit Sub
                 End If
                 If command_search = "" Then
