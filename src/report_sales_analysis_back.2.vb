@@ -124,6 +124,7 @@ Partial Public Class report_sales_analysis_back
                         ' Week 1 runs from the period start, so only its own end date must be set.
                         If Split(dates, "|")(4) = "" Then
                             MsgBox("end date of week 1 not configure yet", MsgBoxStyle.Information, "Information")
+                            conn.Close()
                             Exit Sub
                         Else
                             If condition = "" Then
@@ -143,6 +144,7 @@ Partial Public Class report_sales_analysis_back
                         ' own end as its upper bound, so both must be set.
                         If Split(dates, "|")(4) = "" Or Split(dates, "|")(5) = "" Then
                             MsgBox("end of week 1 or end date of week 2 not configure yet", MsgBoxStyle.Information, "Information")
+                            conn.Close()
                             Exit Sub
                         Else
                             If condition = "" Then
@@ -154,6 +156,7 @@ Partial Public Class report_sales_analysis_back
                     Case "Week 3"
                         If Split(dates, "|")(5) = "" Or Split(dates, "|")(6) = "" Then
                             MsgBox("end date of week 2 or end date of week 3 not configure yet", MsgBoxStyle.Information, "Information")
+                            conn.Close()
                             Exit Sub
                         Else
                             If condition = "" Then
@@ -165,6 +168,7 @@ Partial Public Class report_sales_analysis_back
                     Case "Week 4"
                         If Split(dates, "|")(6) = "" Or Split(dates, "|")(7) = "" Then
                             MsgBox("end date of week 3 or end date of week 4 not configure yet", MsgBoxStyle.Information, "Information")
+                            conn.Close()
                             Exit Sub
                         Else
                             If condition = "" Then
@@ -177,6 +181,7 @@ Partial Public Class report_sales_analysis_back
                     Case "Week 5"
                         If Split(dates, "|")(7) = "" Or Split(dates, "|")(8) = "" Then
                             MsgBox("end date of week 4 or end date of week 5 not configure yet", MsgBoxStyle.Information, "Information")
+                            conn.Close()
                             Exit Sub
                         Else
                             If condition = "" Then
