@@ -297,7 +297,7 @@ label_error:
 
 
                 Dim fs As New FileStream(curFileName, FileMode.OpenOrCreate, FileAccess.Read)
-                Dim imgbyte(fs.Length()) As Byte
+                Dim imgbyte(fs.Length() - 1) As Byte
 
                 fs.Read(imgbyte, 0, fs.Length)
                 fs.Close()
@@ -326,7 +326,7 @@ label_error:
                 da.MissingSchemaAction = MissingSchemaAction.AddWithKey
 
                 Dim fs As New FileStream(curFileName, FileMode.OpenOrCreate, FileAccess.Read)
-                Dim imgbyte(fs.Length()) As Byte
+                Dim imgbyte(fs.Length() - 1) As Byte
                 fs.Read(imgbyte, 0, fs.Length)
                 fs.Close()
 
@@ -403,7 +403,7 @@ label_error:
                 Dim b() As Byte = CType(rw.Item("file_foto"), Byte())
                 ' Remembered so delete and replace act on the photo being displayed.
                 nomor_id = CType(rw.Item("nomor"), Integer)
-                count = UBound(b)
+                count = UBound(b) + 1
 
                 ' FileMode.Create overwrites the previous temp photo, so only one image is kept at
                 ' a time.
