@@ -219,7 +219,7 @@ Partial Public Class scheme_bonus_triwulan_demo
                 Dim angka2 As Double
                 Dim posisi As Integer
                 angka2 = Int(Replace(TextBox3.Text, ",", ""))
-                angka1 = angka2.ToString("##,#")
+                angka1 = angka2.ToString("#,0")
                 If Not TextBox3.Text = angka1 Then
                     posisi = TextBox3.Text.Length - TextBox3.SelectionStart
                     TextBox3.Text = angka1
@@ -248,7 +248,7 @@ Partial Public Class scheme_bonus_triwulan_demo
                 Dim angka2 As Double
                 Dim posisi As Integer
                 angka2 = Int(Replace(TextBox2.Text, ",", ""))
-                angka1 = angka2.ToString("##,#")
+                angka1 = angka2.ToString("#,0")
                 If Not TextBox2.Text = angka1 Then
                     posisi = TextBox2.Text.Length - TextBox2.SelectionStart
                     TextBox2.Text = angka1
