@@ -6,12 +6,12 @@ Partial Public Class scheme_bonus_year_2in1_back
     Friend WithEvents simpan As DevComponents.DotNetBar.ButtonX
 
     ''' <summary>
-    ''' Only digits and backspace pass the first test. Any other key beeps and has its character
+    ''' Only digits, backspace and Enter pass the first test. Any other key beeps and has its character
     ''' replaced with an empty one.
     ''' </summary>
     Private Sub TextBox18_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox18.KeyPress
 
-        If (e.KeyChar < "0" Or e.KeyChar > "9") And (e.KeyChar <> Chr(8)) Then
+        If (e.KeyChar < "0" Or e.KeyChar > "9") And (e.KeyChar <> Chr(8)) And (e.KeyChar <> Chr(13)) Then
             Beep() : e.KeyChar = ""
         ElseIf e.KeyChar = Chr(13) Then
             simpan.Focus()
@@ -523,7 +523,7 @@ Partial Public Class scheme_bonus_year_2in1_back
     Private Sub ComboBox5_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox5.SelectedIndexChanged
         If ComboBox5.Text = "Other" Then
             TextBox10.Text = "0"
-            TextBox10.SelectedText = True
+            TextBox10.SelectAll()
             TextBox10.Visible = True
         Else
             TextBox10.Text = "0"
@@ -537,7 +537,7 @@ Partial Public Class scheme_bonus_year_2in1_back
     Private Sub ComboBox6_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox6.SelectedIndexChanged
         If ComboBox6.Text = "Other" Then
             TextBox11.Text = "0"
-            TextBox11.SelectedText = True
+            TextBox11.SelectAll()
             TextBox11.Visible = True
         Else
             TextBox11.Text = "0"
@@ -551,7 +551,7 @@ Partial Public Class scheme_bonus_year_2in1_back
     Private Sub ComboBox7_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox7.SelectedIndexChanged
         If ComboBox7.Text = "Other" Then
             TextBox12.Text = "0"
-            TextBox12.SelectedText = True
+            TextBox12.SelectAll()
             TextBox12.Visible = True
         Else
             TextBox12.Text = "0"
@@ -566,7 +566,7 @@ Partial Public Class scheme_bonus_year_2in1_back
         If ComboBox8.Text = "Other" Then
             TextBox14.Visible = True
             TextBox14.Text = "0"
-            TextBox14.SelectedText = True
+            TextBox14.SelectAll()
         Else
             TextBox14.Text = "0"
             TextBox14.Visible = False
@@ -581,7 +581,7 @@ Partial Public Class scheme_bonus_year_2in1_back
         If ComboBox9.Text = "Other" Then
             TextBox16.Visible = True
             TextBox16.Text = "0"
-            TextBox16.SelectedText = True
+            TextBox16.SelectAll()
         Else
             TextBox16.Text = "0"
             TextBox16.Visible = False
@@ -595,7 +595,7 @@ Partial Public Class scheme_bonus_year_2in1_back
         If ComboBox10.Text = "Other" Then
             TextBox18.Visible = True
             TextBox18.Text = "0"
-            TextBox18.SelectedText = True
+            TextBox18.SelectAll()
         Else
             TextBox18.Text = "0"
             TextBox18.Visible = False
