@@ -267,7 +267,7 @@ Partial Public Class setoran_bank_checking
     Private Sub TextBox2_TextChanged(sender As Object, e As EventArgs) Handles TextBox2.TextChanged
         Dim tempPos As Int32
         Dim retval As String
-        Dim retInt As Int32
+        Dim retInt As Int64
         If Len(TextBox2.Text) > 0 Then
             If TextBox2.Text.Substring(0, 1) = "." Then TextBox2.Text = Replace(TextBox2.Text, ".", "")
             If Not IsNumeric(TextBox2.Text) Then
@@ -293,7 +293,7 @@ Partial Public Class setoran_bank_checking
     Public Function format_currency(nilaitxt As String) As String
         Dim tempPos As Int32
         Dim retval As String
-        Dim retInt As Int32
+        Dim retInt As Int64
         If Len(nilaitxt) > 0 Then
             If nilaitxt.Substring(0, 1) = "." Then nilaitxt = Replace(nilaitxt, ".", "")
             If Not IsNumeric(nilaitxt) Or nilaitxt = "0" Then
