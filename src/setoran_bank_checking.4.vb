@@ -436,6 +436,7 @@ Partial Public Class setoran_bank_checking
                             If execute_commandsql(sqlcommandtext, "update", "") = "done" Then
                                 logging("update data deposit bank of branch status [" & ListView1.Items(i).Text & "," & ListView1.Items(i).SubItems(1).Text & "]")
                             Else
+                                result = False
                             End If
                         End If
                     Else
@@ -443,14 +444,19 @@ Partial Public Class setoran_bank_checking
                         If execute_commandsql(sqlcommandtext, "update", "") = "done" Then
                             logging("update data deposit bank of branch status [" & ListView1.Items(i).Text & "," & ListView1.Items(i).SubItems(1).Text & "]")
                         Else
+                            result = False
                         End If
                     End If
                 End If
 
             Next
-            ' Done is shown whatever each row's update returned. Skipped and unsuccessful rows
+            ' Done is shown only when every attempted row update returned done. Skipped rows
             ' leave no message.
-            MsgBox("Done", MsgBoxStyle.Information, "Information")
+            If result Then
+                MsgBox("Done", MsgBoxStyle.Information, "Information")
+            Else
+                MsgBox("Record can not be updated", MsgBoxStyle.Information, "Information")
+            End If
             Call refreshall()
 
         Else
