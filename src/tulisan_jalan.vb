@@ -158,6 +158,7 @@ Public Class tulisan_jalan
                 ' There is no WHERE clause, so every row in setting_tampilan is removed.
                 commandDelete = "delete from setting_tampilan "
                 If execute_commandsql(commandDelete, "delete", "") = "done" Then
+                    instansi_text_kosong()
                     refreshall()
                     MsgBox("Record Sudah Terhapus", MsgBoxStyle.Information, "Konfirmasi")
                 Else
@@ -171,7 +172,7 @@ Public Class tulisan_jalan
             tambah.Enabled = True
             MsgBox("Maaf Record Tidak Ada", MsgBoxStyle.Information, "Konfirmasi Data ")
         End If
-        execute_commandsql(commandsql_umumqount, "navigasi", "")
+        If commandsql_umumqount <> "" Then execute_commandsql(commandsql_umumqount, "navigasi", "")
     End Sub
 
     Private Sub refresh1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles refresh1.Click
