@@ -197,8 +197,8 @@ Partial Public Class report_populasi_product
                                 Else
                                     first1.Enabled = True
                                     previous1.Enabled = True
-                                    next1.Enabled = True
-                                    last1.Enabled = True
+                                    next1.Enabled = False
+                                    last1.Enabled = False
                                 End If
                             End If
                         ElseIf jumlah_record > limit_akhir Then
