@@ -408,7 +408,7 @@ Partial Public Class report_populasi_product
             conn.Close()
             ' A new province invalidates every regency, district and village choice, so those
             ' pickers are emptied before the regencies are reloaded.
-            ComboBox7.Items.Clear() : ComboBox7.Text = ""
+            ComboBox7.Items.Clear() : ComboBox7.Text = "" : ComboBox7.Tag = "0"
             Commandsql = "select count(*) from master_kabupaten where kode_provinsi = '" & ComboBox8.Tag & "'"
             If Val(execute_commandsql(Commandsql, "count", "")) <> 0 Then
 
