@@ -955,6 +955,7 @@ Public Class report_customer_ca
 
             ComboBox7.Items.Clear()
             ComboBox7.Text = ""
+            ComboBox7.Tag = "0"
             sql_jml = "select count(*) from master_kabupaten where kode_provinsi = '" & ComboBox8.Tag & "'"
 
             If Val(execute_commandsql(sql_jml, "count", "")) <> 0 Then
@@ -1001,6 +1002,18 @@ Public Class report_customer_ca
         Dim reader As MySqlDataReader
         Dim sql_jml As String
 
+        conn.Open()
+        data_baca = "select *from master_provinsi where nama_provinsi = @nama_provinsi limit 1"
+        command1 = New MySqlCommand(data_baca, conn)
+        command1.Parameters.AddWithValue("@nama_provinsi", ComboBox8.Text)
+        reader = command1.ExecuteReader
+        ComboBox8.Tag = "0"
+        Do While reader.Read
+            ComboBox8.Tag = reader.GetString("kode_provinsi")
+        Loop
+        reader.Close()
+        command1.Dispose()
+        conn.Close()
 
         ComboBox7.Text = ""
         ComboBox7.Items.Clear()
@@ -1161,6 +1174,7 @@ Public Class report_customer_ca
 
             ComboBox6.Items.Clear()
             ComboBox6.Text = ""
+            ComboBox6.Tag = "0"
             sql_jml = "select count(*) from master_kecamatan where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "'"
 
             If Val(execute_commandsql(sql_jml, "count", "")) <> 0 Then
@@ -1199,9 +1213,23 @@ Public Class report_customer_ca
         Dim command1 As MySqlCommand
         Dim reader As MySqlDataReader
 
+        conn.Open()
+        data_baca = "select *from master_kabupaten where nama_kabupaten = @nama_kabupaten and kode_provinsi = @kode_provinsi limit 1"
+        command1 = New MySqlCommand(data_baca, conn)
+        command1.Parameters.AddWithValue("@nama_kabupaten", ComboBox7.Text)
+        command1.Parameters.AddWithValue("@kode_provinsi", Convert.ToString(ComboBox8.Tag))
+        reader = command1.ExecuteReader
+        ComboBox7.Tag = "0"
+        Do While reader.Read
+            ComboBox7.Tag = reader.GetString("kode_kabupaten")
+        Loop
+        reader.Close()
+        command1.Dispose()
+        conn.Close()
 
         ComboBox6.Items.Clear()
         ComboBox6.Text = ""
+        ComboBox6.Tag = "0"
         sql_jml = "select count(*) from master_kecamatan where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "'"
 
         If Val(execute_commandsql(sql_jml, "count", "")) <> 0 Then
@@ -1371,6 +1399,20 @@ Public Class report_customer_ca
         Dim command1 As MySqlCommand
         Dim reader As MySqlDataReader
 
+        conn.Open()
+        data_baca = "select *from master_kecamatan where kode_kabupaten = @kode_kabupaten and kode_provinsi = @kode_provinsi and nama_kecamatan = @nama_kecamatan limit 1"
+        command1 = New MySqlCommand(data_baca, conn)
+        command1.Parameters.AddWithValue("@kode_kabupaten", Convert.ToString(ComboBox7.Tag))
+        command1.Parameters.AddWithValue("@kode_provinsi", Convert.ToString(ComboBox8.Tag))
+        command1.Parameters.AddWithValue("@nama_kecamatan", ComboBox6.Text)
+        reader = command1.ExecuteReader
+        ComboBox6.Tag = "0"
+        Do While reader.Read
+            ComboBox6.Tag = reader.GetString("kode_kecamatan")
+        Loop
+        reader.Close()
+        command1.Dispose()
+        conn.Close()
 
         ComboBox4.Items.Clear()
         ComboBox4.Text = ""
