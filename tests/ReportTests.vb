@@ -350,11 +350,15 @@ Public Class ReportTests
             Assert.Equal("2|4", CStr(Scalar("select concat(qty_current_week, '|', qty_current_month) from sales_analysis_product_interval where tipe_data = 'current' and customer_code = 'T15-C1' and product_code = 'T15-P1'")))
             Assert.Contains("Report file: report_sales_analysis_customer_item.rpt", dl.Printed)
             Assert.Contains("text100 = 2 , 08/03/2031 - 14/03/2031", dl.Printed)
+            Exec("update entry_actual_of_sales set deli_date = '2031-03-01' where nomor_sales_order = 'PST-T15-2'")
+            f.ComboBox3.Text = "All" : f.Button2.PerformClick()
+            Assert.Equal({"T15-SO1", "T15-SO2"}, Rows(f.ListView1).Where(Function(r) r.StartsWith("T15-SO")).Select(Function(r) Split(r, "|")(0)))
         End Using
     End Sub
 
     ' Report > Population Product: stages the delivered products by region for the print (from the existing or
-    ' the backup data) and lists the orders; a province typed in limits it.
+    ' the backup data) and lists the orders of the same data and period, its first day included; a province
+    ' picked lists its regencies, and typed in limits it.
     <Fact> Public Sub PopulationProduct_StagesByRegionAndPrints()
         ReportData.SalesFlow()
         Exec("update entry_actual_of_sales set status_actual_of_sales = '1' where nomor_sales_order like '%-T15-%'")
@@ -363,15 +367,20 @@ Public Class ReportTests
             Dim f = CType(Open(AdminMenu().ButtonItem195), ZalneLia.report_populasi_product)
             f.ToolStripComboBox1.Text = "Accept" : f.TextBox3.Text = "2031" : f.ComboBox2.Text = "March" : f.ComboBox3.Text = "All"
             f.ComboBox1.Text = "Kabupaten"
+            f.ComboBox8.Text = "Provinsi T15" : Assert.Equal({"Kabupaten T15"}, f.ComboBox7.Items.Cast(Of String)())
             f.ComboBox8.Text = "Provinsi T15" : LostFocus(f.ComboBox8)
             f.ComboBox7.Text = "Kabupaten T15" : LostFocus(f.ComboBox7)
             f.Button2.PerformClick()
             Assert.Equal({"T15-SO1", "T15-SO2"}, Rows(f.ListView1).Where(Function(r) r.StartsWith("T15-SO")).Select(Function(r) Split(r, "|")(0)))
             Assert.Equal("T15P|T15K|4", CStr(Scalar("select concat(kode_provinsi, '|', kode_kabupaten, '|', qty_current_month) from population_product where tipe_data = 'current' and customer_code = 'T15-C1'")))
             Assert.Contains("Report file: report_populasi_product_kabupaten_set.rpt", dl.Printed)
+            Exec("update entry_actual_of_sales set deli_date = '2031-03-01' where nomor_sales_order = 'PST-T15-2'")
+            f.Button2.PerformClick()
+            Assert.Equal({"T15-SO1", "T15-SO2"}, Rows(f.ListView1).Where(Function(r) r.StartsWith("T15-SO")).Select(Function(r) Split(r, "|")(0)))
             f.ToolStripComboBox2.Text = "Backup"
             f.Button2.PerformClick()
             Assert.Equal(2, CInt(Scalar("select qty_current_month from population_product where tipe_data = 'current' and customer_code = 'T15-C1'")))
+            Assert.Equal({"T15-SO3"}, Rows(f.ListView1).Where(Function(r) r.StartsWith("T15-SO")).Select(Function(r) Split(r, "|")(0)))
         End Using
     End Sub
 
