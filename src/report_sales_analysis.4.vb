@@ -29,14 +29,14 @@ Partial Public Class report_sales_analysis
     Private Sub next1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles next1.Click
         Dim commandsql As String
         ' When a full page lies ahead, both bounds move by interval. Otherwise limit_akhir is held
-        ' at jumlah_record while limit_awal still steps by interval. With 45 rows, interval 20 and
-        ' limit_akhir 40, limit_akhir becomes 45.
+        ' at jumlah_record while limit_awal steps by interval only if rows remain past it. With 45
+        ' rows, interval 20 and limit_akhir 40, limit_akhir becomes 45.
         If (limit_akhir + interval) <= jumlah_record Then
             limit_akhir = limit_akhir + interval
             limit_awal = limit_akhir - interval
         Else
             limit_akhir = jumlah_record
-            limit_awal = limit_awal + interval
+            If (limit_awal + interval) < jumlah_record Then limit_awal = limit_awal + interval
         End If
 
 
