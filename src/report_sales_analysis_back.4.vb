@@ -29,13 +29,15 @@ Partial Public Class report_sales_analysis_back
 
     Private Sub next1_Click(sender As Object, e As EventArgs) Handles next1.Click
         ' When a full page no longer fits, the window end is clamped to the total while the offset
-        ' still moves on by one page.
+        ' moves on by one page only if rows remain past it.
         If limit_akhir + interval <= jumlah_record Then
             limit_akhir = limit_akhir + interval
             limit_awal = limit_akhir - interval
         Else
             limit_akhir = jumlah_record
-            limit_awal = limit_awal + interval
+            If limit_awal + interval < jumlah_record Then
+                limit_awal = limit_awal + interval
+            End If
         End If
         Dim commandsql As String
         commandsql = commandsql_umum & " limit " & limit_awal & "," & interval
