@@ -611,13 +611,12 @@ Partial Public Class report_sales_analysis
                     Exit Sub
                 End If
 
-                ' The grid range for All starts after field 2, so deliveries on the period start
-                ' day are not shown in the grid. The staging queries do include that day.
+                ' The grid shows the whole period, its start and end days included.
                 If where_clause_salesp = "" Then
-                    where_clause_salesp = " (deli_date > '" & toSQLDate2(Split(where_clause_cut, "|")(2)) & "' and deli_date <= '" & toSQLDate2(Split(where_clause_cut, "|")(3)) & "') "
+                    where_clause_salesp = " (deli_date >= '" & toSQLDate2(Split(where_clause_cut, "|")(2)) & "' and deli_date <= '" & toSQLDate2(Split(where_clause_cut, "|")(3)) & "') "
 
                 Else
-                    where_clause_salesp = where_clause_salesp & " and (deli_date > '" & toSQLDate2(Split(where_clause_cut, "|")(2)) & "' and deli_date <= '" & toSQLDate2(Split(where_clause_cut, "|")(3)) & "') "
+                    where_clause_salesp = where_clause_salesp & " and (deli_date >= '" & toSQLDate2(Split(where_clause_cut, "|")(2)) & "' and deli_date <= '" & toSQLDate2(Split(where_clause_cut, "|")(3)) & "') "
 
                 End If
                 'hapus tabel sales_analysis_product
