@@ -268,6 +268,7 @@ Partial Public Class report_sales_analysis
                 ' Week 1 needs only its end date, field 4. It starts at the period start, field 2.
                 If Split(where_clause_cut, "|")(4) = "" Then
                     MsgBox("end date of week 1 not configure yet", vbInformation, "Information")
+                    conn.Close()
                     Exit Sub
                 End If
 
@@ -354,6 +355,7 @@ Partial Public Class report_sales_analysis
                 ' dates are required.
                 If Split(where_clause_cut, "|")(4) = "" Or Split(where_clause_cut, "|")(5) = "" Then
                     MsgBox("end of week 1 or end date of week 2 not configure yet", vbInformation, "Information")
+                    conn.Close()
                     Exit Sub
                 End If
 
@@ -427,6 +429,7 @@ Partial Public Class report_sales_analysis
                 ' must be set.
                 If Split(where_clause_cut, "|")(5) = "" Or Split(where_clause_cut, "|")(6) = "" Then
                     MsgBox("end date of week 2 or end date of week 3 not configure yet", vbInformation, "Information")
+                    conn.Close()
                     Exit Sub
                 End If
 
@@ -489,6 +492,7 @@ Partial Public Class report_sales_analysis
                 ' must be set.
                 If Split(where_clause_cut, "|")(6) = "" Or Split(where_clause_cut, "|")(7) = "" Then
                     MsgBox("end date of week 3 or end date of week 4 not configure yet", vbInformation, "Information")
+                    conn.Close()
                     Exit Sub
                 End If
 
@@ -549,6 +553,7 @@ Partial Public Class report_sales_analysis
                 ' must be set.
                 If Split(where_clause_cut, "|")(7) = "" Or Split(where_clause_cut, "|")(8) = "" Then
                     MsgBox("end date of week 4 or end date of week 5 not configure yet", vbInformation, "Information")
+                    conn.Close()
                     Exit Sub
                 End If
 
@@ -608,6 +613,7 @@ Partial Public Class report_sales_analysis
                 ' All needs only the period start and end, fields 2 and 3.
                 If Split(where_clause_cut, "|")(2) = "" Or Split(where_clause_cut, "|")(3) = "" Then
                     MsgBox("start date or end date not configure yet", vbInformation, "Information")
+                    conn.Close()
                     Exit Sub
                 End If
 
