@@ -470,6 +470,7 @@ Partial Public Class report_populasi_product
 
                     If Split(cari_range, "|")(4) = "" Then
                         MsgBox("end date of week 1 not configure yet", MsgBoxStyle.Information, "Information")
+                        conn.Close()
                         Exit Sub
                     End If
 
@@ -625,6 +626,7 @@ Partial Public Class report_populasi_product
 
                     If Split(cari_range, "|")(4) = "" Or Split(cari_range, "|")(5) = "" Then
                         MsgBox("end of week 1 or end date of week 2 not configure yet", MsgBoxStyle.Information, "Information")
+                        conn.Close()
                         Exit Sub
                     End If
 
@@ -780,6 +782,7 @@ Partial Public Class report_populasi_product
 
                     If Split(cari_range, "|")(5) = "" Or Split(cari_range, "|")(6) = "" Then
                         MsgBox("end date of week 2 or end date of week 3 not configure yet", MsgBoxStyle.Information, "Information")
+                        conn.Close()
                         Exit Sub
                     End If
 
@@ -933,6 +936,7 @@ Partial Public Class report_populasi_product
 
                     If Split(cari_range, "|")(6) = "" Or Split(cari_range, "|")(7) = "" Then
                         MsgBox("end date of week 3 or end date of week 4 not configure yet", MsgBoxStyle.Information, "Information")
+                        conn.Close()
                         Exit Sub
                     End If
 
@@ -1090,6 +1094,7 @@ Partial Public Class report_populasi_product
 
                     If Split(cari_range, "|")(7) = "" Or Split(cari_range, "|")(8) = "" Then
                         MsgBox("end date of week 4 or end date of week 5 not configure yet", MsgBoxStyle.Information, "Information")
+                        conn.Close()
                         Exit Sub
                     End If
 
@@ -1244,6 +1249,7 @@ Partial Public Class report_populasi_product
                 Case "All"
                     If Split(cari_range, "|")(2) = "" Or Split(cari_range, "|")(3) = "" Then
                         MsgBox("start date or end date not configure yet", MsgBoxStyle.Information, "Information")
+                        conn.Close()
                         Exit Sub
                     End If
 
