@@ -85,6 +85,7 @@ Partial Public Class incentive_bonus_collector
             If Convert.ToInt64(lock_count) <> 0 Then
             Else
                 MsgBox("Sorry Cannot be executed, Lock Collection Target first", MsgBoxStyle.Information, "Information")
+                conn.Close()
                 Exit Sub
             End If
         End If
