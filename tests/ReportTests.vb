@@ -328,7 +328,8 @@ Public Class ReportTests
     End Sub
 
     ' Report > Sales Analysis: the month's cut-off period and week choose the delivered orders listed and the
-    ' figures staged for the print; a month without cut-off is refused.
+    ' figures staged for the print, a Canvas code limits the list; a month without cut-off, or a week without
+    ' end, is refused and the screen goes on.
     <Fact> Public Sub SalesAnalysis_ViewAndPrint_ByCutOffWeek()
         ReportData.SalesFlow()
         Exec("update entry_actual_of_sales set status_actual_of_sales = '1' where nomor_sales_order like '%-T15-%'")
@@ -353,6 +354,14 @@ Public Class ReportTests
             Exec("update entry_actual_of_sales set deli_date = '2031-03-01' where nomor_sales_order = 'PST-T15-2'")
             f.ComboBox3.Text = "All" : f.Button2.PerformClick()
             Assert.Equal({"T15-SO1", "T15-SO2"}, Rows(f.ListView1).Where(Function(r) r.StartsWith("T15-SO")).Select(Function(r) Split(r, "|")(0)))
+            Exec("update entry_actual_of_sales set canvas_code = if(no_order = 'T15-SO1', 'T15-CV', '') where nomor_sales_order like '%-T15-%'")
+            f.ComboBox1.Text = "Salesperson" : f.ComboBox4.Text = "Canvas" : f.TextBox1.Text = "T15-CV"
+            f.Button1.PerformClick()
+            Assert.Equal({"T15-SO1"}, Rows(f.ListView1).Where(Function(r) r.StartsWith("T15-SO")).Select(Function(r) Split(r, "|")(0)))
+            Exec("update cut_off_date_sales set end_of_week1 = '9998-12-31' where year = 2031")
+            f.ComboBox3.Text = "Week 2" : f.Button1.PerformClick()
+            f.ComboBox5.Text = "Cabang Jakarta"
+            Assert.Contains("end of week 1 or end date of week 2 not configure yet", mb.Seen)
         End Using
     End Sub
 
