@@ -146,16 +146,15 @@ Public Class sales_twoinone_new
         TextBox4.Text = ListView1.SelectedItems(0).SubItems(3).Text
         DateTimePicker1.Format = DateTimePickerFormat.Custom
         DateTimePicker1.CustomFormat = "dd/MM/yyyy"
-        ' "00/00/0000" is the marker the select branch writes for a zero or year-9998 date. CDate
+        ' "00/00/0000" is the marker the select branch writes for a zero or year-9998 date. ParseExact
         ' cannot read it, so the picker shows today and is unchecked instead.
         If ListView1.SelectedItems(0).SubItems(4).Text = "00/00/0000" Then
             DateTimePicker1.Value = Now
             DateTimePicker1.Checked = False
         Else
-            ' CDate reads the text with the current culture. The dd/MM/yyyy text from the select
-            ' branch comes back as the same date only where the culture reads the day before the
-            ' month.
-            DateTimePicker1.Value = CDate(ListView1.SelectedItems(0).SubItems(4).Text)
+            ' The text is read back with the same dd/MM/yyyy pattern and culture that the select
+            ' branch used to write it.
+            DateTimePicker1.Value = Date.ParseExact(ListView1.SelectedItems(0).SubItems(4).Text, "dd/MM/yyyy", System.Globalization.CultureInfo.CurrentCulture)
             DateTimePicker1.Checked = True
         End If
         TextBox5.Text = ListView1.SelectedItems(0).SubItems(5).Text
@@ -172,7 +171,7 @@ Public Class sales_twoinone_new
             DateTimePicker2.Value = Now
             DateTimePicker2.Checked = False
         Else
-            DateTimePicker2.Value = CDate(ListView1.SelectedItems(0).SubItems(13).Text)
+            DateTimePicker2.Value = Date.ParseExact(ListView1.SelectedItems(0).SubItems(13).Text, "dd/MM/yyyy", System.Globalization.CultureInfo.CurrentCulture)
             DateTimePicker2.Checked = True
         End If
     End Function
