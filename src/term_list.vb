@@ -212,6 +212,7 @@ Public Class term_list
         If e.KeyCode = Keys.F3 Then
             term.ShowDialog()
             ' After the dialog closes, the list is loaded again.
+            ListView1.Clear()
             term_Load(Nothing, Nothing)
         End If
     End Sub
@@ -294,7 +295,7 @@ Public Class term_list
             If Me.Tag = "entry_sales_order" Then
                 commandsql_umum = "select * from price_list where term_code = '" & MySqlHelper.EscapeString(entry_sales_order_item.TextBox42.Text) & "' and product_code = '" & MySqlHelper.EscapeString(entry_sales_order_item.ListView1.SelectedItems(0).Text) & "'"
             Else
-                commandsql_umumqount = "select count(*) from price_list where product_code = '" & MySqlHelper.EscapeString(entry_sales_order_item.ListView1.SelectedItems(0).Text) & "'"
+                commandsql_umum = "select * from price_list where product_code = '" & MySqlHelper.EscapeString(entry_sales_order_item.ListView1.SelectedItems(0).Text) & "'"
             End If
             Dim commandsql As String = commandsql_umum & " limit " & limit_awal & "," & interval
             If execute_commandsql(commandsql, "select", "") = "done" Then
