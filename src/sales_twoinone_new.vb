@@ -1343,10 +1343,9 @@ errHandle:
         adapter.MissingSchemaAction = MissingSchemaAction.AddWithKey
         Dim tmpStream As FileStream = New FileStream( _
         curFileName, FileMode.OpenOrCreate, FileAccess.Read)
-        ' VB array bounds are inclusive, so a 1000-byte file gives a 1001-byte array whose last
-        ' byte stays zero. tampil_foto writes back only UBound bytes (1000), which drops that
-        ' extra byte again, so both sides must change together.
-        Dim imgbytes(tmpStream.Length) As Byte
+        ' VB array bounds are inclusive, so the upper bound is the file length minus one, and
+        ' tampil_foto writes back UBound + 1 bytes.
+        Dim imgbytes(tmpStream.Length - 1) As Byte
         tmpStream.Read(imgbytes, 0, tmpStream.Length)
         tmpStream.Close()
         adapter.Fill(ds, "MyImages")
@@ -1386,7 +1385,7 @@ proses:
                 Dim row As DataRow = ds.Tables("MyImages").Rows(PictureBox1.Tag)
                 Dim imgbytes As Byte() = CType(row.Item("file_foto"), Byte())
                 Dim upper As Long
-                upper = UBound(imgbytes)
+                upper = UBound(imgbytes) + 1
                 ' The photo bytes go to one fixed temp file, which every display overwrites, and
                 ' PictureBox1.Load reads it back.
                 Dim tmpStream As FileStream = New FileStream(path_temp & "\gambar.BMP", FileMode.OpenOrCreate, FileAccess.ReadWrite)
