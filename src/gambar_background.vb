@@ -264,7 +264,7 @@ ErrorHandler:
 
                 '======== pil 2 ganti gambar atau pil 1 foto baru - masukan gambar  - awal
                 MyImageFileStream = New System.IO.FileStream(curFileName, System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.Read)
-                ReDim MyImageData(MyImageFileStream.Length)
+                ReDim MyImageData(MyImageFileStream.Length - 1)
                 MyImageFileStream.Read(MyImageData, 0, MyImageFileStream.Length)
                 MyImageFileStream.Close()
                 MyData.Fill(MyDataSet, "MyImages")
@@ -351,7 +351,7 @@ ErrorHandler:
                 Dim aRow As DataRow = myDataSet.Tables("MyImages").Rows(CInt(PictureBox1.Tag))
 
                 Dim MyBytes() As Byte = aRow("background")
-                Dim dLen As Long = UBound(MyBytes)
+                Dim dLen As Long = UBound(MyBytes) + 1
                 ' Every displayed picture goes through this one temp file. Cancel reloads from it
                 ' and export copies it, so it must hold the stored picture after each display.
                 Dim fstr As New IO.FileStream(path_temp & "\dsx.BMP", IO.FileMode.OpenOrCreate, IO.FileAccess.ReadWrite)
@@ -480,7 +480,7 @@ ErrorHandler:
                 For urutan As Integer = 0 To cek_data - 1
                     aRow = myDataSet.Tables("MyImages").Rows(urutan)
                     Dim MyBytes() As Byte = aRow("background")
-                    Dim dLen As Long = UBound(MyBytes)
+                    Dim dLen As Long = UBound(MyBytes) + 1
                     fstr = New IO.FileStream(path_temp & "\dsx.BMP", IO.FileMode.OpenOrCreate, IO.FileAccess.ReadWrite)
                     fstr.Write(MyBytes, 0, CInt(dLen))
                     fstr.Close()

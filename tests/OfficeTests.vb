@@ -133,7 +133,7 @@ Public Class OfficeTests
                           End Sub, again:=True)
                 page.ambil_foto.PerformClick()
                 page.simpan_foto.PerformClick()
-                Assert.Equal(New IO.FileInfo(file).Length + 1, CLng(Scalar("select length(background) from master_background where username = 't10'")))
+                Assert.Equal(New IO.FileInfo(file).Length, CLng(Scalar("select length(background) from master_background where username = 't10'")))
                 Assert.Equal(40, page.PictureBox1.Image.Width)
                 SignIn("t10", "t10pass", mb)
                 menu = ZalneLia.My.Forms.Menu_Utama
