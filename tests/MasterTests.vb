@@ -282,6 +282,26 @@ Public Class MasterTests
             Assert.NotNull(Row(f.ListView1, "T11-21"))
         End Using
     End Sub
+
+    <Fact> Public Sub Promoter_EditUnderAMonthFirstCulture_KeepsTheDates()
+        TestDb.Connect()
+        Exec("delete from sales_twoinone where kode_twoinone = 'T11-22'")
+        Exec("insert into sales_twoinone (kode_twoinone, nama_twoinone, tgl_lahir, registration_date) values ('T11-22', 'T11 TANGGAL', '1990-03-25', '2026-03-24')")
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Try
+            Using mb As New MsgBoxCatcher()
+                Dim f = OpenFromMenu(Of ZalneLia.sales_twoinone)(AdminMenu().ButtonItem10)
+                Row(f.ListView1, "T11-22").Selected = True
+                f.ubah.PerformClick()
+                Assert.Equal(New Date(1990, 3, 25), f.DateTimePicker1.Value.Date)
+                Assert.Equal(New Date(2026, 3, 24), f.DateTimePicker2.Value.Date)
+                f.batal.PerformClick()
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
 End Class
 
 ' Acts once on the modal dialog of type T the code under test shows (sets its controls, clicks OK).
