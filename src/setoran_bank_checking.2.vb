@@ -204,7 +204,10 @@ restart1:
                     ' equals the full amount. The bank field must hold "code - account", or the
                     ' second Split part does not exist.
                     hasil = "insert into setoran_bank_checking (nomor, nomor_urut_setoran, tanggal_bank,jumlah_setoran_bank,kode_bank,nomor_rekening, cabang,keterangan_setoran,jumlah_pelunasan,margin,status) values ('" & MySqlHelper.EscapeString(no_nomor) & "','" & MySqlHelper.EscapeString(no_nomor_urut_setoran) & "','" & toSQLDate(DateTimePicker1.Value.Date()) & "','" & MySqlHelper.EscapeString(Replace(TextBox2.Text, ".", "")) & "','" & MySqlHelper.EscapeString(Split(ComboBox1.Text, " - ")(0)) & "','" & MySqlHelper.EscapeString(Split(ComboBox1.Text, " - ")(1)) & "','" & MySqlHelper.EscapeString(Split(ComboBox2.Text, " - ")(0)) & "','" & MySqlHelper.EscapeString(TextBox1.Text) & "','0','" & MySqlHelper.EscapeString(Replace(TextBox2.Text, ".", "")) & "','0')"
-                    execute_commandsql(hasil, "insert", "")
+                    If execute_commandsql(hasil, "insert", "") <> "done" Then
+                        MsgBox("Record can not be saved", vbInformation, "Information")
+                        Exit Sub
+                    End If
                     hasil = "update master_cabang set deposit_bank = '" & Label3.Tag & "' where kode_cabang = '" & MySqlHelper.EscapeString(Split(ComboBox2.Text, " - ")(0)) & "'"
                     execute_commandsql(hasil, "update", "")
                     Call logging("add data fo Deposit Bank Checking [" & toSQLDate(DateTimePicker1.Value.Date()) & " , " & ComboBox2.Text & " , " & no_nomor_urut_setoran & " , " & TextBox2.Text & "]")
