@@ -243,7 +243,10 @@ restart2:
                         ' values still shown in the list.
                         hasil = "update setoran_bank_checking set nomor = '" & MySqlHelper.EscapeString(no_nomor) & "', nomor_urut_setoran = '" & MySqlHelper.EscapeString(no_nomor_urut_setoran) & "', tanggal_bank = '" & toSQLDate(DateTimePicker1.Value.Date()) & "',jumlah_setoran_bank = '" & MySqlHelper.EscapeString(Replace(TextBox2.Text, ".", "")) & "',kode_bank = '" & MySqlHelper.EscapeString(Split(ComboBox1.Text, " - ")(0)) & "',nomor_rekening = '" & MySqlHelper.EscapeString(Split(ComboBox1.Text, " - ")(1)) & "',cabang = '" & MySqlHelper.EscapeString(Split(ComboBox2.Text, " - ")(0)) & "',keterangan_setoran = '" & MySqlHelper.EscapeString(TextBox1.Text) & _
                         "', margin = '" & Int(Replace(TextBox2.Text, ".", "")) - Int(Replace(ListView1.SelectedItems(0).SubItems(6).Text, ".", "")) & "' where nomor_urut_setoran = '" & MySqlHelper.EscapeString(ListView1.SelectedItems(0).Text) & "' and cabang = '" & MySqlHelper.EscapeString(ListView1.SelectedItems(0).SubItems(9).Text) & "' and jumlah_setoran_bank = '" & MySqlHelper.EscapeString(Replace(ListView1.SelectedItems(0).SubItems(2).Text, ".", "")) & "'"
-                        execute_commandsql(hasil, "update", "")
+                        If execute_commandsql(hasil, "update", "") <> "done" Then
+                            MsgBox("Record can not be updated", vbInformation, "Information")
+                            Exit Sub
+                        End If
                         hasil = "update master_cabang set deposit_bank = '" & Label3.Tag & "' where kode_cabang = '" & MySqlHelper.EscapeString(Split(ComboBox2.Text, " - ")(0)) & "'"
                         execute_commandsql(hasil, "update", "")
 
