@@ -97,7 +97,7 @@ Partial Public Class scheme_bonus_year_2in1_back
         End If
     End Sub
     Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
-        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
+        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) And e.KeyChar <> Chr(13) Then
             Beep()
             e.KeyChar = Chr(0)
         ElseIf e.KeyChar = Chr(13) Then
@@ -108,7 +108,7 @@ Partial Public Class scheme_bonus_year_2in1_back
         End If
     End Sub
     Private Sub TextBox4_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox4.KeyPress
-        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
+        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) And e.KeyChar <> Chr(13) Then
             Beep()
             e.KeyChar = Chr(0)
         ElseIf e.KeyChar = Chr(13) Then
@@ -119,7 +119,7 @@ Partial Public Class scheme_bonus_year_2in1_back
         End If
     End Sub
     Private Sub TextBox2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox2.KeyPress
-        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
+        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) And e.KeyChar <> Chr(13) Then
             Beep()
             e.KeyChar = Chr(0)
         ElseIf e.KeyChar = Chr(13) Then
@@ -130,7 +130,7 @@ Partial Public Class scheme_bonus_year_2in1_back
         End If
     End Sub
     Private Sub TextBox5_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox5.KeyPress
-        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
+        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) And e.KeyChar <> Chr(13) Then
             Beep()
             e.KeyChar = Chr(0)
         ElseIf e.KeyChar = Chr(13) Then
@@ -141,7 +141,7 @@ Partial Public Class scheme_bonus_year_2in1_back
         End If
     End Sub
     Private Sub TextBox6_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox6.KeyPress
-        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
+        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) And e.KeyChar <> Chr(13) Then
             Beep()
             e.KeyChar = Chr(0)
         ElseIf e.KeyChar = Chr(13) Then
@@ -152,7 +152,7 @@ Partial Public Class scheme_bonus_year_2in1_back
         End If
     End Sub
     Private Sub TextBox7_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox7.KeyPress
-        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
+        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) And e.KeyChar <> Chr(13) Then
             Beep()
             e.KeyChar = Chr(0)
         ElseIf e.KeyChar = Chr(13) Then
@@ -163,7 +163,7 @@ Partial Public Class scheme_bonus_year_2in1_back
         End If
     End Sub
     Private Sub TextBox3_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox3.KeyPress
-        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
+        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) And e.KeyChar <> Chr(13) Then
             Beep()
             e.KeyChar = Chr(0)
         ElseIf e.KeyChar = Chr(13) Then
@@ -174,7 +174,7 @@ Partial Public Class scheme_bonus_year_2in1_back
         End If
     End Sub
     Private Sub TextBox10_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox10.KeyPress
-        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
+        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) And e.KeyChar <> Chr(13) Then
             Beep()
             e.KeyChar = Chr(0)
         ElseIf e.KeyChar = Chr(13) Then
@@ -185,7 +185,7 @@ Partial Public Class scheme_bonus_year_2in1_back
         End If
     End Sub
     Private Sub TextBox8_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox8.KeyPress
-        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
+        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) And e.KeyChar <> Chr(13) Then
             Beep()
             e.KeyChar = Chr(0)
         ElseIf e.KeyChar = Chr(13) Then
@@ -196,7 +196,7 @@ Partial Public Class scheme_bonus_year_2in1_back
         End If
     End Sub
     Private Sub TextBox11_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox11.KeyPress
-        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
+        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) And e.KeyChar <> Chr(13) Then
             Beep()
             e.KeyChar = Chr(0)
         ElseIf e.KeyChar = Chr(13) Then
@@ -207,7 +207,7 @@ Partial Public Class scheme_bonus_year_2in1_back
         End If
     End Sub
     Private Sub TextBox9_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox9.KeyPress
-        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
+        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) And e.KeyChar <> Chr(13) Then
             Beep()
             e.KeyChar = Chr(0)
         ElseIf e.KeyChar = Chr(13) Then
@@ -218,7 +218,7 @@ Partial Public Class scheme_bonus_year_2in1_back
         End If
     End Sub
     Private Sub TextBox12_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox12.KeyPress
-        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
+        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) And e.KeyChar <> Chr(13) Then
             Beep()
             e.KeyChar = Chr(0)
         ElseIf e.KeyChar = Chr(13) Then
@@ -229,7 +229,7 @@ Partial Public Class scheme_bonus_year_2in1_back
         End If
     End Sub
     Private Sub TextBox13_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox13.KeyPress
-        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
+        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) And e.KeyChar <> Chr(13) Then
             Beep()
             e.KeyChar = Chr(0)
         ElseIf e.KeyChar = Chr(13) Then
@@ -240,7 +240,7 @@ Partial Public Class scheme_bonus_year_2in1_back
         End If
     End Sub
     Private Sub TextBox14_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox14.KeyPress
-        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
+        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) And e.KeyChar <> Chr(13) Then
             Beep()
             e.KeyChar = Chr(0)
         ElseIf e.KeyChar = Chr(13) Then
@@ -251,7 +251,7 @@ Partial Public Class scheme_bonus_year_2in1_back
         End If
     End Sub
     Private Sub TextBox15_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox15.KeyPress
-        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
+        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) And e.KeyChar <> Chr(13) Then
             Beep()
             e.KeyChar = Chr(0)
         ElseIf e.KeyChar = Chr(13) Then
@@ -262,7 +262,7 @@ Partial Public Class scheme_bonus_year_2in1_back
         End If
     End Sub
     Private Sub TextBox16_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox16.KeyPress
-        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
+        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) And e.KeyChar <> Chr(13) Then
             Beep()
             e.KeyChar = Chr(0)
         ElseIf e.KeyChar = Chr(13) Then
@@ -273,7 +273,7 @@ Partial Public Class scheme_bonus_year_2in1_back
         End If
     End Sub
     Private Sub TextBox17_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox17.KeyPress
-        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) Then
+        If (e.KeyChar < "0" Or e.KeyChar > "9") And e.KeyChar <> Chr(8) And e.KeyChar <> Chr(13) Then
             Beep()
             e.KeyChar = Chr(0)
         ElseIf e.KeyChar = Chr(13) Then
