@@ -1240,12 +1240,12 @@ Public Class process_collection_posting
         End If
     End Sub
     ''' <summary>
-    ''' Non-numeric text becomes "0". Commas are removed and the value is converted to Integer, so
-    ''' values above 2,147,483,647 throw. The result uses the current culture's group separator:
+    ''' Non-numeric text becomes "0". Commas are removed and the value is converted to Long. The
+    ''' result uses the current culture's group separator:
     ''' 1250000 becomes 1.250.000 where that separator is a dot.
     ''' </summary>
     Function format_currency(ByVal nilaitxt As String) As String
-        Dim kelipatan As Integer
+        Dim kelipatan As Long
 
         If Len(nilaitxt) > 0 Then
             If nilaitxt.Substring(0, 1) = "." Then
