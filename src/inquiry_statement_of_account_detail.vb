@@ -369,10 +369,10 @@ Public Class inquiry_statement_of_account_detail
     ''' <summary>
     ''' Turns numeric text into grouped whole units. Commas are removed and Int drops the fraction,
     ''' so "1500000.75" becomes 1500000 and prints with the culture's group separator. Non-numeric
-    ''' text returns "0", and the value must fit in an Integer.
+    ''' text returns "0".
     ''' </summary>
     Public Function format_currency(ByVal nilaitxt As String) As String
-        Dim nilaiInt As Integer
+        Dim nilaiInt As Long
         Dim nilaiStr As String
         If Len(nilaitxt) > 0 Then
             ' A leading dot removes every dot, so ".5" becomes "5".
