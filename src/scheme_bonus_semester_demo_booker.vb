@@ -1050,10 +1050,9 @@ Public Class scheme_bonus_semester_demo_booker
                 Dim nilaifinal As String
                 Dim i As Integer
 
-                ' Int drops any decimals. Typing 0 formats to an empty box, which pengecekan then
-                ' rejects as unfilled.
+                ' Int drops any decimals.
                 nilai = Int(Replace(TextBox3.Text, ",", ""))
-                nilaifinal = nilai.ToString("##,#")
+                nilaifinal = nilai.ToString("#,0")
 
                 If Not TextBox3.Text = nilaifinal Then
 
@@ -1089,7 +1088,7 @@ Public Class scheme_bonus_semester_demo_booker
                 Dim i As Integer
 
                 nilai = Int(Replace(TextBox2.Text, ",", ""))
-                nilaifinal = nilai.ToString("##,#")
+                nilaifinal = nilai.ToString("#,0")
 
                 If Not TextBox2.Text = nilaifinal Then
 
