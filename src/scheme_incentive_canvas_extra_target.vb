@@ -946,9 +946,7 @@ Dim z As Integer
             End If
             ' Commas are removed and any fraction is dropped before formatting.
             double_value = Int(Replace(TextBox4.Text, ",", ""))
-            ' With "##,#", a value of 0 formats as an empty string. Typing 0 therefore clears the
-            ' box, and pengecekan then asks for a target.
-            tx = double_value.ToString("##,#")
+            tx = double_value.ToString("#,0")
             If TextBox4.Text <> tx Then
                 ' panjang is the number of characters right of the caret. Keeping it keeps the
                 ' caret at the same distance from the end. Example: "1234" with the caret at the
