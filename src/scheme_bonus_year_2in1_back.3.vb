@@ -71,7 +71,7 @@ Partial Public Class scheme_bonus_year_2in1_back
         Return Int(list_data.ListView1.Width * persen / 100)
     End Function
     ''' <summary>
-    ''' Formats TextBox2 in place by the same rules as format_currency.
+    ''' Formats TextBox2 in place by the same rules as format_currency, but a zero shows as 0.
     ''' </summary>
     Private Sub TextBox2_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox2.TextChanged
         If Len(TextBox2.Text) > 0 Then
@@ -90,7 +90,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             Else
                 'Value is valid
                 curTemp = Int(Replace(TextBox2.Text, ",", ""))
-                strTemp = curTemp.ToString("##,#")
+                strTemp = curTemp.ToString("#,0")
                 ' Assigning Text raises TextChanged again. This inequality stops the repeat,
                 ' because the second pass finds the text already formatted.
                 If TextBox2.Text <> strTemp Then
@@ -126,7 +126,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             Else
                 'Value is valid
                 curTemp = Int(Replace(TextBox7.Text, ",", ""))
-                strTemp = curTemp.ToString("##,#")
+                strTemp = curTemp.ToString("#,0")
                 If TextBox7.Text <> strTemp Then
                     nStrLen = TextBox7.Text.Length - TextBox7.SelectionStart
                     TextBox7.Text = strTemp
@@ -157,7 +157,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             Else
                 'Value is valid
                 curTemp = Int(Replace(TextBox3.Text, ",", ""))
-                strTemp = curTemp.ToString("##,#")
+                strTemp = curTemp.ToString("#,0")
                 If TextBox3.Text <> strTemp Then
                     nStrLen = TextBox3.Text.Length - TextBox3.SelectionStart
                     TextBox3.Text = strTemp
@@ -188,7 +188,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             Else
                 'Value is valid
                 curTemp = Int(Replace(TextBox10.Text, ",", ""))
-                strTemp = curTemp.ToString("##,#")
+                strTemp = curTemp.ToString("#,0")
                 If TextBox10.Text <> strTemp Then
                     nStrLen = TextBox10.Text.Length - TextBox10.SelectionStart
                     TextBox10.Text = strTemp
@@ -219,7 +219,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             Else
                 'Value is valid
                 curTemp = Int(Replace(TextBox8.Text, ",", ""))
-                strTemp = curTemp.ToString("##,#")
+                strTemp = curTemp.ToString("#,0")
                 If TextBox8.Text <> strTemp Then
                     nStrLen = TextBox8.Text.Length - TextBox8.SelectionStart
                     TextBox8.Text = strTemp
@@ -250,7 +250,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             Else
                 'Value is valid
                 curTemp = Int(Replace(TextBox11.Text, ",", ""))
-                strTemp = curTemp.ToString("##,#")
+                strTemp = curTemp.ToString("#,0")
                 If TextBox11.Text <> strTemp Then
                     nStrLen = TextBox11.Text.Length - TextBox11.SelectionStart
                     TextBox11.Text = strTemp
@@ -282,7 +282,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             Else
                 'Value is valid
                 curTemp = Int(Replace(TextBox9.Text, ",", ""))
-                strTemp = curTemp.ToString("##,#")
+                strTemp = curTemp.ToString("#,0")
                 If TextBox9.Text <> strTemp Then
                     nStrLen = TextBox9.Text.Length - TextBox9.SelectionStart
                     TextBox9.Text = strTemp
@@ -314,7 +314,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             Else
                 'Value is valid
                 curTemp = Int(Replace(TextBox12.Text, ",", ""))
-                strTemp = curTemp.ToString("##,#")
+                strTemp = curTemp.ToString("#,0")
                 If TextBox12.Text <> strTemp Then
                     nStrLen = TextBox12.Text.Length - TextBox12.SelectionStart
                     TextBox12.Text = strTemp
@@ -345,7 +345,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             Else
                 'Value is valid
                 curTemp = Int(Replace(TextBox13.Text, ",", ""))
-                strTemp = curTemp.ToString("##,#")
+                strTemp = curTemp.ToString("#,0")
                 If TextBox13.Text <> strTemp Then
                     nStrLen = TextBox13.Text.Length - TextBox13.SelectionStart
                     TextBox13.Text = strTemp
@@ -376,7 +376,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             Else
                 'Value is valid
                 curTemp = Int(Replace(TextBox14.Text, ",", ""))
-                strTemp = curTemp.ToString("##,#")
+                strTemp = curTemp.ToString("#,0")
                 If TextBox14.Text <> strTemp Then
                     nStrLen = TextBox14.Text.Length - TextBox14.SelectionStart
                     TextBox14.Text = strTemp
@@ -408,7 +408,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             Else
                 'Value is valid
                 curTemp = Int(Replace(TextBox15.Text, ",", ""))
-                strTemp = curTemp.ToString("##,#")
+                strTemp = curTemp.ToString("#,0")
                 If TextBox15.Text <> strTemp Then
                     nStrLen = TextBox15.Text.Length - TextBox15.SelectionStart
                     TextBox15.Text = strTemp
@@ -440,7 +440,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             Else
                 'Value is valid
                 curTemp = Int(Replace(TextBox16.Text, ",", ""))
-                strTemp = curTemp.ToString("##,#")
+                strTemp = curTemp.ToString("#,0")
                 If TextBox16.Text <> strTemp Then
                     nStrLen = TextBox16.Text.Length - TextBox16.SelectionStart
                     TextBox16.Text = strTemp
@@ -471,7 +471,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             Else
                 'Value is valid
                 curTemp = Int(Replace(TextBox17.Text, ",", ""))
-                strTemp = curTemp.ToString("##,#")
+                strTemp = curTemp.ToString("#,0")
                 If TextBox17.Text <> strTemp Then
                     nStrLen = TextBox17.Text.Length - TextBox17.SelectionStart
                     TextBox17.Text = strTemp
@@ -502,7 +502,7 @@ Partial Public Class scheme_bonus_year_2in1_back
             Else
                 'Value is valid
                 curTemp = Int(Replace(TextBox18.Text, ",", ""))
-                strTemp = curTemp.ToString("##,#")
+                strTemp = curTemp.ToString("#,0")
                 If TextBox18.Text <> strTemp Then
                     nStrLen = TextBox18.Text.Length - TextBox18.SelectionStart
                     TextBox18.Text = strTemp
