@@ -167,10 +167,10 @@ Public Class CollectionTests : Implements IDisposable
         Return OpenFromMenu(Of setoran_bank_checking)(item)
     End Function
 
-    ' a deposit of 250.000 saved on the screen, then tied to so's bank number
-    Private Shared Function Deposit(dep As setoran_bank_checking, so As String) As String
+    ' a deposit of 250.000 (or the amount given) saved on the screen, then tied to so's bank number
+    Private Shared Function Deposit(dep As setoran_bank_checking, so As String, Optional amount As String = "250000") As String
         dep.tambah.PerformClick()
-        dep.TextBox2.Text = "250000"
+        dep.TextBox2.Text = amount
         dep.ComboBox1.Text = "T14B - 123-T14"
         dep.ComboBox2.Text = "JKT - Cabang Jakarta"
         dep.simpan.PerformClick()
@@ -192,6 +192,17 @@ Public Class CollectionTests : Implements IDisposable
             ClickItem(dep.ButtonItem4)   ' Calculate
             Assert.Equal("JKT|0|250000|200000|50000", CStr(Scalar("select concat(cabang, '|', status, '|', jumlah_setoran_bank, '|', jumlah_pelunasan, '|', margin) from setoran_bank_checking where nomor_urut_setoran = @p0", no)))
             Assert.Contains(Rows(dep.ListView1), Function(r) r.StartsWith(no & "|") AndAlso r.Contains("|200.000|50.000|"))
+            Assert.Empty(mb.Seen)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Deposit_AboveTheIntegerRange_IsSavedAndListed()
+        Using mb As New MsgBoxCatcher()
+            Dim dep = OpenDeposits(AdminMenu().ButtonItem238)
+            Dim no = Deposit(dep, "T14X", "3000000000")
+            Assert.Equal(3000000000.0, Scalar("select jumlah_setoran_bank from setoran_bank_checking where nomor_urut_setoran = @p0", no))
+            Assert.Contains(Rows(dep.ListView1), Function(r) r.StartsWith(no & "|") AndAlso r.Contains("|3.000.000.000|"))
             Assert.Empty(mb.Seen)
         End Using
     End Sub
