@@ -288,13 +288,13 @@ Public Class report_lhi
         limit_akhir = interval
 
         'pencarian umum
-        where_utama += Split(cek_combobox("1"), "|")(0)
+        where_utama += Split(cek_combobox("1"), vbNullChar)(0)
 
         ' A clause gets a leading " and " only when something is already in front of it.
         If where_utama = "" Then
-            where_utama += Split(cek_combobox("2"), "|")(0)
-        ElseIf Split(cek_combobox("2"), "|")(0) <> "" Then
-            where_utama += " and " & Split(cek_combobox("2"), "|")(0)
+            where_utama += Split(cek_combobox("2"), vbNullChar)(0)
+        ElseIf Split(cek_combobox("2"), vbNullChar)(0) <> "" Then
+            where_utama += " and " & Split(cek_combobox("2"), vbNullChar)(0)
 
         End If
 
@@ -424,16 +424,16 @@ Public Class report_lhi
         End If
 
         'pencarian umum
-        where_utama += Split(cek_combobox("1"), "|")(0)
-        where_utama_agregate_dataset += Split(cek_combobox("1"), "|")(1)
+        where_utama += Split(cek_combobox("1"), vbNullChar)(0)
+        where_utama_agregate_dataset += Split(cek_combobox("1"), vbNullChar)(1)
 
         If where_utama = "" Then
-            where_utama += Split(cek_combobox("2"), "|")(0)
-            where_utama_agregate_dataset += Split(cek_combobox("2"), "|")(1)
+            where_utama += Split(cek_combobox("2"), vbNullChar)(0)
+            where_utama_agregate_dataset += Split(cek_combobox("2"), vbNullChar)(1)
 
-        ElseIf Split(cek_combobox("2"), "|")(0) <> "" Then
-            where_utama += " and " & Split(cek_combobox("2"), "|")(0)
-            where_utama_agregate_dataset += " and " & Split(cek_combobox("2"), "|")(1)
+        ElseIf Split(cek_combobox("2"), vbNullChar)(0) <> "" Then
+            where_utama += " and " & Split(cek_combobox("2"), vbNullChar)(0)
+            where_utama_agregate_dataset += " and " & Split(cek_combobox("2"), vbNullChar)(1)
 
         End If
 
@@ -608,8 +608,9 @@ Public Class report_lhi
 
     End Sub
     ''' <summary>
-    ''' Returns "sql clause|report formula clause" for filter box 1 or 2. Both halves are empty when
-    ''' the box holds only spaces. Only the SQL half passes through MySqlHelper.EscapeString.
+    ''' Returns the sql clause and the report formula clause for filter box 1 or 2, joined by
+    ''' vbNullChar. Both halves are empty when the box holds only spaces. Only the SQL half passes
+    ''' through MySqlHelper.EscapeString.
     ''' </summary>
     Public Function cek_combobox(ByVal no_combo As String) As String
         Dim hasil, hasil2 As String
@@ -759,7 +760,7 @@ Public Class report_lhi
                     End Select
                 End If
         End Select
-        Return hasil & "|" & hasil2
+        Return hasil & vbNullChar & hasil2
     End Function
     ''' <summary>
     ''' Builds a culture-independent "yyyy-MM-dd HH:mm:ss" literal for MySQL. Month, day, hour,
