@@ -475,7 +475,7 @@ Public Class report_lhi
 
             If where_utama = "" Then
                 where_utama += " nomor like '" & kode_branc & "-%'"
-                where_utama_agregate_dataset += " {entry_lembar_hasil_inkaso.nomor } like '" & kode_branc & "-*'"
+                where_utama_agregate_dataset += " {entry_lembar_hasil_inkaso.nomor} like '" & kode_branc & "-*'"
             Else
                 where_utama += " and nomor like '" & kode_branc & "-%'"
                 where_utama_agregate_dataset += " and {entry_lembar_hasil_inkaso.nomor} like '" & kode_branc & "-*'"
