@@ -711,12 +711,12 @@ Public Class report_lhi
                             End If
                             If LCase("Accept").Contains(LCase(TextBox2.Text)) Then
                                 If hasil = "" Then
-                                    hasil = "status_LHI = '2'"
-                                    hasil2 = "{entry_lembar_hasil_inkaso.status_LHI} = '2'"
+                                    hasil = "status_LHI = '1'"
+                                    hasil2 = "{entry_lembar_hasil_inkaso.status_LHI} = '1'"
 
                                 Else
-                                    hasil += " or status_LHI = '2'"
-                                    hasil2 += " or {entry_lembar_hasil_inkaso.status_LHI} = '2'"
+                                    hasil += " or status_LHI = '1'"
+                                    hasil2 += " or {entry_lembar_hasil_inkaso.status_LHI} = '1'"
                                 End If
 
                             End If
