@@ -687,6 +687,11 @@ Public Class report_lhi
 
                             End If
 
+                            If hasil <> "" Then
+                                hasil = "(" & hasil & ")"
+                                hasil2 = "(" & hasil2 & ")"
+                            End If
+
                     End Select
                 End If
 
@@ -755,6 +760,11 @@ Public Class report_lhi
 
                                 End If
 
+                            End If
+
+                            If hasil <> "" Then
+                                hasil = "(" & hasil & ")"
+                                hasil2 = "(" & hasil2 & ")"
                             End If
 
                     End Select
