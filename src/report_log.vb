@@ -186,12 +186,12 @@ Public Class report_log
         conn.Close()
         limit_awal = 0
         limit_akhir = interval
-        sqlquery = sqlquery & Split(cek_combobox("1"), "|")(0)
+        sqlquery = sqlquery & Split(cek_combobox("1"), vbNullChar)(0)
         If sqlquery = "" Then
-            sqlquery = sqlquery & Split(cek_combobox("2"), "|")(0)
+            sqlquery = sqlquery & Split(cek_combobox("2"), vbNullChar)(0)
         Else
-            If Not Split(cek_combobox("2"), "|")(0) = "" Then
-                sqlquery = sqlquery & " and " & Split(cek_combobox("2"), "|")(0)
+            If Not Split(cek_combobox("2"), vbNullChar)(0) = "" Then
+                sqlquery = sqlquery & " and " & Split(cek_combobox("2"), vbNullChar)(0)
             End If
         End If
         'Kriteria Search Time Period
@@ -238,15 +238,15 @@ Public Class report_log
         conn.Close()
         limit_awal = 0
         limit_akhir = interval
-        sqlquery = sqlquery & Split(cek_combobox("1"), "|")(0)
-        sqlquery_cetak = sqlquery_cetak & Split(cek_combobox("1"), "|")(1)
+        sqlquery = sqlquery & Split(cek_combobox("1"), vbNullChar)(0)
+        sqlquery_cetak = sqlquery_cetak & Split(cek_combobox("1"), vbNullChar)(1)
         If sqlquery = "" Then
-            sqlquery = sqlquery & Split(cek_combobox("2"), "|")(0)
-            sqlquery_cetak = sqlquery_cetak & Split(cek_combobox("2"), "|")(1)
+            sqlquery = sqlquery & Split(cek_combobox("2"), vbNullChar)(0)
+            sqlquery_cetak = sqlquery_cetak & Split(cek_combobox("2"), vbNullChar)(1)
         Else
-            If Not Split(cek_combobox("2"), "|")(0) = "" Then
-                sqlquery = sqlquery & " and " & Split(cek_combobox("2"), "|")(0)
-                sqlquery_cetak = sqlquery_cetak & " and " & Split(cek_combobox("2"), "|")(1)
+            If Not Split(cek_combobox("2"), vbNullChar)(0) = "" Then
+                sqlquery = sqlquery & " and " & Split(cek_combobox("2"), vbNullChar)(0)
+                sqlquery_cetak = sqlquery_cetak & " and " & Split(cek_combobox("2"), vbNullChar)(1)
             End If
         End If
         'Kriteria Search Time Period
@@ -372,7 +372,7 @@ Public Class report_log
                     End Select
                 End If
         End Select
-        Return where_query & "|" & where_query_cetak
+        Return where_query & vbNullChar & where_query_cetak
     End Function
     'Konversi Date Tipe ke yyyy-mm-dd hh:MM:ss (Misalnya 2010-08-02 13:00:00)
     Public Function toSQLDate(ByVal dateInput As Object)
