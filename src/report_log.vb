@@ -348,13 +348,13 @@ Public Class report_log
                     Select Case ComboBox1.Text
                         Case "Username"
                             where_query = "admin_id like '%" & amankan_teks(TextBox1.Text) & "%'"
-                            where_query_cetak = "{log_admin.admin_id} like '*" & TextBox1.Text & "*'"
+                            where_query_cetak = "{log_admin.admin_id} like '*" & TextBox1.Text.Replace("'", "''").Replace("|", "?") & "*'"
                         Case "Action"
                             where_query = "action like '%" & amankan_teks(TextBox1.Text) & "%'"
-                            where_query_cetak = "{log_admin.action} like '*" & TextBox1.Text & "*'"
+                            where_query_cetak = "{log_admin.action} like '*" & TextBox1.Text.Replace("'", "''").Replace("|", "?") & "*'"
                         Case "Note"
                             where_query = "note like '%" & amankan_teks(TextBox1.Text) & "%'"
-                            where_query_cetak = "{log_admin.note} like '*" & TextBox1.Text & "*'"
+                            where_query_cetak = "{log_admin.note} like '*" & TextBox1.Text.Replace("'", "''").Replace("|", "?") & "*'"
                     End Select
                 End If
             Case "2"
@@ -362,13 +362,13 @@ Public Class report_log
                     Select Case ComboBox2.Text
                         Case "Username"
                             where_query = "admin_id like '%" & amankan_teks(TextBox2.Text) & "%'"
-                            where_query_cetak = "{log_admin.admin_id} like '*" & TextBox2.Text & "*'"
+                            where_query_cetak = "{log_admin.admin_id} like '*" & TextBox2.Text.Replace("'", "''").Replace("|", "?") & "*'"
                         Case "Action"
                             where_query = "action like '%" & amankan_teks(TextBox2.Text) & "%'"
-                            where_query_cetak = "{log_admin.action} like '*" & TextBox2.Text & "*'"
+                            where_query_cetak = "{log_admin.action} like '*" & TextBox2.Text.Replace("'", "''").Replace("|", "?") & "*'"
                         Case "Note"
                             where_query = "note like '%" & amankan_teks(TextBox2.Text) & "%'"
-                            where_query_cetak = "{log_admin.note} like '*" & TextBox2.Text & "*'"
+                            where_query_cetak = "{log_admin.note} like '*" & TextBox2.Text.Replace("'", "''").Replace("|", "?") & "*'"
                     End Select
                 End If
         End Select
