@@ -435,7 +435,7 @@ Public Class report_post_verification_order
         Else
             If Not Split(cek_combobox("2"), "|")(0) = "" Then
                 pencarian += " and " & Split(cek_combobox("2"), "|")(0)
-                pencarian2 += " and " & Split(cek_combobox("2"), "|")(1)
+                pencarian2 += If(pencarian2 = "" Or Split(cek_combobox("2"), "|")(1) = "", "", " and ") & Split(cek_combobox("2"), "|")(1)
             End If
         End If
 
@@ -461,7 +461,7 @@ Public Class report_post_verification_order
                 pencarian2 += " {entry_post_verification_order.veri_date} >= CDate('" & toSQLDate(DateTimePicker1.Value.Date) & "') and {entry_post_verification_order.veri_date} <= CDate('" & toSQLDate(DateTimePicker2.Value.Date) & "')"
             Else
                 pencarian += " and veri_date >= '" & toSQLDate(DateTimePicker1.Value.Date) & "' and veri_date <= '" & toSQLDate(DateTimePicker2.Value.Date) & "'"
-                pencarian2 += " and {entry_post_verification_order.veri_date} >= CDate('" & toSQLDate(DateTimePicker1.Value.Date) & "') and {entry_post_verification_order.veri_date} <= CDate('" & toSQLDate(DateTimePicker2.Value.Date) & "')"
+                pencarian2 += If(pencarian2 = "", " ", " and ") & "{entry_post_verification_order.veri_date} >= CDate('" & toSQLDate(DateTimePicker1.Value.Date) & "') and {entry_post_verification_order.veri_date} <= CDate('" & toSQLDate(DateTimePicker2.Value.Date) & "')"
             End If
 
 
@@ -472,7 +472,7 @@ Public Class report_post_verification_order
                 pencarian2 += " {entry_post_verification_order.status_post_verificator} = '" & ToolStripComboBox1.Tag & "'"
             Else
                 pencarian += " and status_post_verificator = '" & ToolStripComboBox1.Tag & "'"
-                pencarian2 += " and {entry_post_verification_order.status_post_verificator} = '" & ToolStripComboBox1.Tag & "'"
+                pencarian2 += If(pencarian2 = "", " ", " and ") & "{entry_post_verification_order.status_post_verificator} = '" & ToolStripComboBox1.Tag & "'"
             End If
         End If
         If Not kode_branc = "" Then
@@ -481,7 +481,7 @@ Public Class report_post_verification_order
                 pencarian2 += " {entry_post_verification_order.nomor_sales_order} like '" & kode_branc & "-*'"
             Else
                 pencarian += " and nomor_sales_order like '" & kode_branc & "-%'"
-                pencarian2 += " and {entry_post_verification_order.nomor_sales_order} like '" & kode_branc & "-*'"
+                pencarian2 += If(pencarian2 = "", " ", " and ") & "{entry_post_verification_order.nomor_sales_order} like '" & kode_branc & "-*'"
             End If
 
         End If
