@@ -729,11 +729,11 @@ Public Class report_post_verification_order
                             End If
                             If LCase("Accept").Contains(LCase(TextBox2.Text)) Then
                                 If kalimat = "" Then
-                                    kalimat = "status_post_verificator = '2'"
-                                    kalimat2 = "{entry_post_verification_order.status_post_verificator} = '2'"
+                                    kalimat = "status_post_verificator = '1'"
+                                    kalimat2 = "{entry_post_verification_order.status_post_verificator} = '1'"
                                 Else
-                                    kalimat = kalimat & " or status_post_verificator = '2'"
-                                    kalimat2 = kalimat2 & " or {entry_post_verification_order.status_post_verificator} = '2'"
+                                    kalimat = kalimat & " or status_post_verificator = '1'"
+                                    kalimat2 = kalimat2 & " or {entry_post_verification_order.status_post_verificator} = '1'"
                                 End If
 
                             End If
