@@ -306,12 +306,12 @@ Public Class report_post_verification_order
         limit_awal = 0
         limit_akhir = interval
 
-        pencarian += Split(cek_combobox("1"), "|")(0)
+        pencarian += Split(cek_combobox("1"), vbNullChar)(0)
         If pencarian = "" Then
-            pencarian += Split(cek_combobox("2"), "|")(0)
+            pencarian += Split(cek_combobox("2"), vbNullChar)(0)
         Else
-            If Not Split(cek_combobox("2"), "|")(0) = "" Then
-                pencarian += " and " & Split(cek_combobox("2"), "|")(0)
+            If Not Split(cek_combobox("2"), vbNullChar)(0) = "" Then
+                pencarian += " and " & Split(cek_combobox("2"), vbNullChar)(0)
             End If
         End If
 
@@ -425,17 +425,17 @@ Public Class report_post_verification_order
             ' " : ". The text must contain that separator or the index throws.
             branc = Split(Menu_Utama.ToolStripStatusLabel5.Text, " : ")(1)
         End If
-        pencarian += Split(cek_combobox("1"), "|")(0)
-        ' Index 1 always exists, because cek_combobox always returns a string containing "|".
-        pencarian2 += Split(cek_combobox("1"), "|")(1)
+        pencarian += Split(cek_combobox("1"), vbNullChar)(0)
+        ' Index 1 always exists, because cek_combobox always returns a string containing vbNullChar.
+        pencarian2 += Split(cek_combobox("1"), vbNullChar)(1)
 
         If pencarian = "" Then
-            pencarian += Split(cek_combobox("2"), "|")(0)
-            pencarian2 += Split(cek_combobox("2"), "|")(1)
+            pencarian += Split(cek_combobox("2"), vbNullChar)(0)
+            pencarian2 += Split(cek_combobox("2"), vbNullChar)(1)
         Else
-            If Not Split(cek_combobox("2"), "|")(0) = "" Then
-                pencarian += " and " & Split(cek_combobox("2"), "|")(0)
-                pencarian2 += If(pencarian2 = "" Or Split(cek_combobox("2"), "|")(1) = "", "", " and ") & Split(cek_combobox("2"), "|")(1)
+            If Not Split(cek_combobox("2"), vbNullChar)(0) = "" Then
+                pencarian += " and " & Split(cek_combobox("2"), vbNullChar)(0)
+                pencarian2 += If(pencarian2 = "" Or Split(cek_combobox("2"), vbNullChar)(1) = "", "", " and ") & Split(cek_combobox("2"), vbNullChar)(1)
             End If
         End If
 
@@ -619,10 +619,10 @@ Public Class report_post_verification_order
         execute_commandsql(commandsql_umumqount, "navigasi", "")
     End Sub
     ''' <summary>
-    ''' Returns "sql|formula", the MySQL clause and the matching Crystal selection clause for one
-    ''' search row. Text that is empty or only spaces gives "|", and the callers skip it. LIKE uses
-    ''' %text% for a contains match, and EscapeString leaves % and _ active as MySQL wildcards. Name
-    ''' searches go through a subquery and return only the SQL half.
+    ''' Returns the MySQL clause and the matching Crystal selection clause for one search row,
+    ''' joined by vbNullChar. Text that is empty or only spaces gives two empty halves, and the
+    ''' callers skip it. LIKE uses %text% for a contains match, and EscapeString leaves % and _
+    ''' active as MySQL wildcards. Name searches go through a subquery and return only the SQL half.
     ''' </summary>
     Public Function cek_combobox(ByVal no_combo As String) As String
         Dim kalimat As String = ""
@@ -773,7 +773,7 @@ Public Class report_post_verification_order
         End Select
 
 
-        Return kalimat & "|" & kalimat2
+        Return kalimat & vbNullChar & kalimat2
     End Function
     ''' <summary>
     ''' Doubles single quotes for a Crystal string literal. The KeyPress handlers block typing a
