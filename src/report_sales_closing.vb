@@ -501,7 +501,7 @@ Public Class report_sales_closing
             a_where = a_where & Split(cek_combobox("2"), "|")(1)
         ElseIf Split(cek_combobox("2"), "|")(0) <> "" Then
             filter = filter & " and " & Split(cek_combobox("2"), "|")(0)
-            a_where = a_where & " and " & Split(cek_combobox("2"), "|")(1)
+            a_where = a_where & If(a_where = "" Or Split(cek_combobox("2"), "|")(1) = "", "", " and ") & Split(cek_combobox("2"), "|")(1)
         End If
 
         For a As Integer = 0 To ListView2.Items.Count - 1
@@ -514,7 +514,7 @@ Public Class report_sales_closing
                 Else
                     If nomor_condition_q = 0 Then
                         filter = filter & " and (( order_date >= '" & toSQLDate(ListView2.Items(a).SubItems(1).Text) & "' and order_date <= '" & toSQLDate(ListView2.Items(a).SubItems(2).Text) & "')"
-                        a_where = a_where & " and (({entry_sales_order.order_date} >= CDate('" & toSQLDate(ListView2.Items(a).SubItems(1).Text) & "') and {entry_sales_order.order_date} <= CDate('" & toSQLDate(ListView2.Items(a).SubItems(2).Text) & "'))"
+                        a_where = a_where & If(a_where = "", " ", " and ") & "(({entry_sales_order.order_date} >= CDate('" & toSQLDate(ListView2.Items(a).SubItems(1).Text) & "') and {entry_sales_order.order_date} <= CDate('" & toSQLDate(ListView2.Items(a).SubItems(2).Text) & "'))"
                     Else
                         filter = filter & " or (order_date >= '" & toSQLDate(ListView2.Items(a).SubItems(1).Text) & "' and order_date <= '" & toSQLDate(ListView2.Items(a).SubItems(2).Text) & "')"
                         a_where = a_where & " or ({entry_sales_order.order_date} >= CDate('" & toSQLDate(ListView2.Items(a).SubItems(1).Text) & "') and {entry_sales_order.order_date} <= CDate('" & toSQLDate(ListView2.Items(a).SubItems(2).Text) & "'))"
@@ -536,7 +536,7 @@ Public Class report_sales_closing
                 a_where = a_where & " year({entry_sales_order.order_date}) = val('" & teks_formula(TextBox3.Text) & "')"
             Else
                 filter = filter & " and order_date like '%" & MySqlHelper.EscapeString(TextBox3.Text) & "%'"
-                a_where = a_where & " and year({entry_sales_order.order_date}) = val('" & teks_formula(TextBox3.Text) & "')"
+                a_where = a_where & If(a_where = "", " ", " and ") & "year({entry_sales_order.order_date}) = val('" & teks_formula(TextBox3.Text) & "')"
             End If
         End If
         If ToolStripComboBox1.Tag <> 4 Then
