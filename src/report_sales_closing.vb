@@ -748,6 +748,10 @@ Public Class report_sales_closing
                                     kondisi2 = kondisi2 & " or {entry_sales_order.status_sales_order} = '4'"
                                 End If
                             End If
+                            If kondisi <> "" Then
+                                kondisi = "(" & kondisi & ")"
+                                kondisi2 = "(" & kondisi2 & ")"
+                            End If
                         Case "Customer Code"
                             ' Here the SQL matches the whole customer code, while the formula
                             ' matches it anywhere in the field.
@@ -842,6 +846,10 @@ Public Class report_sales_closing
                                     kondisi = kondisi & " or status_sales_order = '4'"
                                     kondisi2 = kondisi2 & " or {entry_sales_order.status_sales_order} = '4'"
                                 End If
+                            End If
+                            If kondisi <> "" Then
+                                kondisi = "(" & kondisi & ")"
+                                kondisi2 = "(" & kondisi2 & ")"
                             End If
                         Case "Customer Code"
                             kondisi = "customer_code like '" & MySqlHelper.EscapeString(TextBox2.Text) & "'"
