@@ -357,13 +357,13 @@ Public Class report_sales_closing
             Exit Sub
         End If
 
-        filter = filter & Split(cek_combobox("1"), "|")(0)
+        filter = filter & Split(cek_combobox("1"), vbNullChar)(0)
 
 
         If filter = "" Then
-            filter = filter & Split(cek_combobox("2"), "|")(0)
-        ElseIf Split(cek_combobox("2"), "|")(0) <> "" Then
-            filter = filter & " and " & Split(cek_combobox("2"), "|")(0)
+            filter = filter & Split(cek_combobox("2"), vbNullChar)(0)
+        ElseIf Split(cek_combobox("2"), vbNullChar)(0) <> "" Then
+            filter = filter & " and " & Split(cek_combobox("2"), vbNullChar)(0)
         End If
 
         ' The checked cut-off periods form one parenthesised OR group. The first checked row opens
@@ -491,17 +491,17 @@ Public Class report_sales_closing
             Exit Sub
         End If
 
-        filter = filter & Split(cek_combobox("1"), "|")(0)
+        filter = filter & Split(cek_combobox("1"), vbNullChar)(0)
         ' Field 1 of cek_combobox is the formula counterpart. The name and product searches return
         ' an empty formula part, so they narrow only the on-screen list.
-        a_where = a_where & Split(cek_combobox("1"), "|")(1)
+        a_where = a_where & Split(cek_combobox("1"), vbNullChar)(1)
 
         If filter = "" Then
-            filter = filter & Split(cek_combobox("2"), "|")(0)
-            a_where = a_where & Split(cek_combobox("2"), "|")(1)
-        ElseIf Split(cek_combobox("2"), "|")(0) <> "" Then
-            filter = filter & " and " & Split(cek_combobox("2"), "|")(0)
-            a_where = a_where & If(a_where = "" Or Split(cek_combobox("2"), "|")(1) = "", "", " and ") & Split(cek_combobox("2"), "|")(1)
+            filter = filter & Split(cek_combobox("2"), vbNullChar)(0)
+            a_where = a_where & Split(cek_combobox("2"), vbNullChar)(1)
+        ElseIf Split(cek_combobox("2"), vbNullChar)(0) <> "" Then
+            filter = filter & " and " & Split(cek_combobox("2"), vbNullChar)(0)
+            a_where = a_where & If(a_where = "" Or Split(cek_combobox("2"), vbNullChar)(1) = "", "", " and ") & Split(cek_combobox("2"), vbNullChar)(1)
         End If
 
         For a As Integer = 0 To ListView2.Items.Count - 1
@@ -657,8 +657,9 @@ Public Class report_sales_closing
         execute_commandsql(commandsql_umumqount, "navigasi", "")
     End Sub
     ''' <summary>
-    ''' Returns "sql condition|formula condition". Both halves are empty when the matching text box
-    ''' is blank or holds only spaces, or when the selected option has no case.
+    ''' Returns the sql condition and the formula condition, joined by vbNullChar. Both halves are
+    ''' empty when the matching text box is blank or holds only spaces, or when the selected option
+    ''' has no case.
     ''' </summary>
     Public Function cek_combobox(ByVal no_combo As String) As String
         Dim kondisi As String = ""
@@ -864,7 +865,7 @@ Public Class report_sales_closing
                 End If
 
         End Select
-        Return kondisi & "|" & kondisi2
+        Return kondisi & vbNullChar & kondisi2
     End Function
     ''' <summary>
     ''' Returns "yyyy-MM-dd HH:mm:ss" with month, day and time padded to two digits. For a
