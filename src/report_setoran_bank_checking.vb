@@ -160,6 +160,8 @@ Public Class report_setoran_bank_checking
                             item.SubItems.Add("Process")
                         ElseIf reader.GetString("status") = "1" Then
                             item.SubItems.Add("Done")
+                        ElseIf reader.GetString("status") = "2" Then
+                            item.SubItems.Add("Cancel")
                         End If
                         item.SubItems.Add(reader.GetString("cabang"))
                         item.Tag = reader.GetString(0)
