@@ -270,12 +270,12 @@ Public Class report_setoran_bank_checking
         limit_akhir = interval
         ' The second search box is joined with "and". When the first box is empty, the second is
         ' used alone.
-        kondisi = kondisi & Split(cek_combobox("1"), "|")(0)
+        kondisi = kondisi & Split(cek_combobox("1"), vbNullChar)(0)
         If kondisi = "" Then
-            kondisi = kondisi & Split(cek_combobox("2"), "|")(0)
+            kondisi = kondisi & Split(cek_combobox("2"), vbNullChar)(0)
         Else
-            If Split(cek_combobox("2"), "|")(0) <> "" Then
-                kondisi = kondisi & " and " + Split(cek_combobox("2"), "|")(0)
+            If Split(cek_combobox("2"), vbNullChar)(0) <> "" Then
+                kondisi = kondisi & " and " + Split(cek_combobox("2"), vbNullChar)(0)
             End If
         End If
 
@@ -364,15 +364,15 @@ Public Class report_setoran_bank_checking
             ' throws.
             cabang1 = Split(Menu_Utama.ToolStripStatusLabel5.Text, " : ")(1)
         End If
-        kondisi = kondisi & Split(cek_combobox("1"), "|")(0)
-        kondisi2 = kondisi2 & Split(cek_combobox("1"), "|")(1)
+        kondisi = kondisi & Split(cek_combobox("1"), vbNullChar)(0)
+        kondisi2 = kondisi2 & Split(cek_combobox("1"), vbNullChar)(1)
         If kondisi = "" Then
-            kondisi = kondisi & Split(cek_combobox("2"), "|")(0)
-            kondisi2 = kondisi2 & Split(cek_combobox("2"), "|")(1)
+            kondisi = kondisi & Split(cek_combobox("2"), vbNullChar)(0)
+            kondisi2 = kondisi2 & Split(cek_combobox("2"), vbNullChar)(1)
         Else
-            If Split(cek_combobox("2"), "|")(0) <> "" Then
-                kondisi = kondisi + " and " + Split(cek_combobox("2"), "|")(0)
-                kondisi2 = kondisi2 + " and " + Split(cek_combobox("2"), "|")(1)
+            If Split(cek_combobox("2"), vbNullChar)(0) <> "" Then
+                kondisi = kondisi + " and " + Split(cek_combobox("2"), vbNullChar)(0)
+                kondisi2 = kondisi2 + " and " + Split(cek_combobox("2"), vbNullChar)(1)
             End If
         End If
 
@@ -498,8 +498,9 @@ Public Class report_setoran_bank_checking
     End Sub
 
     ''' <summary>
-    ''' Returns "listing condition|report condition". Both halves are empty when the chosen text box
-    ''' is blank or holds only spaces, and callers depend on that to skip the box.
+    ''' Returns the listing condition and the report condition, joined by vbNullChar. Both halves
+    ''' are empty when the chosen text box is blank or holds only spaces, and callers depend on that
+    ''' to skip the box.
     ''' </summary>
     Function cek_combobox(ByVal no_combo As String) As String
         Dim kondisi As String = ""
@@ -530,7 +531,7 @@ Public Class report_setoran_bank_checking
                     End Select
                 End If
         End Select
-        Return kondisi & "|" & kondisi2
+        Return kondisi & vbNullChar & kondisi2
     End Function
 
     Private Function formulaString(ByVal teks As String) As String
