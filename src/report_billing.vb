@@ -345,12 +345,12 @@ Public Class report_billing
         limit_akhir = interval
         conn.Close()
         limit_awal = 0
-        syarat = syarat & Split(cek_combobox("1"), "|")(0)
+        syarat = syarat & Split(cek_combobox("1"), vbNullChar)(0)
         If syarat = "" Then
-            syarat = syarat & Split(cek_combobox("2"), "|")(0)
+            syarat = syarat & Split(cek_combobox("2"), vbNullChar)(0)
         Else
-            If Split(cek_combobox("2"), "|")(0) <> "" Then
-                syarat = syarat + " and " + Split(cek_combobox("2"), "|")(0)
+            If Split(cek_combobox("2"), vbNullChar)(0) <> "" Then
+                syarat = syarat + " and " + Split(cek_combobox("2"), vbNullChar)(0)
             End If
         End If
 
@@ -459,16 +459,16 @@ Public Class report_billing
         Else
             nama_branc = Split(Menu_Utama.ToolStripStatusLabel5.Text, " : ")(1)
         End If
-        syarat = syarat & Split(cek_combobox("1"), "|")(0)
-        syarat_crystal = syarat_crystal & Split(cek_combobox("1"), "|")(1)
+        syarat = syarat & Split(cek_combobox("1"), vbNullChar)(0)
+        syarat_crystal = syarat_crystal & Split(cek_combobox("1"), vbNullChar)(1)
 
         If syarat = "" Then
-            syarat = syarat & Split(cek_combobox("2"), "|")(0)
-            syarat_crystal = syarat_crystal & Split(cek_combobox("2"), "|")(1)
+            syarat = syarat & Split(cek_combobox("2"), vbNullChar)(0)
+            syarat_crystal = syarat_crystal & Split(cek_combobox("2"), vbNullChar)(1)
         Else
-            If Split(cek_combobox("2"), "|")(0) <> "" Then
-                syarat = syarat + " and " + Split(cek_combobox("2"), "|")(0)
-                syarat_crystal = syarat_crystal + " and " + Split(cek_combobox("2"), "|")(1)
+            If Split(cek_combobox("2"), vbNullChar)(0) <> "" Then
+                syarat = syarat + " and " + Split(cek_combobox("2"), vbNullChar)(0)
+                syarat_crystal = syarat_crystal + " and " + Split(cek_combobox("2"), vbNullChar)(1)
             End If
         End If
 
@@ -654,8 +654,8 @@ Public Class report_billing
     End Sub
 
     ''' <summary>
-    ''' Returns "sql condition|crystal condition" for search box 1 or 2. Both parts are empty when
-    ''' the box is blank or holds only spaces.
+    ''' Returns the sql condition and the crystal condition for search box 1 or 2, joined by
+    ''' vbNullChar. Both parts are empty when the box is blank or holds only spaces.
     ''' </summary>
     Public Function cek_combobox(ByVal no_combo As String) As String
         Dim syarat As String = ""
@@ -829,7 +829,7 @@ Public Class report_billing
                 End If
         End Select
 
-        Return syarat & "|" & crystal
+        Return syarat & vbNullChar & crystal
     End Function
     ''' <summary>
     ''' Builds "yyyy-MM-dd HH:mm:ss" with zero padding so the result does not depend on the culture.
