@@ -326,12 +326,12 @@ Public Class report_collection_closing
             Exit Sub
         End If
 
-        praquery = praquery & Split(cek_combobox("1"), "|")(0)
+        praquery = praquery & Split(cek_combobox("1"), vbNullChar)(0)
         If praquery = "" Then
-            praquery &= Split(cek_combobox("2"), "|")(0)
+            praquery &= Split(cek_combobox("2"), vbNullChar)(0)
         Else
-            If Split(cek_combobox("2"), "|")(0) <> "" Then
-                praquery &= " and " & Split(cek_combobox("2"), "|")(0)
+            If Split(cek_combobox("2"), vbNullChar)(0) <> "" Then
+                praquery &= " and " & Split(cek_combobox("2"), vbNullChar)(0)
             End If
         End If
         ' Each checked cut-off month adds one date range. The first range opens "((" and later
@@ -460,15 +460,15 @@ Public Class report_collection_closing
             Exit Sub
         End If
         ' menarik syntax untuk combo 1
-        praquery &= Split(cek_combobox("1"), "|")(0)
-        kriteria &= Split(cek_combobox("1"), "|")(1)
+        praquery &= Split(cek_combobox("1"), vbNullChar)(0)
+        kriteria &= Split(cek_combobox("1"), vbNullChar)(1)
         If praquery = "" Then
-            praquery &= Split(cek_combobox("2"), "|")(0)
-            kriteria &= Split(cek_combobox("2"), "|")(1)
+            praquery &= Split(cek_combobox("2"), vbNullChar)(0)
+            kriteria &= Split(cek_combobox("2"), vbNullChar)(1)
         Else
-            If Split(cek_combobox("2"), "|")(0) <> "" Then
-                praquery &= " and " & Split(cek_combobox("2"), "|")(0)
-                kriteria &= " and " & Split(cek_combobox("2"), "|")(1)
+            If Split(cek_combobox("2"), vbNullChar)(0) <> "" Then
+                praquery &= " and " & Split(cek_combobox("2"), vbNullChar)(0)
+                kriteria &= " and " & Split(cek_combobox("2"), vbNullChar)(1)
             End If
         End If
         ' membuat syntax sql untuk memfilter collection
@@ -647,8 +647,9 @@ Public Class report_collection_closing
         execute_commandsql(commandsql_umumqount, "navigasi", "")
     End Sub
     ''' <summary>
-    ''' Returns "sql condition|formula condition" for search row 1 or 2. Both halves are empty when
-    ''' the search box holds only spaces or the combo text matches no case. Callers test the SQL
+    ''' Returns the sql condition and the formula condition for search row 1 or 2, joined by
+    ''' vbNullChar. Both halves are empty when the search box holds only spaces or the combo text
+    ''' matches no case. Callers test the SQL
     ''' half for "" to decide whether to prefix " and ".
     ''' </summary>
     Public Function cek_combobox(ByVal no_combo As String) As String
@@ -773,7 +774,7 @@ Public Class report_collection_closing
 
                 End If
         End Select
-        Return praquery & "|" & kriteria
+        Return praquery & vbNullChar & kriteria
     End Function
     ''' <summary>
     ''' Turns a date shown in the cut-off list back into MySQL "yyyy-MM-dd HH:mm:ss" text, so 5
