@@ -324,12 +324,12 @@ Public Class report_credit_notes
         limit_awal = 0
         ' Only the SQL half of each cek_combobox result is used here. The two text filters are
         ' joined with " and " when both are set.
-        syntax_where = syntax_where & Split(cek_combobox("1"), "|")(0)
+        syntax_where = syntax_where & Split(cek_combobox("1"), vbNullChar)(0)
         If syntax_where = "" Then
-            syntax_where = syntax_where & Split(cek_combobox("2"), "|")(0)
+            syntax_where = syntax_where & Split(cek_combobox("2"), vbNullChar)(0)
         Else
-            If Split(cek_combobox("2"), "|")(0) <> "" Then
-                syntax_where = syntax_where & " and " & Split(cek_combobox("2"), "|")(0)
+            If Split(cek_combobox("2"), vbNullChar)(0) <> "" Then
+                syntax_where = syntax_where & " and " & Split(cek_combobox("2"), vbNullChar)(0)
             End If
         End If
 
@@ -448,17 +448,17 @@ Public Class report_credit_notes
             head = Split(Menu_Utama.ToolStripStatusLabel5.Text, " : ")(1)
         End If
 
-        syntax_where = syntax_where & Split(cek_combobox("1"), "|")(0)
+        syntax_where = syntax_where & Split(cek_combobox("1"), vbNullChar)(0)
         ' Index 1 is the Crystal formula half of the cek_combobox result. It uses
         ' {entry_credit_notes.field} names and * wildcards.
-        syntax_where_crystal = syntax_where_crystal & Split(cek_combobox("1"), "|")(1)
+        syntax_where_crystal = syntax_where_crystal & Split(cek_combobox("1"), vbNullChar)(1)
         If syntax_where = "" Then
-            syntax_where = syntax_where & Split(cek_combobox("2"), "|")(0)
-            syntax_where_crystal = syntax_where_crystal & Split(cek_combobox("2"), "|")(1)
+            syntax_where = syntax_where & Split(cek_combobox("2"), vbNullChar)(0)
+            syntax_where_crystal = syntax_where_crystal & Split(cek_combobox("2"), vbNullChar)(1)
         Else
-            If Split(cek_combobox("2"), "|")(0) <> "" Then
-                syntax_where = syntax_where & " and " & Split(cek_combobox("2"), "|")(0)
-                syntax_where_crystal = syntax_where_crystal & " and " & Split(cek_combobox("2"), "|")(1)
+            If Split(cek_combobox("2"), vbNullChar)(0) <> "" Then
+                syntax_where = syntax_where & " and " & Split(cek_combobox("2"), vbNullChar)(0)
+                syntax_where_crystal = syntax_where_crystal & " and " & Split(cek_combobox("2"), vbNullChar)(1)
             End If
         End If
 
@@ -658,9 +658,9 @@ Public Class report_credit_notes
     End Sub
 
     ''' <summary>
-    ''' Returns "sqlwhere|crystalformula" for text filter 1 or 2. Blank text, or text of only
-    ''' spaces, gives "|" and so no filter. Matching is a substring: % around the text for MySQL, *
-    ''' for Crystal.
+    ''' Returns the sql where and the crystal formula for text filter 1 or 2, joined by vbNullChar.
+    ''' Blank text, or text of only spaces, gives two empty halves and so no filter. Matching is a
+    ''' substring: % around the text for MySQL, * for Crystal.
     ''' </summary>
     Public Function cek_combobox(ByVal no_combo As String) As String
         Dim where As String = ""
@@ -816,7 +816,7 @@ Public Class report_credit_notes
                 End If
 
         End Select
-        Return where & "|" & where_crystal
+        Return where & vbNullChar & where_crystal
     End Function
 
     ''' <summary>
