@@ -287,11 +287,11 @@ Public Class report_deliveryman_assignment
         limit_akhir = interval
         ' Index 0 of cek_combobox is the MySQL condition. The second field is added with "and"
         ' only when both fields produced one.
-        where_mysql = where_mysql + Split(cek_combobox("1"), "|")(0)
+        where_mysql = where_mysql + Split(cek_combobox("1"), vbNullChar)(0)
         If where_mysql = "" Then
-            where_mysql = where_mysql + Split(cek_combobox("2"), "|")(0)
-        ElseIf Split(cek_combobox("2"), "|")(0) <> "" Then
-            where_mysql = where_mysql & " and " & Split(cek_combobox("2"), "|")(0)
+            where_mysql = where_mysql + Split(cek_combobox("2"), vbNullChar)(0)
+        ElseIf Split(cek_combobox("2"), vbNullChar)(0) <> "" Then
+            where_mysql = where_mysql & " and " & Split(cek_combobox("2"), vbNullChar)(0)
         End If
         ' Both pickers are normally in the same checked state because of the ValueChanged handlers
         ' below.
@@ -396,21 +396,21 @@ Public Class report_deliveryman_assignment
         End If
 
 
-        where_mysql = where_mysql + Split(cek_combobox("1"), "|")(0)
+        where_mysql = where_mysql + Split(cek_combobox("1"), vbNullChar)(0)
         ' Index 1 of cek_combobox is the Crystal formula part. It is combined in step with the
         ' MySQL part.
-        where_mysql2 = where_mysql2 + Split(cek_combobox("1"), "|")(1)
+        where_mysql2 = where_mysql2 + Split(cek_combobox("1"), vbNullChar)(1)
 
         If where_mysql = "" Then
-            where_mysql = where_mysql + Split(cek_combobox("2"), "|")(0)
-            where_mysql2 = where_mysql2 + Split(cek_combobox("2"), "|")(1)
+            where_mysql = where_mysql + Split(cek_combobox("2"), vbNullChar)(0)
+            where_mysql2 = where_mysql2 + Split(cek_combobox("2"), vbNullChar)(1)
 
-        ElseIf Split(cek_combobox("2"), "|")(0) <> "" Then
-            where_mysql = where_mysql & " and " & Split(cek_combobox("2"), "|")(0)
+        ElseIf Split(cek_combobox("2"), vbNullChar)(0) <> "" Then
+            where_mysql = where_mysql & " and " & Split(cek_combobox("2"), vbNullChar)(0)
             If where_mysql2 = "" Then
-                where_mysql2 = Split(cek_combobox("2"), "|")(1)
-            ElseIf Split(cek_combobox("2"), "|")(1) <> "" Then
-                where_mysql2 = where_mysql2 & " and " & Split(cek_combobox("2"), "|")(1)
+                where_mysql2 = Split(cek_combobox("2"), vbNullChar)(1)
+            ElseIf Split(cek_combobox("2"), vbNullChar)(1) <> "" Then
+                where_mysql2 = where_mysql2 & " and " & Split(cek_combobox("2"), vbNullChar)(1)
             End If
         End If
         If DateTimePicker1.Checked And DateTimePicker2.Checked = True Then
@@ -566,10 +566,10 @@ Public Class report_deliveryman_assignment
         execute_commandsql(commandsql_umumqount, "navigasi", "")
     End Sub
     ''' <summary>
-    ''' Builds one search condition for search field "1" or "2". The result is "mysql
-    ''' condition|Crystal selection formula". If the box is empty or holds only spaces, it returns
-    ''' "|". The MySQL part is escaped with EscapeString; the Crystal part uses the raw text with *
-    ''' wildcards.
+    ''' Builds one search condition for search field "1" or "2". The result is the mysql condition
+    ''' and the Crystal selection formula, joined by vbNullChar. If the box is empty or holds only
+    ''' spaces, both are empty. The MySQL part is escaped with EscapeString; the Crystal part uses
+    ''' the raw text with * wildcards.
     ''' </summary>
     Function cek_combobox(ByVal no_combo As String) As String
         Dim where_mysql As String = ""
@@ -738,7 +738,7 @@ Public Class report_deliveryman_assignment
 
 
         End Select
-        hasil = where_mysql & "|" & where_mysql2
+        hasil = where_mysql & vbNullChar & where_mysql2
         Return hasil
     End Function
 
