@@ -287,13 +287,13 @@ Public Class report_nomor_bank
         conn.Close()
         limit_awal = 0
         limit_akhir = interval
-        where_condition &= Split(cek_combobox("1"), "|")(0)
+        where_condition &= Split(cek_combobox("1"), vbNullChar)(0)
 
         If where_condition = "" Then
-            where_condition &= Split(cek_combobox("2"), "|")(0)
+            where_condition &= Split(cek_combobox("2"), vbNullChar)(0)
         Else
-            If Not Split(cek_combobox("2"), "|")(0) = "" Then
-                where_condition = where_condition & " and " & Split(cek_combobox("2"), "|")(0)
+            If Not Split(cek_combobox("2"), vbNullChar)(0) = "" Then
+                where_condition = where_condition & " and " & Split(cek_combobox("2"), vbNullChar)(0)
             End If
         End If
 
@@ -397,20 +397,20 @@ Public Class report_nomor_bank
             nama_cabang = Split(Menu_Utama.ToolStripStatusLabel5.Text, " : ")(1) ' bila bukan administrator maka kode cabang berdasarkan cabang petugas masing-masing
         End If
 
-        where_condition &= Split(cek_combobox("1"), "|")(0)
+        where_condition &= Split(cek_combobox("1"), vbNullChar)(0)
         ' where_condition2 is the Crystal Reports selection formula. It is built in step with the
         ' SQL filter, using {table.field} names and * wildcards. Its fields always name
         ' nomor_bank, whichever table the grid reads.
-        where_condition2 &= Split(cek_combobox("1"), "|")(1)
+        where_condition2 &= Split(cek_combobox("1"), vbNullChar)(1)
         If where_condition = "" Then
-            where_condition &= Split(cek_combobox("2"), "|")(0)
-            where_condition2 &= Split(cek_combobox("2"), "|")(1)
+            where_condition &= Split(cek_combobox("2"), vbNullChar)(0)
+            where_condition2 &= Split(cek_combobox("2"), vbNullChar)(1)
         Else
-            If Not Split(cek_combobox("2"), "|")(0) = "" Then
-                where_condition = where_condition & " and " & Split(cek_combobox("2"), "|")(0)
+            If Not Split(cek_combobox("2"), vbNullChar)(0) = "" Then
+                where_condition = where_condition & " and " & Split(cek_combobox("2"), vbNullChar)(0)
                 ' Both filters are extended together so the report selects the same rows as the
                 ' grid.
-                where_condition2 = where_condition2 & " and " & Split(cek_combobox("2"), "|")(1)
+                where_condition2 = where_condition2 & " and " & Split(cek_combobox("2"), vbNullChar)(1)
             End If
 
         End If
@@ -584,9 +584,9 @@ Public Class report_nomor_bank
                 End If
 
         End Select
-        ' Always returns "sql|formula", even when both parts are empty ("|"), so callers can read
+        ' Always returns sql, vbNullChar, formula, even when both parts are empty, so callers can read
         ' index 0 and index 1 of the Split without a bounds check.
-        Return field_cari & "|" & isi_cari
+        Return field_cari & vbNullChar & isi_cari
     End Function
 
     Private Function formula_string(ByVal nilai As String) As String
