@@ -348,16 +348,16 @@ Public Class report_sales_order
         limit_awal = 0
         limit_akhir = interval
 
-        ' cek_combobox returns "sql|formula", and only field 0, the SQL condition, is used for the
-        ' list. When criterion 1 is empty, criterion 2 stands alone.
-        commandsql_cari = commandsql_cari & (Split(cek_combobox("1"), "|")(0))
+        ' cek_combobox returns sql and formula joined by vbNullChar, and only field 0, the SQL
+        ' condition, is used for the list. When criterion 1 is empty, criterion 2 stands alone.
+        commandsql_cari = commandsql_cari & (Split(cek_combobox("1"), vbNullChar)(0))
 
         If commandsql_cari = "" Then
 
-            commandsql_cari = commandsql_cari & (Split(cek_combobox("2"), "|")(0))
+            commandsql_cari = commandsql_cari & (Split(cek_combobox("2"), vbNullChar)(0))
         Else
-            If Split(cek_combobox("2"), "|")(0) <> "" Then
-                commandsql_cari = commandsql_cari & " and " & (Split(cek_combobox("2"), "|")(0))
+            If Split(cek_combobox("2"), vbNullChar)(0) <> "" Then
+                commandsql_cari = commandsql_cari & " and " & (Split(cek_combobox("2"), vbNullChar)(0))
             End If
         End If
 
@@ -480,19 +480,19 @@ Public Class report_sales_order
         Else
             user_branc = Split(Menu_Utama.ToolStripStatusLabel5.Text, " : ")(1)
         End If
-        commandsql_cari = commandsql_cari & (Split(cek_combobox("1"), "|")(0))
+        commandsql_cari = commandsql_cari & (Split(cek_combobox("1"), vbNullChar)(0))
         ' Field 1 of cek_combobox is the formula. It is empty for searches that have no formula
         ' form.
-        commandsql_cari_cetak = commandsql_cari_cetak & (Split(cek_combobox("1"), "|")(1))
+        commandsql_cari_cetak = commandsql_cari_cetak & (Split(cek_combobox("1"), vbNullChar)(1))
 
         If commandsql_cari = "" Then
 
-            commandsql_cari = commandsql_cari & (Split(cek_combobox("2"), "|")(0))
-            commandsql_cari_cetak = commandsql_cari_cetak & (Split(cek_combobox("2"), "|")(1))
+            commandsql_cari = commandsql_cari & (Split(cek_combobox("2"), vbNullChar)(0))
+            commandsql_cari_cetak = commandsql_cari_cetak & (Split(cek_combobox("2"), vbNullChar)(1))
         Else
-            If Split(cek_combobox("2"), "|")(0) <> "" Then
-                commandsql_cari = commandsql_cari & " and " & (Split(cek_combobox("2"), "|")(0))
-                commandsql_cari_cetak = commandsql_cari_cetak & " and " & (Split(cek_combobox("2"), "|")(1))
+            If Split(cek_combobox("2"), vbNullChar)(0) <> "" Then
+                commandsql_cari = commandsql_cari & " and " & (Split(cek_combobox("2"), vbNullChar)(0))
+                commandsql_cari_cetak = commandsql_cari_cetak & " and " & (Split(cek_combobox("2"), vbNullChar)(1))
             End If
         End If
 
@@ -704,9 +704,10 @@ Public Class report_sales_order
     End Function
 
     ''' <summary>
-    ''' This returns "sql condition|report formula" for criterion 1 or 2. Both parts are empty when
-    ''' the text box is blank or holds only spaces. The name and product searches set only the SQL
-    ''' part, because they filter through subqueries on other tables.
+    ''' This returns the sql condition and the report formula for criterion 1 or 2, joined by
+    ''' vbNullChar. Both parts are empty when the text box is blank or holds only spaces. The name
+    ''' and product searches set only the SQL part, because they filter through subqueries on other
+    ''' tables.
     ''' </summary>
     Public Function cek_combobox(ByVal no_combo As String) As String
         Dim custom_where_cari, custom_where_cetak, cari_combobox_here As String
@@ -897,7 +898,7 @@ Public Class report_sales_order
                 End If
         End Select
 
-        Return custom_where_cari & "|" & custom_where_cetak
+        Return custom_where_cari & vbNullChar & custom_where_cetak
     End Function
 
     ''' <summary>
