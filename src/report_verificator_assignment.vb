@@ -318,13 +318,13 @@ Public Class report_verificator_assignment
 
         ' Field 0 of cek_combobox is the SQL condition. The second row is joined with "and" only
         ' when both rows have a condition.
-        filter_data = filter_data & Split(cek_combobox("1"), "|")(0)
+        filter_data = filter_data & Split(cek_combobox("1"), vbNullChar)(0)
 
         If filter_data = "" Then
-            filter_data = filter_data & Split(cek_combobox("2"), "|")(0)
+            filter_data = filter_data & Split(cek_combobox("2"), vbNullChar)(0)
         Else
-            If Split(cek_combobox("2"), "|")(0) <> "" Then
-                filter_data = filter_data & " and " & Split(cek_combobox("2"), "|")(0)
+            If Split(cek_combobox("2"), vbNullChar)(0) <> "" Then
+                filter_data = filter_data & " and " & Split(cek_combobox("2"), vbNullChar)(0)
             End If
         End If
        
@@ -433,16 +433,16 @@ Public Class report_verificator_assignment
             peserta_ = Split(Menu_Utama.ToolStripStatusLabel5.Text, " : ")(1)
 
         End If
-        filter_data = filter_data & Split(cek_combobox("1"), "|")(0)
-        filter_mc = filter_mc & Split(cek_combobox("1"), "|")(1)
+        filter_data = filter_data & Split(cek_combobox("1"), vbNullChar)(0)
+        filter_mc = filter_mc & Split(cek_combobox("1"), vbNullChar)(1)
 
         If filter_data = "" Then
-            filter_data = filter_data & Split(cek_combobox("2"), "|")(0)
-            filter_mc = filter_mc & Split(cek_combobox("2"), "|")(0)
+            filter_data = filter_data & Split(cek_combobox("2"), vbNullChar)(0)
+            filter_mc = filter_mc & Split(cek_combobox("2"), vbNullChar)(0)
         Else
-            If Split(cek_combobox("2"), "|")(0) <> "" Then
-                filter_data = filter_data & " and " & Split(cek_combobox("2"), "|")(0)
-                filter_mc = filter_mc & " and " & Split(cek_combobox("2"), "|")(0)
+            If Split(cek_combobox("2"), vbNullChar)(0) <> "" Then
+                filter_data = filter_data & " and " & Split(cek_combobox("2"), vbNullChar)(0)
+                filter_mc = filter_mc & " and " & Split(cek_combobox("2"), vbNullChar)(0)
             End If
         End If
 
@@ -618,9 +618,9 @@ Public Class report_verificator_assignment
     End Function
     ''' <summary>
     ''' Builds one search condition for search row "1" (ComboBox1 and TextBox1) or row "2"
-    ''' (ComboBox2 and TextBox2). Returns "sql|crystal", and callers split on "|", so a "|" typed
-    ''' into the search text would cut the SQL part short. Either part is empty when the text box is
-    ''' blank. The name searches have no Crystal part, because they match through a subquery.
+    ''' (ComboBox2 and TextBox2). Returns sql and crystal joined by vbNullChar, which callers split
+    ''' on. Either part is empty when the text box is blank. The name searches have no Crystal part,
+    ''' because they match through a subquery.
     ''' </summary>
     Public Function cek_combobox(ByVal no_combo As String) As String
         Dim result As String = ""
@@ -794,7 +794,7 @@ Public Class report_verificator_assignment
 
         End Select
 
-        Return result & "|" & result2
+        Return result & vbNullChar & result2
 
     End Function
     ''' <summary>
