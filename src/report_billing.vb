@@ -468,7 +468,7 @@ Public Class report_billing
         Else
             If Split(cek_combobox("2"), vbNullChar)(0) <> "" Then
                 syarat = syarat + " and " + Split(cek_combobox("2"), vbNullChar)(0)
-                syarat_crystal = syarat_crystal + " and " + Split(cek_combobox("2"), vbNullChar)(1)
+                syarat_crystal = syarat_crystal & If(syarat_crystal = "" Or Split(cek_combobox("2"), vbNullChar)(1) = "", "", " and ") & Split(cek_combobox("2"), vbNullChar)(1)
             End If
         End If
 
@@ -489,7 +489,7 @@ Public Class report_billing
                 syarat_crystal = syarat_crystal & " {billing.deli_date} >= CDate('" & toSQLDate(DateTimePicker1.Value.Date) & "') and {billing.deli_date} <= CDate('" & toSQLDate(DateTimePicker2.Value.Date) & "')"
             Else
                 syarat = syarat & " and deli_date >= '" & toSQLDate(DateTimePicker1.Value.Date) & "' and deli_date <= '" & toSQLDate(DateTimePicker2.Value.Date) & "'"
-                syarat_crystal = syarat_crystal & " and {billing.deli_date} >= CDate('" & toSQLDate(DateTimePicker1.Value.Date) & "') and {billing.deli_date} <= CDate('" & toSQLDate(DateTimePicker2.Value.Date) & "')"
+                syarat_crystal = syarat_crystal & If(syarat_crystal = "", " ", " and ") & "{billing.deli_date} >= CDate('" & toSQLDate(DateTimePicker1.Value.Date) & "') and {billing.deli_date} <= CDate('" & toSQLDate(DateTimePicker2.Value.Date) & "')"
             End If
         End If
 
@@ -499,7 +499,7 @@ Public Class report_billing
                 syarat_crystal = syarat_crystal & " {billing.status_billing} = '" & ToolStripComboBox1.Tag & "'"
             Else
                 syarat = syarat & " and status_billing = '" & ToolStripComboBox1.Tag & "'"
-                syarat_crystal = syarat_crystal & " and {billing.status_billing} = '" & ToolStripComboBox1.Tag & "'"
+                syarat_crystal = syarat_crystal & If(syarat_crystal = "", " ", " and ") & "{billing.status_billing} = '" & ToolStripComboBox1.Tag & "'"
             End If
         End If
 
@@ -509,7 +509,7 @@ Public Class report_billing
                 syarat_crystal = syarat_crystal & " {billing.nomor_sales_order} like '" & kode_branc & "-*'"
             Else
                 syarat = syarat & " and nomor_sales_order like '" & MySqlHelper.EscapeString(kode_branc) & "-%'"
-                syarat_crystal = syarat_crystal & " and {billing.nomor_sales_order} like '" & kode_branc & "-*'"
+                syarat_crystal = syarat_crystal & If(syarat_crystal = "", " ", " and ") & "{billing.nomor_sales_order} like '" & kode_branc & "-*'"
             End If
         End If
 
