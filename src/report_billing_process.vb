@@ -464,7 +464,7 @@ Public Class report_billing_process
         Else
             If Not Split(cek_combobox("2"), "|")(0) = "" Then
                 pencarian &= " and " & Split(cek_combobox("2"), "|")(0)
-                pencarian_cr &= " and " & Split(cek_combobox("2"), "|")(1)
+                pencarian_cr &= If(pencarian_cr = "" Or Split(cek_combobox("2"), "|")(1) = "", "", " and ") & Split(cek_combobox("2"), "|")(1)
             End If
         End If
 
@@ -492,7 +492,7 @@ Public Class report_billing_process
 
             Else
                 pencarian &= " and deli_date >= '" & toSQLDate(DateTimePicker1.Value.Date) & "' and deli_date <= '" & toSQLDate(DateTimePicker2.Value.Date) & "'"
-                pencarian_cr &= " and {billing_pra.deli_date} >= CDate('" & toSQLDate(DateTimePicker1.Value.Date) & "') and {billing_pra.deli_date} <= CDate('" & toSQLDate(DateTimePicker2.Value.Date) & "')"
+                pencarian_cr &= If(pencarian_cr = "", " ", " and ") & "{billing_pra.deli_date} >= CDate('" & toSQLDate(DateTimePicker1.Value.Date) & "') and {billing_pra.deli_date} <= CDate('" & toSQLDate(DateTimePicker2.Value.Date) & "')"
 
             End If
 
@@ -504,7 +504,7 @@ Public Class report_billing_process
                 pencarian_cr &= " {billing_pra.status_billing} = '" & ToolStripComboBox1.Tag & "'"
             Else
                 pencarian &= " and status_billing = '" & ToolStripComboBox1.Tag & "'"
-                pencarian_cr &= " and {billing_pra.status_billing} = '" & ToolStripComboBox1.Tag & "'"
+                pencarian_cr &= If(pencarian_cr = "", " ", " and ") & "{billing_pra.status_billing} = '" & ToolStripComboBox1.Tag & "'"
             End If
         End If
 
@@ -515,7 +515,7 @@ Public Class report_billing_process
                 pencarian_cr &= " {billing_pra.nomor_sales_order} like '" & kode_branc & "-*'"
             Else
                 pencarian &= " and nomor_sales_order like '" & kode_branc & "-%'"
-                pencarian_cr &= " and {billing_pra.nomor_sales_order} like '" & kode_branc & "-*'"
+                pencarian_cr &= If(pencarian_cr = "", " ", " and ") & "{billing_pra.nomor_sales_order} like '" & kode_branc & "-*'"
             End If
         End If
 
