@@ -458,7 +458,7 @@ Public Class report_credit_notes
         Else
             If Split(cek_combobox("2"), vbNullChar)(0) <> "" Then
                 syntax_where = syntax_where & " and " & Split(cek_combobox("2"), vbNullChar)(0)
-                syntax_where_crystal = syntax_where_crystal & " and " & Split(cek_combobox("2"), vbNullChar)(1)
+                syntax_where_crystal = syntax_where_crystal & If(syntax_where_crystal = "" Or Split(cek_combobox("2"), vbNullChar)(1) = "", "", " and ") & Split(cek_combobox("2"), vbNullChar)(1)
             End If
         End If
 
@@ -481,7 +481,7 @@ Public Class report_credit_notes
                 syntax_where_crystal = syntax_where_crystal & " {entry_credit_notes.credit_note_date} >= CDate('" & toSQLDate(DateTimePicker1.Value.Date) & "') and {entry_credit_notes.credit_note_date} <= CDate('" & toSQLDate(DateTimePicker2.Value.Date) & "')"
             Else
                 syntax_where = syntax_where & " and credit_note_date >= '" & toSQLDate(DateTimePicker1.Value.Date) & "' and credit_note_date <= '" & toSQLDate(DateTimePicker2.Value.Date) & "'"
-                syntax_where_crystal = syntax_where_crystal & " and {entry_credit_notes.credit_note_date} >= CDate('" & toSQLDate(DateTimePicker1.Value.Date) & "') and {entry_credit_notes.credit_note_date} <= CDate('" & toSQLDate(DateTimePicker2.Value.Date) & "')"
+                syntax_where_crystal = syntax_where_crystal & If(syntax_where_crystal = "", " ", " and ") & "{entry_credit_notes.credit_note_date} >= CDate('" & toSQLDate(DateTimePicker1.Value.Date) & "') and {entry_credit_notes.credit_note_date} <= CDate('" & toSQLDate(DateTimePicker2.Value.Date) & "')"
 
             End If
         End If
@@ -491,7 +491,7 @@ Public Class report_credit_notes
                 syntax_where_crystal = syntax_where_crystal & " {entry_credit_notes.status} = '" & ToolStripComboBox1.Tag & "'"
             Else
                 syntax_where = syntax_where & " and status = '" & ToolStripComboBox1.Tag & "'"
-                syntax_where_crystal = syntax_where_crystal & " and {entry_credit_notes.status} = '" & ToolStripComboBox1.Tag & "'"
+                syntax_where_crystal = syntax_where_crystal & If(syntax_where_crystal = "", " ", " and ") & "{entry_credit_notes.status} = '" & ToolStripComboBox1.Tag & "'"
 
             End If
         End If
@@ -502,7 +502,7 @@ Public Class report_credit_notes
                 syntax_where_crystal = syntax_where_crystal & " {entry_credit_notes.nomor} like '" & kode_branc & "-*'"
             Else
                 syntax_where = syntax_where & " and nomor like '" & kode_branc & "-%'"
-                syntax_where_crystal = syntax_where_crystal & " and {entry_credit_notes.nomor} like '" & kode_branc & "-*'"
+                syntax_where_crystal = syntax_where_crystal & If(syntax_where_crystal = "", " ", " and ") & "{entry_credit_notes.nomor} like '" & kode_branc & "-*'"
             End If
         End If
         DataGrid_datafield()
