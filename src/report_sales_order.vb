@@ -492,7 +492,7 @@ Public Class report_sales_order
         Else
             If Split(cek_combobox("2"), vbNullChar)(0) <> "" Then
                 commandsql_cari = commandsql_cari & " and " & (Split(cek_combobox("2"), vbNullChar)(0))
-                commandsql_cari_cetak = commandsql_cari_cetak & " and " & (Split(cek_combobox("2"), vbNullChar)(1))
+                commandsql_cari_cetak = commandsql_cari_cetak & If(commandsql_cari_cetak = "" Or (Split(cek_combobox("2"), vbNullChar)(1)) = "", "", " and ") & (Split(cek_combobox("2"), vbNullChar)(1))
             End If
         End If
 
@@ -515,7 +515,7 @@ Public Class report_sales_order
                 commandsql_cari_cetak = commandsql_cari_cetak & " {entry_sales_order.order_date} >= CDate('" & toSQLDate(DateTimePicker1.Value.Date) & "') and {entry_sales_order.order_date} <= CDate('" & toSQLDate(DateTimePicker2.Value.Date) & "')"
             Else
                 commandsql_cari = commandsql_cari & " and order_date >= '" & toSQLDate(DateTimePicker1.Value.Date) & "' and order_date <= '" & toSQLDate(DateTimePicker2.Value.Date) & "'"
-                commandsql_cari_cetak = commandsql_cari_cetak & " and {entry_sales_order.order_date} >= CDate('" & toSQLDate(DateTimePicker1.Value.Date) & "') and {entry_sales_order.order_date} <= CDate('" & toSQLDate(DateTimePicker2.Value.Date) & "')"
+                commandsql_cari_cetak = commandsql_cari_cetak & If(commandsql_cari_cetak = "", " ", " and ") & "{entry_sales_order.order_date} >= CDate('" & toSQLDate(DateTimePicker1.Value.Date) & "') and {entry_sales_order.order_date} <= CDate('" & toSQLDate(DateTimePicker2.Value.Date) & "')"
             End If
         End If
 
@@ -525,7 +525,7 @@ Public Class report_sales_order
                 commandsql_cari_cetak = commandsql_cari_cetak & " {entry_sales_order.status_sales_order} = '" & ToolStripComboBox1.Tag & "'"
             Else
                 commandsql_cari = commandsql_cari & " and status_sales_order = '" & ToolStripComboBox1.Tag & "'"
-                commandsql_cari_cetak = commandsql_cari_cetak & " and {entry_sales_order.status_sales_order} = '" & ToolStripComboBox1.Tag & "'"
+                commandsql_cari_cetak = commandsql_cari_cetak & If(commandsql_cari_cetak = "", " ", " and ") & "{entry_sales_order.status_sales_order} = '" & ToolStripComboBox1.Tag & "'"
             End If
         End If
 
@@ -538,7 +538,7 @@ Public Class report_sales_order
                 commandsql_cari_cetak = commandsql_cari_cetak & " {entry_sales_order.nomor} like '" & kode_branc & "-*'"
             Else
                 commandsql_cari = commandsql_cari & " and nomor like '" & kode_branc & "-%'"
-                commandsql_cari_cetak = commandsql_cari_cetak & " and {entry_sales_order.nomor} like '" & kode_branc & "-*'"
+                commandsql_cari_cetak = commandsql_cari_cetak & If(commandsql_cari_cetak = "", " ", " and ") & "{entry_sales_order.nomor} like '" & kode_branc & "-*'"
             End If
         End If
         DataGrid_datafield()
