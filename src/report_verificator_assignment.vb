@@ -438,11 +438,11 @@ Public Class report_verificator_assignment
 
         If filter_data = "" Then
             filter_data = filter_data & Split(cek_combobox("2"), vbNullChar)(0)
-            filter_mc = filter_mc & Split(cek_combobox("2"), vbNullChar)(0)
+            filter_mc = filter_mc & Split(cek_combobox("2"), vbNullChar)(1)
         Else
             If Split(cek_combobox("2"), vbNullChar)(0) <> "" Then
                 filter_data = filter_data & " and " & Split(cek_combobox("2"), vbNullChar)(0)
-                filter_mc = filter_mc & " and " & Split(cek_combobox("2"), vbNullChar)(0)
+                filter_mc = filter_mc & " and " & Split(cek_combobox("2"), vbNullChar)(1)
             End If
         End If
 
