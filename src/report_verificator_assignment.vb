@@ -442,7 +442,7 @@ Public Class report_verificator_assignment
         Else
             If Split(cek_combobox("2"), vbNullChar)(0) <> "" Then
                 filter_data = filter_data & " and " & Split(cek_combobox("2"), vbNullChar)(0)
-                filter_mc = filter_mc & " and " & Split(cek_combobox("2"), vbNullChar)(1)
+                filter_mc = filter_mc & If(filter_mc = "" Or Split(cek_combobox("2"), vbNullChar)(1) = "", "", " and ") & Split(cek_combobox("2"), vbNullChar)(1)
             End If
         End If
 
@@ -464,7 +464,7 @@ Public Class report_verificator_assignment
 
             Else
                 filter_data = filter_data + " and veri_date >= '" & toSQLDate(DateTimePicker1.Value.Date) & "' and veri_date <= '" & toSQLDate(DateTimePicker2.Value.Date) & "'"
-                filter_mc = filter_mc + " and {entry_verificator_assignment.veri_date} >= CDate('" & toSQLDate(DateTimePicker1.Value.Date) & "') and {entry_verificator_assignment.veri_date} <= CDate('" & toSQLDate(DateTimePicker2.Value.Date) & "')"
+                filter_mc = filter_mc & If(filter_mc = "", " ", " and ") & "{entry_verificator_assignment.veri_date} >= CDate('" & toSQLDate(DateTimePicker1.Value.Date) & "') and {entry_verificator_assignment.veri_date} <= CDate('" & toSQLDate(DateTimePicker2.Value.Date) & "')"
 
 
 
@@ -476,7 +476,7 @@ Public Class report_verificator_assignment
                 filter_mc = filter_mc + " {entry_verificator_assignment.status_verificator} = '" & ToolStripComboBox1.Tag & "'"
             Else
                 filter_data = filter_data + " and status_verificator = '" & ToolStripComboBox1.Tag & "'"
-                filter_mc = filter_mc + " and {entry_verificator_assignment.status_verificator} = '" & ToolStripComboBox1.Tag & "'"
+                filter_mc = filter_mc & If(filter_mc = "", " ", " and ") & "{entry_verificator_assignment.status_verificator} = '" & ToolStripComboBox1.Tag & "'"
             End If
         End If
         If kode_branc <> "" Then
@@ -486,7 +486,7 @@ Public Class report_verificator_assignment
                 filter_mc = filter_mc + " {entry_verificator_assignment.nomor_sales_order} like '" & kode_branc & "-*'"
             Else
                 filter_data = filter_data + " and nomor_sales_order like '" & kode_branc & "-%'"
-                filter_mc = filter_mc + " and {entry_verificator_assignment.nomor_sales_order} like '" & kode_branc & "-*'"
+                filter_mc = filter_mc & If(filter_mc = "", " ", " and ") & "{entry_verificator_assignment.nomor_sales_order} like '" & kode_branc & "-*'"
             End If
         End If
 
