@@ -222,6 +222,13 @@ Public Class OfficeTests
         page.Button2.PerformClick()
         Assert.Contains("log_cetak.rpt", printed)
         Assert.DoesNotContain("{log_admin", printed)
+        ' a search text holding "|" or a quote, listed and printed whole
+        Exec("insert into log_admin (tanggal, admin_id, action) values (now(), 'admin', 'T10|it''s')")
+        page.TextBox1.Text = "T10|it's"
+        WhenShown(Function(f) TypeOf f Is ZalneLia.form_cetak, viewer)
+        page.Button2.PerformClick()
+        Assert.Equal("T10|it's", page.ListView1.Items(0).SubItems(2).Text)
+        Assert.Contains("{log_admin.action} like '*T10?it''s*'", printed)
         Using mb As New MsgBoxCatcher()
             page.ToolStripButton1.PerformClick()
             Assert.Equal({"Are you sure ?", "Done"}, mb.Seen.ToArray())
