@@ -358,7 +358,7 @@ Public Class CollectionTests : Implements IDisposable
         Collection("T14J", "T14-COL", 200000)
         Post("T14J-LHI")
         Exec("delete from setoran_bank_checking where nomor = 'JKT-T14J'")
-        Exec("insert into setoran_bank_checking (nomor, nomor_urut_setoran, tanggal_bank, jumlah_setoran_bank, kode_bank, nomor_rekening, cabang, status) values ('JKT-T14J', 'JKT - T14J', curdate(), 250000, 'T14B', '123-T14J', 'JKT', '0')")
+        Exec("insert into setoran_bank_checking (nomor, nomor_urut_setoran, tanggal_bank, jumlah_setoran_bank, kode_bank, nomor_rekening, cabang, status) values ('JKT-T14J', 'JKT - T14J', curdate(), 250000, 'T14B', '123-T14J', 'JKT', '0'), ('JKT-T14J', 'JKT - T14J2', curdate(), 5000, 'T14B', '123-T14J', 'JKT', '2')")
         Using mb As New MsgBoxCatcher()
             Dim lhi = OpenFromMenu(Of report_lhi)(AdminMenu().ButtonItem76)
             lhi.ToolStripComboBox1.Text = "Done" : lhi.Button1.PerformClick()
@@ -372,6 +372,7 @@ Public Class CollectionTests : Implements IDisposable
             Dim sb = OpenFromMenu(Of report_setoran_bank_checking)(AdminMenu().ButtonItem252)
             sb.ToolStripComboBox1.Text = "All" : sb.Button1.PerformClick()
             Assert.Contains(Rows(sb.ListView1), Function(x) x.StartsWith("JKT - T14J|") AndAlso x.Contains("|250.000|"))
+            Assert.Contains(Rows(sb.ListView1), Function(x) x.StartsWith("JKT - T14J2|") AndAlso x.EndsWith("|Cancel|JKT"))
         End Using
     End Sub
 End Class
