@@ -246,6 +246,19 @@ Public Class ReportTests
         End Using
     End Sub
 
+    ' Report > Post Veri. Order, printed after a search by name (no formula of its own) with the default status.
+    <Fact> Public Sub PostVerificationOrder_PrintAfterANameSearch()
+        ReportData.SalesFlow()
+        Using mb As New MsgBoxCatcher(), dl As New ReportDialogs()
+            Dim f = CType(Open(AdminMenu().ButtonItem71), ZalneLia.report_post_verification_order)
+            f.ComboBox1.Text = "SPV Name" : f.TextBox1.Text = "Sapto"
+            f.DateTimePicker1.Checked = False : f.DateTimePicker2.Checked = False
+            f.Button2.PerformClick()
+            Assert.Contains("T15-SO1", Rows(f.ListView1).Select(Function(r) Split(r, "|")(0)))
+            Assert.Contains("Selection formula:  {entry_post_verification_order.status_post_verificator} = '0'", dl.Printed)
+        End Using
+    End Sub
+
     ' A branch user (cabang, branch JKT) sees the rows of his branch only, and his prints are limited to it.
     <Fact> Public Sub BranchUser_SeesAndPrintsHisBranchOnly()
         ReportData.SalesFlow()
@@ -322,6 +335,9 @@ Public Class ReportTests
             f.Button1.PerformClick()
             Assert.Empty(mine())
             f.ListView2.Items(0).Checked = True
+            f.Button1.PerformClick()
+            Assert.Equal({"T15-SO1", "T15-SO2"}, mine())
+            f.ComboBox1.Text = "Province Code" : f.TextBox1.Text = "T15P"
             f.Button1.PerformClick()
             Assert.Equal({"T15-SO1", "T15-SO2"}, mine())
         End Using
