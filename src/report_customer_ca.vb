@@ -1002,18 +1002,7 @@ Public Class report_customer_ca
         Dim reader As MySqlDataReader
         Dim sql_jml As String
 
-        conn.Open()
-        data_baca = "select *from master_provinsi where nama_provinsi = @nama_provinsi limit 1"
-        command1 = New MySqlCommand(data_baca, conn)
-        command1.Parameters.AddWithValue("@nama_provinsi", ComboBox8.Text)
-        reader = command1.ExecuteReader
-        ComboBox8.Tag = "0"
-        Do While reader.Read
-            ComboBox8.Tag = reader.GetString("kode_provinsi")
-        Loop
-        reader.Close()
-        command1.Dispose()
-        conn.Close()
+        ComboBox8_LostFocus(Nothing, Nothing)
 
         ComboBox7.Text = ""
         ComboBox7.Items.Clear()
@@ -1213,19 +1202,7 @@ Public Class report_customer_ca
         Dim command1 As MySqlCommand
         Dim reader As MySqlDataReader
 
-        conn.Open()
-        data_baca = "select *from master_kabupaten where nama_kabupaten = @nama_kabupaten and kode_provinsi = @kode_provinsi limit 1"
-        command1 = New MySqlCommand(data_baca, conn)
-        command1.Parameters.AddWithValue("@nama_kabupaten", ComboBox7.Text)
-        command1.Parameters.AddWithValue("@kode_provinsi", Convert.ToString(ComboBox8.Tag))
-        reader = command1.ExecuteReader
-        ComboBox7.Tag = "0"
-        Do While reader.Read
-            ComboBox7.Tag = reader.GetString("kode_kabupaten")
-        Loop
-        reader.Close()
-        command1.Dispose()
-        conn.Close()
+        ComboBox7_LostFocus(Nothing, Nothing)
 
         ComboBox6.Items.Clear()
         ComboBox6.Text = ""
@@ -1399,20 +1376,7 @@ Public Class report_customer_ca
         Dim command1 As MySqlCommand
         Dim reader As MySqlDataReader
 
-        conn.Open()
-        data_baca = "select *from master_kecamatan where kode_kabupaten = @kode_kabupaten and kode_provinsi = @kode_provinsi and nama_kecamatan = @nama_kecamatan limit 1"
-        command1 = New MySqlCommand(data_baca, conn)
-        command1.Parameters.AddWithValue("@kode_kabupaten", Convert.ToString(ComboBox7.Tag))
-        command1.Parameters.AddWithValue("@kode_provinsi", Convert.ToString(ComboBox8.Tag))
-        command1.Parameters.AddWithValue("@nama_kecamatan", ComboBox6.Text)
-        reader = command1.ExecuteReader
-        ComboBox6.Tag = "0"
-        Do While reader.Read
-            ComboBox6.Tag = reader.GetString("kode_kecamatan")
-        Loop
-        reader.Close()
-        command1.Dispose()
-        conn.Close()
+        ComboBox6_LostFocus(Nothing, Nothing)
 
         ComboBox4.Items.Clear()
         ComboBox4.Text = ""

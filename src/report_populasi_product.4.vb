@@ -434,25 +434,15 @@ Partial Public Class report_populasi_product
     End Sub
 
     ''' <summary>
-    ''' This handler looks up ComboBox8.Tag from the selected province name before filtering, in the
-    ''' same way as ComboBox8_LostFocus.
+    ''' This handler first runs ComboBox8_LostFocus, so ComboBox8.Tag holds the code of the selected
+    ''' province before filtering.
     ''' </summary>
     Private Sub ComboBox8_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox8.SelectedIndexChanged
+        ComboBox8_LostFocus(Nothing, Nothing)
         Dim SQL_pro As String
         Dim Commandsql As String
         Dim DR_pro As MySql.Data.MySqlClient.MySqlDataReader
         Dim DA_pro As MySql.Data.MySqlClient.MySqlCommand
-        conn.Open()
-        SQL_pro = "select *from master_provinsi where nama_provinsi = @nama_provinsi limit 1"
-        DA_pro = New MySql.Data.MySqlClient.MySqlCommand(SQL_pro, conn)
-        DA_pro.Parameters.AddWithValue("@nama_provinsi", ComboBox8.Text)
-        DR_pro = DA_pro.ExecuteReader : ComboBox8.Tag = "0"
-        While DR_pro.Read = True
-            ComboBox8.Tag = DR_pro.GetString("kode_provinsi")
-        End While
-        DR_pro.Close()
-        DA_pro.Dispose()
-        conn.Close()
         ' Each lower level is cleared before it is refilled. A count of zero then leaves it empty
         ' instead of showing stale names.
         ComboBox7.Text = "" : ComboBox7.Items.Clear()

@@ -159,8 +159,9 @@ Partial Public Class report_populasi_product
     End Sub
 
     Private Sub ComboBox7_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox7.SelectedIndexChanged
+        ComboBox7_LostFocus(Nothing, Nothing)
         ' Picking from the dropdown clears the kecamatan field and rebuilds its list from the code
-        ' of the picked kabupaten, looked up as in ComboBox7_LostFocus.
+        ' of the picked kabupaten, looked up first by ComboBox7_LostFocus.
         ComboBox6.Items.Clear()
         ComboBox6.Text = ""
         ComboBox6.Tag = "0"
@@ -169,18 +170,6 @@ Partial Public Class report_populasi_product
         Dim sql As String
         Dim cmd As MySqlCommand
         Dim reader As MySqlDataReader
-        conn.Open()
-        sql = "select *from master_kabupaten where nama_kabupaten = @nama_kabupaten and kode_provinsi = @kode_provinsi limit 1"
-        cmd = New MySqlCommand(sql, conn)
-        cmd.Parameters.AddWithValue("@nama_kabupaten", ComboBox7.Text)
-        cmd.Parameters.AddWithValue("@kode_provinsi", Convert.ToString(ComboBox8.Tag))
-        reader = cmd.ExecuteReader : ComboBox7.Tag = "0"
-        Do While reader.Read
-            ComboBox7.Tag = reader.GetString("kode_kabupaten")
-        Loop
-        reader.Close()
-        cmd.Dispose()
-        conn.Close()
         sqlcount = "select count(*) from master_kecamatan where kode_provinsi = '" & sql_text(ComboBox8.Tag) & "' and kode_kabupaten = '" & sql_text(ComboBox7.Tag) & "'"
 
         If Val(execute_commandsql(sqlcount, "count", "")) = 0 Then
@@ -346,10 +335,11 @@ Partial Public Class report_populasi_product
     End Sub
 
     ''' <summary>
-    ''' The village list is rebuilt from the code of the picked kecamatan, looked up as in
+    ''' The village list is rebuilt from the code of the picked kecamatan, looked up first by
     ''' ComboBox6_LostFocus, under the province and kabupaten Tags.
     ''' </summary>
     Private Sub ComboBox6_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox6.SelectedIndexChanged
+        ComboBox6_LostFocus(Nothing, Nothing)
         ComboBox4.Items.Clear()
         ComboBox4.Text = ""
 
@@ -357,19 +347,6 @@ Partial Public Class report_populasi_product
         Dim sql As String
         Dim cmd As MySqlCommand
         Dim reader As MySqlDataReader
-        conn.Open()
-        sql = "select *from master_kecamatan where kode_kabupaten = @kode_kabupaten and kode_provinsi = @kode_provinsi and nama_kecamatan = @nama_kecamatan limit 1"
-        cmd = New MySqlCommand(sql, conn)
-        cmd.Parameters.AddWithValue("@kode_kabupaten", Convert.ToString(ComboBox7.Tag))
-        cmd.Parameters.AddWithValue("@kode_provinsi", Convert.ToString(ComboBox8.Tag))
-        cmd.Parameters.AddWithValue("@nama_kecamatan", ComboBox6.Text)
-        reader = cmd.ExecuteReader : ComboBox6.Tag = "0"
-        Do While reader.Read
-            ComboBox6.Tag = reader.GetString("kode_kecamatan")
-        Loop
-        reader.Close()
-        cmd.Dispose()
-        conn.Close()
         sqlcount = "select count(*) from master_desa where kode_provinsi = '" & sql_text(ComboBox8.Tag) & "' and kode_kabupaten = '" & sql_text(ComboBox7.Tag) & "' and kode_kecamatan = '" & sql_text(ComboBox6.Tag) & "'"
 
         If Val(execute_commandsql(sqlcount, "count", "")) = 0 Then
