@@ -4,7 +4,7 @@ Imports CrystalDecisions.CrystalReports.Engine
 ' (table ListViewData). Written like incentive_bonus_demo_booker_cetak in Form1.vb.
 
 ''' <summary>
-''' Used by incentive_bonus_demo.3, _demo_back.3, _asm.4 and Form1 (summary).
+''' Used by incentive_bonus_demo, _demo_back and _asm (PrintAndNavigation) and Form1 (summary).
 ''' </summary>
 Public Class incentive_bonus_demo_cetak
     Inherits ReportClass
@@ -66,7 +66,7 @@ Public Class incentive_bonus_demo_detail_cetak
 End Class
 
 ''' <summary>
-''' Used by incentive_bonus_2in1.4 (summary).
+''' Used by incentive_bonus_2in1.PrintAndNavigation (summary).
 ''' </summary>
 Public Class incentive_bonus_2in1_cetak
     Inherits ReportClass
@@ -97,7 +97,7 @@ Public Class incentive_bonus_2in1_cetak
 End Class
 
 ''' <summary>
-''' Used by incentive_bonus_2in1.4 (detail).
+''' Used by incentive_bonus_2in1.PrintAndNavigation (detail).
 ''' </summary>
 Public Class incentive_bonus_2in1_detail_cetak
     Inherits ReportClass
@@ -128,7 +128,7 @@ Public Class incentive_bonus_2in1_detail_cetak
 End Class
 
 ''' <summary>
-''' Used by incentive_bonus_collector(.4, _back.4), _coordinator, _delivery, _verifikator (summary).
+''' Used by incentive_bonus_collector(_back).PrintAndNavigation, _coordinator, _delivery, _verifikator (summary).
 ''' </summary>
 Public Class incentive_bonus_colection_cetak
     Inherits ReportClass
@@ -190,7 +190,7 @@ Public Class incentive_bonus_collection_detail_cetak
 End Class
 
 ''' <summary>
-''' Used by incentive_bonus_tm.4 (summary).
+''' Used by incentive_bonus_tm.PrintAndNavigation (summary).
 ''' </summary>
 Public Class incentive_bonus_tm_cetak
     Inherits ReportClass
@@ -221,7 +221,7 @@ Public Class incentive_bonus_tm_cetak
 End Class
 
 ''' <summary>
-''' Used by incentive_bonus_tm.4 (detail).
+''' Used by incentive_bonus_tm.PrintAndNavigation (detail).
 ''' </summary>
 Public Class incentive_bonus_tm_detail_cetak
     Inherits ReportClass

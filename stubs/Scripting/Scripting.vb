@@ -16,7 +16,7 @@ Namespace Scripting
 
 End Namespace
 
-' scheme_bonus_year_tm.2.vb has "Imports Interop.Scripting" and uses nothing from it. Without this
+' scheme_bonus_year_tm.SaveNavigationSearchAndPrint.vb has "Imports Interop.Scripting" and uses nothing from it. Without this
 ' namespace that line is error BC30389 (System.dll has a Friend type Interop), and a namespace only
 ' exists in a DLL when a public type sits in it: this empty marker class is that type, nothing more.
 Namespace Interop.Scripting
