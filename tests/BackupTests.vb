@@ -1,4 +1,4 @@
-' Backup and restore of the database, transfer of old data, export and import between branch and office (issue 17).
+' Backup and restore of the database, transfer of old data, export and import between branch and office.
 ' The MySQL tools come from .ci/mysql-tools.sh (copies in the test bin folder and on PATH).
 Public Class BackupTests
 

@@ -1,4 +1,4 @@
-' Billing, kwitansi (receipts), credit notes and statements (issue 13). Sales of branch JKT, numbered JKT-T13-*.
+' Billing, kwitansi (receipts), credit notes and statements. Sales of branch JKT, numbered JKT-T13-*.
 Public Class BillingTests
 
     ' A delivered sale as process_actual_of_sales_posting (its .3.vb) leaves it for billing: the sales order,

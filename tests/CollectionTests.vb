@@ -1,4 +1,4 @@
-' Collection (issue 14): the LHI and its collection for printed kwitansi, their posting onto the
+' Collection: the LHI and its collection for printed kwitansi, their posting onto the
 ' instalments, the bank deposit, the collector assignment and the collection reports.
 Public Class CollectionTests : Implements IDisposable
 

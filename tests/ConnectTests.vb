@@ -1,4 +1,4 @@
-' Module connect, the connection dialog and the shared helpers (issue 5).
+' Module connect, the connection dialog and the shared helpers.
 Public Class ConnectTests
 
     <Fact>

@@ -227,7 +227,7 @@ Public Class IncentiveTests
         Assert.Equal("Incentive [ 01/01/2025 - 31/03/2025 ] :", f.ListView1.Items(0).Text)
     End Sub
 
-    ' Issue 21: rows of March 2024 (branch JKT, codes T21-), the lock row the incentive sections ask
+    ' Rows of March 2024 (branch JKT, codes T21-), the lock row the incentive sections ask
     ' for, and paid receipts "kolom|code|no|installment|kredit|pay" (billing_detail, posted to an LHI).
     Private Shared Sub Data21(ParamArray kw() As String)
         For Each t In {"billing where nomor_sales_order", "billing_detail where nomor_sales_order", "entry_post_verification_order where nomor_sales_order",

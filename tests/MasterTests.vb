@@ -1,4 +1,4 @@
-' Master data screens opened from the admin's menu (issue 11): area, customer, province, prospect, 2 / 1.
+' Master data screens opened from the admin's menu: area, customer, province, prospect, 2 / 1.
 ' Test rows: province T11 (and T1E) with one regency, district and two villages, price list 911.
 Public Class MasterTests
     Const AREA As String = "T1101001001"

@@ -1,4 +1,4 @@
-' Sign-in, the main menu's start, and the settings and office screens (issue 10). The user t10 (group T10-GROUP:
+' Sign-in, the main menu's start, and the settings and office screens. The user t10 (group T10-GROUP:
 ' only Office > Company and Setting > Background, branch JKT) is made afresh for each test.
 Public Class OfficeTests
     Public Sub New()

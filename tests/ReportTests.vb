@@ -1,4 +1,4 @@
-' Sales, inventory and analysis reports, and the inventory / demokit / furniture postings (issue 15).
+' Sales, inventory and analysis reports, and the inventory / demokit / furniture postings.
 ' The rows are made here with the columns the sales-flow postings write (status 0 Process .. 4 Posting,
 ' nomor "<branch>-..."), in March 2031, whose sales cut-off period is made here too.
 Friend Module ReportData
