@@ -229,7 +229,7 @@ Public Class IncentiveTests
 
     ' Rows of March 2024 (branch JKT, codes T21-), the lock row the incentive sections ask
     ' for, and paid receipts "kolom|code|no|installment|kredit|pay" (billing_detail, posted to an LHI).
-    Private Shared Sub Data21(ParamArray kw() As String)
+    Private Shared Sub DataMaret2024(ParamArray kw() As String)
         For Each t In {"billing where nomor_sales_order", "billing_detail where nomor_sales_order", "entry_post_verification_order where nomor_sales_order",
                        "outstanding_collection_lock where customer_code", "outstanding_collection_detail_lock where customer_code", "entry_collection_item where nomor",
                        "entry_collection where nomor", "collection_target_key where collector_code", "operation_collector where kode_collector",
@@ -251,7 +251,7 @@ Public Class IncentiveTests
     End Sub
 
     ' Opens a calculation screen from the menu, March 2024 in branch JKT for all, Process; no message.
-    Private Shared Function Proses21(Of T As Form)(item As Object, ParamArray isian() As String) As T
+    Private Shared Function ProsesMaret2024(Of T As Form)(item As Object, ParamArray isian() As String) As T
         Dim f = OpenFromMenu(Of T)(item)
         For Each c As ComboBox In f.Controls.Find("ComboBox2", True) : c.SelectedItem = "Cabang Jakarta" : Next
         Isi(f, isian.Concat({"ComboBox1=all", "ComboBox11=March", "TextBox2=2024", "CheckBox1=1"}).ToArray())
@@ -269,7 +269,7 @@ Public Class IncentiveTests
     ' 1.000.000 and more, 50% and more: 50.000; CL2 300.000 of 1.000.000 = 30%, under 1.000.000, 0-50%:
     ' 20.000. Totals 56.500 and 22.000; each collector's Total All is its own.
     <Fact> Public Sub IncentiveBonusCollector_Process_SummaryHasEachCollectorsIncentive()
-        Data21()
+        DataMaret2024()
         Exec("insert into operation_collector (kode_collector, nama_collector) values ('T21-CL1', 'Kolektor Satu'), ('T21-CL2', 'Kolektor Dua')")
         For Each k In {"C1|CL1|K1|2|500000|CA|1", "C2|CL1|K2|3|400000|CA|0", "C3|CL1|K3|4|600000|CL|1", "C4|CL2|K4|2|300000|CA|1"}
             Dim x = k.Split("|"c)
@@ -284,7 +284,7 @@ Public Class IncentiveTests
         Exec("insert into scheme_incentive_collector_lain (incentive_number, operator, kwitansi_value_up, mulai_angsuran, sampai_angsuran, incentive) values ('T21-L', '>=', '500000', 2, 12, 1000)")
         Exec("insert into scheme_bonus_collector (bonus_number, operator_range, mulai_range_achievement, sampai_range_achievement, operator, mulai_achievement, sampai_achievement, bonus) values " &
              "('T21-B', '>=', 0, 1000000, '>=', 0, 50, 50000), ('T21-B', '<', 0, 1000000, '<', 0, 50, 20000), ('T21-B2', '>=', 0, 1000000, '>=', 0, 50, 50000), ('T21-B2', '<=', 0, 1000000, '<=', 90, 100, 77000)")
-        Dim f = Proses21(Of ZalneLia.incentive_bonus_collector)(AdminMenu().ButtonItem160, "ComboBox5=T21-I", "ComboBox6=T21-L", "ComboBox7=T21-B", "CheckBox2=1", "CheckBox3=1")
+        Dim f = ProsesMaret2024(Of ZalneLia.incentive_bonus_collector)(AdminMenu().ButtonItem160, "ComboBox5=T21-I", "ComboBox6=T21-L", "ComboBox7=T21-B", "CheckBox2=1", "CheckBox3=1")
         Assert.Equal({"T21-CL1", "Kolektor Satu", "4.500", "2.000", "50.000", "0", "0", "0", "0", "56.500"}, Ringkas(f, "T21-CL1"))
         Assert.Equal({"T21-CL2", "Kolektor Dua", "2.000", "0", "20.000", "0", "0", "0", "0", "22.000"}, Ringkas(f, "T21-CL2"))
         Dim rows = f.ListView4.Items.Cast(Of ListViewItem)().ToList()
@@ -305,14 +305,14 @@ Public Class IncentiveTests
     ' installments 2-12 2.000: VR1 2.000. Bonus T21-VB: VR1 1.000.000 = 100%: 100.000; VR2 80%,
     ' under 1.000.000, 0-100%: 40.000. Totals 108.000 and 45.000.
     <Fact> Public Sub IncentiveBonusVerificator_Process_SummaryOfEachVerificator()
-        Data21("verificator|T21-VR1|T21-V1|1|600000|600000", "verificator|T21-VR1|T21-V2|1|400000|400000", "verificator|T21-VR1|T21-V3|2|300000|300000", "verificator|T21-VR2|T21-V4|1|800000|800000")
+        DataMaret2024("verificator|T21-VR1|T21-V1|1|600000|600000", "verificator|T21-VR1|T21-V2|1|400000|400000", "verificator|T21-VR1|T21-V3|2|300000|300000", "verificator|T21-VR2|T21-V4|1|800000|800000")
         Exec("insert into operation_verificator (kode_verificator, nama_verificator) values ('T21-VR1', 'Vera'), ('T21-VR2', 'Vino')")
         Exec("insert into entry_post_verification_order (nomor_sales_order, verificator_code, veri_date, status_post_verificator) values ('T21-P1', 'T21-VR1', '2024-03-10', '2'), ('T21-P2', 'T21-VR1', '2024-03-10', '1')")
         Exec("insert into scheme_incentive_verifikator_sp_verifikasi (incentive_number, sp_verifikasi, operator, mulai_value_sp, sampai_value_sp, incentive) values ('T21-SP', 'SP ACC', '>=', 0, '500000', 5000), ('T21-SP', 'SP REJECT', '', 0, '0', 1000)")
         Exec("insert into scheme_incentive_verifikator_collection (incentive_number, mulai_angsuran, sampai_angsuran, incentive) values ('T21-VC', 2, 12, 2000)")
         Exec("insert into scheme_bonus_verifikator (bonus_number, operator_range, mulai_range_achievement, sampai_range_achievement, operator, mulai_achievement, sampai_achievement, bonus) values " &
              "('T21-VB', '>=', 0, 1000000, '>=', 0, 100, 100000), ('T21-VB', '<', 0, 1000000, '<', 0, 100, 40000), ('T21-VB2', '<=', 0, 1000000, '<=', 90, 100, 33000)")
-        Dim f = Proses21(Of ZalneLia.incentive_bonus_verifikator)(AdminMenu().ButtonItem161, "ComboBox5=T21-SP", "ComboBox6=T21-VC", "ComboBox7=T21-VB", "CheckBox2=1", "CheckBox3=1")
+        Dim f = ProsesMaret2024(Of ZalneLia.incentive_bonus_verifikator)(AdminMenu().ButtonItem161, "ComboBox5=T21-SP", "ComboBox6=T21-VC", "ComboBox7=T21-VB", "CheckBox2=1", "CheckBox3=1")
         Assert.Equal({"T21-VR1", "Vera", "6.000", "2.000", "100.000", "0", "0", "0", "0", "108.000"}, Ringkas(f, "T21-VR1"))
         Assert.Equal({"T21-VR2", "Vino", "5.000", "0", "40.000", "0", "0", "0", "0", "45.000"}, Ringkas(f, "T21-VR2"))
         ' T21-VB2 (up to 1.000.000, 90-100%): VR1 at 100% gets 33.000; VR2's 800.000 is in the range but
@@ -344,12 +344,12 @@ Public Class IncentiveTests
     ' part payment of 300.000 of 500.000 do not count); CO2 600.000 = 60%. T21-CB: 1.000.000 and more,
     ' 100% and more 150.000; under 1.000.000, 0-100% 60.000.
     <Fact> Public Sub IncentiveBonusCoordinator_Process_BonusOfEachCoordinator()
-        Data21("coordinator|T21-CO1|T21-O1|2|700000|700000", "coordinator|T21-CO1|T21-O2|3|800000|800000", "coordinator|T21-CO1|T21-O3|1|500000|500000",
+        DataMaret2024("coordinator|T21-CO1|T21-O1|2|700000|700000", "coordinator|T21-CO1|T21-O2|3|800000|800000", "coordinator|T21-CO1|T21-O3|1|500000|500000",
                "coordinator|T21-CO1|T21-O4|4|500000|300000", "coordinator|T21-CO2|T21-O5|2|600000|600000")
         Exec("insert into operation_coordinator (kode_coordinator, nama_coordinator) values ('T21-CO1', 'Cora'), ('T21-CO2', 'Coki')")
         Exec("insert into scheme_bonus_coordinator (bonus_number, operator_range, mulai_range_achievement, sampai_range_achievement, operator, mulai_achievement, sampai_achievement, bonus) values " &
              "('T21-CB', '>=', 0, 1000000, '>=', 0, 100, 150000), ('T21-CB', '<', 0, 1000000, '<', 0, 100, 60000)")
-        Dim f = Proses21(Of ZalneLia.incentive_bonus_coordinator)(AdminMenu().ButtonItem162, "ComboBox5=T21-CB")
+        Dim f = ProsesMaret2024(Of ZalneLia.incentive_bonus_coordinator)(AdminMenu().ButtonItem162, "ComboBox5=T21-CB")
         Assert.Equal({"T21-CO1", "Cora", "0", "0", "150.000", "0", "0", "0", "0", "150.000"}, Ringkas(f, "T21-CO1"))
         Assert.Equal({"T21-CO2", "Coki", "0", "0", "60.000", "0", "0", "0", "0", "60.000"}, Ringkas(f, "T21-CO2"))
     End Sub
