@@ -424,12 +424,12 @@ Public Class IncentiveTests
         Exec("update scheme_bonus_year_tm set masa_6bulan_value_cummulative = '0' where bonus_number = 'T21-TMY'")
         For Each b In {f.Button1, f.Button3}
             b.PerformClick()
-            Assert.Equal("Bonus : 200.000", Enam(f.ListView1, "T21-TM1"))
+            Assert.Equal("Bonus : 200.000", BonusEnamBulan(f.ListView1, "T21-TM1"))
         Next
     End Sub
 
     ' The bonus text of the code's "Total Bonus Of Year [6 Month]" row.
-    Private Shared Function Enam(lv As ListView, kode As String) As String
+    Private Shared Function BonusEnamBulan(lv As ListView, kode As String) As String
         Dim cells = lv.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = kode AndAlso i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Any(Function(c) c.Text = "Total Bonus Of Year [6 Month]")).SubItems.Cast(Of ListViewItem.ListViewSubItem)()
         Return cells.First(Function(c) c.Text.StartsWith("Bonus : ")).Text
     End Function
@@ -457,7 +457,7 @@ Public Class IncentiveTests
         Next
         Exec("update scheme_bonus_year_2in1 set masa_6bulan_value_cummulative = '0' where bonus_number = 'T16-Y'")
         f.Button1.PerformClick()
-        Assert.Equal("Bonus : 200.000", Enam(f.ListView1, "T21-2B"))
+        Assert.Equal("Bonus : 200.000", BonusEnamBulan(f.ListView1, "T21-2B"))
     End Sub
 
     ' A S M, March 2025: T21-ASM1 sells 600.000 and T21-ASM2 400.000, each with one TM; the TM

@@ -58,10 +58,10 @@ Public Class OfficeTests
     <Fact> Public Sub MenuLoad_WarnsOfUnlockedBranchesAndOfANewerProgramOnTheServer()
         Dim lama = CStr(Scalar("select concat(early_lock_collection, '#', check_update) from master_login"))
         Dim folder = Environment.CurrentDirectory
-        Dim port = New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        port.Start() : Dim p = CType(port.LocalEndpoint, Net.IPEndPoint).Port : port.Stop()
+        Dim listener = New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        listener.Start() : Dim port = CType(listener.LocalEndpoint, Net.IPEndPoint).Port : listener.Stop()
         Dim http As New Net.HttpListener
-        http.Prefixes.Add("http://127.0.0.1:" & p & "/")
+        http.Prefixes.Add("http://127.0.0.1:" & port & "/")
         http.Start()
         Dim asked As String = ""
         Threading.Tasks.Task.Run(Sub()
@@ -71,7 +71,7 @@ Public Class OfficeTests
                                      c.Response.Close()
                                  End Sub)
         Exec("insert into master_cabang (kode_cabang, nama_cabang) values ('T10', 'Cabang T10')")
-        Exec("update master_login set early_lock_collection = '1|31|Current Month|Active', check_update = @p0", "1|31|http://127.0.0.1:" & p & "|Active")
+        Exec("update master_login set early_lock_collection = '1|31|Current Month|Active', check_update = @p0", "1|31|http://127.0.0.1:" & port & "|Active")
         Try
             ' the program compares the server's copy with ZalneLia.exe in the current folder (its own folder)
             Environment.CurrentDirectory = ZalneLia.connect.App_Path()
