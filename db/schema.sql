@@ -12,7 +12,7 @@
 --   and reads it back as the row id, an AUTO_INCREMENT key (not unique in entry_post_verification_order,
 --   whose rows from other branches are imported with SELECT *).
 -- - master_group: one row per user group (master_karyawan.group1), one column per menu button holding
---   "add|edit|delete|print|x" flags; "0|0|0|0|0" hides the button (Menu_Utama.Load.vb).
+--   "add|edit|delete|print|x" flags; "0|0|0|0|0" hides the button (Menu_Utama_Load).
 -- - Month columns named bulan_* hold English month names ("January"), as the scheme screens write them.
 
 CREATE DATABASE IF NOT EXISTS direct_selling CHARACTER SET utf8mb4;

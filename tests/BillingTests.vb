@@ -1,7 +1,7 @@
 ' Billing, kwitansi (receipts), credit notes and statements. Sales of branch JKT, numbered JKT-T13-*.
 Public Class BillingTests
 
-    ' A delivered sale as process_actual_of_sales_posting (its .3.vb) leaves it for billing: the sales order,
+    ' A delivered sale as process_actual_of_sales_posting (its yes1_Click) leaves it for billing: the sales order,
     ' its items with their term in category ("category|installment|interval|unit"), the stock of the
     ' warehouse, and the billing_pra row of status 0 with its invoice and DP receipt numbers.
     ' Items: T13-P1 x1 for 1.200.000 on the term given, T13-SET (a set of 3 x T13-P3) x2 for 300.000 cash.
