@@ -1,5 +1,5 @@
 #!/usr/bin/env bash
-# Settings of this machine that the program expects of a Windows PC (run as root, idempotent; README "Running it").
+# Settings of this machine that the program expects of a Windows PC (run as root, idempotent; README "Running it here").
 set -u
 export DEBIAN_FRONTEND=noninteractive
 need=()
