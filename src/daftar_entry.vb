@@ -1,7 +1,6 @@
 ''' <summary>
-''' The list of an entry screen whose code is not in this source, written because its item dialog
-''' (which is here) has no other opener: the records still waiting for posting (status '0') of the
-''' user's branch, Add and Edit opening the item dialog, after the look of the sibling lists.
+''' The list of an entry screen: the records still waiting for posting (status '0') of the user's
+''' branch, Add and Edit opening the screen's item dialog, after the look of the sibling lists.
 ''' </summary>
 Public Class daftar_entry
 

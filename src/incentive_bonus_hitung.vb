@@ -1,6 +1,6 @@
 ''' <summary>
-''' The incentive and bonus calculation of the promoter screens whose compute piece is not in this
-''' source: incentive_bonus_demo, _demo_back (Promotor Demo: sales_pd, pd_code, scheme_*_demo),
+''' The incentive and bonus calculation of the promoter screens:
+''' incentive_bonus_demo, _demo_back (Promotor Demo: sales_pd, pd_code, scheme_*_demo),
 ''' incentive_bonus_demo_booker, _demo_booker_backup (Demo Booker: sales_db, db_code,
 ''' scheme_*_demo_booker), and the "Process by Period" of incentive_bonus_2in1 (sales_twoinone,
 ''' twoinone_code, scheme_*_2in1). It follows the rules of incentive_bonus_2in1.Process.vb and

@@ -1,7 +1,7 @@
 ''' <summary>
-''' What the screens written to fill the gaps of this source share (the entry lists, the detail
-''' viewers, the LHI and collection entry, restore_data): the connection the way every form's
-''' konek_database makes it, and a ListView filled from one query.
+''' What the entry lists, the detail viewers, the LHI and collection entry and restore_data share:
+''' the connection the way every form's konek_database makes it, and a ListView filled from one
+''' query.
 ''' </summary>
 Module layar_pelengkap
 

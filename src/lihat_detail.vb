@@ -1,7 +1,7 @@
 ''' <summary>
-''' Read-only viewer ("Detail Product") of one record of a screen whose own detail form is not in
-''' this source: the header as field/value pairs and its lines, for the record named in the Tag
-''' the caller sets before ShowDialog on the default instance.
+''' Read-only viewer ("Detail Product") of one record: the header as field/value pairs and its
+''' lines, for the record named in the Tag the caller sets before ShowDialog on the default
+''' instance.
 ''' </summary>
 Public Class lihat_detail
 

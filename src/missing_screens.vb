@@ -1,8 +1,7 @@
 ' These screens are opened by the menu (early_kwitansi_list by Menu_Utama_Load at every sign-in,
 ' term by term_list, product by product_list, master_target_persen by report_collection_analysis),
 ' but their code is not in this source. Each one is an empty form titled with its menu caption, so
-' that what opens it runs; what the screen did is not known here and is not made up. Esc closes it,
-' as on the program's other screens.
+' that what opens it runs. Esc closes it, as on the program's other screens.
 
 Public Class layar_kosong
     Inherits System.Windows.Forms.Form
