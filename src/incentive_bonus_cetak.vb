@@ -1,10 +1,10 @@
 Imports CrystalDecisions.CrystalReports.Engine
 
 ' Typed wrappers of the embedded incentive reports, fed from the screens' ListViews with SetDataSource
-' (table ListViewData). Written like incentive_bonus_demo_booker_cetak in Form1.vb.
+' (table ListViewData). Written like incentive_bonus_demo_booker_cetak.
 
 ''' <summary>
-''' Used by incentive_bonus_demo, _demo_back and _asm (PrintAndNavigation) and Form1 (summary).
+''' Used by incentive_bonus_demo, _demo_back, _asm and _demo_booker_backup (summary).
 ''' </summary>
 Public Class incentive_bonus_demo_cetak
     Inherits ReportClass
@@ -66,7 +66,7 @@ Public Class incentive_bonus_demo_detail_cetak
 End Class
 
 ''' <summary>
-''' Used by incentive_bonus_2in1.PrintAndNavigation (summary).
+''' Used by incentive_bonus_2in1 (summary).
 ''' </summary>
 Public Class incentive_bonus_2in1_cetak
     Inherits ReportClass
@@ -97,7 +97,7 @@ Public Class incentive_bonus_2in1_cetak
 End Class
 
 ''' <summary>
-''' Used by incentive_bonus_2in1.PrintAndNavigation (detail).
+''' Used by incentive_bonus_2in1 (detail).
 ''' </summary>
 Public Class incentive_bonus_2in1_detail_cetak
     Inherits ReportClass
@@ -128,7 +128,7 @@ Public Class incentive_bonus_2in1_detail_cetak
 End Class
 
 ''' <summary>
-''' Used by incentive_bonus_collector(_back).PrintAndNavigation, _coordinator, _delivery, _verifikator (summary).
+''' Used by incentive_bonus_collector, _collector_back, _coordinator, _delivery, _verifikator (summary).
 ''' </summary>
 Public Class incentive_bonus_colection_cetak
     Inherits ReportClass
@@ -190,7 +190,7 @@ Public Class incentive_bonus_collection_detail_cetak
 End Class
 
 ''' <summary>
-''' Used by incentive_bonus_tm.PrintAndNavigation (summary).
+''' Used by incentive_bonus_tm (summary).
 ''' </summary>
 Public Class incentive_bonus_tm_cetak
     Inherits ReportClass
@@ -221,7 +221,7 @@ Public Class incentive_bonus_tm_cetak
 End Class
 
 ''' <summary>
-''' Used by incentive_bonus_tm.PrintAndNavigation (detail).
+''' Used by incentive_bonus_tm (detail).
 ''' </summary>
 Public Class incentive_bonus_tm_detail_cetak
     Inherits ReportClass

@@ -3,10 +3,10 @@
 ''' incentive_bonus_demo, _demo_back (Promotor Demo: sales_pd, pd_code, scheme_*_demo),
 ''' incentive_bonus_demo_booker, _demo_booker_backup (Demo Booker: sales_db, db_code,
 ''' scheme_*_demo_booker), and the "Process by Period" of incentive_bonus_2in1 (sales_twoinone,
-''' twoinone_code, scheme_*_2in1). It follows the rules of incentive_bonus_2in1.Process.vb and
-''' incentive_bonus_tm.Process.vb / .ProcessByPeriod.vb: achievement is posted sales minus posted credit notes; a
+''' twoinone_code, scheme_*_2in1). It follows the rules of the incentive_bonus_2in1 and
+''' incentive_bonus_tm calculations: achievement is posted sales minus posted credit notes; a
 ''' month reaches its target when its achievement is above it.
-''' ListView1 gets the sections ticked in CheckBox1-6, eleven cells a row, as the print piece reads
+''' ListView1 gets the sections ticked in CheckBox1-6, eleven cells a row, as the print reads
 ''' them; ListView2 one row per promoter: code, name, incentive, other incentive, bonus, bonus
 ''' prestasi, [bonus triwulan I-IV,] bonus semester I and II, bonus of year, total.
 ''' </summary>
