@@ -25,23 +25,23 @@ Module incentive_bonus_hitung
         skema = If(peran = "pd", "demo", If(peran = "db", "demo_booker", "2in1"))
         label = If(peran = "twoinone", "2 In 1", UCase(peran))
         lebar2 = If(peran = "twoinone", 10, 14)
-        k("ListView1").Items.Clear()
-        k("ListView2").Items.Clear()
-        If k("ComboBox1").Text = "" Then Exit Sub
-        If per_periode AndAlso k("DateTimePicker1").Value.Date > k("DateTimePicker2").Value.Date Then
+        kontrol("ListView1").Items.Clear()
+        kontrol("ListView2").Items.Clear()
+        If kontrol("ComboBox1").Text = "" Then Exit Sub
+        If per_periode AndAlso kontrol("DateTimePicker1").Value.Date > kontrol("DateTimePicker2").Value.Date Then
             MsgBox("Please Check Period (The first date is greater than the second date)", MsgBoxStyle.Information, "Information")
             Exit Sub
         End If
         If conn.State <> ConnectionState.Open Then conn.Open()
         Dim sql As String = "select kode_" & peran & " as kode, nama_" & peran & " as nama from sales_" & peran
-        If k("ComboBox1").Text <> "all" Then sql = sql & " where kode_" & peran & " = @k0"
-        Dim promotor As DataTable = tabel(sql & " order by kode_" & peran, k("ComboBox1").Text)
+        If kontrol("ComboBox1").Text <> "all" Then sql = sql & " where kode_" & peran & " = @k0"
+        Dim promotor As DataTable = tabel(sql & " order by kode_" & peran, kontrol("ComboBox1").Text)
         Dim dari, sampai As Date
         Dim skema_rows As DataTable
 
-        If k("CheckBox1").Checked Then
+        If kontrol("CheckBox1").Checked Then
             periode(per_periode, "ComboBox11", "TextBox2", dari, sampai)
-            skema_rows = tabel("select * from scheme_incentive_" & skema & " where incentive_number = @k0", k("ComboBox5").Text)
+            skema_rows = tabel("select * from scheme_incentive_" & skema & " where incentive_number = @k0", kontrol("ComboBox5").Text)
             judul("Incentive [ " & judul_periode(per_periode, dari, sampai) & " ] :", label & " Code", label & " Name", "Product Code ", "Product Name", "Count Of Item", "Total Of Sales", "Count Of CN Item", "Total Of CN", "Total Of Achievement", "Incentive @ Product", "Total Incentive")
             For Each p As DataRow In promotor.Rows
                 Dim produk As DataTable = daftar_produk(p("kode"), dari, sampai)
@@ -67,9 +67,9 @@ Module incentive_bonus_hitung
             baris("")
         End If
 
-        If k("CheckBox2").Checked Then
+        If kontrol("CheckBox2").Checked Then
             periode(per_periode, "ComboBox12", "TextBox3", dari, sampai)
-            skema_rows = tabel("select * from scheme_incentive_lain_" & skema & " where incentive_number = @k0", k("ComboBox6").Text)
+            skema_rows = tabel("select * from scheme_incentive_lain_" & skema & " where incentive_number = @k0", kontrol("ComboBox6").Text)
             judul("Other Incentive [ " & judul_periode(per_periode, dari, sampai) & " ] :", label & " Code", label & " Name", "Product Code ", "Product Name", "Count Of Item", "Count Of CN Item", "Name Of Incentive", "Incentive @ Product", "Total Incentive")
             For Each p As DataRow In promotor.Rows
                 Dim jumlah As Double = 0
@@ -89,9 +89,9 @@ Module incentive_bonus_hitung
             baris("")
         End If
 
-        If k("CheckBox3").Checked Then
+        If kontrol("CheckBox3").Checked Then
             periode(per_periode, "ComboBox13", "TextBox4", dari, sampai)
-            skema_rows = tabel("select * from scheme_bonus_" & skema & " where bonus_number = @k0", k("ComboBox7").Text)
+            skema_rows = tabel("select * from scheme_bonus_" & skema & " where bonus_number = @k0", kontrol("ComboBox7").Text)
             judul("Bonus Of Month [ " & judul_periode(per_periode, dari, sampai) & " ] :", label & " Code", label & " Name", "Total Of Achievement", "Bonus", "Bonus Prestasi")
             For Each p As DataRow In promotor.Rows
                 Dim capai As Double = total(p("kode"), dari, sampai, False) - total(p("kode"), dari, sampai, True)
@@ -121,15 +121,15 @@ Module incentive_bonus_hitung
             baris("")
         End If
 
-        If lebar2 = 14 AndAlso k("CheckBox4").Checked Then
+        If lebar2 = 14 AndAlso kontrol("CheckBox4").Checked Then
             bonus_periode(promotor, "Triwulan", 4, 6, "ComboBox8")
         End If
-        If k("CheckBox5").Checked Then
+        If kontrol("CheckBox5").Checked Then
             bonus_periode(promotor, "Semester", 2, lebar2 - 4, "ComboBox9")
         End If
 
-        If k("CheckBox6").Checked Then
-            skema_rows = tabel("select * from scheme_bonus_year_" & skema & " where bonus_number = @k0", k("ComboBox10").Text)
+        If kontrol("CheckBox6").Checked Then
+            skema_rows = tabel("select * from scheme_bonus_year_" & skema & " where bonus_number = @k0", kontrol("ComboBox10").Text)
             judul("Bonus Of Year :", label & " Code", label & " Name", "", "Interval", "Month", "Year", "Achievement", "Target", "Status")
             For Each p As DataRow In promotor.Rows
                 For Each r As DataRow In skema_rows.Rows
@@ -159,7 +159,7 @@ Module incentive_bonus_hitung
         End If
         conn.Close()
 
-        For Each x As ListViewItem In k("ListView2").Items
+        For Each x As ListViewItem In kontrol("ListView2").Items
             Dim jumlah As Double = 0
             For i As Integer = 2 To lebar2 - 2
                 jumlah += Val(Replace(x.SubItems(i).Text, ".", ""))
@@ -174,7 +174,7 @@ Module incentive_bonus_hitung
     ''' cumulative, the period's achievement above the period's target.
     ''' </summary>
     Private Sub bonus_periode(ByVal promotor As DataTable, ByVal nama As String, ByVal jumlah As Integer, ByVal kolom2 As Integer, ByVal combo As String)
-        Dim skema_rows As DataTable = tabel("select * from scheme_bonus_" & LCase(nama) & "_" & skema & " where bonus_number = @k0", k(combo).Text)
+        Dim skema_rows As DataTable = tabel("select * from scheme_bonus_" & LCase(nama) & "_" & skema & " where bonus_number = @k0", kontrol(combo).Text)
         judul("Bonus Of " & nama & " :", label & " Code", label & " Name", "", nama, "Month", "Year", "Achievement", "Target", "Status")
         For Each p As DataRow In promotor.Rows
             For Each r As DataRow In skema_rows.Rows
@@ -244,10 +244,10 @@ Module incentive_bonus_hitung
     ''' </summary>
     Private Sub periode(ByVal per_periode As Boolean, ByVal combo As String, ByVal tahun As String, ByRef dari As Date, ByRef sampai As Date)
         If per_periode Then
-            dari = k("DateTimePicker1").Value.Date
-            sampai = k("DateTimePicker2").Value.Date
+            dari = kontrol("DateTimePicker1").Value.Date
+            sampai = kontrol("DateTimePicker2").Value.Date
         Else
-            dari = DateSerial(Val(k(tahun).Text), Val(bulan(k(combo).Text, "huruf")), 1)
+            dari = DateSerial(Val(kontrol(tahun).Text), Val(bulan(kontrol(combo).Text, "huruf")), 1)
             sampai = dari.AddMonths(1).AddDays(-1)
         End If
     End Sub
@@ -290,7 +290,7 @@ Module incentive_bonus_hitung
         cmd.Dispose()
     End Function
 
-    Private Function k(ByVal nama As String) As Object
+    Private Function kontrol(ByVal nama As String) As Object
         Return f.Controls.Find(nama, True)(0)
     End Function
 
@@ -302,14 +302,14 @@ Module incentive_bonus_hitung
     ''' A ListView1 row of eleven cells, the ones not given left empty.
     ''' </summary>
     Private Function baris(ByVal ParamArray isi() As Object) As ListViewItem
-        baris = k("ListView1").Items.Add(CStr(isi(0)))
+        baris = kontrol("ListView1").Items.Add(CStr(isi(0)))
         For i As Integer = 1 To 10
             baris.SubItems.Add(If(i < isi.Length, CStr(isi(i)), ""))
         Next
     End Function
 
     Private Sub judul(ByVal teks As String, ByVal ParamArray kepala() As Object)
-        Dim huruf As New Font(CType(k("ListView1"), ListView).Font, FontStyle.Bold)
+        Dim huruf As New Font(CType(kontrol("ListView1"), ListView).Font, FontStyle.Bold)
         baris(teks).Font = huruf
         With baris(kepala)
             .BackColor = Color.BlueViolet
@@ -327,10 +327,10 @@ Module incentive_bonus_hitung
     ''' The promoter's ListView2 row, made with zeros the first time a section writes to it.
     ''' </summary>
     Private Function ringkas(ByVal p As DataRow) As ListViewItem
-        For Each x As ListViewItem In k("ListView2").Items
+        For Each x As ListViewItem In kontrol("ListView2").Items
             If x.Text = p("kode") Then Return x
         Next
-        ringkas = k("ListView2").Items.Add(CStr(p("kode")))
+        ringkas = kontrol("ListView2").Items.Add(CStr(p("kode")))
         ringkas.SubItems.Add(CStr(p("nama")))
         For i As Integer = 2 To lebar2 - 1
             ringkas.SubItems.Add("0")
