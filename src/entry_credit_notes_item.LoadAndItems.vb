@@ -294,7 +294,7 @@ Partial Public Class entry_credit_notes_item
 
     Private Function Locate(ByVal itm As Integer, ByVal col As Integer) As Rectangle
         Dim LVFI As New LVFind.LVFindItem
-        Locate = LVFI.GetSubItemRect(Me.ListView1, itm, col, 2)
+        Locate = LVFI.GetSubItemRect(Me.ListView1, itm, col, LVFind.LVFindItem.LVIR_LABEL)
     End Function
 
     Function jumlah_subtotal()
