@@ -295,7 +295,7 @@ Partial Public Class entry_sales_order_item_lama_vat
     Private Function Locate(ByVal itm As Integer, ByVal col As Integer) As Rectangle
         Dim lvf As New LVFind.LVFindItem()
         Locate = Nothing
-        Locate = lvf.GetSubItemRect(ListView1, itm, col, 2)
+        Locate = lvf.GetSubItemRect(ListView1, itm, col, LVFind.LVFindItem.LVIR_LABEL)
     End Function
 
     ''' <summary>

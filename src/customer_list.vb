@@ -688,7 +688,7 @@ Public Class customer_list
         Dim find As New LVFind.LVFindItem
         Locate = Nothing
         If Me.Tag = "entry_lembar_hasil_inkaso" Then
-            Locate = find.GetSubItemRect(entry_lembar_hasil_inkaso_item.ListView1, itm, col, 2)
+            Locate = find.GetSubItemRect(entry_lembar_hasil_inkaso_item.ListView1, itm, col, LVFind.LVFindItem.LVIR_LABEL)
         End If
     End Function
     ''' <summary>

@@ -323,7 +323,7 @@ jml:
     Private Function Locate(ByVal itm As Integer, ByVal col As Integer) As Rectangle
         Dim lvi As New LVFind.LVFindItem
         Locate = New Rectangle
-        Locate = lvi.GetSubItemRect(ListView1, itm, col, 2)
+        Locate = lvi.GetSubItemRect(ListView1, itm, col, LVFind.LVFindItem.LVIR_LABEL)
     End Function
     Private Sub ListView1_Click(sender As Object, e As System.EventArgs) Handles ListView1.Click
         ' If no row is selected, or the Tag is not numeric, the error is skipped, so every row is

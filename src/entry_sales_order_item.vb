@@ -338,7 +338,7 @@ TB1:
         Dim LVFI As New LVFind.LVFindItem  ' create object
         Locate = New Rectangle ' create object
         ' get subitem's bounds and assign to the variable
-        Locate = LVFI.GetSubItemRect(Me.ListView1, itm, col, 2)
+        Locate = LVFI.GetSubItemRect(Me.ListView1, itm, col, LVFind.LVFindItem.LVIR_LABEL)
     End Function
 
     Private Sub ListView1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListView1.Click

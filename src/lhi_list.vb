@@ -489,7 +489,7 @@ Public Class lhi_list
     Private Function Locate(ByVal itm As Integer, ByVal col As Integer) As Rectangle
         Dim ff As New LVFind.LVFindItem
         Locate = Nothing
-        If Me.Tag = "entry_lembar_hasil_inkaso" Then Locate = ff.GetSubItemRect(entry_lembar_hasil_inkaso_item.ListView1, itm, col, 2)
+        If Me.Tag = "entry_lembar_hasil_inkaso" Then Locate = ff.GetSubItemRect(entry_lembar_hasil_inkaso_item.ListView1, itm, col, LVFind.LVFindItem.LVIR_LABEL)
     End Function
 
     Private Sub TextBox33_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox33.GotFocus

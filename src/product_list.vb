@@ -577,7 +577,7 @@ Public Class product_list
         ' Outside entry_sales_order mode this returns an empty Rectangle. The callers only use it
         ' in that mode.
         If Me.Tag = "entry_sales_order" Then
-            Return gsi.GetSubItemRect(entry_sales_order_item.ListView1, itm, col, 2)
+            Return gsi.GetSubItemRect(entry_sales_order_item.ListView1, itm, col, LVFind.LVFindItem.LVIR_LABEL)
         End If
 
     End Function

@@ -480,7 +480,7 @@ Public Class term_list
     Private Function Locate(ByVal itm As Integer, ByVal col As Integer) As Rectangle
         Dim lv As New LVFind.LVFindItem
         If Me.Tag = "entry_sales_order" Then
-            Return lv.GetSubItemRect(entry_sales_order_item.ListView1, itm, col, 2)
+            Return lv.GetSubItemRect(entry_sales_order_item.ListView1, itm, col, LVFind.LVFindItem.LVIR_LABEL)
         End If
     End Function
     Private Sub TextBox33_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox33.GotFocus
