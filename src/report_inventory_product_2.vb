@@ -377,8 +377,8 @@ Public Class report_inventory_product_2
         limit_awal = 0
         limit_akhir = interval
         Dim commandsql_count, commandsql, code, name, desc As String
-        Dim command_vgz, command_vgz_items As MySqlCommand
-        Dim reader_vgz, reader_vgz_items As MySqlDataReader
+        Dim command_product_code, command_warehouse_code As MySqlCommand
+        Dim reader_product_code, reader_warehouse_code As MySqlDataReader
         Dim jumlah_ As Integer
 
         Dim jumlah_pembelian, jumlah_retur_beli, jumlah_in, jumlah_out, cn, total_qty As Integer
@@ -414,22 +414,22 @@ Public Class report_inventory_product_2
                             conn.Open()
                         End If
 
-                        Dim green_code As String = ""
-                        Dim color_code As String = ""
+                        Dim product_code As String = ""
+                        Dim warehouse_code As String = ""
                         tag = ""
                         commandsql = "select *from inventory_product where warehouse_code like '%" & MySqlHelper.EscapeString(TextBox33.Text) & "%' order by warehouse_code asc"
                         ' The outer reader stays open on conn while each row's sums run, so those
                         ' queries go through conn2. Connector/NET allows only one open reader per
                         ' connection.
-                        command_vgz = New MySqlCommand(commandsql, conn)
-                        reader_vgz = command_vgz.ExecuteReader
+                        command_product_code = New MySqlCommand(commandsql, conn)
+                        reader_product_code = command_product_code.ExecuteReader
                         jumlah_ = 0
                         Dim product_production, product_advertising As Integer
-                        While reader_vgz.Read
+                        While reader_product_code.Read
                             ' Both codes are escaped because they are pasted into each per-row
                             ' query.
-                            green_code = MySqlHelper.EscapeString(reader_vgz.GetString("product_code"))
-                            color_code = MySqlHelper.EscapeString(reader_vgz.GetString("warehouse_code"))
+                            product_code = MySqlHelper.EscapeString(reader_product_code.GetString("product_code"))
+                            warehouse_code = MySqlHelper.EscapeString(reader_product_code.GetString("warehouse_code"))
                             jumlah_pembelian = 0
                             jumlah_retur_beli = 0
                             jumlah_in = 0
@@ -461,9 +461,9 @@ Public Class report_inventory_product_2
                             End If
 
                             If string_khusus = "" Then
-                                string_khusus = " warehouse_code = '" & color_code & "%'"
+                                string_khusus = " warehouse_code = '" & warehouse_code & "%'"
                             Else
-                                string_khusus = string_khusus & " and warehouse_code = '" & color_code & "'"
+                                string_khusus = string_khusus & " and warehouse_code = '" & warehouse_code & "'"
                             End If
                             If Not string_khusus = "" Then
                                 string_khusus = " where a.nomor_sales_order = b.nomor and " & string_khusus
@@ -472,21 +472,21 @@ Public Class report_inventory_product_2
                             End If
                             ' Only sales with status_actual_of_sales '1' are counted. Header and
                             ' item join on a.nomor_sales_order = b.nomor.
-                            commandsql_where_and = "select sum(quantity) as count_product from entry_actual_of_sales a, entry_actual_of_sales_item b " & string_khusus & " and b.product_code = '" & green_code & "'  group by b.product_code "
+                            commandsql_where_and = "select sum(quantity) as count_product from entry_actual_of_sales a, entry_actual_of_sales_item b " & string_khusus & " and b.product_code = '" & product_code & "'  group by b.product_code "
 
-                            Dim command_vgz2 As MySqlCommand
-                            Dim reader_vgz2 As MySqlDataReader
-                            command_vgz2 = New MySqlCommand(commandsql_where_and, conn2)
-                            reader_vgz2 = command_vgz2.ExecuteReader
+                            Dim command_count_product As MySqlCommand
+                            Dim reader_count_product As MySqlDataReader
+                            command_count_product = New MySqlCommand(commandsql_where_and, conn2)
+                            reader_count_product = command_count_product.ExecuteReader
                             ' The query groups by product code, so it yields one row or none. When
                             ' nothing matches in the period, this loop does not run and the zero
                             ' set above stands. The same holds for every per-row sum below and in
                             ' cetak_Click.
-                            While reader_vgz2.Read
-                                product_production = reader_vgz2.GetString("count_product")
+                            While reader_count_product.Read
+                                product_production = reader_count_product.GetString("count_product")
                             End While
-                            reader_vgz2.Close()
-                            command_vgz2.Dispose()
+                            reader_count_product.Close()
+                            command_count_product.Dispose()
                             string_khusus = ""
                             If string_khusus = "" Then
                                 string_khusus = string_khusus & " credit_note_date >= '" & toSQLDate(DateTimePicker1.Value.Date) & "' and credit_note_date <= '" & toSQLDate(DateTimePicker2.Value.Date) & "'"
@@ -502,9 +502,9 @@ Public Class report_inventory_product_2
                             End If
 
                             If string_khusus = "" Then
-                                string_khusus = " warehouse_code = '" & color_code & "%'"
+                                string_khusus = " warehouse_code = '" & warehouse_code & "%'"
                             Else
-                                string_khusus = string_khusus & " and warehouse_code = '" & color_code & "'"
+                                string_khusus = string_khusus & " and warehouse_code = '" & warehouse_code & "'"
                             End If
                             If Not string_khusus = "" Then
                                 string_khusus = " where a.nomor = b.nomor and " & string_khusus
@@ -513,15 +513,15 @@ Public Class report_inventory_product_2
                             End If
                             ' Only credit notes with status '1' in the period are counted. Header
                             ' and item join on nomor.
-                            commandsql_where_and = "select sum(quantity) as count_product from entry_credit_notes a, entry_credit_notes_item b " & string_khusus & " and b.product_code = '" & green_code & "'  group by b.product_code "
+                            commandsql_where_and = "select sum(quantity) as count_product from entry_credit_notes a, entry_credit_notes_item b " & string_khusus & " and b.product_code = '" & product_code & "'  group by b.product_code "
 
-                            command_vgz2 = New MySqlCommand(commandsql_where_and, conn2)
-                            reader_vgz2 = command_vgz2.ExecuteReader
-                            While reader_vgz2.Read
-                                cn = reader_vgz2.GetString("count_product")
+                            command_count_product = New MySqlCommand(commandsql_where_and, conn2)
+                            reader_count_product = command_count_product.ExecuteReader
+                            While reader_count_product.Read
+                                cn = reader_count_product.GetString("count_product")
                             End While
-                            reader_vgz2.Close()
-                            command_vgz2.Dispose()
+                            reader_count_product.Close()
+                            command_count_product.Dispose()
 
                             string_khusus = ""
                             If string_khusus = "" Then
@@ -538,9 +538,9 @@ Public Class report_inventory_product_2
                             End If
 
                             If string_khusus = "" Then
-                                string_khusus = " warehouse_code = '" & color_code & "%'"
+                                string_khusus = " warehouse_code = '" & warehouse_code & "%'"
                             Else
-                                string_khusus = string_khusus & " and warehouse_code = '" & color_code & "'"
+                                string_khusus = string_khusus & " and warehouse_code = '" & warehouse_code & "'"
                             End If
                             If Not string_khusus = "" Then
                                 string_khusus = " where a.no_document = b.no_document and " & string_khusus
@@ -550,15 +550,15 @@ Public Class report_inventory_product_2
                             ' type_of_document picks the kind of movement. The literals
                             ' 'pembelian', 'retur beli', 'In lain2' and 'Out lain2' must match the
                             ' stored values.
-                            commandsql_where_and = "select sum(quantity) as count_product from entry_inventory_transactions a, entry_inventory_transactions_item b " & string_khusus & " and b.product_code = '" & green_code & "' and type_of_document = 'pembelian' group by b.product_code "
+                            commandsql_where_and = "select sum(quantity) as count_product from entry_inventory_transactions a, entry_inventory_transactions_item b " & string_khusus & " and b.product_code = '" & product_code & "' and type_of_document = 'pembelian' group by b.product_code "
 
-                            command_vgz2 = New MySqlCommand(commandsql_where_and, conn2)
-                            reader_vgz2 = command_vgz2.ExecuteReader
-                            While reader_vgz2.Read
-                                jumlah_pembelian = reader_vgz2.GetString("count_product")
+                            command_count_product = New MySqlCommand(commandsql_where_and, conn2)
+                            reader_count_product = command_count_product.ExecuteReader
+                            While reader_count_product.Read
+                                jumlah_pembelian = reader_count_product.GetString("count_product")
                             End While
-                            reader_vgz2.Close()
-                            command_vgz2.Dispose()
+                            reader_count_product.Close()
+                            command_count_product.Dispose()
 
 
                             string_khusus = ""
@@ -576,24 +576,24 @@ Public Class report_inventory_product_2
                             End If
 
                             If string_khusus = "" Then
-                                string_khusus = " warehouse_code = '" & color_code & "%'"
+                                string_khusus = " warehouse_code = '" & warehouse_code & "%'"
                             Else
-                                string_khusus = string_khusus & " and warehouse_code = '" & color_code & "'"
+                                string_khusus = string_khusus & " and warehouse_code = '" & warehouse_code & "'"
                             End If
                             If Not string_khusus = "" Then
                                 string_khusus = " where a.no_document = b.no_document and " & string_khusus
                             Else
                                 string_khusus = " where a.no_document = b.no_document " & string_khusus
                             End If
-                            commandsql_where_and = "select sum(quantity) as count_product from entry_inventory_transactions a, entry_inventory_transactions_item b " & string_khusus & " and b.product_code = '" & green_code & "' and type_of_document = 'retur beli' group by b.product_code "
+                            commandsql_where_and = "select sum(quantity) as count_product from entry_inventory_transactions a, entry_inventory_transactions_item b " & string_khusus & " and b.product_code = '" & product_code & "' and type_of_document = 'retur beli' group by b.product_code "
 
-                            command_vgz2 = New MySqlCommand(commandsql_where_and, conn2)
-                            reader_vgz2 = command_vgz2.ExecuteReader
-                            While reader_vgz2.Read
-                                jumlah_retur_beli = reader_vgz2.GetString("count_product")
+                            command_count_product = New MySqlCommand(commandsql_where_and, conn2)
+                            reader_count_product = command_count_product.ExecuteReader
+                            While reader_count_product.Read
+                                jumlah_retur_beli = reader_count_product.GetString("count_product")
                             End While
-                            reader_vgz2.Close()
-                            command_vgz2.Dispose()
+                            reader_count_product.Close()
+                            command_count_product.Dispose()
 
                             string_khusus = ""
                             If string_khusus = "" Then
@@ -610,24 +610,24 @@ Public Class report_inventory_product_2
                             End If
 
                             If string_khusus = "" Then
-                                string_khusus = " warehouse_code = '" & color_code & "%'"
+                                string_khusus = " warehouse_code = '" & warehouse_code & "%'"
                             Else
-                                string_khusus = string_khusus & " and warehouse_code = '" & color_code & "'"
+                                string_khusus = string_khusus & " and warehouse_code = '" & warehouse_code & "'"
                             End If
                             If Not string_khusus = "" Then
                                 string_khusus = " where a.no_document = b.no_document and " & string_khusus
                             Else
                                 string_khusus = " where a.no_document = b.no_document " & string_khusus
                             End If
-                            commandsql_where_and = "select sum(quantity) as count_product from entry_inventory_transactions a, entry_inventory_transactions_item b " & string_khusus & " and b.product_code = '" & green_code & "' and type_of_document = 'In lain2' group by b.product_code "
+                            commandsql_where_and = "select sum(quantity) as count_product from entry_inventory_transactions a, entry_inventory_transactions_item b " & string_khusus & " and b.product_code = '" & product_code & "' and type_of_document = 'In lain2' group by b.product_code "
 
-                            command_vgz2 = New MySqlCommand(commandsql_where_and, conn2)
-                            reader_vgz2 = command_vgz2.ExecuteReader
-                            While reader_vgz2.Read
-                                jumlah_in = reader_vgz2.GetString("count_product")
+                            command_count_product = New MySqlCommand(commandsql_where_and, conn2)
+                            reader_count_product = command_count_product.ExecuteReader
+                            While reader_count_product.Read
+                                jumlah_in = reader_count_product.GetString("count_product")
                             End While
-                            reader_vgz2.Close()
-                            command_vgz2.Dispose()
+                            reader_count_product.Close()
+                            command_count_product.Dispose()
 
                             string_khusus = ""
                             If string_khusus = "" Then
@@ -644,9 +644,9 @@ Public Class report_inventory_product_2
                             End If
 
                             If string_khusus = "" Then
-                                string_khusus = " warehouse_code = '" & color_code & "%'"
+                                string_khusus = " warehouse_code = '" & warehouse_code & "%'"
                             Else
-                                string_khusus = string_khusus & " and warehouse_code = '" & color_code & "'"
+                                string_khusus = string_khusus & " and warehouse_code = '" & warehouse_code & "'"
                             End If
                             If Not string_khusus = "" Then
                                 string_khusus = " where a.no_document = b.no_document and " & string_khusus
@@ -655,36 +655,36 @@ Public Class report_inventory_product_2
                             End If
 
                             commandsql_where_and = "select sum(quantity) as count_product from entry_inventory_transactions a, entry_inventory_transactions_item b " & string_khusus & " and b.product_code = @product_code and type_of_document = 'Out lain2' group by b.product_code "
-                            command_vgz2 = New MySqlCommand(commandsql_where_and, conn2)
-                            command_vgz2.Parameters.AddWithValue("@product_code", green_code)
-                            reader_vgz2 = command_vgz2.ExecuteReader
-                            While reader_vgz2.Read
-                                jumlah_out = reader_vgz2.GetString("count_product")
+                            command_count_product = New MySqlCommand(commandsql_where_and, conn2)
+                            command_count_product.Parameters.AddWithValue("@product_code", product_code)
+                            reader_count_product = command_count_product.ExecuteReader
+                            While reader_count_product.Read
+                                jumlah_out = reader_count_product.GetString("count_product")
                             End While
-                            reader_vgz2.Close()
-                            command_vgz2.Dispose()
+                            reader_count_product.Close()
+                            command_count_product.Dispose()
 
                             ' Here the total is the stored qty_total of the listed
                             ' inventory_product row, not derived from the period sums shown beside
                             ' it. cetak_Click computes the total from those sums instead.
-                            commandsql_where_and = "select sum(qty_total) as count_product from inventory_product where warehouse_code = '" & color_code & "' and product_code = '" & green_code & "' order by warehouse_code asc "
-                            command_vgz2 = New MySqlCommand(commandsql_where_and, conn2)
-                            reader_vgz2 = command_vgz2.ExecuteReader
-                            While reader_vgz2.Read
-                                total_qty = reader_vgz2.GetString("count_product")
+                            commandsql_where_and = "select sum(qty_total) as count_product from inventory_product where warehouse_code = '" & warehouse_code & "' and product_code = '" & product_code & "' order by warehouse_code asc "
+                            command_count_product = New MySqlCommand(commandsql_where_and, conn2)
+                            reader_count_product = command_count_product.ExecuteReader
+                            While reader_count_product.Read
+                                total_qty = reader_count_product.GetString("count_product")
                             End While
-                            reader_vgz2.Close()
-                            command_vgz2.Dispose()
+                            reader_count_product.Close()
+                            command_count_product.Dispose()
 
-                            item = ListView1.Items.Add(reader_vgz.GetString("warehouse_code"))
+                            item = ListView1.Items.Add(reader_product_code.GetString("warehouse_code"))
 
-                            tag = warehouse_detail(reader_vgz.GetString("warehouse_code"))
+                            tag = warehouse_detail(reader_product_code.GetString("warehouse_code"))
 
                             item.SubItems.Add(Split(tag, "|")(1))
 
-                            item.SubItems.Add(reader_vgz.GetString("product_code"))
+                            item.SubItems.Add(reader_product_code.GetString("product_code"))
 
-                            tag = product_detail(reader_vgz.GetString("product_code"))
+                            tag = product_detail(reader_product_code.GetString("product_code"))
 
                             item.SubItems.Add(Split(tag, "|")(1))
 
@@ -706,8 +706,8 @@ Public Class report_inventory_product_2
                             ' conn2 is closed per row and reopened at the top of the next pass.
                             conn2.Close()
                         End While
-                        reader_vgz.Close()
-                        command_vgz.Dispose()
+                        reader_product_code.Close()
+                        command_product_code.Dispose()
                         conn.Close()
 
                     End If
@@ -759,13 +759,13 @@ Public Class report_inventory_product_2
         conn.Close()
         ListView1.Clear()
         DataGrid_datafield()
-        Dim command_vgz As MySqlCommand
-        Dim reader_vgz As MySqlDataReader
-        Dim command_vgz_items As MySqlCommand
-        Dim reader_vgz_items As MySqlDataReader
+        Dim command_product_code As MySqlCommand
+        Dim reader_product_code As MySqlDataReader
+        Dim command_warehouse_code As MySqlCommand
+        Dim reader_warehouse_code As MySqlDataReader
         Dim jumlah_ As Integer
-        Dim command_vgz2 As MySqlCommand
-        Dim reader_vgz2 As MySqlDataReader
+        Dim command_count_product As MySqlCommand
+        Dim reader_count_product As MySqlDataReader
         Dim temp_count, count_Data As Integer
         Select Case ComboBox14.Text
             Case "Warehouse Code"
@@ -791,27 +791,27 @@ Public Class report_inventory_product_2
                             conn.Open()
                         End If
 
-                        Dim green_code, color_code As String
-                        green_code = ""
-                        color_code = ""
+                        Dim product_code, warehouse_code As String
+                        product_code = ""
+                        warehouse_code = ""
                         tag = ""
                         commandsql = "select *from inventory_product where warehouse_code like '%" & MySqlHelper.EscapeString(TextBox33.Text) & "%' order by warehouse_code asc"
-                        command_vgz = New MySqlCommand(commandsql, conn)
-                        reader_vgz = command_vgz.ExecuteReader
+                        command_product_code = New MySqlCommand(commandsql, conn)
+                        reader_product_code = command_product_code.ExecuteReader
                         jumlah_ = 0
-                        While reader_vgz.Read
+                        While reader_product_code.Read
                             ' Variables declared inside a VB loop body keep their value from the
                             ' previous pass, so each one is zeroed below. Without that, a product
                             ' with no matching rows would show the sums of the row before it.
-                            Dim reader_vgz2_product_production, reader_vgz2_credit_notes, reader_vgz2_pembelian, reader_vgz2_retur_beli, reader_vgz2_in_lain, reader_vgz2_out_lain As Integer
-                            green_code = MySqlHelper.EscapeString(reader_vgz.GetString("product_code"))
-                            color_code = MySqlHelper.EscapeString(reader_vgz.GetString("warehouse_code"))
-                            reader_vgz2_pembelian = 0
-                            reader_vgz2_retur_beli = 0
-                            reader_vgz2_in_lain = 0
-                            reader_vgz2_out_lain = 0
-                            reader_vgz2_product_production = 0
-                            reader_vgz2_credit_notes = 0
+                            Dim jumlah_product_production, jumlah_credit_notes, jumlah_pembelian, jumlah_retur_beli, jumlah_in_lain, jumlah_out_lain As Integer
+                            product_code = MySqlHelper.EscapeString(reader_product_code.GetString("product_code"))
+                            warehouse_code = MySqlHelper.EscapeString(reader_product_code.GetString("warehouse_code"))
+                            jumlah_pembelian = 0
+                            jumlah_retur_beli = 0
+                            jumlah_in_lain = 0
+                            jumlah_out_lain = 0
+                            jumlah_product_production = 0
+                            jumlah_credit_notes = 0
                             If conn2.State = ConnectionState.Open Then
 
                             Else
@@ -831,24 +831,24 @@ Public Class report_inventory_product_2
                             End If
 
                             If string_khusus = "" Then
-                                string_khusus = " warehouse_code = '" & color_code & "%'"
+                                string_khusus = " warehouse_code = '" & warehouse_code & "%'"
                             Else
-                                string_khusus = string_khusus & " and warehouse_code = '" & color_code & "'"
+                                string_khusus = string_khusus & " and warehouse_code = '" & warehouse_code & "'"
                             End If
                             If Not string_khusus = "" Then
                                 string_khusus = " where a.nomor_sales_order = b.nomor and " & string_khusus
                             Else
                                 string_khusus = " where a.nomor_sales_order = b.nomor " & string_khusus
                             End If
-                            commandsql_where_and = "select sum(quantity) as count_product from entry_actual_of_sales a, entry_actual_of_sales_item b " & string_khusus & " and b.product_code = '" & green_code & "'  group by b.product_code "
+                            commandsql_where_and = "select sum(quantity) as count_product from entry_actual_of_sales a, entry_actual_of_sales_item b " & string_khusus & " and b.product_code = '" & product_code & "'  group by b.product_code "
 
-                            command_vgz2 = New MySqlCommand(commandsql_where_and, conn2)
-                            reader_vgz2 = command_vgz2.ExecuteReader
-                            While reader_vgz2.Read
-                                reader_vgz2_product_production = reader_vgz2.GetString("count_product")
+                            command_count_product = New MySqlCommand(commandsql_where_and, conn2)
+                            reader_count_product = command_count_product.ExecuteReader
+                            While reader_count_product.Read
+                                jumlah_product_production = reader_count_product.GetString("count_product")
                             End While
-                            reader_vgz2.Close()
-                            command_vgz2.Dispose()
+                            reader_count_product.Close()
+                            command_count_product.Dispose()
                             string_khusus = ""
                             If string_khusus = "" Then
                                 string_khusus = string_khusus & " credit_note_date >= '" & toSQLDate(DateTimePicker1.Value.Date) & "' and credit_note_date <= '" & toSQLDate(DateTimePicker2.Value.Date) & "'"
@@ -864,24 +864,24 @@ Public Class report_inventory_product_2
                             End If
 
                             If string_khusus = "" Then
-                                string_khusus = " warehouse_code = '" & color_code & "%'"
+                                string_khusus = " warehouse_code = '" & warehouse_code & "%'"
                             Else
-                                string_khusus = string_khusus & " and warehouse_code = '" & color_code & "'"
+                                string_khusus = string_khusus & " and warehouse_code = '" & warehouse_code & "'"
                             End If
                             If Not string_khusus = "" Then
                                 string_khusus = " where a.nomor = b.nomor and " & string_khusus
                             Else
                                 string_khusus = " where a.nomor = b.nomor " & string_khusus
                             End If
-                            commandsql_where_and = "select sum(quantity) as count_product from entry_credit_notes a, entry_credit_notes_item b " & string_khusus & " and b.product_code = '" & green_code & "'  group by b.product_code "
+                            commandsql_where_and = "select sum(quantity) as count_product from entry_credit_notes a, entry_credit_notes_item b " & string_khusus & " and b.product_code = '" & product_code & "'  group by b.product_code "
 
-                            command_vgz2 = New MySqlCommand(commandsql_where_and, conn2)
-                            reader_vgz2 = command_vgz2.ExecuteReader
-                            While reader_vgz2.Read
-                                reader_vgz2_credit_notes = reader_vgz2.GetString("count_product")
+                            command_count_product = New MySqlCommand(commandsql_where_and, conn2)
+                            reader_count_product = command_count_product.ExecuteReader
+                            While reader_count_product.Read
+                                jumlah_credit_notes = reader_count_product.GetString("count_product")
                             End While
-                            reader_vgz2.Close()
-                            command_vgz2.Dispose()
+                            reader_count_product.Close()
+                            command_count_product.Dispose()
 
                             string_khusus = ""
                             If string_khusus = "" Then
@@ -898,24 +898,24 @@ Public Class report_inventory_product_2
                             End If
 
                             If string_khusus = "" Then
-                                string_khusus = " warehouse_code = '" & color_code & "%'"
+                                string_khusus = " warehouse_code = '" & warehouse_code & "%'"
                             Else
-                                string_khusus = string_khusus & " and warehouse_code = '" & color_code & "'"
+                                string_khusus = string_khusus & " and warehouse_code = '" & warehouse_code & "'"
                             End If
                             If Not string_khusus = "" Then
                                 string_khusus = " where a.no_document = b.no_document and " & string_khusus
                             Else
                                 string_khusus = " where a.no_document = b.no_document " & string_khusus
                             End If
-                            commandsql_where_and = "select sum(quantity) as count_product from entry_inventory_transactions a, entry_inventory_transactions_item b " & string_khusus & " and b.product_code = '" & green_code & "' and type_of_document = 'pembelian' group by b.product_code "
+                            commandsql_where_and = "select sum(quantity) as count_product from entry_inventory_transactions a, entry_inventory_transactions_item b " & string_khusus & " and b.product_code = '" & product_code & "' and type_of_document = 'pembelian' group by b.product_code "
 
-                            command_vgz2 = New MySqlCommand(commandsql_where_and, conn2)
-                            reader_vgz2 = command_vgz2.ExecuteReader
-                            While reader_vgz2.Read
-                                reader_vgz2_pembelian = reader_vgz2.GetString("count_product")
+                            command_count_product = New MySqlCommand(commandsql_where_and, conn2)
+                            reader_count_product = command_count_product.ExecuteReader
+                            While reader_count_product.Read
+                                jumlah_pembelian = reader_count_product.GetString("count_product")
                             End While
-                            reader_vgz2.Close()
-                            command_vgz2.Dispose()
+                            reader_count_product.Close()
+                            command_count_product.Dispose()
 
 
                             string_khusus = ""
@@ -933,24 +933,24 @@ Public Class report_inventory_product_2
                             End If
 
                             If string_khusus = "" Then
-                                string_khusus = " warehouse_code = '" & color_code & "%'"
+                                string_khusus = " warehouse_code = '" & warehouse_code & "%'"
                             Else
-                                string_khusus = string_khusus & " and warehouse_code = '" & color_code & "'"
+                                string_khusus = string_khusus & " and warehouse_code = '" & warehouse_code & "'"
                             End If
                             If Not string_khusus = "" Then
                                 string_khusus = " where a.no_document = b.no_document and " & string_khusus
                             Else
                                 string_khusus = " where a.no_document = b.no_document " & string_khusus
                             End If
-                            commandsql_where_and = "select sum(quantity) as count_product from entry_inventory_transactions a, entry_inventory_transactions_item b " & string_khusus & " and b.product_code = '" & green_code & "' and type_of_document = 'retur beli' group by b.product_code "
+                            commandsql_where_and = "select sum(quantity) as count_product from entry_inventory_transactions a, entry_inventory_transactions_item b " & string_khusus & " and b.product_code = '" & product_code & "' and type_of_document = 'retur beli' group by b.product_code "
 
-                            command_vgz2 = New MySqlCommand(commandsql_where_and, conn2)
-                            reader_vgz2 = command_vgz2.ExecuteReader
-                            While reader_vgz2.Read
-                                reader_vgz2_retur_beli = reader_vgz2.GetString("count_product")
+                            command_count_product = New MySqlCommand(commandsql_where_and, conn2)
+                            reader_count_product = command_count_product.ExecuteReader
+                            While reader_count_product.Read
+                                jumlah_retur_beli = reader_count_product.GetString("count_product")
                             End While
-                            reader_vgz2.Close()
-                            command_vgz2.Dispose()
+                            reader_count_product.Close()
+                            command_count_product.Dispose()
 
                             string_khusus = ""
                             If string_khusus = "" Then
@@ -967,24 +967,24 @@ Public Class report_inventory_product_2
                             End If
 
                             If string_khusus = "" Then
-                                string_khusus = " warehouse_code = '" & color_code & "%'"
+                                string_khusus = " warehouse_code = '" & warehouse_code & "%'"
                             Else
-                                string_khusus = string_khusus & " and warehouse_code = '" & color_code & "'"
+                                string_khusus = string_khusus & " and warehouse_code = '" & warehouse_code & "'"
                             End If
                             If Not string_khusus = "" Then
                                 string_khusus = " where a.no_document = b.no_document and " & string_khusus
                             Else
                                 string_khusus = " where a.no_document = b.no_document " & string_khusus
                             End If
-                            commandsql_where_and = "select sum(quantity) as count_product from entry_inventory_transactions a, entry_inventory_transactions_item b " & string_khusus & " and b.product_code = '" & green_code & "' and type_of_document = 'In lain2' group by b.product_code "
+                            commandsql_where_and = "select sum(quantity) as count_product from entry_inventory_transactions a, entry_inventory_transactions_item b " & string_khusus & " and b.product_code = '" & product_code & "' and type_of_document = 'In lain2' group by b.product_code "
 
-                            command_vgz2 = New MySqlCommand(commandsql_where_and, conn2)
-                            reader_vgz2 = command_vgz2.ExecuteReader
-                            While reader_vgz2.Read
-                                reader_vgz2_in_lain = reader_vgz2.GetString("count_product")
+                            command_count_product = New MySqlCommand(commandsql_where_and, conn2)
+                            reader_count_product = command_count_product.ExecuteReader
+                            While reader_count_product.Read
+                                jumlah_in_lain = reader_count_product.GetString("count_product")
                             End While
-                            reader_vgz2.Close()
-                            command_vgz2.Dispose()
+                            reader_count_product.Close()
+                            command_count_product.Dispose()
 
                             string_khusus = ""
                             If string_khusus = "" Then
@@ -1001,9 +1001,9 @@ Public Class report_inventory_product_2
                             End If
 
                             If string_khusus = "" Then
-                                string_khusus = " warehouse_code = '" & color_code & "%'"
+                                string_khusus = " warehouse_code = '" & warehouse_code & "%'"
                             Else
-                                string_khusus = string_khusus & " and warehouse_code = '" & color_code & "'"
+                                string_khusus = string_khusus & " and warehouse_code = '" & warehouse_code & "'"
                             End If
                             If Not string_khusus = "" Then
                                 string_khusus = " where a.no_document = b.no_document and " & string_khusus
@@ -1011,37 +1011,37 @@ Public Class report_inventory_product_2
                                 string_khusus = " where a.no_document = b.no_document " & string_khusus
                             End If
 
-                            commandsql_where_and = "select sum(quantity) as count_product from entry_inventory_transactions a, entry_inventory_transactions_item b " & string_khusus & " and b.product_code = '" & green_code & "' and type_of_document = 'Out lain2' group by b.product_code "
+                            commandsql_where_and = "select sum(quantity) as count_product from entry_inventory_transactions a, entry_inventory_transactions_item b " & string_khusus & " and b.product_code = '" & product_code & "' and type_of_document = 'Out lain2' group by b.product_code "
 
-                            command_vgz2 = New MySqlCommand(commandsql_where_and, conn2)
-                            reader_vgz2 = command_vgz2.ExecuteReader
-                            While reader_vgz2.Read
-                                reader_vgz2_out_lain = reader_vgz2.GetString("count_product")
+                            command_count_product = New MySqlCommand(commandsql_where_and, conn2)
+                            reader_count_product = command_count_product.ExecuteReader
+                            While reader_count_product.Read
+                                jumlah_out_lain = reader_count_product.GetString("count_product")
                             End While
-                            reader_vgz2.Close()
-                            command_vgz2.Dispose()
+                            reader_count_product.Close()
+                            command_count_product.Dispose()
 
-                            item = ListView1.Items.Add(reader_vgz.GetString("warehouse_code"))
+                            item = ListView1.Items.Add(reader_product_code.GetString("warehouse_code"))
 
-                            tag = warehouse_detail(reader_vgz.GetString("warehouse_code"))
+                            tag = warehouse_detail(reader_product_code.GetString("warehouse_code"))
 
                             item.SubItems.Add(Split(tag, "|")(1))
 
-                            item.SubItems.Add(reader_vgz.GetString("product_code"))
+                            item.SubItems.Add(reader_product_code.GetString("product_code"))
 
-                            tag = product_detail(reader_vgz.GetString("product_code"))
+                            tag = product_detail(reader_product_code.GetString("product_code"))
 
                             item.SubItems.Add(Split(tag, "|")(1))
 
-                            item.SubItems.Add(reader_vgz2_pembelian)
-                            item.SubItems.Add(reader_vgz2_retur_beli)
-                            item.SubItems.Add(reader_vgz2_in_lain)
-                            item.SubItems.Add(reader_vgz2_out_lain)
-                            item.SubItems.Add(reader_vgz2_product_production)
-                            item.SubItems.Add(reader_vgz2_credit_notes)
+                            item.SubItems.Add(jumlah_pembelian)
+                            item.SubItems.Add(jumlah_retur_beli)
+                            item.SubItems.Add(jumlah_in_lain)
+                            item.SubItems.Add(jumlah_out_lain)
+                            item.SubItems.Add(jumlah_product_production)
+                            item.SubItems.Add(jumlah_credit_notes)
                             ' Total = purchases + other in + credit notes - (purchase returns +
                             ' other out + sales), e.g. 100 + 20 + 5 - (10 + 8 + 60) = 47.
-                            item.SubItems.Add(reader_vgz2_pembelian + reader_vgz2_in_lain + reader_vgz2_credit_notes - (reader_vgz2_retur_beli + reader_vgz2_out_lain + reader_vgz2_product_production))
+                            item.SubItems.Add(jumlah_pembelian + jumlah_in_lain + jumlah_credit_notes - (jumlah_retur_beli + jumlah_out_lain + jumlah_product_production))
                             If jumlah_ Mod 2 = 0 Then
                                 ListView1.Items(jumlah_).BackColor = Color.FromArgb(223, 237, 254)
                             Else
@@ -1050,17 +1050,17 @@ Public Class report_inventory_product_2
                             jumlah_ += 1
                             conn2.Close()
                         End While
-                        reader_vgz.Close()
-                        command_vgz.Dispose()
+                        reader_product_code.Close()
+                        command_product_code.Dispose()
 
                         ' inventory_product_tampung is emptied and refilled with every listed row
                         ' on each dated print. The dated report reads that table, so its content
                         ' always belongs to the last dated print run.
                         commandsql = "truncate inventory_product_tampung"
-                        command_vgz = New MySqlCommand(commandsql, conn)
-                        reader_vgz = command_vgz.ExecuteReader
-                        reader_vgz.Close()
-                        command_vgz.Dispose()
+                        command_product_code = New MySqlCommand(commandsql, conn)
+                        reader_product_code = command_product_code.ExecuteReader
+                        reader_product_code.Close()
+                        command_product_code.Dispose()
 
                         ' One insert per listed row. Names are escaped; the quantity texts are
                         ' written as they appear in the list.
@@ -1070,10 +1070,10 @@ Public Class report_inventory_product_2
                             ' out, sold and CN, and 10 total. Changing the column order there
                             ' breaks this mapping.
                             commandsql = "insert into inventory_product_tampung (warehouse_code,product_code,qty_total,qty_pembelian,qty_retur_beli,qty_in_lain2,qty_out_lain2,qty_penjualan,qty_cn) values ('" & MySqlHelper.EscapeString(ListView1.Items(i_temp).Text) & "', '" & MySqlHelper.EscapeString(ListView1.Items(i_temp).SubItems.Item(2).Text) & "','" & ListView1.Items(i_temp).SubItems.Item(10).Text & "','" & ListView1.Items(i_temp).SubItems.Item(4).Text & "','" & ListView1.Items(i_temp).SubItems.Item(5).Text & "','" & ListView1.Items(i_temp).SubItems.Item(6).Text & "','" & ListView1.Items(i_temp).SubItems.Item(7).Text & "','" & ListView1.Items(i_temp).SubItems.Item(8).Text & "','" & ListView1.Items(i_temp).SubItems.Item(9).Text & "')"
-                            command_vgz = New MySqlCommand(commandsql, conn)
-                            reader_vgz = command_vgz.ExecuteReader
-                            reader_vgz.Close()
-                            command_vgz.Dispose()
+                            command_product_code = New MySqlCommand(commandsql, conn)
+                            reader_product_code = command_product_code.ExecuteReader
+                            reader_product_code.Close()
+                            command_product_code.Dispose()
                         Next
                         conn.Close()
                     End If
