@@ -88,7 +88,7 @@ Public Class lhi_list
 
     Public Function execute_commandsql(ByVal commandsql As String, ByVal jenis_query As String, ByVal nama_tabel As String) As String
         Dim my_Command As MySqlCommand, my_reader As MySqlDataReader, counter As Integer, data_baru As String
-        Dim tanggal_lahir As DateTime
+        Dim lhi_date As DateTime
         execute_commandsql = ""
         conn.Close()
         If konek_database() = True Then
@@ -108,8 +108,8 @@ Public Class lhi_list
                     counter = 0
                     While my_reader.Read
                         item = ListView1.Items.Add(my_reader.GetString("nomor_lhi"))
-                        tanggal_lahir = my_reader.GetString("lhi_date")
-                        item.SubItems.Add(Format(tanggal_lahir, "dd/MM/yyyy"))
+                        lhi_date = my_reader.GetString("lhi_date")
+                        item.SubItems.Add(Format(lhi_date, "dd/MM/yyyy"))
                         item.SubItems.Add(my_reader.GetString("spv_code"))
                         item.SubItems.Add(my_reader.GetString("coordinator_code"))
                         item.SubItems.Add(my_reader.GetString("verificator_code"))
