@@ -255,11 +255,11 @@ Partial Public Class incentive_bonus_demo_booker_backup
     ''' the row count. It closes conn and conn2 before returning.
     ''' </summary>
     Public Function execute_commandsql(ByVal commandsql As String, ByVal jenis_query As String, ByVal nama_tabel As String) As String
-        Dim listigo_ As MySqlCommand
+        Dim sql_cmd As MySqlCommand
         Dim temp_header As String = ""
         Dim total_colom As Integer
         Dim temp_input_title As String = ""
-        Dim listigo_datareader As MySqlDataReader
+        Dim sqlreader As MySqlDataReader
         Dim temp_status As String = ""
         ' The shared connection is closed first so the Open below does not fail on a connection
         ' left open.
@@ -268,29 +268,29 @@ Partial Public Class incentive_bonus_demo_booker_backup
         If konek_database() = True Then
             conn.Open()
 
-            listigo_ = New MySqlCommand(commandsql, conn)
+            sql_cmd = New MySqlCommand(commandsql, conn)
 
             Select Case jenis_query
                 Case "select"
                     ListView1.Items.Clear()
-                    listigo_datareader = listigo_.ExecuteReader()
+                    sqlreader = sql_cmd.ExecuteReader()
                     Dim i As Integer = 0
-                    While listigo_datareader.Read()
+                    While sqlreader.Read()
                         ' Every one of these columns must be in the query's result, because each
                         ' is read by name.
-                        item = ListView1.Items.Add(listigo_datareader.GetString("code_demo_booker"))
-                        item.SubItems.Add(listigo_datareader.GetString("nama_demo_booker"))
-                        item.SubItems.Add(listigo_datareader.GetString("incentive"))
-                        item.SubItems.Add(listigo_datareader.GetString("incentive_lain"))
-                        item.SubItems.Add(listigo_datareader.GetString("bonus"))
-                        item.SubItems.Add(listigo_datareader.GetString("bonus_bulanan"))
-                        item.SubItems.Add(listigo_datareader.GetString("bonus_semester"))
-                        item.SubItems.Add(listigo_datareader.GetString("bonus_tahunan"))
+                        item = ListView1.Items.Add(sqlreader.GetString("code_demo_booker"))
+                        item.SubItems.Add(sqlreader.GetString("nama_demo_booker"))
+                        item.SubItems.Add(sqlreader.GetString("incentive"))
+                        item.SubItems.Add(sqlreader.GetString("incentive_lain"))
+                        item.SubItems.Add(sqlreader.GetString("bonus"))
+                        item.SubItems.Add(sqlreader.GetString("bonus_bulanan"))
+                        item.SubItems.Add(sqlreader.GetString("bonus_semester"))
+                        item.SubItems.Add(sqlreader.GetString("bonus_tahunan"))
 
-                        item.Tag = (listigo_datareader.GetString("code_demo_booker"))
+                        item.Tag = (sqlreader.GetString("code_demo_booker"))
                         ' The list was cleared above, so Items(i) is the row just added and i also
                         ' drives the alternating row colours.
-                        ListView1.Items(i).Tag = (listigo_datareader.GetString("code_demo_booker"))
+                        ListView1.Items(i).Tag = (sqlreader.GetString("code_demo_booker"))
 
                         If i Mod 2 = 0 Then
                             ListView1.Items(i).BackColor = Color.FromArgb(223, 237, 254)
@@ -299,21 +299,21 @@ Partial Public Class incentive_bonus_demo_booker_backup
                         End If
                         i += 1
                     End While
-                    listigo_datareader.Close()
-                    listigo_.Dispose()
+                    sqlreader.Close()
+                    sql_cmd.Dispose()
 
 
                     temp_status = "done"
                 Case "count"
                     ' ExecuteScalar returns an object; the count is converted to Integer and also
                     ' kept in jumlah_record for the paging checks.
-                    jumlah_record = listigo_.ExecuteScalar
+                    jumlah_record = sql_cmd.ExecuteScalar
                     ' Str puts a leading space before a non-negative number, so 5 rows return "
                     ' 5". Callers compare the result to 0 as a number, not as text.
                     temp_status = Str(jumlah_record)
-                    listigo_.Dispose()
+                    sql_cmd.Dispose()
                 Case "navigasi"
-                    jumlah_record = listigo_.ExecuteScalar
+                    jumlah_record = sql_cmd.ExecuteScalar
                     ' Branch order matters: a total at or below the offset shows "total - total
                     ' dari total" with every button off, so an empty result gives "0 - 0 dari 0".
                     ' The next branch catches any result that fits in one page before the
@@ -372,14 +372,14 @@ Partial Public Class incentive_bonus_demo_booker_backup
                             last1.Enabled = True
                         End If
                     End If
-                    listigo_.Dispose()
+                    sql_cmd.Dispose()
 
                     temp_status = "done"
                 Case Else
                     ' Any other query type is executed only for its effect; no rows are read.
-                    listigo_datareader = listigo_.ExecuteReader()
-                    listigo_datareader.Close()
-                    listigo_.Dispose()
+                    sqlreader = sql_cmd.ExecuteReader()
+                    sqlreader.Close()
+                    sql_cmd.Dispose()
                     temp_status = "done"
             End Select
             conn.Close()
