@@ -121,7 +121,7 @@ Public Class customer_list
     ''' </summary>
     Public Function execute_commandsql(ByVal commandsql As String, ByVal jenis_query As String, ByVal nama_tabel As String) As String
         Dim jumlah_last_increment, count, jumlah_array, parameter_tipe As Integer
-        Dim reader_bariang As MySqlDataReader
+        Dim reader_customer As MySqlDataReader
         Dim pesan_return, pesan_return_popup As String
         pesan_return = ""
         pesan_return_popup = ""
@@ -137,34 +137,34 @@ Public Class customer_list
             Select Case jenis_query
                 Case "select"
                     ListView1.Items.Clear()
-                    reader_bariang = sqlcommand.ExecuteReader
+                    reader_customer = sqlcommand.ExecuteReader
                     count = 0
-                    Do While reader_bariang.Read
-                        item = ListView1.Items.Add(reader_bariang.GetString("customer_code"))
-                        item.SubItems.Add(reader_bariang.GetString("customer_name_mrs"))
-                        item.SubItems.Add(reader_bariang.GetString("customer_name_mr"))
-                        item.SubItems.Add(reader_bariang.GetString("address1"))
-                        item.SubItems.Add(reader_bariang.GetString("address2"))
-                        item.SubItems.Add(reader_bariang.GetString("post_code"))
-                        item.SubItems.Add(reader_bariang.GetString("location_code"))
+                    Do While reader_customer.Read
+                        item = ListView1.Items.Add(reader_customer.GetString("customer_code"))
+                        item.SubItems.Add(reader_customer.GetString("customer_name_mrs"))
+                        item.SubItems.Add(reader_customer.GetString("customer_name_mr"))
+                        item.SubItems.Add(reader_customer.GetString("address1"))
+                        item.SubItems.Add(reader_customer.GetString("address2"))
+                        item.SubItems.Add(reader_customer.GetString("post_code"))
+                        item.SubItems.Add(reader_customer.GetString("location_code"))
                         ' RT is the three characters that end three before the end of
                         ' location_code, and RW is the last three. For example "1234567890"
                         ' (length 10) gives Mid(s, 5, 3) = "567" and RW "890". Mid needs a start
                         ' of at least 1, so any location_code shorter than 6 characters throws
                         ' here.
-                        item.SubItems.Add(Mid(reader_bariang.GetString("location_code"), Len(reader_bariang.GetString("location_code")) - 5, 3))
-                        item.SubItems.Add(reader_bariang.GetString("location_code").Substring(reader_bariang.GetString("location_code").Length - 3))
-                        item.SubItems.Add(reader_bariang.GetString("kode_provinsi"))
-                        item.SubItems.Add(reader_bariang.GetString("kode_kabupaten"))
-                        item.SubItems.Add(reader_bariang.GetString("kode_kecamatan"))
-                        item.SubItems.Add(reader_bariang.GetString("kode_desa"))
-                        item.SubItems.Add(reader_bariang.GetString("registration_date"))
-                        item.SubItems.Add(reader_bariang.GetString("cabang"))
+                        item.SubItems.Add(Mid(reader_customer.GetString("location_code"), Len(reader_customer.GetString("location_code")) - 5, 3))
+                        item.SubItems.Add(reader_customer.GetString("location_code").Substring(reader_customer.GetString("location_code").Length - 3))
+                        item.SubItems.Add(reader_customer.GetString("kode_provinsi"))
+                        item.SubItems.Add(reader_customer.GetString("kode_kabupaten"))
+                        item.SubItems.Add(reader_customer.GetString("kode_kecamatan"))
+                        item.SubItems.Add(reader_customer.GetString("kode_desa"))
+                        item.SubItems.Add(reader_customer.GetString("registration_date"))
+                        item.SubItems.Add(reader_customer.GetString("cabang"))
                         ' The same row is tagged twice. Items(count) is always the item just
                         ' added, because the list was cleared before the loop and rows are only
                         ' appended.
-                        item.Tag = reader_bariang.GetString("customer_code")
-                        ListView1.Items.Item(count).Tag = reader_bariang.GetString("customer_code")
+                        item.Tag = reader_customer.GetString("customer_code")
+                        ListView1.Items.Item(count).Tag = reader_customer.GetString("customer_code")
                         ' Even rows get the light blue, odd rows white. ListView1_ColumnClick
                         ' repeats this after a sort.
                         If count Mod 2 = 0 Then
@@ -174,7 +174,7 @@ Public Class customer_list
                         End If
                         count += 1
                     Loop
-                    reader_bariang.Close()
+                    reader_customer.Close()
                     sqlcommand.Dispose()
                     pesan_return = "done"
                 Case "count"
@@ -246,8 +246,8 @@ Public Class customer_list
                     sqlcommand.Dispose()
                     pesan_return = "done"
                 Case Else
-                    reader_bariang = sqlcommand.ExecuteReader
-                    reader_bariang.Close()
+                    reader_customer = sqlcommand.ExecuteReader
+                    reader_customer.Close()
                     sqlcommand.Dispose()
                     pesan_return = "done"
             End Select
