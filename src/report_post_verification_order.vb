@@ -137,7 +137,7 @@ Public Class report_post_verification_order
     ''' the count.
     ''' </summary>
     Public Function execute_commandsql(ByVal commandsql As String, ByVal jenis_query As String, ByVal nama_tabel As String) As String
-        Dim legis As Integer
+        Dim i As Integer
         Dim jumlah As String = ""
         Dim readers As MySqlDataReader
         Dim status As String = ""
@@ -152,7 +152,7 @@ Public Class report_post_verification_order
                 Case "select"
                     ListView1.Items.Clear()
                     readers = coms.ExecuteReader
-                    legis = 0
+                    i = 0
 
                     Do While readers.Read
                         item = ListView1.Items.Add(readers.GetString("no_order"))
@@ -189,15 +189,15 @@ Public Class report_post_verification_order
                         End If
                         item.SubItems.Add(readers.GetString("note"))
                         item.Tag = readers.GetString(0)
-                        ListView1.Items(legis).Tag = readers.GetString(0)
-                        ' Row colours alternate on legis, which counts rows within this page from
+                        ListView1.Items(i).Tag = readers.GetString(0)
+                        ' Row colours alternate on i, which counts rows within this page from
                         ' 0.
-                        If legis Mod 2 = 0 Then
-                            ListView1.Items(legis).BackColor = Color.Lavender
+                        If i Mod 2 = 0 Then
+                            ListView1.Items(i).BackColor = Color.Lavender
                         Else
-                            ListView1.Items(legis).BackColor = Color.White
+                            ListView1.Items(i).BackColor = Color.White
                         End If
-                        legis = legis + 1
+                        i = i + 1
                     Loop
                     readers.Close()
                     coms.Dispose()
