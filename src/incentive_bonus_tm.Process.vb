@@ -66,7 +66,7 @@ Partial Public Class incentive_bonus_tm
         Dim y1, y2 As Integer
         Dim interval2, second1, interval1, first1, total_all As Double
         Dim jn As Integer
-        Dim timea As String
+        Dim operator_str As String
 
         '--------------------------------------------------------'
         If CheckBox1.Checked = True Then
@@ -204,11 +204,11 @@ Partial Public Class incentive_bonus_tm
                                 ' product's line count. Example: a target of 50,000,000 and month
                                 ' sales of 55,000,000 give 110. A matching band paying 25,000 on a
                                 ' product with 4 lines then adds 100,000.
-                                timea = drincent.GetString("operator")
+                                operator_str = drincent.GetString("operator")
                                 ' "<" needs the achievement strictly between mulai_achievement and
                                 ' sampai_achievement. With an 80 to 100 band, 90 matches but 80
                                 ' and 100 do not.
-                                If timea = "<" Then
+                                If operator_str = "<" Then
                                     If totalpenjualan / targetto * 100 > drincent.GetDouble("mulai_achievement") And totalpenjualan / targetto * 100 < drincent.GetDouble("sampai_achievement") Then
                                         item.SubItems.Add(format_currency(drincent.GetString("incentive")))
                                         ' The line total is worked out from the Double values of
@@ -220,7 +220,7 @@ Partial Public Class incentive_bonus_tm
                                         L = True
                                         Exit Do
                                     End If
-                                ElseIf timea = ">" Then
+                                ElseIf operator_str = ">" Then
                                     ' ">" compares only against sampai_achievement;
                                     ' mulai_achievement is ignored for this operator. With sampai
                                     ' 100, an achievement of 100.01 matches and 100 does not.
@@ -232,7 +232,7 @@ Partial Public Class incentive_bonus_tm
                                         L = True
                                         Exit Do
                                     End If
-                                ElseIf timea = "<=" Then
+                                ElseIf operator_str = "<=" Then
                                     ' "<=" is the inclusive form of "<". Both bounds match, so 80
                                     ' and 100 fall inside an 80 to 100 band.
                                     If totalpenjualan / targetto * 100 >= drincent.GetDouble("mulai_achievement") And totalpenjualan / targetto * 100 <= drincent.GetDouble("sampai_achievement") Then
@@ -243,7 +243,7 @@ Partial Public Class incentive_bonus_tm
                                         L = True
                                         Exit Do
                                     End If
-                                ElseIf timea = ">=" Then
+                                ElseIf operator_str = ">=" Then
                                     ' ">=" matches from sampai_achievement upward, the bound
                                     ' itself included; mulai_achievement is ignored.
                                     If totalpenjualan / targetto * 100 >= drincent.GetDouble("sampai_achievement") Then
@@ -254,7 +254,7 @@ Partial Public Class incentive_bonus_tm
                                         L = True
                                         Exit Do
                                     End If
-                                ElseIf timea = "=" Then
+                                ElseIf operator_str = "=" Then
                                     ' "=" needs exact Double equality with either bound. An
                                     ' achievement such as 99.999 does not match a bound of 100.
                                     If totalpenjualan / targetto * 100 = drincent.GetDouble("mulai_achievement") Or totalpenjualan / targetto * 100 = drincent.GetDouble("sampai_achievement") Then
@@ -400,8 +400,8 @@ Partial Public Class incentive_bonus_tm
                         ' This is the same first-match scan. "<" and "<=" test both bounds, ">"
                         ' and ">=" only sampai_achievement, and "=" either bound exactly.
                         Do While drincent.Read
-                            timea = drincent.GetString("operator")
-                            If timea = "<" Then
+                            operator_str = drincent.GetString("operator")
+                            If operator_str = "<" Then
                                 If totalpenjualan / targetto * 100 > drincent.GetDouble("mulai_achievement") And totalpenjualan / targetto * 100 < drincent.GetDouble("sampai_achievement") Then
                                     item.SubItems.Add(format_currency(drincent.GetString("incentive")))
                                     item.SubItems.Add(format_currency(drincent.GetDouble("incentive") * dr.GetDouble("jumlah_item")))
@@ -410,7 +410,7 @@ Partial Public Class incentive_bonus_tm
                                     L = True
                                     Exit Do
                                 End If
-                            ElseIf timea = ">" Then
+                            ElseIf operator_str = ">" Then
                                 If totalpenjualan / targetto * 100 > drincent.GetDouble("sampai_achievement") Then
                                     item.SubItems.Add(format_currency(drincent.GetString("incentive")))
                                     item.SubItems.Add(format_currency(drincent.GetDouble("incentive") * dr.GetDouble("jumlah_item")))
@@ -419,7 +419,7 @@ Partial Public Class incentive_bonus_tm
                                     L = True
                                     Exit Do
                                 End If
-                            ElseIf timea = "<=" Then
+                            ElseIf operator_str = "<=" Then
                                 If totalpenjualan / targetto * 100 >= drincent.GetDouble("mulai_achievement") And totalpenjualan / targetto * 100 <= drincent.GetDouble("sampai_achievement") Then
                                     item.SubItems.Add(format_currency(drincent.GetString("incentive")))
                                     item.SubItems.Add(format_currency(drincent.GetDouble("incentive") * dr.GetDouble("jumlah_item")))
@@ -428,7 +428,7 @@ Partial Public Class incentive_bonus_tm
                                     L = True
                                     Exit Do
                                 End If
-                            ElseIf timea = ">=" Then
+                            ElseIf operator_str = ">=" Then
                                 If totalpenjualan / targetto * 100 >= drincent.GetDouble("sampai_achievement") Then
                                     item.SubItems.Add(format_currency(drincent.GetString("incentive")))
                                     item.SubItems.Add(format_currency(drincent.GetDouble("incentive") * dr.GetDouble("jumlah_item")))
@@ -437,7 +437,7 @@ Partial Public Class incentive_bonus_tm
                                     L = True
                                     Exit Do
                                 End If
-                            ElseIf timea = "=" Then
+                            ElseIf operator_str = "=" Then
                                 If totalpenjualan / targetto * 100 = drincent.GetDouble("mulai_achievement") Or totalpenjualan / targetto * 100 = drincent.GetDouble("sampai_achievement") Then
                                     item.SubItems.Add(format_currency(drincent.GetString("incentive")))
                                     item.SubItems.Add(format_currency(drincent.GetDouble("incentive") * dr.GetDouble("jumlah_item")))
@@ -980,8 +980,8 @@ Partial Public Class incentive_bonus_tm
                                 cmdincent.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
                                 drincent = cmdincent.ExecuteReader
                                 Do While drincent.Read
-                                    timea = drincent.GetString("operator")
-                                    If timea = "<" Then
+                                    operator_str = drincent.GetString("operator")
+                                    If operator_str = "<" Then
                                         If total / bonus_akhir * 100 > drincent.GetDouble("mulai_achievement") And total / bonus_akhir * 100 < drincent.GetDouble("sampai_achievement") Then
                                             'percentage
                                             If drincent.GetString("nilai_persen") = "1" Then
@@ -1084,7 +1084,7 @@ Partial Public Class incentive_bonus_tm
                                             sesudah_bonus = True
                                             Exit Do
                                         End If
-                                    ElseIf timea = ">" Then
+                                    ElseIf operator_str = ">" Then
                                         ' ">" looks only at sampai_achievement, as in the product
                                         ' incentive.
                                         If total / bonus_akhir * 100 > drincent.GetDouble("sampai_achievement") Then
@@ -1152,7 +1152,7 @@ Partial Public Class incentive_bonus_tm
                                             sesudah_bonus = True
                                             Exit Do
                                         End If
-                                    ElseIf timea = "<=" Then
+                                    ElseIf operator_str = "<=" Then
                                         ' "<=" includes both bounds. An achievement exactly at
                                         ' mulai_achievement or sampai_achievement matches.
                                         If total / bonus_akhir * 100 >= drincent.GetDouble("mulai_achievement") And total / bonus_akhir * 100 <= drincent.GetDouble("sampai_achievement") Then
@@ -1219,7 +1219,7 @@ Partial Public Class incentive_bonus_tm
                                             sesudah_bonus = True
                                             Exit Do
                                         End If
-                                    ElseIf timea = ">=" Then
+                                    ElseIf operator_str = ">=" Then
                                         ' ">=" matches from sampai_achievement upward, the bound
                                         ' included.
                                         If total / bonus_akhir * 100 >= drincent.GetDouble("sampai_achievement") Then
@@ -1286,7 +1286,7 @@ Partial Public Class incentive_bonus_tm
                                             sesudah_bonus = True
                                             Exit Do
                                         End If
-                                    ElseIf timea = "=" Then
+                                    ElseIf operator_str = "=" Then
 
                                         ' "=" needs the Double achievement to equal a bound
                                         ' exactly.
@@ -1541,8 +1541,8 @@ Partial Public Class incentive_bonus_tm
                             cmdincent.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
                             drincent = cmdincent.ExecuteReader
                             Do While drincent.Read
-                                timea = drincent.GetString("operator")
-                                If timea = "<" Then
+                                operator_str = drincent.GetString("operator")
+                                If operator_str = "<" Then
                                     If total / bonus_akhir * 100 > drincent.GetDouble("mulai_achievement") And total / bonus_akhir * 100 < drincent.GetDouble("sampai_achievement") Then
                                         'percentage
                                         If drincent.GetString("nilai_persen") = "1" Then
@@ -1606,7 +1606,7 @@ Partial Public Class incentive_bonus_tm
                                         sesudah_bonus = True
                                         Exit Do
                                     End If
-                                ElseIf timea = ">" Then
+                                ElseIf operator_str = ">" Then
                                     If total / bonus_akhir * 100 > drincent.GetDouble("sampai_achievement") Then
 
                                         'percentage
@@ -1671,7 +1671,7 @@ Partial Public Class incentive_bonus_tm
                                         sesudah_bonus = True
                                         Exit Do
                                     End If
-                                ElseIf timea = "<=" Then
+                                ElseIf operator_str = "<=" Then
                                     If total / bonus_akhir * 100 >= drincent.GetDouble("mulai_achievement") And total / bonus_akhir * 100 <= drincent.GetDouble("sampai_achievement") Then
 
                                         'percentage
@@ -1736,7 +1736,7 @@ Partial Public Class incentive_bonus_tm
                                         sesudah_bonus = True
                                         Exit Do
                                     End If
-                                ElseIf timea = ">=" Then
+                                ElseIf operator_str = ">=" Then
                                     If total / bonus_akhir * 100 >= drincent.GetDouble("sampai_achievement") Then
 
                                         'percentage
@@ -1801,7 +1801,7 @@ Partial Public Class incentive_bonus_tm
                                         sesudah_bonus = True
                                         Exit Do
                                     End If
-                                ElseIf timea = "=" Then
+                                ElseIf operator_str = "=" Then
 
                                     If total / bonus_akhir * 100 = drincent.GetDouble("mulai_achievement") Or total / bonus_akhir * 100 = drincent.GetDouble("sampai_achievement") Then
 
