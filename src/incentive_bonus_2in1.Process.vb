@@ -28,15 +28,15 @@ Partial Public Class incentive_bonus_2in1
 
                 ' hasil_total_penjualan and hasil_total_cn hold one team's whole-month sales and
                 ' credit-note totals. Their difference picks the incentive tier for every product
-                ' of that team. Persen10 holds the sold quantity of the current product and
+                ' of that team. jumlah_item holds the sold quantity of the current product and
                 ' revisi_item_cn its credited quantity.
                 Dim hasil_total_penjualan, hasil_total_cn, target As Double
-                Dim Persen10, revisi_item_cn As Integer
+                Dim jumlah_item, revisi_item_cn As Integer
                 Dim total_incentive_2in1, revisi_incentive_2in1 As Double
 
                 hasil_total_penjualan = 0
                 hasil_total_cn = 0
-                Persen10 = 0
+                jumlah_item = 0
                 target = 0
                 revisi_item_cn = 0
                 revisi_incentive_2in1 = 0
@@ -164,11 +164,11 @@ Partial Public Class incentive_bonus_2in1
                             Dim a_isi As Boolean = False
                             ' These are reset for each product so a product with no sales does not
                             ' inherit the previous product's quantity.
-                            Persen10 = 0
+                            jumlah_item = 0
                             target = 0
 
                             ' These are the sales of this one product in the month, status '1'
-                            ' only. Persen10 takes the sold quantity used as the incentive
+                            ' only. jumlah_item takes the sold quantity used as the incentive
                             ' multiplier.
                             str = "select twoinone_code, product_code, product_name, sum(b.quantity) as jumlah_item,sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode and b.product_code = @produk group by twoinone_code,product_code "
                             Dim cmd2 As New MySql.Data.MySqlClient.MySqlCommand(str, conn2)
@@ -180,7 +180,7 @@ Partial Public Class incentive_bonus_2in1
                             While DR2.Read
                                 a_isi = True
                                 item.SubItems.Add(DR2.GetString("jumlah_item"))
-                                Persen10 = DR2.GetString("jumlah_item")
+                                jumlah_item = DR2.GetString("jumlah_item")
                                 item.SubItems.Add(format_currency(DR2.GetString("total_penjualan")))
                                 target = DR2.GetString("total_penjualan")
                             End While
@@ -253,8 +253,8 @@ Partial Public Class incentive_bonus_2in1
                                             ' minus credited quantity. Example: incentive 5.000,
                                             ' 12 sold and 2 credited gives 5.000 × 10 = 50.000.
                                             ' More credited than sold gives a negative amount.
-                                            item.SubItems.Add(format_currency(Convert.ToDouble(DR2.GetString("incentive")) * (Persen10 - revisi_item_cn)))
-                                            total_incentive_2in1 += Convert.ToDouble(DR2.GetString("incentive")) * (Persen10 - revisi_item_cn)
+                                            item.SubItems.Add(format_currency(Convert.ToDouble(DR2.GetString("incentive")) * (jumlah_item - revisi_item_cn)))
+                                            total_incentive_2in1 += Convert.ToDouble(DR2.GetString("incentive")) * (jumlah_item - revisi_item_cn)
                                             a_isi = True
                                             ' Exit While stops at the first matching scheme row,
                                             ' so a product is paid from one tier only.
@@ -266,8 +266,8 @@ Partial Public Class incentive_bonus_2in1
                                         If hasil_total_penjualan - hasil_total_cn > DR2.GetDouble("sampai_achievement") Then
                                             item.SubItems.Add("")
                                             item.SubItems.Add(format_currency(DR2.GetString("incentive")))
-                                            item.SubItems.Add(format_currency(Convert.ToDouble(DR2.GetString("incentive")) * (Persen10 - revisi_item_cn)))
-                                            total_incentive_2in1 += Convert.ToDouble(DR2.GetString("incentive")) * (Persen10 - revisi_item_cn)
+                                            item.SubItems.Add(format_currency(Convert.ToDouble(DR2.GetString("incentive")) * (jumlah_item - revisi_item_cn)))
+                                            total_incentive_2in1 += Convert.ToDouble(DR2.GetString("incentive")) * (jumlah_item - revisi_item_cn)
                                             a_isi = True
                                             Exit While
                                         End If
@@ -277,8 +277,8 @@ Partial Public Class incentive_bonus_2in1
                                         If hasil_total_penjualan - hasil_total_cn >= DR2.GetDouble("mulai_achievement") And hasil_total_penjualan - hasil_total_cn <= DR2.GetDouble("sampai_achievement") Then
                                             item.SubItems.Add("")
                                             item.SubItems.Add(format_currency(DR2.GetString("incentive")))
-                                            item.SubItems.Add(format_currency(Convert.ToDouble(DR2.GetString("incentive")) * (Persen10 - revisi_item_cn)))
-                                            total_incentive_2in1 += Convert.ToDouble(DR2.GetString("incentive")) * (Persen10 - revisi_item_cn)
+                                            item.SubItems.Add(format_currency(Convert.ToDouble(DR2.GetString("incentive")) * (jumlah_item - revisi_item_cn)))
+                                            total_incentive_2in1 += Convert.ToDouble(DR2.GetString("incentive")) * (jumlah_item - revisi_item_cn)
                                             a_isi = True
                                             Exit While
                                         End If
@@ -288,8 +288,8 @@ Partial Public Class incentive_bonus_2in1
                                         If hasil_total_penjualan - hasil_total_cn >= DR2.GetDouble("sampai_achievement") Then
                                             item.SubItems.Add("")
                                             item.SubItems.Add(format_currency(DR2.GetString("incentive")))
-                                            item.SubItems.Add(format_currency(Convert.ToDouble(DR2.GetString("incentive")) * (Persen10 - revisi_item_cn)))
-                                            total_incentive_2in1 += Convert.ToDouble(DR2.GetString("incentive")) * (Persen10 - revisi_item_cn)
+                                            item.SubItems.Add(format_currency(Convert.ToDouble(DR2.GetString("incentive")) * (jumlah_item - revisi_item_cn)))
+                                            total_incentive_2in1 += Convert.ToDouble(DR2.GetString("incentive")) * (jumlah_item - revisi_item_cn)
                                             a_isi = True
                                             Exit While
                                         End If
@@ -299,8 +299,8 @@ Partial Public Class incentive_bonus_2in1
                                         If hasil_total_penjualan - hasil_total_cn = DR2.GetDouble("mulai_achievement") Or hasil_total_penjualan - hasil_total_cn = DR2.GetDouble("sampai_achievement") Then
                                             item.SubItems.Add("")
                                             item.SubItems.Add(format_currency(DR2.GetString("incentive")))
-                                            item.SubItems.Add(format_currency(Convert.ToDouble(DR2.GetString("incentive")) * (Persen10 - revisi_item_cn)))
-                                            total_incentive_2in1 += Convert.ToDouble(DR2.GetString("incentive")) * (Persen10 - revisi_item_cn)
+                                            item.SubItems.Add(format_currency(Convert.ToDouble(DR2.GetString("incentive")) * (jumlah_item - revisi_item_cn)))
+                                            total_incentive_2in1 += Convert.ToDouble(DR2.GetString("incentive")) * (jumlah_item - revisi_item_cn)
                                             a_isi = True
                                             Exit While
                                         End If
@@ -433,7 +433,7 @@ Partial Public Class incentive_bonus_2in1
                         If conn2.State = ConnectionState.Open Then Else conn2.Open()
 
                         Dim a_isi As Boolean = False
-                        Persen10 = 0
+                        jumlah_item = 0
                         target = 0
 
                         str = "select twoinone_code, product_code, product_name, sum(b.quantity) as jumlah_item,sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and twoinone_code = @kode and b.product_code = @produk group by twoinone_code,product_code "
@@ -446,7 +446,7 @@ Partial Public Class incentive_bonus_2in1
                         While DR2.Read
                             a_isi = True
                             item.SubItems.Add(DR2.GetString("jumlah_item"))
-                            Persen10 = DR2.GetString("jumlah_item")
+                            jumlah_item = DR2.GetString("jumlah_item")
                             item.SubItems.Add(format_currency(DR2.GetString("total_penjualan")))
                             target = DR2.GetString("total_penjualan")
                         End While
@@ -501,10 +501,10 @@ Partial Public Class incentive_bonus_2in1
                                     If hasil_total_penjualan - hasil_total_cn > DR2.GetDouble("mulai_achievement") And hasil_total_penjualan - hasil_total_cn < DR2.GetDouble("sampai_achievement") Then
                                         item.SubItems.Add("")
                                         item.SubItems.Add(format_currency(DR2.GetString("incentive")))
-                                        item.SubItems.Add(format_currency(Convert.ToDouble(DR2.GetString("incentive")) * (Persen10 - revisi_item_cn)))
+                                        item.SubItems.Add(format_currency(Convert.ToDouble(DR2.GetString("incentive")) * (jumlah_item - revisi_item_cn)))
                                         ' Example: incentive 2.000, 30 sold and 5 credited adds
                                         ' 2.000 × 25 = 50.000 to the team total.
-                                        total_incentive_2in1 += Convert.ToDouble(DR2.GetString("incentive")) * (Persen10 - revisi_item_cn)
+                                        total_incentive_2in1 += Convert.ToDouble(DR2.GetString("incentive")) * (jumlah_item - revisi_item_cn)
                                         a_isi = True
                                         Exit While
                                     End If
@@ -514,8 +514,8 @@ Partial Public Class incentive_bonus_2in1
                                     If hasil_total_penjualan - hasil_total_cn > DR2.GetDouble("sampai_achievement") Then
                                         item.SubItems.Add("")
                                         item.SubItems.Add(format_currency(DR2.GetString("incentive")))
-                                        item.SubItems.Add(format_currency(Convert.ToDouble(DR2.GetString("incentive")) * (Persen10 - revisi_item_cn)))
-                                        total_incentive_2in1 += Convert.ToDouble(DR2.GetString("incentive")) * (Persen10 - revisi_item_cn)
+                                        item.SubItems.Add(format_currency(Convert.ToDouble(DR2.GetString("incentive")) * (jumlah_item - revisi_item_cn)))
+                                        total_incentive_2in1 += Convert.ToDouble(DR2.GetString("incentive")) * (jumlah_item - revisi_item_cn)
                                         a_isi = True
                                         Exit While
                                     End If
@@ -525,8 +525,8 @@ Partial Public Class incentive_bonus_2in1
                                     If hasil_total_penjualan - hasil_total_cn >= DR2.GetDouble("mulai_achievement") And hasil_total_penjualan - hasil_total_cn <= DR2.GetDouble("sampai_achievement") Then
                                         item.SubItems.Add("")
                                         item.SubItems.Add(format_currency(DR2.GetString("incentive")))
-                                        item.SubItems.Add(format_currency(Convert.ToDouble(DR2.GetString("incentive")) * (Persen10 - revisi_item_cn)))
-                                        total_incentive_2in1 += Convert.ToDouble(DR2.GetString("incentive")) * (Persen10 - revisi_item_cn)
+                                        item.SubItems.Add(format_currency(Convert.ToDouble(DR2.GetString("incentive")) * (jumlah_item - revisi_item_cn)))
+                                        total_incentive_2in1 += Convert.ToDouble(DR2.GetString("incentive")) * (jumlah_item - revisi_item_cn)
                                         a_isi = True
                                         Exit While
                                     End If
@@ -536,8 +536,8 @@ Partial Public Class incentive_bonus_2in1
                                     If hasil_total_penjualan - hasil_total_cn >= DR2.GetDouble("sampai_achievement") Then
                                         item.SubItems.Add("")
                                         item.SubItems.Add(format_currency(DR2.GetString("incentive")))
-                                        item.SubItems.Add(format_currency(Convert.ToDouble(DR2.GetString("incentive")) * (Persen10 - revisi_item_cn)))
-                                        total_incentive_2in1 += Convert.ToDouble(DR2.GetString("incentive")) * (Persen10 - revisi_item_cn)
+                                        item.SubItems.Add(format_currency(Convert.ToDouble(DR2.GetString("incentive")) * (jumlah_item - revisi_item_cn)))
+                                        total_incentive_2in1 += Convert.ToDouble(DR2.GetString("incentive")) * (jumlah_item - revisi_item_cn)
                                         a_isi = True
                                         Exit While
                                     End If
@@ -547,8 +547,8 @@ Partial Public Class incentive_bonus_2in1
                                     If hasil_total_penjualan - hasil_total_cn = DR2.GetDouble("mulai_achievement") Or hasil_total_penjualan - hasil_total_cn = DR2.GetDouble("sampai_achievement") Then
                                         item.SubItems.Add("")
                                         item.SubItems.Add(format_currency(DR2.GetString("incentive")))
-                                        item.SubItems.Add(format_currency(Convert.ToDouble(DR2.GetString("incentive")) * (Persen10 - revisi_item_cn)))
-                                        total_incentive_2in1 += Convert.ToDouble(DR2.GetString("incentive")) * (Persen10 - revisi_item_cn)
+                                        item.SubItems.Add(format_currency(Convert.ToDouble(DR2.GetString("incentive")) * (jumlah_item - revisi_item_cn)))
+                                        total_incentive_2in1 += Convert.ToDouble(DR2.GetString("incentive")) * (jumlah_item - revisi_item_cn)
                                         a_isi = True
                                         Exit While
                                     End If
