@@ -9,7 +9,7 @@ Partial Public Class process_actual_of_sales_posting
         Dim tgl_pra As Date
         tgl_veri = False
         nomor = ""
-        Dim found As Integer
+        Dim cicilan As Integer
         Dim table As MySqlDataReader
         Dim Get_cmd As MySqlCommand
         If ListView1.CheckedItems.Count = 0 Then
@@ -64,7 +64,7 @@ Partial Public Class process_actual_of_sales_posting
                                     Get_cmd.Parameters.AddWithValue("@nomor", ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text)
                                     table = Get_cmd.ExecuteReader()
                                     While table.Read()
-                                        found = table.GetString("installment")
+                                        cicilan = table.GetString("installment")
                                     End While
                                     table.Close()
                                     query = "insert into billing_pra (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,veri_date,sp_date,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,dp) values (" & _
@@ -85,7 +85,7 @@ Partial Public Class process_actual_of_sales_posting
                                     "','" & nomor_kui & _
                                     "'," & ListView1.Items(i).SubItems(13).Text & _
                                     "," & Replace(ListView1.Items(i).SubItems(14).Text, ".", "") & _
-                                    "," & found & _
+                                    "," & cicilan & _
                                     ",'" & ListView1.Items(i).SubItems(1).Text & _
                                     "','" & toSQLDate(DateTime.Parse(ListView1.Items(i).SubItems(8).Text)) & _
                                     "','" & toSQLDate(DateTime.Parse(ListView1.Items(i).SubItems(30).Text)) & _
@@ -128,7 +128,7 @@ Partial Public Class process_actual_of_sales_posting
                                 Get_cmd.Parameters.AddWithValue("@nomor", ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text)
                                 table = Get_cmd.ExecuteReader()
                                 While table.Read()
-                                    found = table.GetString("installment")
+                                    cicilan = table.GetString("installment")
                                 End While
                                 table.Close()
                                 query = "insert into billing_pra (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,veri_date,sp_date,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,dp) values (" & _
@@ -149,7 +149,7 @@ Partial Public Class process_actual_of_sales_posting
                                 "','" & nomor_kui & _
                                 "'," & ListView1.Items(i).SubItems(13).Text & _
                                 "," & Replace(ListView1.Items(i).SubItems(14).Text, ".", "") & _
-                                "," & found & _
+                                "," & cicilan & _
                                 ",'" & ListView1.Items(i).SubItems(1).Text & _
                                 "','" & toSQLDate(DateTime.Parse(ListView1.Items(i).SubItems(8).Text)) & _
                                 "','" & toSQLDate(DateTime.Parse(ListView1.Items(i).SubItems(30).Text)) & _
@@ -232,7 +232,7 @@ Partial Public Class process_actual_of_sales_posting
                                     Get_cmd.Parameters.AddWithValue("@nomor", ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text)
                                     table = Get_cmd.ExecuteReader()
                                     While table.Read()
-                                        found = table.GetString("installment")
+                                        cicilan = table.GetString("installment")
                                     End While
                                     table.Close()
                                     query = "insert into billing_pra (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,veri_date,sp_date,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,dp) values (" & _
@@ -253,7 +253,7 @@ Partial Public Class process_actual_of_sales_posting
                                     "','" & nomor_kui & _
                                     "'," & ListView1.Items(i).SubItems(13).Text & _
                                     "," & Replace(ListView1.Items(i).SubItems(14).Text, ".", "") & _
-                                    "," & found & _
+                                    "," & cicilan & _
                                     ",'" & ListView1.Items(i).SubItems(1).Text & _
                                     "','" & toSQLDate(DateTime.Parse(ListView1.Items(i).SubItems(8).Text)) & _
                                     "','" & toSQLDate(DateTime.Parse(ListView1.Items(i).SubItems(30).Text)) & _
@@ -296,7 +296,7 @@ Partial Public Class process_actual_of_sales_posting
                                 Get_cmd.Parameters.AddWithValue("@nomor", ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text)
                                 table = Get_cmd.ExecuteReader()
                                 While table.Read()
-                                    found = table.GetString("installment")
+                                    cicilan = table.GetString("installment")
                                 End While
                                 table.Close()
                                 query = "insert into billing_pra (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,veri_date,sp_date,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,dp) values (" & _
@@ -317,7 +317,7 @@ Partial Public Class process_actual_of_sales_posting
                                 "','" & nomor_kui & _
                                 "'," & ListView1.Items(i).SubItems(13).Text & _
                                 "," & Replace(ListView1.Items(i).SubItems(14).Text, ".", "") & _
-                                "," & found & _
+                                "," & cicilan & _
                                 ",'" & ListView1.Items(i).SubItems(1).Text & _
                                 "','" & toSQLDate(DateTime.Parse(ListView1.Items(i).SubItems(8).Text)) & _
                                 "','" & toSQLDate(DateTime.Parse(ListView1.Items(i).SubItems(30).Text)) & _
