@@ -8,7 +8,7 @@ Partial Public Class setoran_bank_checking
     ''' </summary>
     Private Sub ButtonItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonItem2.Click
         Dim sqlcommand1, sqlcommand3, sqlcommand4 As MySqlCommand
-        Dim data_sekarang1, printing, data_sekarang3 As MySqlDataReader
+        Dim data_sekarang1, data_setoran, data_sekarang3 As MySqlDataReader
         Dim sqlcommand2 As MySqlCommand
         Dim data_sekarang2 As MySqlDataReader
         Dim query, query1, query2 As String
@@ -20,20 +20,20 @@ Partial Public Class setoran_bank_checking
         ' figures.
         query1 = "select * from setoran_bank_checking where status = '0' "
         sqlcommand3 = New MySqlCommand(query1, conn2)
-        printing = sqlcommand3.ExecuteReader()
+        data_setoran = sqlcommand3.ExecuteReader()
         If conn3.State <> ConnectionState.Open Then
             conn3.Open()
         End If
         ' A deposit may have several bank numbers in nomor_bank. Their settled sums are added
         ' together into pelunasan.
-        Do While printing.Read
+        Do While data_setoran.Read
             'untuk no Bank
             query2 = "select * from nomor_bank where no_deposit = @no_deposit "
             ' This reader runs on conn3 while the outer deposit reader is still open on conn2, and
             ' the sum queries go to conn. A MySQL connection serves only one open reader at a
             ' time, so the three must stay on separate connections.
             sqlcommand4 = New MySqlCommand(query2, conn3)
-            sqlcommand4.Parameters.AddWithValue("@no_deposit", printing.GetString("nomor_urut_setoran"))
+            sqlcommand4.Parameters.AddWithValue("@no_deposit", data_setoran.GetString("nomor_urut_setoran"))
             data_sekarang3 = sqlcommand4.ExecuteReader()
             If conn.State <> ConnectionState.Open Then
                 conn.Open()
@@ -97,22 +97,22 @@ Partial Public Class setoran_bank_checking
             Loop
 
             ' This handler takes the deposited amount from the stored row, not from the list.
-            avail = printing.GetString("jumlah_setoran_bank")
-            used = printing.GetString("margin")
+            avail = data_setoran.GetString("jumlah_setoran_bank")
+            used = data_setoran.GetString("margin")
 
             ' Margin is the deposited amount minus everything settled. For example, a deposit of
             ' 1500000 whose bank numbers settle 1000000 and 200000 gives jumlah_pelunasan 1200000
             ' and margin 300000. Settlements above the deposit give a negative margin.
             query = "update setoran_bank_checking set jumlah_pelunasan = '" & pelunasan & "',margin = '" & avail - pelunasan & "' where nomor_urut_setoran = @nomor_urut_setoran"
             sqlcommand2 = New MySqlCommand(query, conn)
-            sqlcommand2.Parameters.AddWithValue("@nomor_urut_setoran", printing.GetString("nomor_urut_setoran"))
+            sqlcommand2.Parameters.AddWithValue("@nomor_urut_setoran", data_setoran.GetString("nomor_urut_setoran"))
             data_sekarang2 = sqlcommand2.ExecuteReader()
             data_sekarang2.Close()
             sqlcommand2.Dispose()
             data_sekarang3.Close()
             sqlcommand4.Dispose()
         Loop
-        printing.Close()
+        data_setoran.Close()
         sqlcommand3.Dispose()
         ' All connections are closed before refreshall, so each click reopens them as needed.
         conn.Close()
