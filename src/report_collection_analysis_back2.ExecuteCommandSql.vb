@@ -31,7 +31,7 @@ Partial Public Class report_collection_analysis_back2
         Dim collectors As String = ""
         Dim result As String = ""
         Dim tanggal As Date
-        Dim core As String = ""
+        Dim data_customer As String = ""
         ' The connection is closed first, because opening a MySqlConnection that is already open
         ' throws.
         conn.Close()
@@ -164,12 +164,12 @@ Partial Public Class report_collection_analysis_back2
                                 item.SubItems.Add(Format(tanggal, "dd/MM/yyyy"))
                                 item.SubItems.Add(dr.GetString("invoice_number"))
                                 item.SubItems.Add(dr.GetString("customer_code"))
-                                core = dr.GetString("identitas_customer")
+                                data_customer = dr.GetString("identitas_customer")
                                 ' identitas_customer needs at least four "|"-separated fields.
                                 ' "A|B|C|D" is shown as "A/B" here and as "C - D" in the next
                                 ' column.
-                                item.SubItems.Add(Split(core, "|")(0) & "/" & Split(core, "|")(1))
-                                item.SubItems.Add(Split(core, "|")(2) & " - " & Split(core, "|")(3))
+                                item.SubItems.Add(Split(data_customer, "|")(0) & "/" & Split(data_customer, "|")(1))
+                                item.SubItems.Add(Split(data_customer, "|")(2) & " - " & Split(data_customer, "|")(3))
                                 item.SubItems.Add(dr.GetString("category"))
                                 item.SubItems.Add(format_currency(dr.GetString("total")))
                             Case "Stock Opname Kwitansi"
@@ -181,9 +181,9 @@ Partial Public Class report_collection_analysis_back2
                                 item.SubItems.Add(Format(tanggal, "dd/MM/yyyy"))
                                 item.SubItems.Add(dr.GetString("invoice_number"))
                                 item.SubItems.Add(dr.GetString("customer_code"))
-                                core = dr.GetString("identitas_customer")
-                                item.SubItems.Add(Split(core, "|")(0) & "/" & Split(core, "|")(1))
-                                item.SubItems.Add(Split(core, "|")(2) & " - " & Split(core, "|")(3))
+                                data_customer = dr.GetString("identitas_customer")
+                                item.SubItems.Add(Split(data_customer, "|")(0) & "/" & Split(data_customer, "|")(1))
+                                item.SubItems.Add(Split(data_customer, "|")(2) & " - " & Split(data_customer, "|")(3))
                                 item.SubItems.Add(dr.GetString("category"))
                                 item.SubItems.Add(format_currency(dr.GetString("total")))
                             Case "Saldo Piutang"
