@@ -1,4 +1,4 @@
-Imports Interop.Scripting
+Imports Scripting
 Imports System.io
 Imports MySql.Data.MySqlClient
 Partial Public Class scheme_bonus_year_tm
