@@ -4,12 +4,12 @@ Partial Public Class incentive_bonus_collector_back
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
-        Dim data_ass(10) As String
+        Dim arr_customer_code(10) As String
         Dim data_ass3(10) As String
-        Dim data_ass4(10) As String
+        Dim arr_total(10) As String
         Dim data_ass5(10) As String
         Dim data_ass6(10) As String
-        Dim data_ass7(10) As String
+        Dim arr_ins(10) As String
         Dim query As String
         Dim komen As MySqlCommand
         Dim rd As MySqlDataReader
@@ -19,12 +19,12 @@ Partial Public Class incentive_bonus_collector_back
 
         Dim data_ass8(10) As String
         Dim ganjilgenap As Boolean
-        Dim data_test(10) As String
+        Dim arr_id1(10) As String
 
         Dim lock_pay As Boolean
-        Dim lock_q As String
-        Dim lock_r As MySqlDataReader
-        Dim lock_t As MySqlCommand
+        Dim sSQL2 As String
+        Dim rd3 As MySqlDataReader
+        Dim cmd2 As MySqlCommand
         Dim lock_pay_2 As Boolean
         Dim no_coll As Integer
         Dim reward_nilai As Double
@@ -153,14 +153,14 @@ Partial Public Class incentive_bonus_collector_back
                         If conn.State <> ConnectionState.Open Then
                             conn.Open()
                         End If
-                        ReDim data_ass(10)
+                        ReDim arr_customer_code(10)
                         ReDim data_ass3(10)
-                        ReDim data_ass4(10)
+                        ReDim arr_total(10)
                         ReDim data_ass5(10)
                         ReDim data_ass6(10)
-                        ReDim data_ass7(10)
+                        ReDim arr_ins(10)
                         ReDim data_ass8(10)
-                        ReDim data_test(10)
+                        ReDim arr_id1(10)
                         grand_total_1 = 0
                         grand_total_pembayaran_1 = 0
                         grand_total_pembayaran_2 = 0
@@ -254,12 +254,12 @@ Partial Public Class incentive_bonus_collector_back
                         hitung_data = 0
 
                         While rd.Read
-                            data_ass(hitung_data) = rd.GetString("customer2")
+                            arr_customer_code(hitung_data) = rd.GetString("customer2")
                             data_ass3(hitung_data) = rd.GetString("collector_code")
-                            data_ass4(hitung_data) = rd.GetString("debet2")
+                            arr_total(hitung_data) = rd.GetString("debet2")
                             data_ass5(hitung_data) = rd.GetString("bayar2")
                             data_ass6(hitung_data) = rd.GetString("kuitansi2")
-                            data_ass7(hitung_data) = rd.GetString("installment2")
+                            arr_ins(hitung_data) = rd.GetString("installment2")
                             data_ass8(hitung_data) = rd.GetString("category")
 
                             hitung_data = hitung_data + 1
@@ -275,35 +275,35 @@ Partial Public Class incentive_bonus_collector_back
                             Dim tot_kui As String
                             Dim nomor_installment As String
                             Dim tot_yg_dibayar As String
-                            tot_kui = data_ass4(i)
-                            nomor_installment = data_ass7(i)
+                            tot_kui = arr_total(i)
+                            nomor_installment = arr_ins(i)
                             tot_yg_dibayar = data_ass5(i)
                             For k = 0 To nomor_installment.Split("|").Length - 1
-                                query = "select * from scheme_incentive_collector where incentive_number = @incentive and category = @category and (mulai_angsuran <= " + Split(data_ass7(i), "|")(k) + " and sampai_angsuran >= " + Split(data_ass7(i), "|")(k) + " )"
-                                lock_t = New MySqlCommand(query, conn2)
-                                lock_t.Parameters.AddWithValue("@incentive", ComboBox5.Text)
-                                lock_t.Parameters.AddWithValue("@category", data_ass8(i))
-                                lock_r = lock_t.ExecuteReader
+                                query = "select * from scheme_incentive_collector where incentive_number = @incentive and category = @category and (mulai_angsuran <= " + Split(arr_ins(i), "|")(k) + " and sampai_angsuran >= " + Split(arr_ins(i), "|")(k) + " )"
+                                cmd2 = New MySqlCommand(query, conn2)
+                                cmd2.Parameters.AddWithValue("@incentive", ComboBox5.Text)
+                                cmd2.Parameters.AddWithValue("@category", data_ass8(i))
+                                rd3 = cmd2.ExecuteReader
                                 Dim pos As Integer
-                                While lock_r.Read
+                                While rd3.Read
 
-                                    pos = lock_r.GetString("nomor")
-                                    Select Case lock_r.GetString("operator_value_kuitansi")
+                                    pos = rd3.GetString("nomor")
+                                    Select Case rd3.GetString("operator_value_kuitansi")
 
                                         Case "<"
-                                            If Split(tot_kui, "|")(k) >= lock_r.GetDouble("value_kuitansi_bawah") And Split(tot_kui, "|")(k) < lock_r.GetDouble("value_kuitansi_atas") Then
+                                            If Split(tot_kui, "|")(k) >= rd3.GetDouble("value_kuitansi_bawah") And Split(tot_kui, "|")(k) < rd3.GetDouble("value_kuitansi_atas") Then
                                                 Select Case Split(tot_yg_dibayar, "|")(k)
                                                     Case "0"
-                                                        If lock_r.GetString("non_target_per") = "kwitansi" Then
-                                                            sum_incentive -= lock_r.GetDouble("incentive")
+                                                        If rd3.GetString("non_target_per") = "kwitansi" Then
+                                                            sum_incentive -= rd3.GetDouble("incentive")
                                                         Else
                                                             ganjilgenap = False
                                                         End If
                                                         ketemu_switch = True
                                                         Exit While
                                                     Case Else
-                                                        If lock_r.GetString("incentive_per") = "kwitansi" Then
-                                                            sum_incentive += lock_r.GetDouble("incentive")
+                                                        If rd3.GetString("incentive_per") = "kwitansi" Then
+                                                            sum_incentive += rd3.GetDouble("incentive")
                                                         Else
                                                             ganjilgenap = False
                                                         End If
@@ -313,19 +313,19 @@ Partial Public Class incentive_bonus_collector_back
                                             End If
 
                                         Case ">"
-                                            If Split(tot_kui, "|")(k) > lock_r.GetDouble("value_kuitansi_atas") Then
+                                            If Split(tot_kui, "|")(k) > rd3.GetDouble("value_kuitansi_atas") Then
                                                 Select Case Split(tot_yg_dibayar, "|")(k)
                                                     Case "0"
-                                                        If lock_r.GetString("non_target_per") = "kwitansi" Then
-                                                            sum_incentive -= lock_r.GetDouble("incentive")
+                                                        If rd3.GetString("non_target_per") = "kwitansi" Then
+                                                            sum_incentive -= rd3.GetDouble("incentive")
                                                         Else
                                                             ganjilgenap = False
                                                         End If
                                                         ketemu_switch = True
                                                         Exit While
                                                     Case Else
-                                                        If lock_r.GetString("incentive_per") = "kwitansi" Then
-                                                            sum_incentive += lock_r.GetDouble("incentive")
+                                                        If rd3.GetString("incentive_per") = "kwitansi" Then
+                                                            sum_incentive += rd3.GetDouble("incentive")
                                                         Else
                                                             ganjilgenap = False
                                                         End If
@@ -335,19 +335,19 @@ Partial Public Class incentive_bonus_collector_back
                                             End If
 
                                         Case "<="
-                                            If Split(tot_kui, "|")(k) >= lock_r.GetDouble("value_kuitansi_bawah") And Split(tot_kui, "|")(k) <= lock_r.GetDouble("value_kuitansi_atas") Then
+                                            If Split(tot_kui, "|")(k) >= rd3.GetDouble("value_kuitansi_bawah") And Split(tot_kui, "|")(k) <= rd3.GetDouble("value_kuitansi_atas") Then
                                                 Select Case Split(tot_yg_dibayar, "|")(k)
                                                     Case "0"
-                                                        If lock_r.GetString("non_target_per") = "kwitansi" Then
-                                                            sum_incentive -= lock_r.GetDouble("incentive")
+                                                        If rd3.GetString("non_target_per") = "kwitansi" Then
+                                                            sum_incentive -= rd3.GetDouble("incentive")
                                                         Else
                                                             ganjilgenap = False
                                                         End If
                                                         ketemu_switch = True
                                                         Exit While
                                                     Case Else
-                                                        If lock_r.GetString("incentive_per") = "kwitansi" Then
-                                                            sum_incentive += lock_r.GetDouble("incentive")
+                                                        If rd3.GetString("incentive_per") = "kwitansi" Then
+                                                            sum_incentive += rd3.GetDouble("incentive")
                                                         Else
                                                             ganjilgenap = False
                                                         End If
@@ -357,19 +357,19 @@ Partial Public Class incentive_bonus_collector_back
                                             End If
 
                                         Case ">="
-                                            If Split(tot_kui, "|")(k) >= lock_r.GetDouble("value_kuitansi_atas") Then
+                                            If Split(tot_kui, "|")(k) >= rd3.GetDouble("value_kuitansi_atas") Then
                                                 Select Case Split(tot_yg_dibayar, "|")(k)
                                                     Case "0"
-                                                        If lock_r.GetString("non_target_per") = "kwitansi" Then
-                                                            sum_incentive -= lock_r.GetDouble("incentive")
+                                                        If rd3.GetString("non_target_per") = "kwitansi" Then
+                                                            sum_incentive -= rd3.GetDouble("incentive")
                                                         Else
                                                             ganjilgenap = False
                                                         End If
                                                         ketemu_switch = True
                                                         Exit While
                                                     Case Else
-                                                        If lock_r.GetString("incentive_per") = "kwitansi" Then
-                                                            sum_incentive += lock_r.GetDouble("incentive")
+                                                        If rd3.GetString("incentive_per") = "kwitansi" Then
+                                                            sum_incentive += rd3.GetDouble("incentive")
                                                         Else
                                                             ganjilgenap = False
                                                         End If
@@ -379,19 +379,19 @@ Partial Public Class incentive_bonus_collector_back
                                             End If
 
                                         Case "="
-                                            If Split(tot_kui, "|")(k) = lock_r.GetDouble("value_kuitansi_bawah") Or Split(tot_kui, "|")(k) = lock_r.GetDouble("value_kuitansi_atas") Then
+                                            If Split(tot_kui, "|")(k) = rd3.GetDouble("value_kuitansi_bawah") Or Split(tot_kui, "|")(k) = rd3.GetDouble("value_kuitansi_atas") Then
                                                 Select Case Split(tot_yg_dibayar, "|")(k)
                                                     Case "0"
-                                                        If lock_r.GetString("non_target_per") = "kwitansi" Then
-                                                            sum_incentive -= lock_r.GetDouble("incentive")
+                                                        If rd3.GetString("non_target_per") = "kwitansi" Then
+                                                            sum_incentive -= rd3.GetDouble("incentive")
                                                         Else
                                                             ganjilgenap = False
                                                         End If
                                                         ketemu_switch = True
                                                         Exit While
                                                     Case Else
-                                                        If lock_r.GetString("incentive_per") = "kwitansi" Then
-                                                            sum_incentive += lock_r.GetDouble("incentive") * rd.GetDouble("jumlah_kwitansi")
+                                                        If rd3.GetString("incentive_per") = "kwitansi" Then
+                                                            sum_incentive += rd3.GetDouble("incentive") * rd.GetDouble("jumlah_kwitansi")
                                                         Else
                                                             ganjilgenap = False
                                                         End If
@@ -404,20 +404,20 @@ Partial Public Class incentive_bonus_collector_back
                                 End While
 
                                 If ketemu_switch = True Then
-                                    If data_test(i) = "" Then
-                                        data_test(i) = pos
+                                    If arr_id1(i) = "" Then
+                                        arr_id1(i) = pos
                                     Else
-                                        data_test(i) = data_test(i) & "|" & pos
+                                        arr_id1(i) = arr_id1(i) & "|" & pos
                                     End If
                                 Else
-                                    If data_test(i) = "" Then
-                                        data_test(i) = "0"
+                                    If arr_id1(i) = "" Then
+                                        arr_id1(i) = "0"
                                     Else
-                                        data_test(i) = data_test(i) & "|" & "0"
+                                        arr_id1(i) = arr_id1(i) & "|" & "0"
                                     End If
                                 End If
-                                lock_r.Close()
-                                lock_t.Dispose()
+                                rd3.Close()
+                                cmd2.Dispose()
                                 ketemu_switch = False
                             Next
                         Next
@@ -439,8 +439,8 @@ Partial Public Class incentive_bonus_collector_back
                             item4.SubItems.Add(rd.GetString("non_target") + "/" + rd.GetString("non_target_per"))
 
                             For et = 0 To hitung_data - 1
-                                For write1 = 0 To data_test(et).Split("|").Length - 1
-                                    If Split(data_test(et), "|")(write1) = rd.GetString("nomor") Then
+                                For write1 = 0 To arr_id1(et).Split("|").Length - 1
+                                    If Split(arr_id1(et), "|")(write1) = rd.GetString("nomor") Then
                                         If Split(data_ass5(et), "|")(write1) = "0" Then
                                             count_not_pay = count_not_pay + 1
                                         Else
@@ -591,12 +591,12 @@ Partial Public Class incentive_bonus_collector_back
                     hitung_data = 0
 
                     While rd.Read
-                        data_ass(hitung_data) = rd.GetString("customer2")
+                        arr_customer_code(hitung_data) = rd.GetString("customer2")
                         data_ass3(hitung_data) = rd.GetString("collector_code")
-                        data_ass4(hitung_data) = rd.GetString("debet2")
+                        arr_total(hitung_data) = rd.GetString("debet2")
                         data_ass5(hitung_data) = rd.GetString("bayar2")
                         data_ass6(hitung_data) = rd.GetString("kuitansi2")
-                        data_ass7(hitung_data) = rd.GetString("installment2")
+                        arr_ins(hitung_data) = rd.GetString("installment2")
                         data_ass8(hitung_data) = rd.GetString("category")
 
                         hitung_data = hitung_data + 1
@@ -613,35 +613,35 @@ Partial Public Class incentive_bonus_collector_back
                         Dim tot_kui As String
                         Dim nomor_installment As String
                         Dim tot_yg_dibayar As String
-                        tot_kui = data_ass4(i)
-                        nomor_installment = data_ass7(i)
+                        tot_kui = arr_total(i)
+                        nomor_installment = arr_ins(i)
                         tot_yg_dibayar = data_ass5(i)
                         For k = 0 To nomor_installment.Split("|").Length - 1
-                            query = "select * from scheme_incentive_collector where incentive_number = @incentive and category = @category and (mulai_angsuran <= " + Split(data_ass7(i), "|")(k) + " and sampai_angsuran >= " + Split(data_ass7(i), "|")(k) + " )"
-                            lock_t = New MySqlCommand(query, conn2)
-                            lock_t.Parameters.AddWithValue("@incentive", ComboBox5.Text)
-                            lock_t.Parameters.AddWithValue("@category", data_ass8(i))
-                            lock_r = lock_t.ExecuteReader
+                            query = "select * from scheme_incentive_collector where incentive_number = @incentive and category = @category and (mulai_angsuran <= " + Split(arr_ins(i), "|")(k) + " and sampai_angsuran >= " + Split(arr_ins(i), "|")(k) + " )"
+                            cmd2 = New MySqlCommand(query, conn2)
+                            cmd2.Parameters.AddWithValue("@incentive", ComboBox5.Text)
+                            cmd2.Parameters.AddWithValue("@category", data_ass8(i))
+                            rd3 = cmd2.ExecuteReader
                             Dim pos As Integer
-                            While lock_r.Read
+                            While rd3.Read
 
-                                pos = lock_r.GetString("nomor")
-                                Select Case lock_r.GetString("operator_value_kuitansi")
+                                pos = rd3.GetString("nomor")
+                                Select Case rd3.GetString("operator_value_kuitansi")
 
                                     Case "<"
-                                        If Split(tot_kui, "|")(k) >= lock_r.GetDouble("value_kuitansi_bawah") And Split(tot_kui, "|")(k) < lock_r.GetDouble("value_kuitansi_atas") Then
+                                        If Split(tot_kui, "|")(k) >= rd3.GetDouble("value_kuitansi_bawah") And Split(tot_kui, "|")(k) < rd3.GetDouble("value_kuitansi_atas") Then
                                             Select Case Split(tot_yg_dibayar, "|")(k)
                                                 Case "0"
-                                                    If lock_r.GetString("non_target_per") = "kwitansi" Then
-                                                        sum_incentive -= lock_r.GetDouble("incentive")
+                                                    If rd3.GetString("non_target_per") = "kwitansi" Then
+                                                        sum_incentive -= rd3.GetDouble("incentive")
                                                     Else
                                                         ganjilgenap = False
                                                     End If
                                                     ketemu_switch = True
                                                     Exit While
                                                 Case Else
-                                                    If lock_r.GetString("incentive_per") = "kwitansi" Then
-                                                        sum_incentive += lock_r.GetDouble("incentive")
+                                                    If rd3.GetString("incentive_per") = "kwitansi" Then
+                                                        sum_incentive += rd3.GetDouble("incentive")
                                                     Else
                                                         ganjilgenap = False
                                                     End If
@@ -651,19 +651,19 @@ Partial Public Class incentive_bonus_collector_back
                                         End If
 
                                     Case ">"
-                                        If Split(tot_kui, "|")(k) > lock_r.GetDouble("value_kuitansi_atas") Then
+                                        If Split(tot_kui, "|")(k) > rd3.GetDouble("value_kuitansi_atas") Then
                                             Select Case Split(tot_yg_dibayar, "|")(k)
                                                 Case "0"
-                                                    If lock_r.GetString("non_target_per") = "kwitansi" Then
-                                                        sum_incentive -= lock_r.GetDouble("incentive")
+                                                    If rd3.GetString("non_target_per") = "kwitansi" Then
+                                                        sum_incentive -= rd3.GetDouble("incentive")
                                                     Else
                                                         ganjilgenap = False
                                                     End If
                                                     ketemu_switch = True
                                                     Exit While
                                                 Case Else
-                                                    If lock_r.GetString("incentive_per") = "kwitansi" Then
-                                                        sum_incentive += lock_r.GetDouble("incentive")
+                                                    If rd3.GetString("incentive_per") = "kwitansi" Then
+                                                        sum_incentive += rd3.GetDouble("incentive")
                                                     Else
                                                         ganjilgenap = False
                                                     End If
@@ -673,19 +673,19 @@ Partial Public Class incentive_bonus_collector_back
                                         End If
 
                                     Case "<="
-                                        If Split(tot_kui, "|")(k) >= lock_r.GetDouble("value_kuitansi_bawah") And Split(tot_kui, "|")(k) <= lock_r.GetDouble("value_kuitansi_atas") Then
+                                        If Split(tot_kui, "|")(k) >= rd3.GetDouble("value_kuitansi_bawah") And Split(tot_kui, "|")(k) <= rd3.GetDouble("value_kuitansi_atas") Then
                                             Select Case Split(tot_yg_dibayar, "|")(k)
                                                 Case "0"
-                                                    If lock_r.GetString("non_target_per") = "kwitansi" Then
-                                                        sum_incentive -= lock_r.GetDouble("incentive")
+                                                    If rd3.GetString("non_target_per") = "kwitansi" Then
+                                                        sum_incentive -= rd3.GetDouble("incentive")
                                                     Else
                                                         ganjilgenap = False
                                                     End If
                                                     ketemu_switch = True
                                                     Exit While
                                                 Case Else
-                                                    If lock_r.GetString("incentive_per") = "kwitansi" Then
-                                                        sum_incentive += lock_r.GetDouble("incentive")
+                                                    If rd3.GetString("incentive_per") = "kwitansi" Then
+                                                        sum_incentive += rd3.GetDouble("incentive")
                                                     Else
                                                         ganjilgenap = False
                                                     End If
@@ -695,19 +695,19 @@ Partial Public Class incentive_bonus_collector_back
                                         End If
 
                                     Case ">="
-                                        If Split(tot_kui, "|")(k) >= lock_r.GetDouble("value_kuitansi_atas") Then
+                                        If Split(tot_kui, "|")(k) >= rd3.GetDouble("value_kuitansi_atas") Then
                                             Select Case Split(tot_yg_dibayar, "|")(k)
                                                 Case "0"
-                                                    If lock_r.GetString("non_target_per") = "kwitansi" Then
-                                                        sum_incentive -= lock_r.GetDouble("incentive")
+                                                    If rd3.GetString("non_target_per") = "kwitansi" Then
+                                                        sum_incentive -= rd3.GetDouble("incentive")
                                                     Else
                                                         ganjilgenap = False
                                                     End If
                                                     ketemu_switch = True
                                                     Exit While
                                                 Case Else
-                                                    If lock_r.GetString("incentive_per") = "kwitansi" Then
-                                                        sum_incentive += lock_r.GetDouble("incentive")
+                                                    If rd3.GetString("incentive_per") = "kwitansi" Then
+                                                        sum_incentive += rd3.GetDouble("incentive")
                                                     Else
                                                         ganjilgenap = False
                                                     End If
@@ -717,19 +717,19 @@ Partial Public Class incentive_bonus_collector_back
                                         End If
 
                                     Case "="
-                                        If Split(tot_kui, "|")(k) = lock_r.GetDouble("value_kuitansi_bawah") Or Split(tot_kui, "|")(k) = lock_r.GetDouble("value_kuitansi_atas") Then
+                                        If Split(tot_kui, "|")(k) = rd3.GetDouble("value_kuitansi_bawah") Or Split(tot_kui, "|")(k) = rd3.GetDouble("value_kuitansi_atas") Then
                                             Select Case Split(tot_yg_dibayar, "|")(k)
                                                 Case "0"
-                                                    If lock_r.GetString("non_target_per") = "kwitansi" Then
-                                                        sum_incentive -= lock_r.GetDouble("incentive")
+                                                    If rd3.GetString("non_target_per") = "kwitansi" Then
+                                                        sum_incentive -= rd3.GetDouble("incentive")
                                                     Else
                                                         ganjilgenap = False
                                                     End If
                                                     ketemu_switch = True
                                                     Exit While
                                                 Case Else
-                                                    If lock_r.GetString("incentive_per") = "kwitansi" Then
-                                                        sum_incentive += lock_r.GetDouble("incentive") * rd.GetDouble("jumlah_kwitansi")
+                                                    If rd3.GetString("incentive_per") = "kwitansi" Then
+                                                        sum_incentive += rd3.GetDouble("incentive") * rd.GetDouble("jumlah_kwitansi")
                                                     Else
                                                         ganjilgenap = False
                                                     End If
@@ -742,20 +742,20 @@ Partial Public Class incentive_bonus_collector_back
                             End While
 
                             If ketemu_switch = True Then
-                                If data_test(i) = "" Then
-                                    data_test(i) = pos
+                                If arr_id1(i) = "" Then
+                                    arr_id1(i) = pos
                                 Else
-                                    data_test(i) = data_test(i) & "|" & pos
+                                    arr_id1(i) = arr_id1(i) & "|" & pos
                                 End If
                             Else
-                                If data_test(i) = "" Then
-                                    data_test(i) = "0"
+                                If arr_id1(i) = "" Then
+                                    arr_id1(i) = "0"
                                 Else
-                                    data_test(i) = data_test(i) & "|" & "0"
+                                    arr_id1(i) = arr_id1(i) & "|" & "0"
                                 End If
                             End If
-                            lock_r.Close()
-                            lock_t.Dispose()
+                            rd3.Close()
+                            cmd2.Dispose()
                             ketemu_switch = False
                         Next
                     Next
@@ -777,8 +777,8 @@ Partial Public Class incentive_bonus_collector_back
                         item4.SubItems.Add(rd.GetString("non_target") + "/" + rd.GetString("non_target_per"))
 
                         For et = 0 To hitung_data - 1
-                            For write1 = 0 To data_test(et).Split("|").Length - 1
-                                If Split(data_test(et), "|")(write1) = rd.GetString("nomor") Then
+                            For write1 = 0 To arr_id1(et).Split("|").Length - 1
+                                If Split(arr_id1(et), "|")(write1) = rd.GetString("nomor") Then
                                     If Split(data_ass5(et), "|")(write1) = "0" Then
                                         count_not_pay = count_not_pay + 1
                                     Else
@@ -918,35 +918,35 @@ Partial Public Class incentive_bonus_collector_back
 
                             lock_pay_2 = False
                             If rd.GetString("operator") = ">=" Or rd.GetString("operator") = ">" Then
-                                lock_q = "select count(kwitansi_number) as jumlah_kwitansi " + _
+                                sSQL2 = "select count(kwitansi_number) as jumlah_kwitansi " + _
                                          " from entry_collection a, entry_collection_item b" + _
                                          " where a.nomor = b.nomor and month(a.bank_date) = @bulan and year(a.bank_date) = @tahun" + _
                                          " and a.status_lhi = '1' and a.collector_code = @collector and b.installment <> 1 and (b.pay) " + rd.GetString("operator") + " " + rd.GetString("kwitansi_value_up") + " and (installment >= " + rd.GetString("mulai_angsuran") + " and installment <= " + rd.GetString("sampai_angsuran") + ") "
                             Else
-                                lock_q = "select count(kwitansi_number) as jumlah_kwitansi " + _
+                                sSQL2 = "select count(kwitansi_number) as jumlah_kwitansi " + _
                                          " from entry_collection a, entry_collection_item b" + _
                                          " where a.nomor = b.nomor and month(a.bank_date) = @bulan and year(a.bank_date) = @tahun" + _
                                          " and a.status_lhi = '1' and a.collector_code = @collector and b.installment <> 1 and (" + rd.GetString("kwitansi_value_botton") + " " + rd.GetString("operator") + " (b.pay) and (b.pay)  " + rd.GetString("operator") + " " + rd.GetString("kwitansi_value_up") + ")  and (installment >= " + rd.GetString("mulai_angsuran") + " and installment <= " + rd.GetString("sampai_angsuran") + ") "
                             End If
 
-                            lock_t = New MySqlCommand(lock_q, conn2)
-                            lock_t.Parameters.AddWithValue("@bulan", bulan(ComboBox11.Text, "huruf"))
-                            lock_t.Parameters.AddWithValue("@tahun", TextBox2.Text)
-                            lock_t.Parameters.AddWithValue("@collector", readkol_r.GetString("kode_collector"))
-                            lock_r = lock_t.ExecuteReader
-                            While lock_r.Read
+                            cmd2 = New MySqlCommand(sSQL2, conn2)
+                            cmd2.Parameters.AddWithValue("@bulan", bulan(ComboBox11.Text, "huruf"))
+                            cmd2.Parameters.AddWithValue("@tahun", TextBox2.Text)
+                            cmd2.Parameters.AddWithValue("@collector", readkol_r.GetString("kode_collector"))
+                            rd3 = cmd2.ExecuteReader
+                            While rd3.Read
                                 lock_pay_2 = True
 
-                                item.SubItems.Add(lock_r.GetString("jumlah_kwitansi"))
+                                item.SubItems.Add(rd3.GetString("jumlah_kwitansi"))
                                 item.SubItems.Add(rd.GetString("incentive"))
-                                item.SubItems.Add(format_currency(rd.GetDouble("incentive") * lock_r.GetString("jumlah_kwitansi")))
+                                item.SubItems.Add(format_currency(rd.GetDouble("incentive") * rd3.GetString("jumlah_kwitansi")))
                                 item.SubItems.Add("")
                                 item.SubItems.Add("")
-                                jml_total_incentive = jml_total_incentive + (rd.GetDouble("incentive") * lock_r.GetString("jumlah_kwitansi"))
+                                jml_total_incentive = jml_total_incentive + (rd.GetDouble("incentive") * rd3.GetString("jumlah_kwitansi"))
                                 lock_pay = True
                             End While
-                            lock_r.Close()
-                            lock_t.Dispose()
+                            rd3.Close()
+                            cmd2.Dispose()
                             conn2.Close()
 
                             If lock_pay_2 = False Then
@@ -1044,35 +1044,35 @@ Partial Public Class incentive_bonus_collector_back
 
                         lock_pay_2 = False
                         If rd.GetString("operator") = ">=" Or rd.GetString("operator") = ">" Then
-                            lock_q = "select count(kwitansi_number) as jumlah_kwitansi " + _
+                            sSQL2 = "select count(kwitansi_number) as jumlah_kwitansi " + _
                                      " from entry_collection a, entry_collection_item b" + _
                                      " where a.nomor = b.nomor and month(a.bank_date) = @bulan and year(a.bank_date) = @tahun" + _
                                      " and a.status_lhi = '1' and a.collector_code = @collector and b.installment <> 1 and (b.pay) " + rd.GetString("operator") + " " + rd.GetString("kwitansi_value_up") + " and (installment >= " + rd.GetString("mulai_angsuran") + " and installment <= " + rd.GetString("sampai_angsuran") + ") "
                         Else
-                            lock_q = "select count(kwitansi_number) as jumlah_kwitansi " + _
+                            sSQL2 = "select count(kwitansi_number) as jumlah_kwitansi " + _
                                      " from entry_collection a, entry_collection_item b" + _
                                      " where a.nomor = b.nomor and month(a.bank_date) = @bulan and year(a.bank_date) = @tahun" + _
                                      " and a.status_lhi = '1' and a.collector_code = @collector and b.installment <> 1 and (" + rd.GetString("kwitansi_value_botton") + " " + rd.GetString("operator") + " (b.pay) and (b.pay)  " + rd.GetString("operator") + " " + rd.GetString("kwitansi_value_up") + ")  and (installment >= " + rd.GetString("mulai_angsuran") + " and installment <= " + rd.GetString("sampai_angsuran") + ") "
                         End If
 
-                        lock_t = New MySqlCommand(lock_q, conn2)
-                        lock_t.Parameters.AddWithValue("@bulan", bulan(ComboBox11.Text, "huruf"))
-                        lock_t.Parameters.AddWithValue("@tahun", TextBox2.Text)
-                        lock_t.Parameters.AddWithValue("@collector", Split(ComboBox1.Text, " - ")(0))
-                        lock_r = lock_t.ExecuteReader
-                        While lock_r.Read
+                        cmd2 = New MySqlCommand(sSQL2, conn2)
+                        cmd2.Parameters.AddWithValue("@bulan", bulan(ComboBox11.Text, "huruf"))
+                        cmd2.Parameters.AddWithValue("@tahun", TextBox2.Text)
+                        cmd2.Parameters.AddWithValue("@collector", Split(ComboBox1.Text, " - ")(0))
+                        rd3 = cmd2.ExecuteReader
+                        While rd3.Read
                             lock_pay_2 = True
 
-                            item.SubItems.Add(lock_r.GetString("jumlah_kwitansi"))
+                            item.SubItems.Add(rd3.GetString("jumlah_kwitansi"))
                             item.SubItems.Add(rd.GetString("incentive"))
-                            item.SubItems.Add(format_currency(rd.GetDouble("incentive") * lock_r.GetString("jumlah_kwitansi")))
+                            item.SubItems.Add(format_currency(rd.GetDouble("incentive") * rd3.GetString("jumlah_kwitansi")))
                             item.SubItems.Add("")
                             item.SubItems.Add("")
-                            jml_total_incentive = jml_total_incentive + (rd.GetDouble("incentive") * lock_r.GetString("jumlah_kwitansi"))
+                            jml_total_incentive = jml_total_incentive + (rd.GetDouble("incentive") * rd3.GetString("jumlah_kwitansi"))
                             lock_pay = True
                         End While
-                        lock_r.Close()
-                        lock_t.Dispose()
+                        rd3.Close()
+                        cmd2.Dispose()
                         conn2.Close()
 
                         If lock_pay_2 = False Then
@@ -1296,75 +1296,75 @@ Partial Public Class incentive_bonus_collector_back
 
                             lock_pay = False
                             lock_pay_2 = False
-                            lock_q = "select * from scheme_bonus_collector where bonus_number = @bonus "
-                            lock_t = New MySqlCommand(lock_q, conn2)
-                            lock_t.Parameters.AddWithValue("@bonus", ComboBox7.Text)
-                            lock_r = lock_t.ExecuteReader
-                            While lock_r.Read
+                            sSQL2 = "select * from scheme_bonus_collector where bonus_number = @bonus "
+                            cmd2 = New MySqlCommand(sSQL2, conn2)
+                            cmd2.Parameters.AddWithValue("@bonus", ComboBox7.Text)
+                            rd3 = cmd2.ExecuteReader
+                            While rd3.Read
                                 lock_pay = True
                                 lock_pay_2 = False
 
-                                Select Case lock_r.GetString("operator_range")
+                                Select Case rd3.GetString("operator_range")
                                     Case "<"
-                                        If rd.GetDouble("total_achievement") > lock_r.GetDouble("mulai_range_achievement") And rd.GetDouble("total_achievement") < lock_r.GetDouble("sampai_range_achievement") Then
-                                            Select Case lock_r.GetString("operator")
+                                        If rd.GetDouble("total_achievement") > rd3.GetDouble("mulai_range_achievement") And rd.GetDouble("total_achievement") < rd3.GetDouble("sampai_range_achievement") Then
+                                            Select Case rd3.GetString("operator")
                                                 Case "<"
-                                                    If total_ach > lock_r.GetDouble("mulai_achievement") And total_ach < lock_r.GetDouble("sampai_achievement") Then
-                                                        item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                    If total_ach > rd3.GetDouble("mulai_achievement") And total_ach < rd3.GetDouble("sampai_achievement") Then
+                                                        item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
-                                                        jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                        jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
                                                     Exit While
                                                 Case ">"
-                                                    If total_ach > lock_r.GetDouble("sampai_achievement") Then
-                                                        item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                    If total_ach > rd3.GetDouble("sampai_achievement") Then
+                                                        item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
-                                                        jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                        jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
                                                     Exit While
                                                 Case "<="
-                                                    If total_ach >= lock_r.GetDouble("mulai_achievement") And total_ach <= lock_r.GetDouble("sampai_achievement") Then
-                                                        item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                    If total_ach >= rd3.GetDouble("mulai_achievement") And total_ach <= rd3.GetDouble("sampai_achievement") Then
+                                                        item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
-                                                        jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                        jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
                                                     Exit While
                                                 Case ">="
-                                                    If total_ach >= lock_r.GetDouble("sampai_achievement") Then
-                                                        item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                    If total_ach >= rd3.GetDouble("sampai_achievement") Then
+                                                        item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
-                                                        jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                        jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
                                                     Exit While
                                                 Case "="
-                                                    If total_ach = lock_r.GetDouble("sampai_achievement") Then
-                                                        item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                    If total_ach = rd3.GetDouble("sampai_achievement") Then
+                                                        item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
-                                                        jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                        jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
                                                     Exit While
@@ -1372,65 +1372,65 @@ Partial Public Class incentive_bonus_collector_back
                                         End If
 
                                     Case ">"
-                                        If rd.GetDouble("total_achievement") > lock_r.GetDouble("sampai_range_achievement") Then
-                                            Select Case lock_r.GetString("operator")
+                                        If rd.GetDouble("total_achievement") > rd3.GetDouble("sampai_range_achievement") Then
+                                            Select Case rd3.GetString("operator")
                                                 Case "<"
-                                                    If total_ach > lock_r.GetDouble("mulai_achievement") And total_ach < lock_r.GetDouble("sampai_achievement") Then
-                                                        item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                    If total_ach > rd3.GetDouble("mulai_achievement") And total_ach < rd3.GetDouble("sampai_achievement") Then
+                                                        item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
-                                                        jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                        jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
                                                     Exit While
                                                 Case ">"
-                                                    If total_ach > lock_r.GetDouble("sampai_achievement") Then
-                                                        item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                    If total_ach > rd3.GetDouble("sampai_achievement") Then
+                                                        item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
-                                                        jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                        jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
                                                     Exit While
                                                 Case "<="
-                                                    If total_ach >= lock_r.GetDouble("mulai_achievement") And total_ach <= lock_r.GetDouble("sampai_achievement") Then
-                                                        item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                    If total_ach >= rd3.GetDouble("mulai_achievement") And total_ach <= rd3.GetDouble("sampai_achievement") Then
+                                                        item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
-                                                        jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                        jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
                                                     Exit While
                                                 Case ">="
-                                                    If total_ach >= lock_r.GetDouble("sampai_achievement") Then
-                                                        item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                    If total_ach >= rd3.GetDouble("sampai_achievement") Then
+                                                        item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
-                                                        jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                        jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
                                                     Exit While
                                                 Case "="
-                                                    If total_ach = lock_r.GetDouble("sampai_achievement") Then
-                                                        item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                    If total_ach = rd3.GetDouble("sampai_achievement") Then
+                                                        item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
-                                                        jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                        jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
                                                     Exit While
@@ -1438,65 +1438,65 @@ Partial Public Class incentive_bonus_collector_back
                                         End If
 
                                     Case "<="
-                                        If rd.GetDouble("total_achievement") >= lock_r.GetDouble("mulai_range_achievement") And rd.GetDouble("total_achievement") <= lock_r.GetDouble("sampai_range_achievement") Then
-                                            Select Case lock_r.GetString("operator")
+                                        If rd.GetDouble("total_achievement") >= rd3.GetDouble("mulai_range_achievement") And rd.GetDouble("total_achievement") <= rd3.GetDouble("sampai_range_achievement") Then
+                                            Select Case rd3.GetString("operator")
                                                 Case "<"
-                                                    If total_ach > lock_r.GetDouble("mulai_achievement") And total_ach < lock_r.GetDouble("sampai_achievement") Then
-                                                        item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                    If total_ach > rd3.GetDouble("mulai_achievement") And total_ach < rd3.GetDouble("sampai_achievement") Then
+                                                        item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
-                                                        jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                        jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
                                                     Exit While
                                                 Case ">"
-                                                    If total_ach > lock_r.GetDouble("sampai_achievement") Then
-                                                        item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                    If total_ach > rd3.GetDouble("sampai_achievement") Then
+                                                        item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
-                                                        jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                        jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
                                                     Exit While
                                                 Case "<="
-                                                    If total_ach >= lock_r.GetDouble("mulai_achievement") And total_ach <= lock_r.GetDouble("sampai_achievement") Then
-                                                        item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                    If total_ach >= rd3.GetDouble("mulai_achievement") And total_ach <= rd3.GetDouble("sampai_achievement") Then
+                                                        item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
-                                                        jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                        jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
                                                     Exit While
                                                 Case ">="
-                                                    If total_ach >= lock_r.GetDouble("sampai_achievement") Then
-                                                        item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                    If total_ach >= rd3.GetDouble("sampai_achievement") Then
+                                                        item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
-                                                        jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                        jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
                                                     Exit While
                                                 Case "="
-                                                    If total_ach = lock_r.GetDouble("sampai_achievement") Then
-                                                        item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                    If total_ach = rd3.GetDouble("sampai_achievement") Then
+                                                        item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
-                                                        jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                        jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
                                                     Exit While
@@ -1504,65 +1504,65 @@ Partial Public Class incentive_bonus_collector_back
                                         End If
 
                                     Case ">="
-                                        If rd.GetDouble("total_achievement") >= lock_r.GetDouble("sampai_range_achievement") Then
-                                            Select Case lock_r.GetString("operator")
+                                        If rd.GetDouble("total_achievement") >= rd3.GetDouble("sampai_range_achievement") Then
+                                            Select Case rd3.GetString("operator")
                                                 Case "<"
-                                                    If total_ach > lock_r.GetDouble("mulai_achievement") And total_ach < lock_r.GetDouble("sampai_achievement") Then
-                                                        item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                    If total_ach > rd3.GetDouble("mulai_achievement") And total_ach < rd3.GetDouble("sampai_achievement") Then
+                                                        item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
-                                                        jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                        jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
                                                     Exit While
                                                 Case ">"
-                                                    If total_ach > lock_r.GetDouble("sampai_achievement") Then
-                                                        item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                    If total_ach > rd3.GetDouble("sampai_achievement") Then
+                                                        item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
-                                                        jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                        jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
                                                     Exit While
                                                 Case "<="
-                                                    If total_ach >= lock_r.GetDouble("mulai_achievement") And total_ach <= lock_r.GetDouble("sampai_achievement") Then
-                                                        item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                    If total_ach >= rd3.GetDouble("mulai_achievement") And total_ach <= rd3.GetDouble("sampai_achievement") Then
+                                                        item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
-                                                        jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                        jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
                                                     Exit While
                                                 Case ">="
-                                                    If total_ach >= lock_r.GetDouble("sampai_achievement") Then
-                                                        item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                    If total_ach >= rd3.GetDouble("sampai_achievement") Then
+                                                        item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
-                                                        jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                        jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
                                                     Exit While
                                                 Case "="
-                                                    If total_ach = lock_r.GetDouble("sampai_achievement") Then
-                                                        item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                    If total_ach = rd3.GetDouble("sampai_achievement") Then
+                                                        item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
-                                                        jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                        jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
                                                     Exit While
@@ -1570,65 +1570,65 @@ Partial Public Class incentive_bonus_collector_back
                                         End If
 
                                     Case "="
-                                        If rd.GetDouble("total_achievement") = lock_r.GetDouble("mulai_range_achievement") Or rd.GetDouble("total_achievement") = lock_r.GetDouble("sampai_range_achievement") Then
-                                            Select Case lock_r.GetString("operator")
+                                        If rd.GetDouble("total_achievement") = rd3.GetDouble("mulai_range_achievement") Or rd.GetDouble("total_achievement") = rd3.GetDouble("sampai_range_achievement") Then
+                                            Select Case rd3.GetString("operator")
                                                 Case "<"
-                                                    If total_ach > lock_r.GetDouble("mulai_achievement") And total_ach < lock_r.GetDouble("sampai_achievement") Then
-                                                        item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                    If total_ach > rd3.GetDouble("mulai_achievement") And total_ach < rd3.GetDouble("sampai_achievement") Then
+                                                        item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
-                                                        jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                        jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
                                                     Exit While
                                                 Case ">"
-                                                    If total_ach > lock_r.GetDouble("sampai_achievement") Then
-                                                        item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                    If total_ach > rd3.GetDouble("sampai_achievement") Then
+                                                        item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
-                                                        jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                        jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
                                                     Exit While
                                                 Case "<="
-                                                    If total_ach >= lock_r.GetDouble("mulai_achievement") And total_ach <= lock_r.GetDouble("sampai_achievement") Then
-                                                        item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                    If total_ach >= rd3.GetDouble("mulai_achievement") And total_ach <= rd3.GetDouble("sampai_achievement") Then
+                                                        item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
-                                                        jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                        jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
                                                     Exit While
                                                 Case ">="
-                                                    If total_ach >= lock_r.GetDouble("sampai_achievement") Then
-                                                        item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                    If total_ach >= rd3.GetDouble("sampai_achievement") Then
+                                                        item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
-                                                        jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                        jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
                                                     Exit While
                                                 Case "="
-                                                    If total_ach = lock_r.GetDouble("sampai_achievement") Then
-                                                        item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                    If total_ach = rd3.GetDouble("sampai_achievement") Then
+                                                        item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
                                                         item.SubItems.Add("")
-                                                        jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                        jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
                                                     Exit While
@@ -1655,8 +1655,8 @@ Partial Public Class incentive_bonus_collector_back
                                 item.SubItems.Add("")
                             End If
 
-                            lock_r.Close()
-                            lock_t.Dispose()
+                            rd3.Close()
+                            cmd2.Dispose()
                             conn2.Close()
 
                         End While
@@ -1771,75 +1771,75 @@ Partial Public Class incentive_bonus_collector_back
                         End If
 
                         lock_pay = False
-                        lock_q = "select * from scheme_bonus_collector where bonus_number = @bonus "
-                        lock_t = New MySqlCommand(lock_q, conn2)
-                        lock_t.Parameters.AddWithValue("@bonus", ComboBox7.Text)
-                        lock_r = lock_t.ExecuteReader
-                        While lock_r.Read
+                        sSQL2 = "select * from scheme_bonus_collector where bonus_number = @bonus "
+                        cmd2 = New MySqlCommand(sSQL2, conn2)
+                        cmd2.Parameters.AddWithValue("@bonus", ComboBox7.Text)
+                        rd3 = cmd2.ExecuteReader
+                        While rd3.Read
                             lock_pay = True
                             lock_pay_2 = False
 
-                            Select Case lock_r.GetString("operator_range")
+                            Select Case rd3.GetString("operator_range")
                                 Case "<"
-                                    If rd.GetDouble("total_achievement") > lock_r.GetDouble("mulai_range_achievement") And rd.GetDouble("total_achievement") < lock_r.GetDouble("sampai_range_achievement") Then
-                                        Select Case lock_r.GetString("operator")
+                                    If rd.GetDouble("total_achievement") > rd3.GetDouble("mulai_range_achievement") And rd.GetDouble("total_achievement") < rd3.GetDouble("sampai_range_achievement") Then
+                                        Select Case rd3.GetString("operator")
                                             Case "<"
-                                                If total_ach > lock_r.GetDouble("mulai_achievement") And total_ach < lock_r.GetDouble("sampai_achievement") Then
-                                                    item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                If total_ach > rd3.GetDouble("mulai_achievement") And total_ach < rd3.GetDouble("sampai_achievement") Then
+                                                    item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
-                                                    jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                    jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
                                                 Exit While
                                             Case ">"
-                                                If total_ach > lock_r.GetDouble("sampai_achievement") Then
-                                                    item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                If total_ach > rd3.GetDouble("sampai_achievement") Then
+                                                    item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
-                                                    jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                    jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
                                                 Exit While
                                             Case "<="
-                                                If total_ach >= lock_r.GetDouble("mulai_achievement") And total_ach <= lock_r.GetDouble("sampai_achievement") Then
-                                                    item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                If total_ach >= rd3.GetDouble("mulai_achievement") And total_ach <= rd3.GetDouble("sampai_achievement") Then
+                                                    item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
-                                                    jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                    jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
                                                 Exit While
                                             Case ">="
-                                                If total_ach >= lock_r.GetDouble("sampai_achievement") Then
-                                                    item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                If total_ach >= rd3.GetDouble("sampai_achievement") Then
+                                                    item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
-                                                    jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                    jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
                                                 Exit While
                                             Case "="
-                                                If total_ach = lock_r.GetDouble("sampai_achievement") Then
-                                                    item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                If total_ach = rd3.GetDouble("sampai_achievement") Then
+                                                    item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
-                                                    jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                    jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
                                                 Exit While
@@ -1847,65 +1847,65 @@ Partial Public Class incentive_bonus_collector_back
                                     End If
 
                                 Case ">"
-                                    If rd.GetDouble("total_achievement") > lock_r.GetDouble("sampai_range_achievement") Then
-                                        Select Case lock_r.GetString("operator")
+                                    If rd.GetDouble("total_achievement") > rd3.GetDouble("sampai_range_achievement") Then
+                                        Select Case rd3.GetString("operator")
                                             Case "<"
-                                                If total_ach > lock_r.GetDouble("mulai_achievement") And total_ach < lock_r.GetDouble("sampai_achievement") Then
-                                                    item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                If total_ach > rd3.GetDouble("mulai_achievement") And total_ach < rd3.GetDouble("sampai_achievement") Then
+                                                    item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
-                                                    jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                    jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
                                                 Exit While
                                             Case ">"
-                                                If total_ach > lock_r.GetDouble("sampai_achievement") Then
-                                                    item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                If total_ach > rd3.GetDouble("sampai_achievement") Then
+                                                    item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
-                                                    jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                    jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
                                                 Exit While
                                             Case "<="
-                                                If total_ach >= lock_r.GetDouble("mulai_achievement") And total_ach <= lock_r.GetDouble("sampai_achievement") Then
-                                                    item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                If total_ach >= rd3.GetDouble("mulai_achievement") And total_ach <= rd3.GetDouble("sampai_achievement") Then
+                                                    item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
-                                                    jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                    jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
                                                 Exit While
                                             Case ">="
-                                                If total_ach >= lock_r.GetDouble("sampai_achievement") Then
-                                                    item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                If total_ach >= rd3.GetDouble("sampai_achievement") Then
+                                                    item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
-                                                    jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                    jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
                                                 Exit While
                                             Case "="
-                                                If total_ach = lock_r.GetDouble("sampai_achievement") Then
-                                                    item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                If total_ach = rd3.GetDouble("sampai_achievement") Then
+                                                    item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
-                                                    jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                    jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
                                                 Exit While
@@ -1913,65 +1913,65 @@ Partial Public Class incentive_bonus_collector_back
                                     End If
 
                                 Case "<="
-                                    If rd.GetDouble("total_achievement") >= lock_r.GetDouble("mulai_range_achievement") And rd.GetDouble("total_achievement") <= lock_r.GetDouble("sampai_range_achievement") Then
-                                        Select Case lock_r.GetString("operator")
+                                    If rd.GetDouble("total_achievement") >= rd3.GetDouble("mulai_range_achievement") And rd.GetDouble("total_achievement") <= rd3.GetDouble("sampai_range_achievement") Then
+                                        Select Case rd3.GetString("operator")
                                             Case "<"
-                                                If total_ach > lock_r.GetDouble("mulai_achievement") And total_ach < lock_r.GetDouble("sampai_achievement") Then
-                                                    item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                If total_ach > rd3.GetDouble("mulai_achievement") And total_ach < rd3.GetDouble("sampai_achievement") Then
+                                                    item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
-                                                    jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                    jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
                                                 Exit While
                                             Case ">"
-                                                If total_ach > lock_r.GetDouble("sampai_achievement") Then
-                                                    item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                If total_ach > rd3.GetDouble("sampai_achievement") Then
+                                                    item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
-                                                    jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                    jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
                                                 Exit While
                                             Case "<="
-                                                If total_ach >= lock_r.GetDouble("mulai_achievement") And total_ach <= lock_r.GetDouble("sampai_achievement") Then
-                                                    item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                If total_ach >= rd3.GetDouble("mulai_achievement") And total_ach <= rd3.GetDouble("sampai_achievement") Then
+                                                    item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
-                                                    jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                    jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
                                                 Exit While
                                             Case ">="
-                                                If total_ach >= lock_r.GetDouble("sampai_achievement") Then
-                                                    item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                If total_ach >= rd3.GetDouble("sampai_achievement") Then
+                                                    item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
-                                                    jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                    jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
                                                 Exit While
                                             Case "="
-                                                If total_ach = lock_r.GetDouble("sampai_achievement") Then
-                                                    item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                If total_ach = rd3.GetDouble("sampai_achievement") Then
+                                                    item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
-                                                    jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                    jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
                                                 Exit While
@@ -1979,65 +1979,65 @@ Partial Public Class incentive_bonus_collector_back
                                     End If
 
                                 Case ">="
-                                    If rd.GetDouble("total_achievement") >= lock_r.GetDouble("sampai_range_achievement") Then
-                                        Select Case lock_r.GetString("operator")
+                                    If rd.GetDouble("total_achievement") >= rd3.GetDouble("sampai_range_achievement") Then
+                                        Select Case rd3.GetString("operator")
                                             Case "<"
-                                                If total_ach > lock_r.GetDouble("mulai_achievement") And total_ach < lock_r.GetDouble("sampai_achievement") Then
-                                                    item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                If total_ach > rd3.GetDouble("mulai_achievement") And total_ach < rd3.GetDouble("sampai_achievement") Then
+                                                    item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
-                                                    jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                    jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
                                                 Exit While
                                             Case ">"
-                                                If total_ach > lock_r.GetDouble("sampai_achievement") Then
-                                                    item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                If total_ach > rd3.GetDouble("sampai_achievement") Then
+                                                    item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
-                                                    jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                    jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
                                                 Exit While
                                             Case "<="
-                                                If total_ach >= lock_r.GetDouble("mulai_achievement") And total_ach <= lock_r.GetDouble("sampai_achievement") Then
-                                                    item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                If total_ach >= rd3.GetDouble("mulai_achievement") And total_ach <= rd3.GetDouble("sampai_achievement") Then
+                                                    item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
-                                                    jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                    jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
                                                 Exit While
                                             Case ">="
-                                                If total_ach >= lock_r.GetDouble("sampai_achievement") Then
-                                                    item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                If total_ach >= rd3.GetDouble("sampai_achievement") Then
+                                                    item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
-                                                    jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                    jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
                                                 Exit While
                                             Case "="
-                                                If total_ach = lock_r.GetDouble("sampai_achievement") Then
-                                                    item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                If total_ach = rd3.GetDouble("sampai_achievement") Then
+                                                    item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
-                                                    jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                    jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
                                                 Exit While
@@ -2045,65 +2045,65 @@ Partial Public Class incentive_bonus_collector_back
                                     End If
 
                                 Case "="
-                                    If rd.GetDouble("total_achievement") = lock_r.GetDouble("mulai_range_achievement") Or rd.GetDouble("total_achievement") = lock_r.GetDouble("sampai_range_achievement") Then
-                                        Select Case lock_r.GetString("operator")
+                                    If rd.GetDouble("total_achievement") = rd3.GetDouble("mulai_range_achievement") Or rd.GetDouble("total_achievement") = rd3.GetDouble("sampai_range_achievement") Then
+                                        Select Case rd3.GetString("operator")
                                             Case "<"
-                                                If total_ach > lock_r.GetDouble("mulai_achievement") And total_ach < lock_r.GetDouble("sampai_achievement") Then
-                                                    item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                If total_ach > rd3.GetDouble("mulai_achievement") And total_ach < rd3.GetDouble("sampai_achievement") Then
+                                                    item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
-                                                    jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                    jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
                                                 Exit While
                                             Case ">"
-                                                If total_ach > lock_r.GetDouble("sampai_achievement") Then
-                                                    item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                If total_ach > rd3.GetDouble("sampai_achievement") Then
+                                                    item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
-                                                    jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                    jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
                                                 Exit While
                                             Case "<="
-                                                If total_ach >= lock_r.GetDouble("mulai_achievement") And total_ach <= lock_r.GetDouble("sampai_achievement") Then
-                                                    item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                If total_ach >= rd3.GetDouble("mulai_achievement") And total_ach <= rd3.GetDouble("sampai_achievement") Then
+                                                    item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
-                                                    jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                    jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
                                                 Exit While
                                             Case ">="
-                                                If total_ach >= lock_r.GetDouble("sampai_achievement") Then
-                                                    item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                If total_ach >= rd3.GetDouble("sampai_achievement") Then
+                                                    item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
-                                                    jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                    jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
                                                 Exit While
                                             Case "="
-                                                If total_ach = lock_r.GetDouble("sampai_achievement") Then
-                                                    item.SubItems.Add(format_currency(lock_r.GetString("bonus")))
+                                                If total_ach = rd3.GetDouble("sampai_achievement") Then
+                                                    item.SubItems.Add(format_currency(rd3.GetString("bonus")))
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
-                                                    jml_total_bonus = jml_total_bonus + lock_r.GetDouble("bonus")
+                                                    jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
                                                 Exit While
@@ -2130,8 +2130,8 @@ Partial Public Class incentive_bonus_collector_back
                             item.SubItems.Add("")
                         End If
 
-                        lock_r.Close()
-                        lock_t.Dispose()
+                        rd3.Close()
+                        cmd2.Dispose()
                         conn2.Close()
 
                     End While
