@@ -5,10 +5,10 @@ Partial Public Class incentive_bonus_collector_back
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         Dim arr_customer_code(10) As String
-        Dim data_ass3(10) As String
+        Dim arr_collector_code(10) As String
         Dim arr_total(10) As String
-        Dim data_ass5(10) As String
-        Dim data_ass6(10) As String
+        Dim arr_bayar_status(10) As String
+        Dim arr_kuitansi(10) As String
         Dim arr_ins(10) As String
         Dim query As String
         Dim komen As MySqlCommand
@@ -17,8 +17,8 @@ Partial Public Class incentive_bonus_collector_back
         Dim hitung_data_2 As Integer
         Dim hitung_data_3 As Integer
 
-        Dim data_ass8(10) As String
-        Dim ganjilgenap As Boolean
+        Dim arr_category(10) As String
+        Dim per_kwitansi As Boolean
         Dim arr_id1(10) As String
 
         Dim lock_pay As Boolean
@@ -38,8 +38,8 @@ Partial Public Class incentive_bonus_collector_back
         reward_nilai = 0
         rownumber_2 = 0
         grand_total_1 = 0.0
-        Dim gambar_clear As Byte
-        gambar_clear = 0
+        Dim summary_filled_by As Byte
+        summary_filled_by = 0
         hitung_data_2 = 0
 
         ListView2.Items.Clear()
@@ -154,12 +154,12 @@ Partial Public Class incentive_bonus_collector_back
                             conn.Open()
                         End If
                         ReDim arr_customer_code(10)
-                        ReDim data_ass3(10)
+                        ReDim arr_collector_code(10)
                         ReDim arr_total(10)
-                        ReDim data_ass5(10)
-                        ReDim data_ass6(10)
+                        ReDim arr_bayar_status(10)
+                        ReDim arr_kuitansi(10)
                         ReDim arr_ins(10)
-                        ReDim data_ass8(10)
+                        ReDim arr_category(10)
                         ReDim arr_id1(10)
                         grand_total_1 = 0
                         grand_total_pembayaran_1 = 0
@@ -255,12 +255,12 @@ Partial Public Class incentive_bonus_collector_back
 
                         While rd.Read
                             arr_customer_code(hitung_data) = rd.GetString("customer2")
-                            data_ass3(hitung_data) = rd.GetString("collector_code")
+                            arr_collector_code(hitung_data) = rd.GetString("collector_code")
                             arr_total(hitung_data) = rd.GetString("debet2")
-                            data_ass5(hitung_data) = rd.GetString("bayar2")
-                            data_ass6(hitung_data) = rd.GetString("kuitansi2")
+                            arr_bayar_status(hitung_data) = rd.GetString("bayar2")
+                            arr_kuitansi(hitung_data) = rd.GetString("kuitansi2")
                             arr_ins(hitung_data) = rd.GetString("installment2")
-                            data_ass8(hitung_data) = rd.GetString("category")
+                            arr_category(hitung_data) = rd.GetString("category")
 
                             hitung_data = hitung_data + 1
                         End While
@@ -277,12 +277,12 @@ Partial Public Class incentive_bonus_collector_back
                             Dim tot_yg_dibayar As String
                             tot_kui = arr_total(i)
                             nomor_installment = arr_ins(i)
-                            tot_yg_dibayar = data_ass5(i)
+                            tot_yg_dibayar = arr_bayar_status(i)
                             For k = 0 To nomor_installment.Split("|").Length - 1
                                 query = "select * from scheme_incentive_collector where incentive_number = @incentive and category = @category and (mulai_angsuran <= " + Split(arr_ins(i), "|")(k) + " and sampai_angsuran >= " + Split(arr_ins(i), "|")(k) + " )"
                                 cmd2 = New MySqlCommand(query, conn2)
                                 cmd2.Parameters.AddWithValue("@incentive", ComboBox5.Text)
-                                cmd2.Parameters.AddWithValue("@category", data_ass8(i))
+                                cmd2.Parameters.AddWithValue("@category", arr_category(i))
                                 rd3 = cmd2.ExecuteReader
                                 Dim pos As Integer
                                 While rd3.Read
@@ -297,7 +297,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         If rd3.GetString("non_target_per") = "kwitansi" Then
                                                             sum_incentive -= rd3.GetDouble("incentive")
                                                         Else
-                                                            ganjilgenap = False
+                                                            per_kwitansi = False
                                                         End If
                                                         ketemu_switch = True
                                                         Exit While
@@ -305,7 +305,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         If rd3.GetString("incentive_per") = "kwitansi" Then
                                                             sum_incentive += rd3.GetDouble("incentive")
                                                         Else
-                                                            ganjilgenap = False
+                                                            per_kwitansi = False
                                                         End If
                                                         ketemu_switch = True
                                                         Exit While
@@ -319,7 +319,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         If rd3.GetString("non_target_per") = "kwitansi" Then
                                                             sum_incentive -= rd3.GetDouble("incentive")
                                                         Else
-                                                            ganjilgenap = False
+                                                            per_kwitansi = False
                                                         End If
                                                         ketemu_switch = True
                                                         Exit While
@@ -327,7 +327,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         If rd3.GetString("incentive_per") = "kwitansi" Then
                                                             sum_incentive += rd3.GetDouble("incentive")
                                                         Else
-                                                            ganjilgenap = False
+                                                            per_kwitansi = False
                                                         End If
                                                         ketemu_switch = True
                                                         Exit While
@@ -341,7 +341,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         If rd3.GetString("non_target_per") = "kwitansi" Then
                                                             sum_incentive -= rd3.GetDouble("incentive")
                                                         Else
-                                                            ganjilgenap = False
+                                                            per_kwitansi = False
                                                         End If
                                                         ketemu_switch = True
                                                         Exit While
@@ -349,7 +349,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         If rd3.GetString("incentive_per") = "kwitansi" Then
                                                             sum_incentive += rd3.GetDouble("incentive")
                                                         Else
-                                                            ganjilgenap = False
+                                                            per_kwitansi = False
                                                         End If
                                                         ketemu_switch = True
                                                         Exit While
@@ -363,7 +363,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         If rd3.GetString("non_target_per") = "kwitansi" Then
                                                             sum_incentive -= rd3.GetDouble("incentive")
                                                         Else
-                                                            ganjilgenap = False
+                                                            per_kwitansi = False
                                                         End If
                                                         ketemu_switch = True
                                                         Exit While
@@ -371,7 +371,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         If rd3.GetString("incentive_per") = "kwitansi" Then
                                                             sum_incentive += rd3.GetDouble("incentive")
                                                         Else
-                                                            ganjilgenap = False
+                                                            per_kwitansi = False
                                                         End If
                                                         ketemu_switch = True
                                                         Exit While
@@ -385,7 +385,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         If rd3.GetString("non_target_per") = "kwitansi" Then
                                                             sum_incentive -= rd3.GetDouble("incentive")
                                                         Else
-                                                            ganjilgenap = False
+                                                            per_kwitansi = False
                                                         End If
                                                         ketemu_switch = True
                                                         Exit While
@@ -393,7 +393,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         If rd3.GetString("incentive_per") = "kwitansi" Then
                                                             sum_incentive += rd3.GetDouble("incentive") * rd.GetDouble("jumlah_kwitansi")
                                                         Else
-                                                            ganjilgenap = False
+                                                            per_kwitansi = False
                                                         End If
                                                         ketemu_switch = True
                                                         Exit While
@@ -441,7 +441,7 @@ Partial Public Class incentive_bonus_collector_back
                             For et = 0 To hitung_data - 1
                                 For write1 = 0 To arr_id1(et).Split("|").Length - 1
                                     If Split(arr_id1(et), "|")(write1) = rd.GetString("nomor") Then
-                                        If Split(data_ass5(et), "|")(write1) = "0" Then
+                                        If Split(arr_bayar_status(et), "|")(write1) = "0" Then
                                             count_not_pay = count_not_pay + 1
                                         Else
                                             count_pay = count_pay + 1
@@ -592,12 +592,12 @@ Partial Public Class incentive_bonus_collector_back
 
                     While rd.Read
                         arr_customer_code(hitung_data) = rd.GetString("customer2")
-                        data_ass3(hitung_data) = rd.GetString("collector_code")
+                        arr_collector_code(hitung_data) = rd.GetString("collector_code")
                         arr_total(hitung_data) = rd.GetString("debet2")
-                        data_ass5(hitung_data) = rd.GetString("bayar2")
-                        data_ass6(hitung_data) = rd.GetString("kuitansi2")
+                        arr_bayar_status(hitung_data) = rd.GetString("bayar2")
+                        arr_kuitansi(hitung_data) = rd.GetString("kuitansi2")
                         arr_ins(hitung_data) = rd.GetString("installment2")
-                        data_ass8(hitung_data) = rd.GetString("category")
+                        arr_category(hitung_data) = rd.GetString("category")
 
                         hitung_data = hitung_data + 1
                     End While
@@ -615,12 +615,12 @@ Partial Public Class incentive_bonus_collector_back
                         Dim tot_yg_dibayar As String
                         tot_kui = arr_total(i)
                         nomor_installment = arr_ins(i)
-                        tot_yg_dibayar = data_ass5(i)
+                        tot_yg_dibayar = arr_bayar_status(i)
                         For k = 0 To nomor_installment.Split("|").Length - 1
                             query = "select * from scheme_incentive_collector where incentive_number = @incentive and category = @category and (mulai_angsuran <= " + Split(arr_ins(i), "|")(k) + " and sampai_angsuran >= " + Split(arr_ins(i), "|")(k) + " )"
                             cmd2 = New MySqlCommand(query, conn2)
                             cmd2.Parameters.AddWithValue("@incentive", ComboBox5.Text)
-                            cmd2.Parameters.AddWithValue("@category", data_ass8(i))
+                            cmd2.Parameters.AddWithValue("@category", arr_category(i))
                             rd3 = cmd2.ExecuteReader
                             Dim pos As Integer
                             While rd3.Read
@@ -635,7 +635,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     If rd3.GetString("non_target_per") = "kwitansi" Then
                                                         sum_incentive -= rd3.GetDouble("incentive")
                                                     Else
-                                                        ganjilgenap = False
+                                                        per_kwitansi = False
                                                     End If
                                                     ketemu_switch = True
                                                     Exit While
@@ -643,7 +643,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     If rd3.GetString("incentive_per") = "kwitansi" Then
                                                         sum_incentive += rd3.GetDouble("incentive")
                                                     Else
-                                                        ganjilgenap = False
+                                                        per_kwitansi = False
                                                     End If
                                                     ketemu_switch = True
                                                     Exit While
@@ -657,7 +657,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     If rd3.GetString("non_target_per") = "kwitansi" Then
                                                         sum_incentive -= rd3.GetDouble("incentive")
                                                     Else
-                                                        ganjilgenap = False
+                                                        per_kwitansi = False
                                                     End If
                                                     ketemu_switch = True
                                                     Exit While
@@ -665,7 +665,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     If rd3.GetString("incentive_per") = "kwitansi" Then
                                                         sum_incentive += rd3.GetDouble("incentive")
                                                     Else
-                                                        ganjilgenap = False
+                                                        per_kwitansi = False
                                                     End If
                                                     ketemu_switch = True
                                                     Exit While
@@ -679,7 +679,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     If rd3.GetString("non_target_per") = "kwitansi" Then
                                                         sum_incentive -= rd3.GetDouble("incentive")
                                                     Else
-                                                        ganjilgenap = False
+                                                        per_kwitansi = False
                                                     End If
                                                     ketemu_switch = True
                                                     Exit While
@@ -687,7 +687,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     If rd3.GetString("incentive_per") = "kwitansi" Then
                                                         sum_incentive += rd3.GetDouble("incentive")
                                                     Else
-                                                        ganjilgenap = False
+                                                        per_kwitansi = False
                                                     End If
                                                     ketemu_switch = True
                                                     Exit While
@@ -701,7 +701,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     If rd3.GetString("non_target_per") = "kwitansi" Then
                                                         sum_incentive -= rd3.GetDouble("incentive")
                                                     Else
-                                                        ganjilgenap = False
+                                                        per_kwitansi = False
                                                     End If
                                                     ketemu_switch = True
                                                     Exit While
@@ -709,7 +709,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     If rd3.GetString("incentive_per") = "kwitansi" Then
                                                         sum_incentive += rd3.GetDouble("incentive")
                                                     Else
-                                                        ganjilgenap = False
+                                                        per_kwitansi = False
                                                     End If
                                                     ketemu_switch = True
                                                     Exit While
@@ -723,7 +723,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     If rd3.GetString("non_target_per") = "kwitansi" Then
                                                         sum_incentive -= rd3.GetDouble("incentive")
                                                     Else
-                                                        ganjilgenap = False
+                                                        per_kwitansi = False
                                                     End If
                                                     ketemu_switch = True
                                                     Exit While
@@ -731,7 +731,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     If rd3.GetString("incentive_per") = "kwitansi" Then
                                                         sum_incentive += rd3.GetDouble("incentive") * rd.GetDouble("jumlah_kwitansi")
                                                     Else
-                                                        ganjilgenap = False
+                                                        per_kwitansi = False
                                                     End If
                                                     ketemu_switch = True
                                                     Exit While
@@ -779,7 +779,7 @@ Partial Public Class incentive_bonus_collector_back
                         For et = 0 To hitung_data - 1
                             For write1 = 0 To arr_id1(et).Split("|").Length - 1
                                 If Split(arr_id1(et), "|")(write1) = rd.GetString("nomor") Then
-                                    If Split(data_ass5(et), "|")(write1) = "0" Then
+                                    If Split(arr_bayar_status(et), "|")(write1) = "0" Then
                                         count_not_pay = count_not_pay + 1
                                     Else
                                         count_pay = count_pay + 1
@@ -973,7 +973,7 @@ Partial Public Class incentive_bonus_collector_back
                         ListView4.Items(no_coll).Font = New Font(ListView4.Font, FontStyle.Bold)
 
                         If ListView2.Items.Count <> 0 Then
-                            If gambar_clear = 2 Then
+                            If summary_filled_by = 2 Then
                                 item2 = ListView2.Items.Add(readkol_r.GetString("kode_collector"))
                                 item2.SubItems.Add(readkol_r.GetString("nama_collector"))
                                 item2.SubItems.Add("")
@@ -1002,7 +1002,7 @@ Partial Public Class incentive_bonus_collector_back
                             item2.SubItems.Add("")
                             item2.SubItems.Add("")
                             item2.SubItems.Add("")
-                            gambar_clear = 2
+                            summary_filled_by = 2
                         End If
 
                         rd.Close()
@@ -1099,7 +1099,7 @@ Partial Public Class incentive_bonus_collector_back
                     ListView4.Items(no_coll).Font = New Font(ListView4.Font, FontStyle.Bold)
 
                     If ListView2.Items.Count <> 0 Then
-                        If gambar_clear = 2 Then
+                        If summary_filled_by = 2 Then
                             item2 = ListView2.Items.Add(Split(ComboBox1.Text, " - ")(0))
                             item2.SubItems.Add(Split(ComboBox1.Text, " - ")(1))
                             item2.SubItems.Add("")
@@ -1128,7 +1128,7 @@ Partial Public Class incentive_bonus_collector_back
                         item2.SubItems.Add("")
                         item2.SubItems.Add("")
                         item2.SubItems.Add("")
-                        gambar_clear = 2
+                        summary_filled_by = 2
                     End If
 
                     rd.Close()
@@ -1677,7 +1677,7 @@ Partial Public Class incentive_bonus_collector_back
                         End If
 
                         If ListView2.Items.Count <> 0 Then
-                            If gambar_clear = 3 Then
+                            If summary_filled_by = 3 Then
 
                                 item2 = ListView2.Items.Add(readkol_r.GetString("kode_collector"))
                                 item2.SubItems.Add(readkol_r.GetString("nama_collector"))
@@ -1723,7 +1723,7 @@ Partial Public Class incentive_bonus_collector_back
                             item2.SubItems.Add("")
                             item2.SubItems.Add("")
                             item2.SubItems.Add("")
-                            gambar_clear = 3
+                            summary_filled_by = 3
                         End If
 
                         rd.Close()
@@ -2152,7 +2152,7 @@ Partial Public Class incentive_bonus_collector_back
                     End If
 
                     If ListView2.Items.Count <> 0 Then
-                        If gambar_clear = 3 Then
+                        If summary_filled_by = 3 Then
 
                             item2 = ListView2.Items.Add(Split(ComboBox1.Text, " - ")(0))
                             item2.SubItems.Add(Split(ComboBox1.Text, " - ")(1))
@@ -2197,7 +2197,7 @@ Partial Public Class incentive_bonus_collector_back
                         item2.SubItems.Add("")
                         item2.SubItems.Add("")
                         item2.SubItems.Add("")
-                        gambar_clear = 3
+                        summary_filled_by = 3
                     End If
                     rd.Close()
                     komen.Dispose()
