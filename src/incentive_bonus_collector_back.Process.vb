@@ -1163,11 +1163,11 @@ Partial Public Class incentive_bonus_collector_back
                 jml_total_bonus = 0.0
                 nilai = 0.0
                 total_ach = 0.0
-                Dim rekeningtotal As String
-                rekeningtotal = bulan(ComboBox11.Text, "huruf")
+                Dim month_temp As String
+                month_temp = bulan(ComboBox11.Text, "huruf")
 
-                If Len(rekeningtotal) = 1 Then
-                    rekeningtotal = "0" + rekeningtotal
+                If Len(month_temp) = 1 Then
+                    month_temp = "0" + month_temp
                 End If
 
                 item = ListView4.Items.Add("Bonus Of Month [ " + ComboBox11.Text + " " + TextBox2.Text + " ] :")
@@ -1199,9 +1199,9 @@ Partial Public Class incentive_bonus_collector_back
                 End If
                 query = "select collector_code, sum(if(category = 'CA',total,0)) as CA " & _
                         ",sum((case when (category = 'CL' and jml_kwt = 1) then total" & _
-                        " when (category = 'CL' and jml_kwt = 2) then (select sum(balance)+sum(pay) as total from billing_detail where customer_code = temp_tbl.customer_code and kuitansi_number <> '' and debet <> kredit and installment <> 1 and DATE_FORMAT(due_date,'%Y%m') <= '" + TextBox2.Text + rekeningtotal + "' order by debet desc limit 1) " & _
-                        " when (category = 'CL' and jml_kwt > 2) then (select sum(balance)+sum(pay) as total from billing_detail where customer_code = temp_tbl.customer_code and kuitansi_number <> '' and debet <> kredit and installment <> 1 and DATE_FORMAT(due_date,'%Y%m') <= '" + TextBox2.Text + rekeningtotal + "' and kuitansi_number <> (select kuitansi_number from billing_detail where customer_code = temp_tbl.customer_code and kuitansi_number <> '' and debet <> kredit and installment <> 1 and DATE_FORMAT(due_date,'%Y%m') <= '" + TextBox2.Text + rekeningtotal + "' order by due_date asc limit 1) order by due_date desc ) else 0 end)) as CL " & _
-                        ",sum(if(category = 'TF',(select sum(balance)+sum(pay) as total from billing_detail where customer_code = temp_tbl.customer_code and kuitansi_number <> '' and debet <> kredit and installment <> 1 and DATE_FORMAT(due_date,'%Y%m') <= '" + TextBox2.Text + rekeningtotal + "' order by due_date desc limit 1 ),0)) as TF" & _
+                        " when (category = 'CL' and jml_kwt = 2) then (select sum(balance)+sum(pay) as total from billing_detail where customer_code = temp_tbl.customer_code and kuitansi_number <> '' and debet <> kredit and installment <> 1 and DATE_FORMAT(due_date,'%Y%m') <= '" + TextBox2.Text + month_temp + "' order by debet desc limit 1) " & _
+                        " when (category = 'CL' and jml_kwt > 2) then (select sum(balance)+sum(pay) as total from billing_detail where customer_code = temp_tbl.customer_code and kuitansi_number <> '' and debet <> kredit and installment <> 1 and DATE_FORMAT(due_date,'%Y%m') <= '" + TextBox2.Text + month_temp + "' and kuitansi_number <> (select kuitansi_number from billing_detail where customer_code = temp_tbl.customer_code and kuitansi_number <> '' and debet <> kredit and installment <> 1 and DATE_FORMAT(due_date,'%Y%m') <= '" + TextBox2.Text + month_temp + "' order by due_date asc limit 1) order by due_date desc ) else 0 end)) as CL " & _
+                        ",sum(if(category = 'TF',(select sum(balance)+sum(pay) as total from billing_detail where customer_code = temp_tbl.customer_code and kuitansi_number <> '' and debet <> kredit and installment <> 1 and DATE_FORMAT(due_date,'%Y%m') <= '" + TextBox2.Text + month_temp + "' order by due_date desc limit 1 ),0)) as TF" & _
                         ",sum(if(category = 'CC',(total-((10/100)*total)),0)) as CC  from (select b.collector_code" & _
                         ",min(b.due_date) as duedatemin" & _
                         " ,max(b.due_date) as duedatemax" & _
@@ -1216,9 +1216,9 @@ Partial Public Class incentive_bonus_collector_back
                         " , billing_detail b" & _
                         " where a.nomor_sales_order = b.nomor_sales_order" & _
                         " and kuitansi_number <> ''" & _
-                        " and (debet <> kredit or DATE_FORMAT(b.bank_date,'%Y%m') = '" + TextBox2.Text + rekeningtotal + "')" & _
+                        " and (debet <> kredit or DATE_FORMAT(b.bank_date,'%Y%m') = '" + TextBox2.Text + month_temp + "')" & _
                         " and installment <> 1" & _
-                        " and DATE_FORMAT(b.due_date,'%Y%m') <= '" + TextBox2.Text + rekeningtotal + "'" & _
+                        " and DATE_FORMAT(b.due_date,'%Y%m') <= '" + TextBox2.Text + month_temp + "'" & _
                         " group by  a.customer_code" & _
                         " ) as temp_tbl" & _
                         " group by collector_code"
