@@ -257,8 +257,8 @@ Partial Public Class incentive_bonus_collector_back
         End If
         '=================================================================================================================
 
-        Dim bulan As Byte
-        bulan = 1
+        Dim i As Byte
+        i = 1
 
         ComboBox1.Items.Clear()
 
