@@ -135,8 +135,8 @@ Partial Public Class incentive_bonus_collector_back
             limit_akhir = interval
         End If
         ' MySQL reads LIMIT a,b as skip a rows, then return at most b.
-        Dim awal As String = commandsql_umum & " limit " & limit_awal & "," & interval
-        execute_commandsql(awal, "select", "")
+        Dim commandsql As String = commandsql_umum & " limit " & limit_awal & "," & interval
+        execute_commandsql(commandsql, "select", "")
         execute_commandsql(commandsql_umumqount, "navigasi", "")
     End Sub
 
@@ -153,16 +153,16 @@ Partial Public Class incentive_bonus_collector_back
                 limit_awal = limit_awal + interval
             End If
         End If
-        Dim awal As String = commandsql_umum & " limit " & limit_awal & "," & interval
-        execute_commandsql(awal, "select", "")
+        Dim commandsql As String = commandsql_umum & " limit " & limit_awal & "," & interval
+        execute_commandsql(commandsql, "select", "")
         execute_commandsql(commandsql_umumqount, "navigasi", "")
     End Sub
     Private Sub first1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles first1.Click
         limit_awal = 0
         limit_akhir = interval
         ' limit_akhir equals interval here, so the second LIMIT argument is still the page size.
-        Dim awal As String = commandsql_umum & " limit " & limit_awal & "," & limit_akhir
-        execute_commandsql(awal, "select", "")
+        Dim commandsql As String = commandsql_umum & " limit " & limit_awal & "," & limit_akhir
+        execute_commandsql(commandsql, "select", "")
         execute_commandsql(commandsql_umumqount, "navigasi", "")
     End Sub
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
@@ -174,8 +174,8 @@ Partial Public Class incentive_bonus_collector_back
             limit_awal = 0
         End If
         limit_akhir = jumlah_record
-        Dim awal As String = commandsql_umum & " limit " & limit_awal & "," & limit_akhir
-        execute_commandsql(awal, "select", "")
+        Dim commandsql As String = commandsql_umum & " limit " & limit_awal & "," & limit_akhir
+        execute_commandsql(commandsql, "select", "")
         execute_commandsql(commandsql_umumqount, "navigasi", "")
     End Sub
 
