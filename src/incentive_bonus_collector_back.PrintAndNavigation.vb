@@ -186,18 +186,18 @@ Partial Public Class incentive_bonus_collector_back
     ''' </summary>
     Function toSQLDate(ByVal dateInput)
         Dim myDate
-        Dim myTime As String
+        Dim myHour As String
         Dim myMonth, myDay, myYear As String
         myYear = Year(dateInput)
         myMonth = Month(dateInput)
         myDay = Microsoft.VisualBasic.Day(dateInput)
-        myTime = Hour(dateInput)
+        myHour = Hour(dateInput)
         Dim myMinute As String = Minute(dateInput)
         Dim mySecond As String = Second(dateInput)
-        If Len(myTime) = 1 Then
-            myTime = "0" + myTime
-        ElseIf Len(myTime) = 0 Then
-            myTime = "00"
+        If Len(myHour) = 1 Then
+            myHour = "0" + myHour
+        ElseIf Len(myHour) = 0 Then
+            myHour = "00"
         End If
         If Len(myMinute) = 1 Then
             myMinute = "0" + myMinute
@@ -220,7 +220,7 @@ Partial Public Class incentive_bonus_collector_back
             myMonth = "00"
         End If
 
-        myDate = myYear + "-" + myMonth + "-" + myDay + " " + myTime + ":" + myMinute + ":" + mySecond
+        myDate = myYear + "-" + myMonth + "-" + myDay + " " + myHour + ":" + myMinute + ":" + mySecond
         'ini berdasar date dan hour saja, kalo berdasarkan date saja : year & "-" & month & "-" & day 
         Return myDate
     End Function
@@ -229,18 +229,18 @@ Partial Public Class incentive_bonus_collector_back
     ''' </summary>
     Function toSQLDate2(ByVal dateInput)
         Dim myDate
-        Dim myTime As String
+        Dim myHour As String
         Dim myMonth, myDay, myYear As String
         myYear = Year(dateInput)
         myMonth = Month(dateInput)
         myDay = Microsoft.VisualBasic.Day(dateInput)
-        myTime = Hour(dateInput)
+        myHour = Hour(dateInput)
         Dim myMinute As String = Minute(dateInput)
         Dim mySecond As String = Second(dateInput)
-        If Len(myTime) = 1 Then
-            myTime = "0" + myTime
-        ElseIf Len(myTime) = 0 Then
-            myTime = "00"
+        If Len(myHour) = 1 Then
+            myHour = "0" + myHour
+        ElseIf Len(myHour) = 0 Then
+            myHour = "00"
         End If
         If Len(myMinute) = 1 Then
             myMinute = "0" + myMinute
