@@ -258,7 +258,7 @@ Partial Public Class incentive_bonus_demo_back
     Function execute_commandsql(ByVal commandsql As String, ByVal jenis_query As String, ByVal nama_tabel As String) As String
         Dim command As MySqlCommand
         Dim data_set, query, sqlquery As String
-        Dim a As Integer
+        Dim row As Integer
         Dim hasil_kode As String = ""
         Dim reader As MySqlDataReader
         execute_commandsql = ""
@@ -271,11 +271,11 @@ Partial Public Class incentive_bonus_demo_back
 
             Select Case jenis_query
                 Case "select"
-                    ' The list is cleared before reading, so row index a matches the item just
-                    ' added and Items(a) is that item.
+                    ' The list is cleared before reading, so row is the index of the item just
+                    ' added and Items(row) is that item.
                     ListView1.Items.Clear()
                     reader = command.ExecuteReader
-                    a = 0
+                    row = 0
                     While reader.Read()
                         ' The "select" query must return all eight columns. GetString throws on a
                         ' missing column or a NULL value.
@@ -289,15 +289,15 @@ Partial Public Class incentive_bonus_demo_back
                         item.SubItems.Add(reader.GetString("bonus_tahunan"))
 
                         item.Tag = reader.GetString("code_demo")
-                        ListView1.Items(a).Tag = reader.GetString("code_demo")
+                        ListView1.Items(row).Tag = reader.GetString("code_demo")
                         ' Rows alternate colours by index: rows 0, 2, 4 are light blue and rows 1,
                         ' 3, 5 are white.
-                        If a Mod 2 = 0 Then
-                            ListView1.Items(a).BackColor = Color.FromArgb(223, 237, 254)
+                        If row Mod 2 = 0 Then
+                            ListView1.Items(row).BackColor = Color.FromArgb(223, 237, 254)
                         Else
-                            ListView1.Items(a).BackColor = Color.White
+                            ListView1.Items(row).BackColor = Color.White
                         End If
-                        a = a + 1
+                        row = row + 1
 
                     End While
 
