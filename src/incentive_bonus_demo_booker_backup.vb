@@ -51,12 +51,12 @@ Partial Public Class incentive_bonus_demo_booker_backup
     Friend WithEvents ComboBox13 As System.Windows.Forms.ComboBox
 
     Function konek_database() As Boolean
-        Dim database_name As String
-        Dim location_server As String
-        Dim port_server As String
-        Dim user_server As String
+        Dim cfgPassword As String
+        Dim cfgServer As String
+        Dim cfgUser As String
+        Dim cfgPort As String
         ' The settings file must hold at least five "|"-separated fields. Fields 1 to 4 are
-        ' server, port, database name and user, and field 0 is not read here. With fewer fields,
+        ' server, user, password and port, and field 0 is not read here. With fewer fields,
         ' Split indexing throws instead of returning False.
         If cek_file_koneksi("vndlnx.dll") = True Then
             ' "rusak" is the value baca_file_koneksi gives back for an unreadable settings file.
@@ -64,11 +64,11 @@ Partial Public Class incentive_bonus_demo_booker_backup
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
-                location_server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                port_server = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                database_name = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                user_server = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(location_server, port_server, database_name, user_server) = True Then
+                cfgServer = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                cfgUser = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                cfgPassword = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                cfgPort = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(cfgServer, cfgUser, cfgPassword, cfgPort) = True Then
                     Return True
                 Else
                     Return False
