@@ -55,15 +55,15 @@ Partial Public Class incentive_bonus_collector_back
                 Return False
             Else
                 ' The file content is split on "|". Fields 1 to 4 hold the server, user, password
-                ' and database, and field 0 is not read here. With fewer than five fields, the
+                ' and port, and field 0 is not read here. With fewer than five fields, the
                 ' index throws.
                 Dim namaServer As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
                 Dim userName As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
                 Dim password As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                Dim dataBase As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                Dim port As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
                 Dim cekdatabase As Boolean
 
-                cekdatabase = connect_database1(namaServer, userName, password, dataBase)
+                cekdatabase = connect_database1(namaServer, userName, password, port)
                 If cekdatabase = True Then
                     Return True
                 Else
