@@ -61,7 +61,7 @@ Partial Public Class incentive_bonus_demo_back
     ''' and the connection succeeds. Every other path returns False without showing a message.
     ''' </summary>
     Function konek_database() As Boolean
-        Dim db_name, username, password, db_server As String
+        Dim db_port, username, password, db_server As String
 
         ''Buat Pengaturan Database
         If cek_file_koneksi("vndlnx.dll") = True Then
@@ -69,15 +69,15 @@ Partial Public Class incentive_bonus_demo_back
                 Return False
             End If
             ' The file holds "|"-separated fields, and field 0 is not used here. Fields 1 to 4 are
-            ' server, user, password and database, in that order. A file with fewer than five
+            ' server, user, password and port, in that order. A file with fewer than five
             ' fields throws IndexOutOfRangeException here instead of returning False.
             db_server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
             username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
             password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-            db_name = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+            db_port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
 
             ''Koneksi Database
-            If connect_database1(db_server, username, password, db_name) = True Then
+            If connect_database1(db_server, username, password, db_port) = True Then
                 Return True
             Else
                 Return False
