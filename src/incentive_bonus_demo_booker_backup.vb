@@ -79,7 +79,7 @@ Partial Public Class incentive_bonus_demo_booker_backup
         End If
     End Function
     Function DataGrid_datafield() As Boolean
-        Dim tPage As New ColumnHeader
+        Dim columnHead As New ColumnHeader
         ListView1.Columns.Clear()
         ListView1.View = View.Details
         ListView1.GridLines = True
