@@ -91,8 +91,8 @@ Partial Public Class incentive_bonus_demo_back
     ''' order.
     ''' </summary>
     Function DataGrid_datafield() As Boolean
-        Dim Item As ColumnHeader '''Buat Listview kedua
-        Item = New ColumnHeader
+        Dim clm As ColumnHeader '''Buat Listview kedua
+        clm = New ColumnHeader
         ' Clearing first lets this run again without adding duplicate columns.
         ListView1.Columns.Clear()
         ListView1.View = View.Details
