@@ -47,7 +47,7 @@ Partial Public Class incentive_bonus_demo_booker_backup
             ' "1" or "2".
             If pilihan_cetak_prev.value <> "" Then
                 If pilihan_cetak_prev.value = "1" Then
-                    Dim concreteReports As New incentive_bonus_demo_cetak
+                    Dim report_cetak As New incentive_bonus_demo_cetak
                     Dim dr As DataRow = Nothing
                     Dim ds As DataSet = New DataSet
                     Dim cols As DataColumnCollection
@@ -87,14 +87,14 @@ Partial Public Class incentive_bonus_demo_booker_backup
                     Next
 
 
-                    concreteReports.SetDataSource(ds)
+                    report_cetak.SetDataSource(ds)
                     Dim descriptors As CrystalDecisions.CrystalReports.Engine.TextObject
                     ' Item throws if the report has no object named "text4", and the assignment
                     ' requires that object to be a text object.
-                    descriptors = concreteReports.ReportDefinition.ReportObjects.Item("text4")
+                    descriptors = report_cetak.ReportDefinition.ReportObjects.Item("text4")
                     descriptors.Text = "Incentive and Bonus Promotor Demo Booker"
 
-                    form_cetak.CrystalReportViewer2.ReportSource = concreteReports
+                    form_cetak.CrystalReportViewer2.ReportSource = report_cetak
                     form_cetak.ShowDialog()
 
                     ' The preview is shown modally, so the data set is disposed only after the
@@ -104,7 +104,7 @@ Partial Public Class incentive_bonus_demo_booker_backup
                 ElseIf pilihan_cetak_prev.value = "2" Then
                     ' With no detail rows the detail option does nothing and shows no message.
                     If Me.ListView2.Items.Count <> 0 Then
-                        Dim concreteReports As New incentive_bonus_demo_detail_cetak
+                        Dim report_cetak As New incentive_bonus_demo_detail_cetak
                         Dim dr As DataRow = Nothing
                         Dim ds As DataSet = New DataSet
                         Dim cols As DataColumnCollection
@@ -151,12 +151,12 @@ Partial Public Class incentive_bonus_demo_booker_backup
                         Next
 
 
-                        concreteReports.SetDataSource(ds)
+                        report_cetak.SetDataSource(ds)
                         Dim descriptors As CrystalDecisions.CrystalReports.Engine.TextObject
-                        descriptors = concreteReports.ReportDefinition.ReportObjects.Item("text4")
+                        descriptors = report_cetak.ReportDefinition.ReportObjects.Item("text4")
                         descriptors.Text = "Incentive and Bonus Promotor Demo Booker"
 
-                        form_cetak.CrystalReportViewer2.ReportSource = concreteReports
+                        form_cetak.CrystalReportViewer2.ReportSource = report_cetak
                         form_cetak.ShowDialog()
 
                         ds.Dispose()
