@@ -184,7 +184,7 @@ Partial Public Class report_collection_analysis_back
         Return True
     End Function
     Function checking_date() As String
-        Dim cmdppob As MySql.Data.MySqlClient.MySqlCommand
+        Dim command1 As MySql.Data.MySqlClient.MySqlCommand
         Dim commandsql As String
         Dim tanggal As Date
         Dim read As MySql.Data.MySqlClient.MySqlDataReader
@@ -196,10 +196,10 @@ Partial Public Class report_collection_analysis_back
             conn.Open()
         End If
         commandsql = "select *from cut_off_date_collector where year = @year and month = @month"
-        cmdppob = New MySql.Data.MySqlClient.MySqlCommand(commandsql, conn)
-        cmdppob.Parameters.AddWithValue("@year", TextBox3.Text)
-        cmdppob.Parameters.AddWithValue("@month", bulan(ComboBox2.Text, "huruf"))
-        read = cmdppob.ExecuteReader
+        command1 = New MySql.Data.MySqlClient.MySqlCommand(commandsql, conn)
+        command1.Parameters.AddWithValue("@year", TextBox3.Text)
+        command1.Parameters.AddWithValue("@month", bulan(ComboBox2.Text, "huruf"))
+        read = command1.ExecuteReader
         While read.Read
             hasil = "1"
             hasil = hasil + "|" + bulan(read.GetString("month"), "angka")
@@ -241,13 +241,13 @@ Partial Public Class report_collection_analysis_back
             End If
         End While
         read.Close()
-        cmdppob.Dispose()
+        command1.Dispose()
         ' The connection is left closed, so callers that query afterwards must open it again.
         conn.Close()
         Return hasil
     End Function
     Function checking_product(ByVal starting_date As String, ByVal ending_date As String) As String
-        Dim cmdppob As MySql.Data.MySqlClient.MySqlCommand
+        Dim command1 As MySql.Data.MySqlClient.MySqlCommand
         Dim read As MySql.Data.MySqlClient.MySqlDataReader
         Dim commandsql, hasil As String
         Dim jumlah As Integer
@@ -255,8 +255,8 @@ Partial Public Class report_collection_analysis_back
         ' The connection must already be open; this function neither opens nor closes it. If
         ' ending_date has no time part, toSQLDate turns it into 00:00:00 of that day.
         commandsql = "select distinct b.product_code from entry_collection a,entry_collection_item b where b.nomor = a.nomor and a.bank_date >= '" & toSQLDate(starting_date) & "' and a.bank_date <= '" & toSQLDate(ending_date) & "'"
-        cmdppob = New MySql.Data.MySqlClient.MySqlCommand(commandsql, conn)
-        read = cmdppob.ExecuteReader
+        command1 = New MySql.Data.MySqlClient.MySqlCommand(commandsql, conn)
+        read = command1.ExecuteReader
         jumlah = 0
         While read.Read
             If hasil = "" Then
@@ -267,20 +267,20 @@ Partial Public Class report_collection_analysis_back
             jumlah = jumlah + 1
         End While
         read.Close()
-        cmdppob.Dispose()
+        command1.Dispose()
         ' The count is joined to the list with no separator. For example, three codes A, B and C
         ' give "3A|B|C", and no rows give "0".
         Return jumlah & hasil
     End Function
     Function checking_product_compound(ByVal starting_date As String, ByVal ending_date As String) As String
-        Dim cmdppob As MySql.Data.MySqlClient.MySqlCommand
+        Dim command1 As MySql.Data.MySqlClient.MySqlCommand
         Dim read As MySql.Data.MySqlClient.MySqlDataReader
         Dim commandsql, hasil As String
         Dim jumlah As Integer
         hasil = ""
         commandsql = "select distinct b.product_code from entry_collection a,entry_collection_item b where b.nomor = a.nomor and a.bank_date >= '" & toSQLDate(starting_date) & "' and a.bank_date <= '" & toSQLDate(ending_date) & "'"
-        cmdppob = New MySql.Data.MySqlClient.MySqlCommand(commandsql, conn)
-        read = cmdppob.ExecuteReader
+        command1 = New MySql.Data.MySqlClient.MySqlCommand(commandsql, conn)
+        read = command1.ExecuteReader
         jumlah = 0
         While read.Read
             If hasil = "" Then
@@ -291,7 +291,7 @@ Partial Public Class report_collection_analysis_back
             jumlah = jumlah + 1
         End While
         read.Close()
-        cmdppob.Dispose()
+        command1.Dispose()
         Return jumlah & hasil
     End Function
     Private Sub ComboBox4_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox4.SelectedIndexChanged
