@@ -27,8 +27,8 @@ Partial Public Class report_collection_analysis_back2
     Public Function execute_commandsql(ByVal commandsql As String, ByVal jenis_query As String, ByVal nama_tabel As String) As String
         Dim cmd As MySqlCommand
         Dim dr As MySqlDataReader
-        Dim jumlah_collector As Integer
-        Dim collectors As String = ""
+        Dim numb As Integer
+        Dim data_collector As String = ""
         Dim result As String = ""
         Dim tanggal As Date
         Dim data_customer As String = ""
@@ -45,10 +45,10 @@ Partial Public Class report_collection_analysis_back2
             Select Case jenis_query
                 Case "select"
                     ' The list is emptied first so that item indexes start at 0 and line up with
-                    ' jumlah_collector.
+                    ' numb.
                     ListView1.Items.Clear()
                     dr = cmd.ExecuteReader
-                    jumlah_collector = 0
+                    numb = 0
                     Do While dr.Read()
                         Select Case ComboBox1.Text
                             Case "Collection Achievement"
@@ -62,10 +62,10 @@ Partial Public Class report_collection_analysis_back2
                                 item.SubItems.Add(dr.GetString("coordinator_code"))
                                 item.SubItems.Add(dr.GetString("verificator_code"))
                                 item.SubItems.Add(dr.GetString("collector_code"))
-                                collectors = collector_detail2(dr.GetString("collector_code"))
+                                data_collector = collector_detail2(dr.GetString("collector_code"))
                                 ' collector_detail2 must return at least two "|"-separated fields.
                                 ' The second field goes into this column.
-                                item.SubItems.Add(Split(collectors, "|")(1))
+                                item.SubItems.Add(Split(data_collector, "|")(1))
                                 item.SubItems.Add(dr.GetString("bank_number"))
                                 tanggal = dr.GetString("bank_date")
                                 item.SubItems.Add(Format(tanggal, "dd/MM/yyyy"))
@@ -84,7 +84,7 @@ Partial Public Class report_collection_analysis_back2
                                     item.SubItems.Add("Cancel")
                                 End If
                                 item.Tag = dr.GetString("nomor")
-                                ListView1.Items(jumlah_collector).Tag = dr.GetString("nomor")
+                                ListView1.Items(numb).Tag = dr.GetString("nomor")
                             Case "Rekap Collection"
                                 item = ListView1.Items.Add(dr.GetString("nomor_lhi"))
                                 tanggal = dr.GetString("bank_date")
@@ -93,8 +93,8 @@ Partial Public Class report_collection_analysis_back2
                                 item.SubItems.Add(dr.GetString("coordinator_code"))
                                 item.SubItems.Add(dr.GetString("verificator_code"))
                                 item.SubItems.Add(dr.GetString("collector_code"))
-                                collectors = collector_detail2(dr.GetString("collector_code"))
-                                item.SubItems.Add(Split(collectors, "|")(1))
+                                data_collector = collector_detail2(dr.GetString("collector_code"))
+                                item.SubItems.Add(Split(data_collector, "|")(1))
                                 item.SubItems.Add(dr.GetString("bank_number"))
                                 tanggal = dr.GetString("bank_date")
                                 item.SubItems.Add(Format(tanggal, "dd/MM/yyyy"))
@@ -109,7 +109,7 @@ Partial Public Class report_collection_analysis_back2
                                     item.SubItems.Add("Cancel")
                                 End If
                                 item.Tag = dr.GetString("nomor")
-                                ListView1.Items(jumlah_collector).Tag = dr.GetString("nomor")
+                                ListView1.Items(numb).Tag = dr.GetString("nomor")
                             Case "Collection Target"
                                 item = ListView1.Items.Add(dr.GetString("month"))
                                 item.SubItems.Add(dr.GetString("year"))
@@ -193,18 +193,18 @@ Partial Public Class report_collection_analysis_back2
                                 item.SubItems.Add(format_currency(dr.GetString("piutang")))
                         End Select
 
-                        ' Rows are addressed by jumlah_collector, so each row read must add
+                        ' Rows are addressed by numb, so each row read must add
                         ' exactly one item to the list that was cleared above. A ComboBox1 text
                         ' with no case in the Select adds nothing, and this lookup then has no
                         ' item at that index. Even rows get the light blue (223, 237, 254) and odd
                         ' rows get white.
-                        If (jumlah_collector Mod 2) = 0 Then
-                            ListView1.Items(jumlah_collector).BackColor = Color.FromArgb(CType(CType(223, Byte), Integer), CType(CType(237, Byte), Integer), CType(CType(254, Byte), Integer))
+                        If (numb Mod 2) = 0 Then
+                            ListView1.Items(numb).BackColor = Color.FromArgb(CType(CType(223, Byte), Integer), CType(CType(237, Byte), Integer), CType(CType(254, Byte), Integer))
                         Else
-                            ListView1.Items(jumlah_collector).BackColor = Color.White
+                            ListView1.Items(numb).BackColor = Color.White
                         End If
 
-                        jumlah_collector = jumlah_collector + 1
+                        numb = numb + 1
                     Loop
                     dr.Close()
                     cmd.Dispose()
