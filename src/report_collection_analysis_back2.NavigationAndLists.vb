@@ -211,7 +211,7 @@ Partial Public Class report_collection_analysis_back2
         Dim reader_mysql As MySql.Data.MySqlClient.MySqlDataReader
         Dim command_mysql As MySql.Data.MySqlClient.MySqlCommand
         Dim command_sql As String
-        Dim counting As String = "0||||||||"
+        Dim hasil As String = "0||||||||"
         ' The shared connection is opened if needed and is always closed on return, even when it
         ' was already open on entry.
         If conn.State <> ConnectionState.Open Then
@@ -224,53 +224,53 @@ Partial Public Class report_collection_analysis_back2
         reader_mysql = command_mysql.ExecuteReader
         Do While reader_mysql.Read
             ' Resetting to "1" on each row means only the last matching row is kept.
-            counting = "1"
-            counting = counting + "|" + global1.bulan(reader_mysql.GetString("month"), "angka")
+            hasil = "1"
+            hasil = hasil + "|" + global1.bulan(reader_mysql.GetString("month"), "angka")
             ' The string columns are converted to Date implicitly, so they must parse under the
             ' current culture.
             date_input = reader_mysql.GetString("starting_date")
-            counting = counting + "|" + Format(date_input, "dd/MM/yyyy")
+            hasil = hasil + "|" + Format(date_input, "dd/MM/yyyy")
             date_input = reader_mysql.GetString("ending_date")
-            counting = counting + "|" + Format(date_input, "dd/MM/yyyy")
+            hasil = hasil + "|" + Format(date_input, "dd/MM/yyyy")
 
             date_input = reader_mysql.GetString("end_of_week1")
             ' A year of 9998 marks an unused week end and yields an empty field, which keeps every
             ' field in its fixed position.
             If date_input.Year = 9998 Then
-                counting = counting + "|"
+                hasil = hasil + "|"
             Else
-                counting = counting + "|" + Format(date_input, "dd/MM/yyyy")
+                hasil = hasil + "|" + Format(date_input, "dd/MM/yyyy")
             End If
             date_input = reader_mysql.GetString("end_of_week2")
             If date_input.Year = 9998 Then
-                counting = counting + "|"
+                hasil = hasil + "|"
             Else
-                counting = counting + "|" + Format(date_input, "dd/MM/yyyy")
+                hasil = hasil + "|" + Format(date_input, "dd/MM/yyyy")
             End If
             date_input = reader_mysql.GetString("end_of_week3")
             If date_input.Year = 9998 Then
-                counting = counting + "|"
+                hasil = hasil + "|"
             Else
-                counting = counting + "|" + Format(date_input, "dd/MM/yyyy")
+                hasil = hasil + "|" + Format(date_input, "dd/MM/yyyy")
             End If
             date_input = reader_mysql.GetString("end_of_week4")
             If date_input.Year = 9998 Then
-                counting = counting + "|"
+                hasil = hasil + "|"
             Else
-                counting = counting + "|" + Format(date_input, "dd/MM/yyyy")
+                hasil = hasil + "|" + Format(date_input, "dd/MM/yyyy")
             End If
             date_input = reader_mysql.GetString("end_of_week5")
             If date_input.Year = 9998 Then
-                counting = counting + "|"
+                hasil = hasil + "|"
             Else
-                counting = counting + "|" + Format(date_input, "dd/MM/yyyy")
+                hasil = hasil + "|" + Format(date_input, "dd/MM/yyyy")
             End If
 
         Loop
         reader_mysql.Close()
         command_mysql.Dispose()
         conn.Close()
-        Return counting
+        Return hasil
     End Function
 
     ''' <summary>
