@@ -13,14 +13,14 @@ Partial Public Class report_sales_analysis_back
     ''' loads the first page of rows and the total row count.
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Dim commandsql, commandsql_qount, error_desc, parameter, dates, area_code, area_name As String
+        Dim commandsql, commandsql_qount, error_desc, parameter, dates, group_by, area_name As String
         Dim bod, eod, tipe_partisipasi, array_group_code, condition, parameter1 As String
         Dim search_code As String
         Dim value As Integer
         condition = ""
         value = 0
         parameter1 = ""
-        area_code = ""
+        group_by = ""
         ' Every new search starts again at the first page.
         limit_awal = 0
         limit_akhir = interval
@@ -44,65 +44,65 @@ Partial Public Class report_sales_analysis_back
                 Select Case ComboBox1.Text
                     Case "Product"
 
-                        area_code = " group by b.product_code"
+                        group_by = " group by b.product_code"
                     Case "Salesperson"
                         Select Case ComboBox4.Text
                             Case "ASM"
                                 ' An empty code box applies no code filter, and condition stays
                                 ' empty.
                                 If TextBox1.Text = "" Then
-                                    area_code = " group by a.asm_code,a.tm_code,a.db_code,a.twoinone_code,pd_code,canvas_code,b.product_code"
+                                    group_by = " group by a.asm_code,a.tm_code,a.db_code,a.twoinone_code,pd_code,canvas_code,b.product_code"
                                 Else
                                     condition = " asm_code = '" & search_code & "'"
-                                    area_code = " and a.asm_code = '" & search_code & "' group by a.asm_code,a.tm_code,a.db_code,a.twoinone_code,pd_code,canvas_code,b.product_code"
+                                    group_by = " and a.asm_code = '" & search_code & "' group by a.asm_code,a.tm_code,a.db_code,a.twoinone_code,pd_code,canvas_code,b.product_code"
                                 End If
                             Case "TM"
                                 If TextBox1.Text = "" Then
-                                    area_code = " group by a.tm_code,a.db_code,a.twoinone_code,pd_code,canvas_code,b.product_code"
+                                    group_by = " group by a.tm_code,a.db_code,a.twoinone_code,pd_code,canvas_code,b.product_code"
                                 Else
                                     condition = " tm_code = '" & search_code & "'"
-                                    area_code = " and a.tm_code = '" & search_code & "' group by a.tm_code,a.db_code,a.twoinone_code,pd_code,canvas_code,b.product_code"
+                                    group_by = " and a.tm_code = '" & search_code & "' group by a.tm_code,a.db_code,a.twoinone_code,pd_code,canvas_code,b.product_code"
                                 End If
                             Case "DB"
                                 If TextBox1.Text = "" Then
-                                    area_code = " group by a.db_code,pd_code,b.product_code"
+                                    group_by = " group by a.db_code,pd_code,b.product_code"
                                 Else
                                     condition = " db_code = '" & search_code & "'"
-                                    area_code = " and a.db_code = '" & search_code & "' group by a.db_code,pd_code,b.product_code"
+                                    group_by = " and a.db_code = '" & search_code & "' group by a.db_code,pd_code,b.product_code"
                                 End If
                             Case "TwoinOne"
                                 If TextBox1.Text = "" Then
-                                    area_code = " group by a.twoinone_code,b.product_code"
+                                    group_by = " group by a.twoinone_code,b.product_code"
                                 Else
                                     condition = " twoinone_code = '" & search_code & "'"
-                                    area_code = " and a.twoinone_code = '" & search_code & "' group by a.twoinone_code,b.product_code"
+                                    group_by = " and a.twoinone_code = '" & search_code & "' group by a.twoinone_code,b.product_code"
                                 End If
                             Case "PD"
                                 If TextBox1.Text = "" Then
-                                    area_code = " group by a.pd_code,b.product_code"
+                                    group_by = " group by a.pd_code,b.product_code"
                                 Else
                                     condition = " pd_code = '" & search_code & "'"
-                                    area_code = " and a.pd_code = '" & search_code & "' group by a.pd_code,b.product_code"
+                                    group_by = " and a.pd_code = '" & search_code & "' group by a.pd_code,b.product_code"
                                 End If
                         End Select
                     Case "Area"
                         Select Case ComboBox4.Text
                             Case "Provinsi"
                                 If TextBox1.Text = "" Then
-                                    area_code = " group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
+                                    group_by = " group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
                                 Else
                                     condition = " kode_provinsi = '" & search_code & "'"
 
-                                    area_code = " and kode_provinsi = '" & search_code & "' group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
+                                    group_by = " and kode_provinsi = '" & search_code & "' group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
                                 End If
                             Case "Kabupaten"
                                 If TextBox1.Text = "" Then
 
-                                    area_code = " group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
+                                    group_by = " group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
 
                                 Else
                                     condition = " kode_kabupaten = '" & search_code & "'"
-                                    area_code = " and a.kode_kabupaten = '" & search_code & "' group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
+                                    group_by = " and a.kode_kabupaten = '" & search_code & "' group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
 
                                 End If
 
@@ -110,10 +110,10 @@ Partial Public Class report_sales_analysis_back
                     Case "Customer"
                         If TextBox1.Text = "" Then
 
-                            area_code = " group by a.customer_code,b.product_code"
+                            group_by = " group by a.customer_code,b.product_code"
                         Else
                             condition = " customer_code = '" & search_code & "'"
-                            area_code = " and a.customer_code = '" & search_code & "' group by a.customer_code,b.product_code"
+                            group_by = " and a.customer_code = '" & search_code & "' group by a.customer_code,b.product_code"
                         End If
 
                 End Select
