@@ -17,8 +17,8 @@ Partial Public Class report_sales_analysis_back
         where_clause = ""
         Dim limit_awal_i As Integer = 0
         Dim commandsql As String
-        Dim thedate_MySqlCommand As MySqlCommand
-        Dim thedate_MySqlDataReader As MySqlDataReader
+        Dim cmd As MySqlCommand
+        Dim dr As MySqlDataReader
         Dim formvalue As pilihan_cetak
         Dim ket_limit, file, periode, sub_periode As String
         Dim where_clause_asm, which_condition As String
@@ -239,11 +239,11 @@ Partial Public Class report_sales_analysis_back
                         ' one. In MySQL it commits implicitly and cannot be rolled back. It runs
                         ' before the inserts, so if an insert throws, the table is left empty or
                         ' holds only the sales rows.
-                        thedate_MySqlCommand = New MySqlCommand("truncate sales_analysis_product_interval", conn)
-                        thedate_MySqlDataReader = thedate_MySqlCommand.ExecuteReader
+                        cmd = New MySqlCommand("truncate sales_analysis_product_interval", conn)
+                        dr = cmd.ExecuteReader
                         ' The reader is closed before the next command, because a MySql.Data
                         ' connection allows only one open reader at a time.
-                        thedate_MySqlDataReader.Close()
+                        dr.Close()
 
                         ' A Tag of 4 drops the status condition, so every status is loaded. Any
                         ' other Tag keeps only rows whose status_actual_of_sales equals it. The
@@ -281,10 +281,10 @@ Partial Public Class report_sales_analysis_back
 
                         ' INSERT ... SELECT returns no rows; the reader is only the means of
                         ' running it and is closed at once.
-                        thedate_MySqlCommand = New MySqlCommand(commandsql, conn)
-                        thedate_MySqlDataReader = thedate_MySqlCommand.ExecuteReader
-                        thedate_MySqlDataReader.Close()
-                        thedate_MySqlCommand.Dispose()
+                        cmd = New MySqlCommand(commandsql, conn)
+                        dr = cmd.ExecuteReader
+                        dr.Close()
+                        cmd.Dispose()
                         '====================================================================================================================================================================================================================
                         '====================================================================================================================================================================================================================
                         '====================================================================================================================================================================================================================
@@ -314,10 +314,10 @@ Partial Public Class report_sales_analysis_back
                                             "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') " & where_clause_asm & " ) as tbl2"
                         End If
 
-                        thedate_MySqlCommand = New MySqlCommand(commandsql, conn)
-                        thedate_MySqlDataReader = thedate_MySqlCommand.ExecuteReader
-                        thedate_MySqlDataReader.Close()
-                        thedate_MySqlCommand.Dispose()
+                        cmd = New MySqlCommand(commandsql, conn)
+                        dr = cmd.ExecuteReader
+                        dr.Close()
+                        cmd.Dispose()
 
                         ' periode and ket_limit travel inside form_cetak.Tag, whose fields are
                         ' split on '|'. That is why they use " , " internally, and they must not
@@ -352,9 +352,9 @@ Partial Public Class report_sales_analysis_back
 
                         ' Each option truncates on its own, so only the chosen week's rows are
                         ' present when printing.
-                        thedate_MySqlCommand = New MySqlCommand("truncate sales_analysis_product_interval", conn)
-                        thedate_MySqlDataReader = thedate_MySqlCommand.ExecuteReader
-                        thedate_MySqlDataReader.Close()
+                        cmd = New MySqlCommand("truncate sales_analysis_product_interval", conn)
+                        dr = cmd.ExecuteReader
+                        dr.Close()
 
                         '===================================================================================================================================================================
 
@@ -391,10 +391,10 @@ Partial Public Class report_sales_analysis_back
                                     "sum(if((day(a.deli_date) > '" & Microsoft.VisualBasic.Day(CDate(end_date_week1)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week2)) & "') ,(b.taxable * b.total) div 100 ,0)) as ppn_current_week,sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, sum((b.taxable * b.total) div 100) as ppn_current_month from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order " & _
                                     "and (a.deli_date >= '" & start_date_week1 & "' and a.deli_date <= '" & end_date_periode & "') " & where_clause_asm & " ) as tbl2"
                         End If
-                        thedate_MySqlCommand = New MySqlCommand(commandsql, conn)
-                        thedate_MySqlDataReader = thedate_MySqlCommand.ExecuteReader
-                        thedate_MySqlDataReader.Close()
-                        thedate_MySqlCommand.Dispose()
+                        cmd = New MySqlCommand(commandsql, conn)
+                        dr = cmd.ExecuteReader
+                        dr.Close()
+                        cmd.Dispose()
 
                         '===================================================================================================================================================================
                         If ToolStripComboBox1.Tag <> 4 Then
@@ -419,10 +419,10 @@ Partial Public Class report_sales_analysis_back
                                         "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor " & _
                                         "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') " & where_clause_asm & " ) as tbl2"
                         End If
-                        thedate_MySqlCommand = New MySqlCommand(commandsql, conn)
-                        thedate_MySqlDataReader = thedate_MySqlCommand.ExecuteReader
-                        thedate_MySqlDataReader.Close()
-                        thedate_MySqlCommand.Dispose()
+                        cmd = New MySqlCommand(commandsql, conn)
+                        dr = cmd.ExecuteReader
+                        dr.Close()
+                        cmd.Dispose()
 
                         ' The week 2 label runs from the day after the week 1 end to the week 2
                         ' end, so the printed ranges of consecutive weeks do not overlap.
@@ -452,9 +452,9 @@ Partial Public Class report_sales_analysis_back
                             where_clause = where_clause & " and (deli_date > '" & toSQLDate2(Split(validasi_date, "|")(5)) & "' and deli_date <= '" & toSQLDate2(Split(validasi_date, "|")(6)) & "') "
                         End If
 
-                        thedate_MySqlCommand = New MySqlCommand("truncate sales_analysis_product_interval", conn)
-                        thedate_MySqlDataReader = thedate_MySqlCommand.ExecuteReader
-                        thedate_MySqlDataReader.Close()
+                        cmd = New MySqlCommand("truncate sales_analysis_product_interval", conn)
+                        dr = cmd.ExecuteReader
+                        dr.Close()
 
                         '===================================================================================================================================================================
                         '===================================================================================================================================================================
@@ -480,10 +480,10 @@ Partial Public Class report_sales_analysis_back
                                         "sum(if((day(a.deli_date) > '" & Microsoft.VisualBasic.Day(CDate(end_date_week2)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week3)) & "') ,(b.taxable * b.total) div 100 ,0)) as ppn_current_week,sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, sum((b.taxable * b.total) div 100) as ppn_current_month from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order " & _
                                         "and (a.deli_date >= '" & start_date_week1 & "' and a.deli_date <= '" & end_date_periode & "') " & where_clause_asm & " ) as tbl2"
                         End If
-                        thedate_MySqlCommand = New MySqlCommand(commandsql, conn)
-                        thedate_MySqlDataReader = thedate_MySqlCommand.ExecuteReader
-                        thedate_MySqlDataReader.Close()
-                        thedate_MySqlCommand.Dispose()
+                        cmd = New MySqlCommand(commandsql, conn)
+                        dr = cmd.ExecuteReader
+                        dr.Close()
+                        cmd.Dispose()
                         '===================================================================================================================================================================
                         '===================================================================================================================================================================
                         If ToolStripComboBox1.Tag <> 4 Then
@@ -507,10 +507,10 @@ Partial Public Class report_sales_analysis_back
                                         "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor " & _
                                         "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') " & where_clause_asm & " ) as tbl2"
                         End If
-                        thedate_MySqlCommand = New MySqlCommand(commandsql, conn)
-                        thedate_MySqlDataReader = thedate_MySqlCommand.ExecuteReader
-                        thedate_MySqlDataReader.Close()
-                        thedate_MySqlCommand.Dispose()
+                        cmd = New MySqlCommand(commandsql, conn)
+                        dr = cmd.ExecuteReader
+                        dr.Close()
+                        cmd.Dispose()
 
                         ' The label starts the day after the week 2 end date, which is what the
                         ' week 3 staging rows carry as well.
@@ -544,9 +544,9 @@ Partial Public Class report_sales_analysis_back
                             Else
                                 where_clause = where_clause & " and (deli_date > '" & toSQLDate2(Split(validasi_date, "|")(6)) & "' and deli_date <= '" & toSQLDate2(Split(validasi_date, "|")(7)) & "') "
                             End If
-                            thedate_MySqlCommand = New MySqlCommand("truncate sales_analysis_product_interval", conn)
-                            thedate_MySqlDataReader = thedate_MySqlCommand.ExecuteReader
-                            thedate_MySqlDataReader.Close()
+                            cmd = New MySqlCommand("truncate sales_analysis_product_interval", conn)
+                            dr = cmd.ExecuteReader
+                            dr.Close()
                             '===================================================================================================================================================================
                             If ToolStripComboBox1.Tag <> 4 Then
                                 ' The week columns take days of month greater than
@@ -570,10 +570,10 @@ Partial Public Class report_sales_analysis_back
                                                 "sum(if((day(a.deli_date) > '" & Microsoft.VisualBasic.Day(CDate(end_date_week3)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week4)) & "') ,(b.taxable * b.total) div 100 ,0)) as ppn_current_week,sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, sum((b.taxable * b.total) div 100) as ppn_current_month from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order " & _
                                                 "and (a.deli_date >= '" & start_date_week1 & "' and a.deli_date <= '" & end_date_periode & "') " & where_clause_asm & " ) as tbl2"
                             End If
-                            thedate_MySqlCommand = New MySqlCommand(commandsql, conn)
-                            thedate_MySqlDataReader = thedate_MySqlCommand.ExecuteReader
-                            thedate_MySqlDataReader.Close()
-                            thedate_MySqlCommand.Dispose()
+                            cmd = New MySqlCommand(commandsql, conn)
+                            dr = cmd.ExecuteReader
+                            dr.Close()
+                            cmd.Dispose()
                             '===================================================================================================================================================================
                             If ToolStripComboBox1.Tag <> 4 Then
                                 commandsql = "insert into sales_analysis_product_interval" & _
@@ -594,10 +594,10 @@ Partial Public Class report_sales_analysis_back
                                                 "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor " & _
                                                 "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') " & where_clause_asm & " ) as tbl2"
                             End If
-                            thedate_MySqlCommand = New MySqlCommand(commandsql, conn)
-                            thedate_MySqlDataReader = thedate_MySqlCommand.ExecuteReader
-                            thedate_MySqlDataReader.Close()
-                            thedate_MySqlCommand.Dispose()
+                            cmd = New MySqlCommand(commandsql, conn)
+                            dr = cmd.ExecuteReader
+                            dr.Close()
+                            cmd.Dispose()
 
                             ' The label starts the day after the week 3 end date.
                             periode = "4 , " & next_day_start_date_week4_validation & " - " & Split(validasi_date, "|")(7)
@@ -626,9 +626,9 @@ Partial Public Class report_sales_analysis_back
                                 Else
                                     where_clause = where_clause & " and (deli_date > '" & toSQLDate2(Split(validasi_date, "|")(7)) & "' and deli_date <= '" & toSQLDate2(Split(validasi_date, "|")(8)) & "') "
                                 End If
-                                thedate_MySqlCommand = New MySqlCommand("truncate sales_analysis_product_interval", conn)
-                                thedate_MySqlDataReader = thedate_MySqlCommand.ExecuteReader
-                                thedate_MySqlDataReader.Close()
+                                cmd = New MySqlCommand("truncate sales_analysis_product_interval", conn)
+                                dr = cmd.ExecuteReader
+                                dr.Close()
                                 '===================================================================================================================================================================
 
                                 If ToolStripComboBox1.Tag <> 4 Then
@@ -652,10 +652,10 @@ Partial Public Class report_sales_analysis_back
                                                 "sum(if((day(a.deli_date) > '" & Microsoft.VisualBasic.Day(CDate(end_date_week4)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week5)) & "') ,(b.taxable * b.total) div 100 ,0)) as ppn_current_week,sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, sum((b.taxable * b.total) div 100) as ppn_current_month from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order " & _
                                                 "and (a.deli_date >= '" & start_date_week1 & "' and a.deli_date <= '" & end_date_periode & "') " & where_clause_asm & " ) as tbl2"
                                 End If
-                                thedate_MySqlCommand = New MySqlCommand(commandsql, conn)
-                                thedate_MySqlDataReader = thedate_MySqlCommand.ExecuteReader
-                                thedate_MySqlDataReader.Close()
-                                thedate_MySqlCommand.Dispose()
+                                cmd = New MySqlCommand(commandsql, conn)
+                                dr = cmd.ExecuteReader
+                                dr.Close()
+                                cmd.Dispose()
                                 '===================================================================================================================================================================
                                 If ToolStripComboBox1.Tag <> 4 Then
                                     commandsql = "insert into sales_analysis_product_interval" & _
@@ -676,10 +676,10 @@ Partial Public Class report_sales_analysis_back
                                                 "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor " & _
                                                 "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') " & where_clause_asm & " ) as tbl2"
                                 End If
-                                thedate_MySqlCommand = New MySqlCommand(commandsql, conn)
-                                thedate_MySqlDataReader = thedate_MySqlCommand.ExecuteReader
-                                thedate_MySqlDataReader.Close()
-                                thedate_MySqlCommand.Dispose()
+                                cmd = New MySqlCommand(commandsql, conn)
+                                dr = cmd.ExecuteReader
+                                dr.Close()
+                                cmd.Dispose()
                                 ' The label starts the day after the week 4 end date.
                                 periode = "5 , " & next_day_start_date_week5_validation & " - " & Split(validasi_date, "|")(8)
                                 ket_limit = ComboBox2.Text & " , " & Split(validasi_date, "|")(2) & " - " & Split(validasi_date, "|")(3)
@@ -700,9 +700,9 @@ Partial Public Class report_sales_analysis_back
                                         where_clause = where_clause & " and (deli_date >= '" & toSQLDate2(Split(validasi_date, "|")(2)) & "' and deli_date <= '" & toSQLDate2(Split(validasi_date, "|")(3)) & "') "
                                     End If
 
-                                    thedate_MySqlCommand = New MySqlCommand("truncate sales_analysis_product_interval", conn)
-                                    thedate_MySqlDataReader = thedate_MySqlCommand.ExecuteReader
-                                    thedate_MySqlDataReader.Close()
+                                    cmd = New MySqlCommand("truncate sales_analysis_product_interval", conn)
+                                    dr = cmd.ExecuteReader
+                                    dr.Close()
 
                                     '===================================================================================================================================================================
                                     '===================================================================================================================================================================
@@ -731,10 +731,10 @@ Partial Public Class report_sales_analysis_back
                                                 "and (a.deli_date >= '" & start_date_week1 & "' and a.deli_date <= '" & end_date_periode & "') " & where_clause_asm & " ) as tbl2"
                                     End If
 
-                                    thedate_MySqlCommand = New MySqlCommand(commandsql, conn)
-                                    thedate_MySqlDataReader = thedate_MySqlCommand.ExecuteReader
-                                    thedate_MySqlDataReader.Close()
-                                    thedate_MySqlCommand.Dispose()
+                                    cmd = New MySqlCommand(commandsql, conn)
+                                    dr = cmd.ExecuteReader
+                                    dr.Close()
+                                    cmd.Dispose()
 
                                     '===================================================================================================================================================================
                                     '===================================================================================================================================================================
@@ -760,10 +760,10 @@ Partial Public Class report_sales_analysis_back
                                                 "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor " & _
                                                 "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') " & where_clause_asm & " ) as tbl2"
                                     End If
-                                    thedate_MySqlCommand = New MySqlCommand(commandsql, conn)
-                                    thedate_MySqlDataReader = thedate_MySqlCommand.ExecuteReader
-                                    thedate_MySqlDataReader.Close()
-                                    thedate_MySqlCommand.Dispose()
+                                    cmd = New MySqlCommand(commandsql, conn)
+                                    dr = cmd.ExecuteReader
+                                    dr.Close()
+                                    cmd.Dispose()
 
                                     ' For All, periode and ket_limit carry the same date range;
                                     ' only their first part differs.
