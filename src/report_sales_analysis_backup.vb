@@ -163,7 +163,7 @@ Public Class report_sales_analysis_backup
     Public Function execute_commandsql(ByVal commandsql As String, ByVal jenis_query As String, ByVal nama_tabel As String) As String
 
         Dim command As MySqlCommand
-        Dim perintah As String = ""
+        Dim status As String = ""
         Dim record As Integer
         Dim tempdata_customer As String = ""
 
@@ -274,11 +274,11 @@ Public Class report_sales_analysis_backup
                     End While
                     reader.Close()
                     command.Dispose()
-                    perintah = "done"
+                    status = "done"
 
                 Case "count"
                     jumlah_record = command.ExecuteScalar
-                    perintah = Str(jumlah_record)
+                    status = Str(jumlah_record)
                     command.Dispose()
 
                 ' Counts the rows for the current filters, then sets the "first - last dari total"
@@ -365,7 +365,7 @@ Public Class report_sales_analysis_backup
                     End If
 
                     command.Dispose()
-                    perintah = "done"
+                    status = "done"
 
                 ' Any other jenis_query runs the statement through ExecuteReader and discards the
                 ' result.
@@ -374,7 +374,7 @@ Public Class report_sales_analysis_backup
                     reader = command.ExecuteReader
                     reader.Close()
                     command.Dispose()
-                    perintah = "done"
+                    status = "done"
 
 
             End Select
@@ -384,10 +384,10 @@ Public Class report_sales_analysis_backup
 
         Else
 
-            perintah = "fail"
+            status = "fail"
         End If
 
-        Return perintah
+        Return status
 
     End Function
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
