@@ -126,10 +126,10 @@ Partial Public Class report_populasi_product_backup
     Private Sub laporan_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim cmd As MySqlCommand
-        Dim SQLs As String
-        Dim sqlx As String
-        Dim DatabaseX As MySqlDataReader
-        Dim cekz As Double
+        Dim query_provinsi As String
+        Dim query_jumlah_provinsi As String
+        Dim data_provinsi As MySqlDataReader
+        Dim jumlah_provinsi As Double
 
         ' Paging starts at row 0 with one interval of rows, and the label shows zero counts until
         ' a query runs.
@@ -157,21 +157,21 @@ Partial Public Class report_populasi_product_backup
         End If
 
         ComboBox8.Items.Clear()
-        sqlx = "select count(*) from master_provinsi"
-        cekz = execute_commandsql(sqlx, "count", "")
+        query_jumlah_provinsi = "select count(*) from master_provinsi"
+        jumlah_provinsi = execute_commandsql(query_jumlah_provinsi, "count", "")
         ' The reader is opened only when the table has rows. conn is opened and closed here, so it
         ' must not already be open on entry.
-        If cekz <> 0 Then
+        If jumlah_provinsi <> 0 Then
             conn.Open()
-            SQLs = "select *from master_provinsi order by nama_provinsi asc"
-            cmd = New MySqlCommand(SQLs, conn)
-            DatabaseX = cmd.ExecuteReader
+            query_provinsi = "select *from master_provinsi order by nama_provinsi asc"
+            cmd = New MySqlCommand(query_provinsi, conn)
+            data_provinsi = cmd.ExecuteReader
             ' The blank first entry lets the user leave the province filter empty.
             ComboBox8.Items.Add("")
-            Do While DatabaseX.Read
-                ComboBox8.Items.Add(DatabaseX.GetString("nama_provinsi"))
+            Do While data_provinsi.Read
+                ComboBox8.Items.Add(data_provinsi.GetString("nama_provinsi"))
             Loop
-            DatabaseX.Close()
+            data_provinsi.Close()
             cmd.Dispose()
             conn.Close()
         Else
