@@ -12,7 +12,7 @@ Partial Public Class report_populasi_product_backup
         Dim jumlah_field As Integer
         Dim data_hasil As String = ""
         Dim data As MySql.Data.MySqlClient.MySqlDataReader
-        Dim rel As String = ""
+        Dim statusbaca As String = ""
         ' Closing first lets the Open below succeed even if an earlier call left the shared
         ' connection open.
         connect.conn.Close()
@@ -89,14 +89,14 @@ Partial Public Class report_populasi_product_backup
                     End While
                     data.Close()
                     perintah.Dispose()
-                    rel = "done"
+                    statusbaca = "done"
                 Case "count"
                     ' ExecuteScalar returns an Object that is converted implicitly to Integer. A
                     ' count above Integer.MaxValue throws OverflowException.
                     jumlah_record = perintah.ExecuteScalar
                     ' Str puts a leading space before non-negative numbers, so a count of 12 is
                     ' returned as " 12". Trim it before comparing or parsing.
-                    rel = Str(jumlah_record)
+                    statusbaca = Str(jumlah_record)
                     perintah.Dispose()
                 Case "navigasi"
                     jumlah_record = perintah.ExecuteScalar
@@ -156,23 +156,23 @@ Partial Public Class report_populasi_product_backup
                         End If
                     End If
                     perintah.Dispose()
-                    rel = "done"
+                    statusbaca = "done"
                 ' The reader is closed without being read, so any rows the statement returns are
                 ' discarded.
                 Case Else
                     data = perintah.ExecuteReader
                     data.Close()
                     perintah.Dispose()
-                    rel = "done"
+                    statusbaca = "done"
             End Select
             ' Both shared connections are closed after every successful call, so the next call
             ' always starts from a closed state.
             connect.conn.Close()
             connect.conn2.Close()
         Else
-            rel = "fail"
+            statusbaca = "fail"
         End If
-        Return rel
+        Return statusbaca
     End Function
     ''' <summary>
     ''' The levels cascade from province (ComboBox8) to district (7), subdistrict (6) and village
