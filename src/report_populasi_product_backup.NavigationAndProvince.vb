@@ -478,24 +478,24 @@ Partial Public Class report_populasi_product_backup
     End Function
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         conn.Close()
-        Dim data1 As New list_data
-        data1.Text = "Master Province"
-        data1.Label155.Text = "List Of Data"
+        Dim list_form As New list_data
+        list_form.Text = "Master Province"
+        list_form.Label155.Text = "List Of Data"
 
-        data1.ListView1.Columns.Clear()
-        data1.ListView1.View = View.Details
-        data1.ListView1.GridLines = True
-        data1.ListView1.Scrollable = True
-        data1.ListView1.FullRowSelect = True
+        list_form.ListView1.Columns.Clear()
+        list_form.ListView1.View = View.Details
+        list_form.ListView1.GridLines = True
+        list_form.ListView1.Scrollable = True
+        list_form.ListView1.FullRowSelect = True
 
         '=========================================================================
-        data1.ListView1.Columns.Add("Province Code", pengaturan1(25), HorizontalAlignment.Left)
-        data1.ListView1.Columns.Add("Province Name", pengaturan1(75), HorizontalAlignment.Left)
+        list_form.ListView1.Columns.Add("Province Code", pengaturan1(25), HorizontalAlignment.Left)
+        list_form.ListView1.Columns.Add("Province Name", pengaturan1(75), HorizontalAlignment.Left)
 
-        data1.ListView1.HeaderStyle = ColumnHeaderStyle.Clickable
+        list_form.ListView1.HeaderStyle = ColumnHeaderStyle.Clickable
 
-        data1.ListView1.Items.Clear()
-        data1.ListView1.Tag = "25|75"
+        list_form.ListView1.Items.Clear()
+        list_form.ListView1.Tag = "25|75"
         '------------------------------------------------------------------------------------------------------------
         'isi data listview
 
@@ -507,15 +507,15 @@ Partial Public Class report_populasi_product_backup
         Dim i As Integer = 0
         Do While reader.Read
 
-            item = data1.ListView1.Items.Add(reader.GetString("kode_provinsi"))
+            item = list_form.ListView1.Items.Add(reader.GetString("kode_provinsi"))
             item.SubItems.Add(reader.GetString("nama_provinsi"))
 
             item.Tag = reader.GetString(0)
-            data1.ListView1.Items(i).Tag = reader.GetString("nomor")
+            list_form.ListView1.Items(i).Tag = reader.GetString("nomor")
             If i Mod 2 = 0 Then
-                data1.ListView1.Items(i).BackColor = Color.FromArgb(223, 237, 254)
+                list_form.ListView1.Items(i).BackColor = Color.FromArgb(223, 237, 254)
             Else
-                data1.ListView1.Items(i).BackColor = Color.White
+                list_form.ListView1.Items(i).BackColor = Color.White
             End If
             i = i + 1
         Loop
@@ -523,12 +523,12 @@ Partial Public Class report_populasi_product_backup
         command.Dispose()
         conn.Close()
         '-----------------------------------------------------------------------------------------------------------
-        If data1.ListView1.Items.Count <> 0 Then data1.ListView1.Items.Item(0).Selected = True
+        If list_form.ListView1.Items.Count <> 0 Then list_form.ListView1.Items.Item(0).Selected = True
 
-        data1.ShowDialog()
-        If data1.value <> "" Then
-            ComboBox8.Text = Split(data1.value, "|")(1)
-            ComboBox8.Tag = Split(data1.value, "|")(0)
+        list_form.ShowDialog()
+        If list_form.value <> "" Then
+            ComboBox8.Text = Split(list_form.value, "|")(1)
+            ComboBox8.Tag = Split(list_form.value, "|")(0)
         End If
     End Sub
     Private Sub ComboBox7_KeyPress(sender As Object, e As KeyPressEventArgs) Handles ComboBox7.KeyPress
