@@ -125,27 +125,27 @@ Partial Public Class report_populasi_product_backup
         Dim i As Integer
 
 
-        Dim x As New list_data
+        Dim list_form As New list_data
 
-        x.Text = "Master Kabupaten"
-        x.Label155.Text = "List Of Data"
-        x.ListView1.Columns.Clear()
-        x.ListView1.View = View.Details
-        x.ListView1.GridLines = True
-        x.ListView1.Scrollable = True
-        x.ListView1.FullRowSelect = True
+        list_form.Text = "Master Kabupaten"
+        list_form.Label155.Text = "List Of Data"
+        list_form.ListView1.Columns.Clear()
+        list_form.ListView1.View = View.Details
+        list_form.ListView1.GridLines = True
+        list_form.ListView1.Scrollable = True
+        list_form.ListView1.FullRowSelect = True
 
-        x.ListView1.Columns.Add("Province Code", pengaturan1(15), HorizontalAlignment.Left)
-        x.ListView1.Columns.Add("Province Name", pengaturan1(35), HorizontalAlignment.Left)
-        x.ListView1.Columns.Add("Kabupaten Code", pengaturan1(15), HorizontalAlignment.Left)
-        x.ListView1.Columns.Add("Kabupaten Name", pengaturan1(35), HorizontalAlignment.Left)
+        list_form.ListView1.Columns.Add("Province Code", pengaturan1(15), HorizontalAlignment.Left)
+        list_form.ListView1.Columns.Add("Province Name", pengaturan1(35), HorizontalAlignment.Left)
+        list_form.ListView1.Columns.Add("Kabupaten Code", pengaturan1(15), HorizontalAlignment.Left)
+        list_form.ListView1.Columns.Add("Kabupaten Name", pengaturan1(35), HorizontalAlignment.Left)
 
-        x.ListView1.HeaderStyle = ColumnHeaderStyle.Clickable
+        list_form.ListView1.HeaderStyle = ColumnHeaderStyle.Clickable
 
-        x.ListView1.Items.Clear()
+        list_form.ListView1.Items.Clear()
         ' Each "|" field matches the width argument passed to pengaturan1 for the column in the
         ' same position.
-        x.ListView1.Tag = "15|35|15|35"
+        list_form.ListView1.Tag = "15|35|15|35"
 
         conn.Open()
         ' The lookup lists only the regencies of the province code held in ComboBox8.Tag.
@@ -154,7 +154,7 @@ Partial Public Class report_populasi_product_backup
         sqlread = sqlcommand.ExecuteReader
         i = 0
         While sqlread.Read = True
-            item = x.ListView1.Items.Add(sqlread.GetString("kode_provinsi"))
+            item = list_form.ListView1.Items.Add(sqlread.GetString("kode_provinsi"))
             ' Field 1 of the "|"-separated string from province_detail1 fills the Province Name
             ' column.
             item.SubItems.Add(Split(province_detail1(sqlread.GetString("kode_provinsi")), "|")(1))
@@ -163,12 +163,12 @@ Partial Public Class report_populasi_product_backup
             item.Tag = sqlread.GetString("nomor")
 
             ' i counts the rows added so far, so Items(i) is the row just added.
-            x.ListView1.Items(i).Tag = sqlread.GetString("nomor")
+            list_form.ListView1.Items(i).Tag = sqlread.GetString("nomor")
             ' Rows alternate shading, with rows 0, 2 and 4 light blue and rows 1, 3 and 5 white.
             If (i Mod 2 = 0) Then
-                x.ListView1.Items(i).BackColor = Color.FromArgb(223, 237, 254)
+                list_form.ListView1.Items(i).BackColor = Color.FromArgb(223, 237, 254)
             Else
-                x.ListView1.Items(i).BackColor = Color.White
+                list_form.ListView1.Items(i).BackColor = Color.White
             End If
             i = i + 1
         End While
@@ -178,18 +178,18 @@ Partial Public Class report_populasi_product_backup
 
         ' The first row is selected only when the list has rows, since Items(0) would throw on an
         ' empty list.
-        If x.ListView1.Items.Count = 0 Then
+        If list_form.ListView1.Items.Count = 0 Then
         Else
-            x.ListView1.Items(0).Selected = True
+            list_form.ListView1.Items(0).Selected = True
         End If
-        x.ShowDialog()
+        list_form.ShowDialog()
 
-        ' x.value is read after the dialog closes, and an empty value is treated as no choice. Its
+        ' list_form.value is read after the dialog closes, and an empty value is treated as no choice. Its
         ' "|" fields follow the column order, so for "a|b|c|d" the Text becomes "d" and the Tag
         ' becomes "c".
-        If x.value <> "" Then
-            ComboBox7.Text = Split(x.value, "|")(3)
-            ComboBox7.Tag = Split(x.value, "|")(2)
+        If list_form.value <> "" Then
+            ComboBox7.Text = Split(list_form.value, "|")(3)
+            ComboBox7.Tag = Split(list_form.value, "|")(2)
         End If
 
     End Sub
@@ -281,27 +281,27 @@ Partial Public Class report_populasi_product_backup
         Dim i As Integer
 
 
-        Dim x As New list_data
+        Dim list_form As New list_data
 
-        x.Text = "Master Kecamatan"
-        x.Label155.Text = "List Of Data"
-        x.ListView1.Columns.Clear()
-        x.ListView1.View = View.Details
-        x.ListView1.GridLines = True
-        x.ListView1.Scrollable = True
-        x.ListView1.FullRowSelect = True
+        list_form.Text = "Master Kecamatan"
+        list_form.Label155.Text = "List Of Data"
+        list_form.ListView1.Columns.Clear()
+        list_form.ListView1.View = View.Details
+        list_form.ListView1.GridLines = True
+        list_form.ListView1.Scrollable = True
+        list_form.ListView1.FullRowSelect = True
 
-        x.ListView1.Columns.Add("Province Code", pengaturan1(15), HorizontalAlignment.Left)
-        x.ListView1.Columns.Add("Province Name", pengaturan1(20), HorizontalAlignment.Left)
-        x.ListView1.Columns.Add("Kabupaten Code", pengaturan1(15), HorizontalAlignment.Left)
-        x.ListView1.Columns.Add("Kabupaten Name", pengaturan1(20), HorizontalAlignment.Left)
-        x.ListView1.Columns.Add("Kecamatan Code", pengaturan1(15), HorizontalAlignment.Left)
-        x.ListView1.Columns.Add("Kecamatan Name", pengaturan1(15), HorizontalAlignment.Left)
+        list_form.ListView1.Columns.Add("Province Code", pengaturan1(15), HorizontalAlignment.Left)
+        list_form.ListView1.Columns.Add("Province Name", pengaturan1(20), HorizontalAlignment.Left)
+        list_form.ListView1.Columns.Add("Kabupaten Code", pengaturan1(15), HorizontalAlignment.Left)
+        list_form.ListView1.Columns.Add("Kabupaten Name", pengaturan1(20), HorizontalAlignment.Left)
+        list_form.ListView1.Columns.Add("Kecamatan Code", pengaturan1(15), HorizontalAlignment.Left)
+        list_form.ListView1.Columns.Add("Kecamatan Name", pengaturan1(15), HorizontalAlignment.Left)
 
-        x.ListView1.HeaderStyle = ColumnHeaderStyle.Clickable
+        list_form.ListView1.HeaderStyle = ColumnHeaderStyle.Clickable
 
-        x.ListView1.Items.Clear()
-        x.ListView1.Tag = "15|20|15|20|15|20"
+        list_form.ListView1.Items.Clear()
+        list_form.ListView1.Tag = "15|20|15|20|15|20"
 
         conn.Open()
         ' The lookup lists only the districts under both the current province code and the current
@@ -311,7 +311,7 @@ Partial Public Class report_populasi_product_backup
         sqlread = sqlcommand.ExecuteReader
         i = 0
         While sqlread.Read = True
-            item = x.ListView1.Items.Add(sqlread.GetString("kode_provinsi"))
+            item = list_form.ListView1.Items.Add(sqlread.GetString("kode_provinsi"))
             item.SubItems.Add(Split(province_detail1(sqlread.GetString("kode_provinsi")), "|")(1))
             item.SubItems.Add(sqlread.GetString("kode_kabupaten"))
             ' Field 1 of the "|"-separated string from kabupaten_detail1 fills the Kabupaten Name
@@ -320,11 +320,11 @@ Partial Public Class report_populasi_product_backup
             item.SubItems.Add(sqlread.GetString("kode_kecamatan"))
             item.SubItems.Add(sqlread.GetString("nama_kecamatan"))
 
-            x.ListView1.Items(i).Tag = sqlread.GetString("nomor")
+            list_form.ListView1.Items(i).Tag = sqlread.GetString("nomor")
             If (i Mod 2 = 0) Then
-                x.ListView1.Items(i).BackColor = Color.FromArgb(223, 237, 254)
+                list_form.ListView1.Items(i).BackColor = Color.FromArgb(223, 237, 254)
             Else
-                x.ListView1.Items(i).BackColor = Color.White
+                list_form.ListView1.Items(i).BackColor = Color.White
             End If
             i = i + 1
         End While
@@ -332,17 +332,17 @@ Partial Public Class report_populasi_product_backup
         sqlcommand.Dispose()
         conn.Close()
 
-        If x.ListView1.Items.Count = 0 Then
+        If list_form.ListView1.Items.Count = 0 Then
         Else
-            x.ListView1.Items(0).Selected = True
+            list_form.ListView1.Items(0).Selected = True
         End If
-        x.ShowDialog()
+        list_form.ShowDialog()
 
-        If x.value <> "" Then
+        If list_form.value <> "" Then
             ' This uses the same field layout as the columns. For "a|b|c|d|e|f" the Text becomes
             ' "f" and the Tag becomes "e".
-            ComboBox6.Text = Split(x.value, "|")(5)
-            ComboBox6.Tag = Split(x.value, "|")(4)
+            ComboBox6.Text = Split(list_form.value, "|")(5)
+            ComboBox6.Tag = Split(list_form.value, "|")(4)
         End If
 
     End Sub
