@@ -2,7 +2,7 @@ Partial Public Class report_populasi_product_backup
     Inherits System.Windows.Forms.Form
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Dim range_date As String = "" ' utk where query region dan range date
+        Dim kondisi_where As String = "" ' utk where query region dan range date
         Dim i As Integer = 0
         Dim asm_code_qrys As String = ""
         Dim asm_code_cn As String = ""
@@ -138,7 +138,7 @@ Partial Public Class report_populasi_product_backup
                     population_column_group = " group by a.kode_provinsi, b.product_code"
 
                 Else
-                    range_date = " kode_provinsi = '" & ComboBox8.Tag & "'"
+                    kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "'"
 
                     population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' group by a.kode_provinsi, b.product_code"
 
@@ -152,16 +152,16 @@ Partial Public Class report_populasi_product_backup
                     Else
 
                         population_column_group = " and a.kode_kabupaten = '" & ComboBox7.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
-                        range_date = " kode_kabupaten = '" & ComboBox7.Tag & "'"
+                        kondisi_where = " kode_kabupaten = '" & ComboBox7.Tag & "'"
                     End If
                 ElseIf ComboBox7.Text = "" Then
-                    range_date = " kode_provinsi = '" & ComboBox8.Tag & "'"
+                    kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "'"
 
                     population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
 
                 Else
                     population_column_group = "  and a.kode_provinsi = '" & ComboBox8.Tag & "'  and a.kode_kabupaten = '" & ComboBox7.Tag & "'  group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
-                    range_date = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "'"
+                    kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "'"
                 End If
             Case "Kecamatan"
                 If ComboBox8.Text = "" Then
@@ -173,18 +173,18 @@ Partial Public Class report_populasi_product_backup
 
                         Else
                             population_column_group = " and a.kode_kecamatan = '" & ComboBox6.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,b.product_code"
-                            range_date = " kode_kecamatan = '" & ComboBox6.Tag & "'"
+                            kondisi_where = " kode_kecamatan = '" & ComboBox6.Tag & "'"
                         End If
 
                     Else
                         If ComboBox6.Text = "" Then
 
                             population_column_group = " and a.kode_kabupaten = '" & ComboBox7.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,b.product_code"
-                            range_date = " kode_kabupaten = '" & ComboBox7.Tag & "'"
+                            kondisi_where = " kode_kabupaten = '" & ComboBox7.Tag & "'"
                         Else
 
                             population_column_group = " and a.kode_kabupaten = '" & ComboBox7.Tag & "' and a.kode_kecamatan = '" & ComboBox6.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,b.product_code"
-                            range_date = " kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "'"
+                            kondisi_where = " kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "'"
                         End If
 
                     End If
@@ -192,21 +192,21 @@ Partial Public Class report_populasi_product_backup
 
                     If ComboBox6.Text = "" Then
 
-                        range_date = " kode_provinsi = '" & ComboBox8.Tag & "'"
+                        kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "'"
                         population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,b.product_code"
                     Else
 
                         population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_kecamatan = '" & ComboBox6.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,b.product_code"
-                        range_date = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "'"
+                        kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "'"
                     End If
                 Else
                     If ComboBox6.Text = "" Then
                         population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_kabupaten = '" & ComboBox7.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,b.product_code"
-                        range_date = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "'"
+                        kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "'"
                     Else
 
                         population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_kabupaten = '" & ComboBox7.Tag & "' and a.kode_kecamatan = '" & ComboBox6.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,b.product_code"
-                        range_date = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "'"
+                        kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "'"
                     End If
                 End If
             Case "Desa"
@@ -219,38 +219,38 @@ Partial Public Class report_populasi_product_backup
                                 population_column_group = " group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
                             Else
                                 population_column_group = " and a.kode_desa = '" & ComboBox4.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
-                                range_date = " kode_desa = '" & ComboBox4.Tag & "'"
+                                kondisi_where = " kode_desa = '" & ComboBox4.Tag & "'"
                             End If
 
                         Else
                             If ComboBox4.Text = "" Then
 
                                 population_column_group = " and a.kode_kecamatan = '" & ComboBox6.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
-                                range_date = " kode_kecamatan = '" & ComboBox6.Tag & "'"
+                                kondisi_where = " kode_kecamatan = '" & ComboBox6.Tag & "'"
                             Else
 
                                 population_column_group = " and a.kode_kecamatan = '" & ComboBox6.Tag & "' and a.kode_desa = '" & ComboBox4.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
-                                range_date = " kode_kecamatan = '" & ComboBox6.Tag & "' and kode_desa = '" & ComboBox4.Tag & "'"
+                                kondisi_where = " kode_kecamatan = '" & ComboBox6.Tag & "' and kode_desa = '" & ComboBox4.Tag & "'"
                             End If
                         End If
                     Else
                         If ComboBox6.Text = "" Then
                             If ComboBox4.Text = "" Then
                                 population_column_group = " and a.kode_kabupaten = '" & ComboBox7.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
-                                range_date = " kode_kabupaten = '" & ComboBox7.Tag & "'"
+                                kondisi_where = " kode_kabupaten = '" & ComboBox7.Tag & "'"
                             Else
 
                                 population_column_group = " and a.kode_kabupaten = '" & ComboBox7.Tag & "' and a.kode_desa = '" & ComboBox4.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
-                                range_date = " kode_kabupaten = '" & ComboBox7.Tag & "' and kode_desa = '" & ComboBox4.Tag & "'"
+                                kondisi_where = " kode_kabupaten = '" & ComboBox7.Tag & "' and kode_desa = '" & ComboBox4.Tag & "'"
                             End If
                         Else
                             If ComboBox4.Text = "" Then
 
                                 population_column_group = " and a.kode_kabupaten = '" & ComboBox7.Tag & "' and a.kode_kecamatan = '" & ComboBox6.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
-                                range_date = " kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "'"
+                                kondisi_where = " kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "'"
                             Else
                                 population_column_group = " and a.kode_kabupaten = '" & ComboBox7.Tag & "' and a.kode_kecamatan = '" & ComboBox6.Tag & "' and a.kode_desa = '" & ComboBox4.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
-                                range_date = " kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "' and  kode_desa = '" & ComboBox4.Tag & "' "
+                                kondisi_where = " kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "' and  kode_desa = '" & ComboBox4.Tag & "' "
                             End If
                         End If
                     End If
@@ -258,42 +258,42 @@ Partial Public Class report_populasi_product_backup
                     If ComboBox6.Text = "" Then
                         If ComboBox4.Text = "" Then
                             population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
-                            range_date = " kode_provinsi = '" & ComboBox8.Tag & "'"
+                            kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "'"
                         Else
 
                             population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_desa = '" & ComboBox4.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
-                            range_date = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_desa = '" & ComboBox4.Tag & "'"
+                            kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_desa = '" & ComboBox4.Tag & "'"
                         End If
                     Else
                         If ComboBox4.Text = "" Then
 
                             population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_kecamatan = '" & ComboBox6.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
-                            range_date = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "'"
+                            kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "'"
                         Else
 
                             population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_kecamatan = '" & ComboBox6.Tag & "' and a.kode_desa = '" & ComboBox4.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
-                            range_date = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "' and kode_desa = '" & ComboBox4.Tag & "'"
+                            kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "' and kode_desa = '" & ComboBox4.Tag & "'"
                         End If
                     End If
                 Else
                     If ComboBox6.Text = "" Then
                         If ComboBox4.Text = "" Then
                             population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_kabupaten = '" & ComboBox7.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
-                            range_date = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "'"
+                            kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "'"
                         Else
 
                             population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_kabupaten = '" & ComboBox7.Tag & "' and a.kode_desa = '" & ComboBox4.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
-                            range_date = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_desa = '" & ComboBox4.Tag & "'"
+                            kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_desa = '" & ComboBox4.Tag & "'"
                         End If
                     Else
                         If ComboBox4.Text = "" Then
 
                             population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_kabupaten = '" & ComboBox7.Tag & "' and a.kode_kecamatan = '" & ComboBox6.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
-                            range_date = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "'"
+                            kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "'"
                         Else
 
                             population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_kabupaten = '" & ComboBox7.Tag & "' and a.kode_kecamatan = '" & ComboBox6.Tag & "' and a.kode_desa = '" & ComboBox4.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
-                            range_date = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "' and  kode_desa = '" & ComboBox4.Tag & "' "
+                            kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "' and  kode_desa = '" & ComboBox4.Tag & "' "
                         End If
                     End If
                 End If
@@ -306,11 +306,11 @@ Partial Public Class report_populasi_product_backup
 
         '################## WHERE QUERY DATE ################
         If Button6.Text = "Choice 1" Then
-            If range_date = "" Then
-                range_date = " (deli_date >= '" & start_date_char & "' and deli_date <= '" & end_date_char & "') "
+            If kondisi_where = "" Then
+                kondisi_where = " (deli_date >= '" & start_date_char & "' and deli_date <= '" & end_date_char & "') "
 
             Else
-                range_date = range_date & " and (deli_date >= '" & start_date_char & "' and deli_date <= '" & end_date_char & "') "
+                kondisi_where = kondisi_where & " and (deli_date >= '" & start_date_char & "' and deli_date <= '" & end_date_char & "') "
 
             End If
             'truncate population_product
@@ -440,10 +440,10 @@ Partial Public Class report_populasi_product_backup
                         MsgBox("end date of week 1 not configure yet", vbInformation, "Information")
                         Exit Sub
                     End If
-                    If range_date = "" Then
-                        range_date = " (deli_date >= '" & toSQLDate2(Split(dt_raw, "|")(2)) & "' and deli_date <= '" & toSQLDate2(Split(dt_raw, "|")(4)) & "') "
+                    If kondisi_where = "" Then
+                        kondisi_where = " (deli_date >= '" & toSQLDate2(Split(dt_raw, "|")(2)) & "' and deli_date <= '" & toSQLDate2(Split(dt_raw, "|")(4)) & "') "
                     Else
-                        range_date = range_date & " and (deli_date >= '" & toSQLDate2(Split(dt_raw, "|")(2)) & "' and deli_date <= '" & toSQLDate2(Split(dt_raw, "|")(4)) & "') "
+                        kondisi_where = kondisi_where & " and (deli_date >= '" & toSQLDate2(Split(dt_raw, "|")(2)) & "' and deli_date <= '" & toSQLDate2(Split(dt_raw, "|")(4)) & "') "
                     End If
                     'truncate population_product
                     SQLquery = "truncate population_product"
@@ -566,10 +566,10 @@ Partial Public Class report_populasi_product_backup
                     start_char_week_2_add1 = Split(dt_raw, "|")(4)
                     start_char_week_2_dt_add1 = DateTime.ParseExact(start_char_week_2_add1, "dd/MM/yyyy", System.Globalization.DateTimeFormatInfo.InvariantInfo).AddDays(1) 'dapat start_char_week_2_dt_add1 tanggal 2
 
-                    If range_date = "" Then
-                        range_date = " (deli_date > '" & toSQLDate2(Split(dt_raw, "|")(4)) & "' and deli_date <= '" & toSQLDate2(Split(dt_raw, "|")(5)) & "') "
+                    If kondisi_where = "" Then
+                        kondisi_where = " (deli_date > '" & toSQLDate2(Split(dt_raw, "|")(4)) & "' and deli_date <= '" & toSQLDate2(Split(dt_raw, "|")(5)) & "') "
                     Else
-                        range_date = range_date & " and (deli_date > '" & toSQLDate2(Split(dt_raw, "|")(4)) & "' and deli_date <= '" & toSQLDate2(Split(dt_raw, "|")(5)) & "') "
+                        kondisi_where = kondisi_where & " and (deli_date > '" & toSQLDate2(Split(dt_raw, "|")(4)) & "' and deli_date <= '" & toSQLDate2(Split(dt_raw, "|")(5)) & "') "
                     End If
 
                     'truncate population_product
@@ -695,11 +695,11 @@ Partial Public Class report_populasi_product_backup
                     start_char_week_3_add1 = Split(dt_raw, "|")(5)
                     start_char_week_3_dt_add1 = DateTime.ParseExact(start_char_week_3_add1, "dd/MM/yyyy", System.Globalization.DateTimeFormatInfo.InvariantInfo).AddDays(1)
 
-                    If range_date = "" Then
-                        range_date = " (deli_date > '" & toSQLDate2(Split(dt_raw, "|")(5)) & "' and deli_date <= '" & toSQLDate2(Split(dt_raw, "|")(6)) & "') "
+                    If kondisi_where = "" Then
+                        kondisi_where = " (deli_date > '" & toSQLDate2(Split(dt_raw, "|")(5)) & "' and deli_date <= '" & toSQLDate2(Split(dt_raw, "|")(6)) & "') "
 
                     Else
-                        range_date = range_date & " and (deli_date > '" & toSQLDate2(Split(dt_raw, "|")(5)) & "' and deli_date <= '" & toSQLDate2(Split(dt_raw, "|")(6)) & "') "
+                        kondisi_where = kondisi_where & " and (deli_date > '" & toSQLDate2(Split(dt_raw, "|")(5)) & "' and deli_date <= '" & toSQLDate2(Split(dt_raw, "|")(6)) & "') "
                     End If
 
                     'truncate population_product
@@ -821,10 +821,10 @@ Partial Public Class report_populasi_product_backup
                     start_char_week_4_add1 = Split(dt_raw, "|")(6)
                     start_char_week_4_dt_add1 = DateTime.ParseExact(start_char_week_4_add1, "dd/MM/yyyy", System.Globalization.DateTimeFormatInfo.InvariantInfo).AddDays(1)
 
-                    If range_date = "" Then
-                        range_date = " (deli_date > '" & toSQLDate2(Split(dt_raw, "|")(6)) & "' and deli_date <= '" & toSQLDate2(Split(dt_raw, "|")(7)) & "') "
+                    If kondisi_where = "" Then
+                        kondisi_where = " (deli_date > '" & toSQLDate2(Split(dt_raw, "|")(6)) & "' and deli_date <= '" & toSQLDate2(Split(dt_raw, "|")(7)) & "') "
                     Else
-                        range_date = range_date & " and (deli_date > '" & toSQLDate2(Split(dt_raw, "|")(6)) & "' and deli_date <= '" & toSQLDate2(Split(dt_raw, "|")(7)) & "') "
+                        kondisi_where = kondisi_where & " and (deli_date > '" & toSQLDate2(Split(dt_raw, "|")(6)) & "' and deli_date <= '" & toSQLDate2(Split(dt_raw, "|")(7)) & "') "
                     End If
 
                     'truncate population_product
@@ -950,10 +950,10 @@ Partial Public Class report_populasi_product_backup
                     start_char_week_5_add1 = Split(dt_raw, "|")(7)
                     start_char_week_5_dt_add1 = DateTime.ParseExact(start_char_week_5_add1, "dd/MM/yyyy", System.Globalization.DateTimeFormatInfo.InvariantInfo).AddDays(1)
 
-                    If range_date = "" Then
-                        range_date = " (deli_date > '" & toSQLDate2(Split(dt_raw, "|")(7)) & "' and deli_date <= '" & toSQLDate2(Split(dt_raw, "|")(8)) & "') "
+                    If kondisi_where = "" Then
+                        kondisi_where = " (deli_date > '" & toSQLDate2(Split(dt_raw, "|")(7)) & "' and deli_date <= '" & toSQLDate2(Split(dt_raw, "|")(8)) & "') "
                     Else
-                        range_date = range_date & " and (deli_date > '" & toSQLDate2(Split(dt_raw, "|")(7)) & "' and deli_date <= '" & toSQLDate2(Split(dt_raw, "|")(8)) & "') "
+                        kondisi_where = kondisi_where & " and (deli_date > '" & toSQLDate2(Split(dt_raw, "|")(7)) & "' and deli_date <= '" & toSQLDate2(Split(dt_raw, "|")(8)) & "') "
                     End If
 
                     'truncate population_product
@@ -1073,10 +1073,10 @@ Partial Public Class report_populasi_product_backup
                         Exit Sub
                     End If
 
-                    If range_date = "" Then
-                        range_date = " (deli_date >= '" & toSQLDate2(Split(dt_raw, "|")(2)) & "' and deli_date <= '" & toSQLDate2(Split(dt_raw, "|")(3)) & "') "
+                    If kondisi_where = "" Then
+                        kondisi_where = " (deli_date >= '" & toSQLDate2(Split(dt_raw, "|")(2)) & "' and deli_date <= '" & toSQLDate2(Split(dt_raw, "|")(3)) & "') "
                     Else
-                        range_date = range_date & " and (deli_date >= '" & toSQLDate2(Split(dt_raw, "|")(2)) & "' and deli_date <= '" & toSQLDate2(Split(dt_raw, "|")(3)) & "') "
+                        kondisi_where = kondisi_where & " and (deli_date >= '" & toSQLDate2(Split(dt_raw, "|")(2)) & "' and deli_date <= '" & toSQLDate2(Split(dt_raw, "|")(3)) & "') "
                     End If
 
                     'truncate population_product
@@ -1194,36 +1194,36 @@ Partial Public Class report_populasi_product_backup
         End If
 
         If ToolStripComboBox1.Tag <> 4 Then
-            If range_date = "" Then
+            If kondisi_where = "" Then
                 'condition in sql command 
-                range_date = range_date & " status_actual_of_sales = '" & ToolStripComboBox1.Tag & "'"
+                kondisi_where = kondisi_where & " status_actual_of_sales = '" & ToolStripComboBox1.Tag & "'"
             Else
                 'condition in sql command 
-                range_date = range_date & " and status_actual_of_sales = '" & ToolStripComboBox1.Tag & "'"
+                kondisi_where = kondisi_where & " and status_actual_of_sales = '" & ToolStripComboBox1.Tag & "'"
             End If
         End If
         If kode_branc <> "" Then
 
-            If range_date = "" Then
+            If kondisi_where = "" Then
                 'condition in sql command 
-                range_date = range_date & " nomor_sales_order like '" & kode_branc & "-%'"
+                kondisi_where = kondisi_where & " nomor_sales_order like '" & kode_branc & "-%'"
             Else
                 'condition in sql command 
-                range_date = range_date & " and nomor_sales_order like '" & kode_branc & "-%'"
+                kondisi_where = kondisi_where & " and nomor_sales_order like '" & kode_branc & "-%'"
             End If
         End If
 
         DataGrid_datafield() ' untuk select semua data dan tampil di datagrid
 
-        If range_date <> "" Then
-            range_date = " where " & range_date
+        If kondisi_where <> "" Then
+            kondisi_where = " where " & kondisi_where
         End If
-        commandsql_umum = "select * from entry_actual_of_sales " & range_date & " order by no_order,deli_date asc "
+        commandsql_umum = "select * from entry_actual_of_sales " & kondisi_where & " order by no_order,deli_date asc "
 
         SQLquery = commandsql_umum & " limit " & limit_awal & "," & interval
         If execute_commandsql(SQLquery, "select", "") = "done" Then
         End If
-        commandsql_umumqount = "select count(*) from entry_actual_of_sales " & range_date & " order by no_order,deli_date asc "
+        commandsql_umumqount = "select count(*) from entry_actual_of_sales " & kondisi_where & " order by no_order,deli_date asc "
         execute_commandsql(commandsql_umumqount, "navigasi", "")
 
 
