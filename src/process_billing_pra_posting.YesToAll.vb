@@ -22,17 +22,17 @@ Partial Public Class process_billing_pra_posting
         Dim diskon As Double = 0
         Dim dp_receipt As Double = 0
         Dim spv As String = ""
-        Dim spv_vimo As String = ""
-        Dim nama_pd_canvas As String = ""
-        Dim cordinator_vimo As String = ""
+        Dim coordinatorcode As String = ""
+        Dim verifiercode As String = ""
+        Dim collectorcode As String = ""
 
-        Dim verificator_collector_vimo As String = ""
-        Dim asm_vimo As String = ""
-        Dim tm_db_vimo As String = ""
-        Dim pd_canvas_pp As String = ""
+        Dim asmcode As String = ""
+        Dim tmcode As String = ""
+        Dim dbcode As String = ""
+        Dim twoinonecode As String = ""
 
-        Dim note_dp As String = ""
-        Dim tmp_code_nomor_kuitansi As String = ""
+        Dim pdcode As String = ""
+        Dim canvascode As String = ""
         Dim id_customer As String = ""
         Dim no_kuitansi As String = ""
 
@@ -199,17 +199,17 @@ Partial Public Class process_billing_pra_posting
                 ' These codes are read only when the order has item rows, and only that order's
                 ' schedule rows use them.
                 spv = ListView1.Items(i).SubItems.Item(27).Text
-                spv_vimo = ListView1.Items(i).SubItems.Item(28).Text
-                nama_pd_canvas = ListView1.Items(i).SubItems.Item(29).Text
-                cordinator_vimo = ListView1.Items(i).SubItems.Item(30).Text
+                coordinatorcode = ListView1.Items(i).SubItems.Item(28).Text
+                verifiercode = ListView1.Items(i).SubItems.Item(29).Text
+                collectorcode = ListView1.Items(i).SubItems.Item(30).Text
 
 
-                verificator_collector_vimo = ListView1.Items(i).SubItems.Item(21).Text
-                asm_vimo = ListView1.Items(i).SubItems.Item(22).Text
-                tm_db_vimo = ListView1.Items(i).SubItems.Item(23).Text
-                pd_canvas_pp = ListView1.Items(i).SubItems.Item(24).Text
-                note_dp = ListView1.Items(i).SubItems.Item(25).Text
-                tmp_code_nomor_kuitansi = ListView1.Items(i).SubItems.Item(26).Text
+                asmcode = ListView1.Items(i).SubItems.Item(21).Text
+                tmcode = ListView1.Items(i).SubItems.Item(22).Text
+                dbcode = ListView1.Items(i).SubItems.Item(23).Text
+                twoinonecode = ListView1.Items(i).SubItems.Item(24).Text
+                pdcode = ListView1.Items(i).SubItems.Item(25).Text
+                canvascode = ListView1.Items(i).SubItems.Item(26).Text
 
                 cetak_dp = True
             End If
@@ -271,7 +271,7 @@ Partial Public Class process_billing_pra_posting
                         ' empty number and their own due date. CStr formats dates by the current
                         ' culture, unlike toSQLDate.
                         qerty = "insert into billing_detail (nomor_sales_order,no_order,invoice_number,kuitansi_number,due_date,installment,debet,kredit,balance,pay,note,lhi_no,lhi_date,cetak_kwitansi,terbilang,installment_text,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code) values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,0,@p7,0,'','',@p8,'false',@p9,@p10,@p11,@p12,@p13,@p14,@p15,@p16,@p17,@p18,@p19,@p20,@p21)"
-                        execute_parameterized(qerty, ListView1.Items.Item(i).SubItems.Item(ListView1.Columns.Count - 1).Text, ListView1.Items(i).Text, ListView1.Items(i).SubItems.Item(11).Text, ListView1.Items(i).SubItems.Item(12).Text, toSQLDate(due_date2), j, tmp_dp, tmp_dp, CStr(due_date3), TerBilang1.Terbilang(CStr(tmp_dp)), TerBilang1.Terbilang(j), spv, spv_vimo, nama_pd_canvas, cordinator_vimo, verificator_collector_vimo, asm_vimo, tm_db_vimo, pd_canvas_pp, note_dp, tmp_code_nomor_kuitansi, id_customer)
+                        execute_parameterized(qerty, ListView1.Items.Item(i).SubItems.Item(ListView1.Columns.Count - 1).Text, ListView1.Items(i).Text, ListView1.Items(i).SubItems.Item(11).Text, ListView1.Items(i).SubItems.Item(12).Text, toSQLDate(due_date2), j, tmp_dp, tmp_dp, CStr(due_date3), TerBilang1.Terbilang(CStr(tmp_dp)), TerBilang1.Terbilang(j), spv, coordinatorcode, verifiercode, collectorcode, asmcode, tmcode, dbcode, twoinonecode, pdcode, canvascode, id_customer)
                     ElseIf j = 2 Then
                         If ListView1.Items(i).SubItems.Item(7).Text = "00/00/0000" Then
                             If ListView1.Items(i).SubItems.Item(32).Text = "00/00/0000" Or ListView1.Items(i).SubItems.Item(32).Text = "9998-12-31" Then
@@ -306,7 +306,7 @@ Partial Public Class process_billing_pra_posting
                         End If
 
                         qerty = "insert into billing_detail (nomor_sales_order,no_order,invoice_number,kuitansi_number,due_date,installment,debet,kredit,balance,pay,note,lhi_no,lhi_date,cetak_kwitansi,terbilang,installment_text,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code) values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,0,@p7,0,'','',@p8,'false',@p9,@p10,@p11,@p12,@p13,@p14,@p15,@p16,@p17,@p18,@p19,@p20,@p21)"
-                        execute_parameterized(qerty, ListView1.Items.Item(i).SubItems.Item(ListView1.Columns.Count - 1).Text, ListView1.Items(i).Text, ListView1.Items(i).SubItems.Item(11).Text, "", toSQLDate(due_date2), j, tmp_dp, tmp_dp, CStr(due_date2), TerBilang1.Terbilang(tmp_dp), TerBilang1.Terbilang(j), spv, spv_vimo, nama_pd_canvas, cordinator_vimo, verificator_collector_vimo, asm_vimo, tm_db_vimo, pd_canvas_pp, note_dp, tmp_code_nomor_kuitansi, id_customer)
+                        execute_parameterized(qerty, ListView1.Items.Item(i).SubItems.Item(ListView1.Columns.Count - 1).Text, ListView1.Items(i).Text, ListView1.Items(i).SubItems.Item(11).Text, "", toSQLDate(due_date2), j, tmp_dp, tmp_dp, CStr(due_date2), TerBilang1.Terbilang(tmp_dp), TerBilang1.Terbilang(j), spv, coordinatorcode, verifiercode, collectorcode, asmcode, tmcode, dbcode, twoinonecode, pdcode, canvascode, id_customer)
 
                     Else
                         If ListView1.Items(i).SubItems.Item(7).Text = "00/00/0000" Then
@@ -351,7 +351,7 @@ Partial Public Class process_billing_pra_posting
                         End If
 
                         qerty = "insert into billing_detail (nomor_sales_order,no_order,invoice_number,kuitansi_number,due_date,installment,debet,kredit,balance,pay,note,lhi_no,lhi_date,cetak_kwitansi,terbilang,installment_text,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code) values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,0,@p7,0,'','',@p8,'false',@p9,@p10,@p11,@p12,@p13,@p14,@p15,@p16,@p17,@p18,@p19,@p20,@p21)"
-                        execute_parameterized(qerty, ListView1.Items.Item(i).SubItems.Item(ListView1.Columns.Count - 1).Text, ListView1.Items(i).Text, ListView1.Items(i).SubItems.Item(11).Text, "", toSQLDate(due_date2), j, tmp_dp, tmp_dp, CStr(due_date2), TerBilang1.Terbilang(tmp_dp), TerBilang1.Terbilang(j), spv, spv_vimo, nama_pd_canvas, cordinator_vimo, verificator_collector_vimo, asm_vimo, tm_db_vimo, pd_canvas_pp, note_dp, tmp_code_nomor_kuitansi, id_customer)
+                        execute_parameterized(qerty, ListView1.Items.Item(i).SubItems.Item(ListView1.Columns.Count - 1).Text, ListView1.Items(i).Text, ListView1.Items(i).SubItems.Item(11).Text, "", toSQLDate(due_date2), j, tmp_dp, tmp_dp, CStr(due_date2), TerBilang1.Terbilang(tmp_dp), TerBilang1.Terbilang(j), spv, coordinatorcode, verifiercode, collectorcode, asmcode, tmcode, dbcode, twoinonecode, pdcode, canvascode, id_customer)
                     End If
                     Continue For
                 Next
