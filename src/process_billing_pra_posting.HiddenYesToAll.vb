@@ -18,17 +18,17 @@ Partial Public Class process_billing_pra_posting
             Dim install_interval As Integer = 0
             Dim var_status As Boolean = False
             Dim disk_nominal1 As Double = 0
-            Dim detail_no_faktur As String = ""
-            Dim detail_no_order As String = ""
-            Dim detail_lhi_no As String = ""
-            Dim detail_lhi_date As String = ""
-            Dim detail_note As String = ""
-            Dim detail_wilayah_code As String = ""
-            Dim detail_wilayah_desc As String = ""
-            Dim detail_area_code As String = ""
-            Dim detail_area_description As String = ""
-            Dim detail_collector_code As String = ""
-            Dim detail_no_kwitansi As String = ""
+            Dim spv As String = ""
+            Dim coordinatorcode As String = ""
+            Dim verifiercode As String = ""
+            Dim collectorcode As String = ""
+            Dim asmcode As String = ""
+            Dim tmcode As String = ""
+            Dim dbcode As String = ""
+            Dim twoinonecode As String = ""
+            Dim pdcode As String = ""
+            Dim canvascode As String = ""
+            Dim id_customer As String = ""
             Dim sqlku As String
             Dim sqlmik As String
             Dim msg As String = ""
@@ -45,7 +45,7 @@ Partial Public Class process_billing_pra_posting
                 install_interval = 0
                 var_status = False
                 disk_nominal1 = 0
-                detail_no_kwitansi = ListView1.Items(item).SubItems(1).Text
+                id_customer = ListView1.Items(item).SubItems(1).Text
                 ' The last column holds the sales order number, and every table written in this
                 ' loop is keyed by it.
                 sqlku = "update billing_pra set status_billing = '1' where nomor_sales_order = '" & sqlEscape(ListView1.Items(item).SubItems(ListView1.Columns.Count - 1).Text) & "'"
@@ -181,38 +181,38 @@ Partial Public Class process_billing_pra_posting
                         ' example, 1080000 over 12 instalments gives 90000.
                         total = total / qty
                     End If
-                    'no faktur
-                    detail_no_faktur = ListView1.Items(item).SubItems(27).Text
+                    'spv
+                    spv = ListView1.Items(item).SubItems(27).Text
 
-                    'no order
-                    detail_no_order = ListView1.Items(item).SubItems(28).Text
+                    'coordinator
+                    coordinatorcode = ListView1.Items(item).SubItems(28).Text
 
-                    'lhi
-                    detail_lhi_no = ListView1.Items(item).SubItems(29).Text
+                    'verificator
+                    verifiercode = ListView1.Items(item).SubItems(29).Text
 
-                    'lhi date
-                    detail_lhi_date = ListView1.Items(item).SubItems(30).Text
+                    'collector
+                    collectorcode = ListView1.Items(item).SubItems(30).Text
 
-                    'no kwitansi
-                    detail_no_kwitansi = ListView1.Items(item).SubItems(1).Text
+                    'customer code
+                    id_customer = ListView1.Items(item).SubItems(1).Text
 
-                    'note
-                    detail_note = ListView1.Items(item).SubItems(21).Text
+                    'asm
+                    asmcode = ListView1.Items(item).SubItems(21).Text
 
-                    'wilayahcode
-                    detail_wilayah_code = ListView1.Items(item).SubItems(22).Text
+                    'tm
+                    tmcode = ListView1.Items(item).SubItems(22).Text
 
-                    'wilayah desc
-                    detail_wilayah_desc = ListView1.Items(item).SubItems(23).Text
+                    'db
+                    dbcode = ListView1.Items(item).SubItems(23).Text
 
-                    'areacode
-                    detail_area_code = ListView1.Items(item).SubItems(24).Text
+                    'twoinone
+                    twoinonecode = ListView1.Items(item).SubItems(24).Text
 
-                    'area desc
-                    detail_area_description = ListView1.Items(item).SubItems(25).Text
+                    'pd
+                    pdcode = ListView1.Items(item).SubItems(25).Text
 
-                    'collector code
-                    detail_collector_code = ListView1.Items(item).SubItems(26).Text
+                    'canvas
+                    canvascode = ListView1.Items(item).SubItems(26).Text
 
                     ' Marks that amounts and detail fields were loaded for this row, which gates
                     ' the billing_detail lines.
@@ -223,7 +223,7 @@ Partial Public Class process_billing_pra_posting
                 ' The header is stored with status_billing '0' and total_installment = qty. Dots
                 ' are stripped from columns 14 and 34 because they are thousand separators in the
                 ' list text.
-                sqlku = ("insert into billing (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,dp,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa) values ('" & sqlEscape(ListView1.Items(item).SubItems(ListView1.Columns.Count - 1).Text) & "','" & sqlEscape(ListView1.Items.Item(item).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(2).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(3).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(4).Text) & "','" & toSQLDate(faktur_billdate) & "','" & toSQLDate(faktur_billdate2) & "','" & sqlEscape(ListView1.Items(item).SubItems(5).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(8).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(9).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(10).Text) & "','0','','" & sqlEscape(ListView1.Items(item).SubItems(11).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(12).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(13).Text) & "','" & sqlEscape(Replace(ListView1.Items(item).SubItems(14).Text, ".", "")) & "'," & qty & ",'" & sqlEscape(detail_no_kwitansi) & "','" & sqlEscape(Replace(ListView1.Items(item).SubItems(34).Text, ".", "")) & "','" & sqlEscape(ListView1.Items(item).SubItems(17).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(18).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(19).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(20).Text) & "')")
+                sqlku = ("insert into billing (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,dp,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa) values ('" & sqlEscape(ListView1.Items(item).SubItems(ListView1.Columns.Count - 1).Text) & "','" & sqlEscape(ListView1.Items.Item(item).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(2).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(3).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(4).Text) & "','" & toSQLDate(faktur_billdate) & "','" & toSQLDate(faktur_billdate2) & "','" & sqlEscape(ListView1.Items(item).SubItems(5).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(8).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(9).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(10).Text) & "','0','','" & sqlEscape(ListView1.Items(item).SubItems(11).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(12).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(13).Text) & "','" & sqlEscape(Replace(ListView1.Items(item).SubItems(14).Text, ".", "")) & "'," & qty & ",'" & sqlEscape(id_customer) & "','" & sqlEscape(Replace(ListView1.Items(item).SubItems(34).Text, ".", "")) & "','" & sqlEscape(ListView1.Items(item).SubItems(17).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(18).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(19).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(20).Text) & "')")
                 execute_commandsql(sqlku, "insert", "")
                 'billing detail
 
@@ -258,7 +258,7 @@ Partial Public Class process_billing_pra_posting
 
                             ' Only the first line carries the receipt number from column 12; later
                             ' lines leave kuitansi_number empty.
-                            sqlku = ("insert into billing_detail (nomor_sales_order,no_order,invoice_number,kuitansi_number,due_date,installment,debet,kredit,balance,pay,note,lhi_no,lhi_date,cetak_kwitansi,terbilang,installment_text,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code) values ('" & sqlEscape(ListView1.Items(item).SubItems(ListView1.Columns.Count - 1).Text) & "','" & sqlEscape(ListView1.Items.Item(item).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(11).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(12).Text) & "','" & toSQLDate(Tgl_DUE) & "'," & h1 & "," & total + nominal & ",0," & total + nominal & "," & 0 & ",'',''," & "'" & Tgl_TO & "','false','" & TerBilang1.Terbilang(total + nominal) & "','" & TerBilang1.Terbilang(h1) & "','" & sqlEscape(detail_no_faktur) & "','" & sqlEscape(detail_no_order) & "','" & sqlEscape(detail_lhi_no) & "','" & sqlEscape(detail_lhi_date) & "','" & sqlEscape(detail_note) & "','" & sqlEscape(detail_wilayah_code) & "','" & sqlEscape(detail_wilayah_desc) & "','" & sqlEscape(detail_area_code) & "','" & sqlEscape(detail_area_description) & "','" & sqlEscape(detail_collector_code) & "','" & sqlEscape(detail_no_kwitansi) & "')")
+                            sqlku = ("insert into billing_detail (nomor_sales_order,no_order,invoice_number,kuitansi_number,due_date,installment,debet,kredit,balance,pay,note,lhi_no,lhi_date,cetak_kwitansi,terbilang,installment_text,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code) values ('" & sqlEscape(ListView1.Items(item).SubItems(ListView1.Columns.Count - 1).Text) & "','" & sqlEscape(ListView1.Items.Item(item).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(11).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(12).Text) & "','" & toSQLDate(Tgl_DUE) & "'," & h1 & "," & total + nominal & ",0," & total + nominal & "," & 0 & ",'',''," & "'" & Tgl_TO & "','false','" & TerBilang1.Terbilang(total + nominal) & "','" & TerBilang1.Terbilang(h1) & "','" & sqlEscape(spv) & "','" & sqlEscape(coordinatorcode) & "','" & sqlEscape(verifiercode) & "','" & sqlEscape(collectorcode) & "','" & sqlEscape(asmcode) & "','" & sqlEscape(tmcode) & "','" & sqlEscape(dbcode) & "','" & sqlEscape(twoinonecode) & "','" & sqlEscape(pdcode) & "','" & sqlEscape(canvascode) & "','" & sqlEscape(id_customer) & "')")
                             execute_commandsql(sqlku, "insert", "")
                         Else
                             If h1 = 2 Then
@@ -289,7 +289,7 @@ Partial Public Class process_billing_pra_posting
                                 Else
                                     Tgl_DUE = Date.Parse(ListView1.Items(item).SubItems(7).Text)
                                 End If
-                                sqlku = ("insert into billing_detail (nomor_sales_order,no_order,invoice_number,kuitansi_number,due_date,installment,debet,kredit,balance,pay,note,lhi_no,lhi_date,cetak_kwitansi,terbilang,installment_text,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code) values ('" & sqlEscape(ListView1.Items(item).SubItems(ListView1.Columns.Count - 1).Text) & "','" & sqlEscape(ListView1.Items.Item(item).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(11).Text) & "','" & "" & "','" & toSQLDate(Tgl_DUE) & "'," & h1 & "," & total & ",0," & total & "," & 0 & ",'',''," & "'" & Tgl_DUE & "','false','" & TerBilang1.Terbilang(total) & "','" & TerBilang1.Terbilang(h1) & "','" & sqlEscape(detail_no_faktur) & "','" & sqlEscape(detail_no_order) & "','" & sqlEscape(detail_lhi_no) & "','" & sqlEscape(detail_lhi_date) & "','" & sqlEscape(detail_note) & "','" & sqlEscape(detail_wilayah_code) & "','" & sqlEscape(detail_wilayah_desc) & "','" & sqlEscape(detail_area_code) & "','" & sqlEscape(detail_area_description) & "','" & sqlEscape(detail_collector_code) & "','" & sqlEscape(detail_no_kwitansi) & "')")
+                                sqlku = ("insert into billing_detail (nomor_sales_order,no_order,invoice_number,kuitansi_number,due_date,installment,debet,kredit,balance,pay,note,lhi_no,lhi_date,cetak_kwitansi,terbilang,installment_text,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code) values ('" & sqlEscape(ListView1.Items(item).SubItems(ListView1.Columns.Count - 1).Text) & "','" & sqlEscape(ListView1.Items.Item(item).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(11).Text) & "','" & "" & "','" & toSQLDate(Tgl_DUE) & "'," & h1 & "," & total & ",0," & total & "," & 0 & ",'',''," & "'" & Tgl_DUE & "','false','" & TerBilang1.Terbilang(total) & "','" & TerBilang1.Terbilang(h1) & "','" & sqlEscape(spv) & "','" & sqlEscape(coordinatorcode) & "','" & sqlEscape(verifiercode) & "','" & sqlEscape(collectorcode) & "','" & sqlEscape(asmcode) & "','" & sqlEscape(tmcode) & "','" & sqlEscape(dbcode) & "','" & sqlEscape(twoinonecode) & "','" & sqlEscape(pdcode) & "','" & sqlEscape(canvascode) & "','" & sqlEscape(id_customer) & "')")
                                 execute_commandsql(sqlku, "insert", "")
                             Else
                                 If ListView1.Items(item).SubItems(7).Text = "00/00/0000" Then
@@ -323,7 +323,7 @@ Partial Public Class process_billing_pra_posting
                                         Tgl_DUE = Date.Parse(ListView1.Items(item).SubItems(7).Text).AddDays(install_interval * (h1 - 2))
                                     End If
                                 End If
-                                sqlku = ("insert into billing_detail (nomor_sales_order,no_order,invoice_number,kuitansi_number,due_date,installment,debet,kredit,balance,pay,note,lhi_no,lhi_date,cetak_kwitansi,terbilang,installment_text,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code) values ('" & sqlEscape(ListView1.Items(item).SubItems(ListView1.Columns.Count - 1).Text) & "','" & sqlEscape(ListView1.Items.Item(item).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(11).Text) & "','" & "" & "','" & toSQLDate(Tgl_DUE) & "'," & h1 & "," & total & ",0," & total & "," & 0 & ",'',''," & "'" & Tgl_DUE & "','false','" & TerBilang1.Terbilang(total) & "','" & TerBilang1.Terbilang(h1) & "','" & sqlEscape(detail_no_faktur) & "','" & sqlEscape(detail_no_order) & "','" & sqlEscape(detail_lhi_no) & "','" & sqlEscape(detail_lhi_date) & "','" & sqlEscape(detail_note) & "','" & sqlEscape(detail_wilayah_code) & "','" & sqlEscape(detail_wilayah_desc) & "','" & sqlEscape(detail_area_code) & "','" & sqlEscape(detail_area_description) & "','" & sqlEscape(detail_collector_code) & "','" & sqlEscape(detail_no_kwitansi) & "')")
+                                sqlku = ("insert into billing_detail (nomor_sales_order,no_order,invoice_number,kuitansi_number,due_date,installment,debet,kredit,balance,pay,note,lhi_no,lhi_date,cetak_kwitansi,terbilang,installment_text,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code) values ('" & sqlEscape(ListView1.Items(item).SubItems(ListView1.Columns.Count - 1).Text) & "','" & sqlEscape(ListView1.Items.Item(item).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(11).Text) & "','" & "" & "','" & toSQLDate(Tgl_DUE) & "'," & h1 & "," & total & ",0," & total & "," & 0 & ",'',''," & "'" & Tgl_DUE & "','false','" & TerBilang1.Terbilang(total) & "','" & TerBilang1.Terbilang(h1) & "','" & sqlEscape(spv) & "','" & sqlEscape(coordinatorcode) & "','" & sqlEscape(verifiercode) & "','" & sqlEscape(collectorcode) & "','" & sqlEscape(asmcode) & "','" & sqlEscape(tmcode) & "','" & sqlEscape(dbcode) & "','" & sqlEscape(twoinonecode) & "','" & sqlEscape(pdcode) & "','" & sqlEscape(canvascode) & "','" & sqlEscape(id_customer) & "')")
                                 execute_commandsql(sqlku, "insert", "")
                             End If
                         End If
