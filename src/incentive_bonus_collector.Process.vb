@@ -22,10 +22,10 @@ Partial Public Class incentive_bonus_collector
         Dim nomor_type As Integer
         Dim bonus_temp As Boolean
         Dim ic_pay As Integer
-        Dim cc1 As Byte
+        Dim summary_filled_by As Byte
         ' These are parallel arrays. Slot i of each belongs to the same category row of the lock
         ' query.
-        Dim arr_customer_code(10), arr_customer_code2(10), arr_total(10), arr_total2(10), arr_invoice(10), arr_ins(10), arr_incentive(10) As String 'dynamic arr
+        Dim arr_customer_code(10), arr_collector_code(10), arr_total(10), arr_bayar_status(10), arr_kuitansi(10), arr_ins(10), arr_category(10) As String 'dynamic arr
         Dim splasj As Class_splash
         Dim arr_id1(10) As String
 
@@ -35,7 +35,7 @@ Partial Public Class incentive_bonus_collector
         tot_custom = 0
         tot_batas = 0
         inc_total = 0
-        cc1 = 0
+        summary_filled_by = 0
         count_custom = 0
         ListView2.Items.Clear()
         ListView4.Items.Clear()
@@ -98,7 +98,7 @@ Partial Public Class incentive_bonus_collector
         If CheckBox1.Checked = True Then
             If ComboBox1.Text <> "" Then
                 Dim total_ic_pay3, tot_ic_pay As Double
-                Dim message As Boolean
+                Dim per_kwitansi As Boolean
                 total_ic_pay3 = 0
                 tot_ic_pay = 0
                 tot_batas3 = 0
@@ -144,7 +144,7 @@ Partial Public Class incentive_bonus_collector
                 cmd.Dispose()
 
                 If ComboBox1.Text = "all" Then
-                    message = True
+                    per_kwitansi = True
                     ' The collector list is read on conn3 while the per-collector queries run on
                     ' conn and conn2. A MySQL connection allows only one open DataReader at a
                     ' time, so the outer reader needs a connection of its own.
@@ -158,7 +158,7 @@ Partial Public Class incentive_bonus_collector
                         ' collector's categories, nomor lists and totals do not leak into this one.
                         ' Each array holds 11 slots (0 to 10), so more than 11 category rows would
                         ' raise IndexOutOfRangeException.
-                        ReDim arr_customer_code(10), arr_customer_code2(10), arr_total(10), arr_total2(10), arr_invoice(10), arr_ins(10), arr_incentive(10), arr_id1(10)
+                        ReDim arr_customer_code(10), arr_collector_code(10), arr_total(10), arr_bayar_status(10), arr_kuitansi(10), arr_ins(10), arr_category(10), arr_id1(10)
                         inc_total = 0
                         total_ic_pay2 = 0
                         tot_batas2 = 0
@@ -256,12 +256,12 @@ Partial Public Class incentive_bonus_collector
                         ' filled into the arrays.
                         Do While rd2.Read
                             arr_customer_code(batas) = rd2.GetString("customer2")
-                            arr_customer_code2(batas) = rd2.GetString("collector_code")
+                            arr_collector_code(batas) = rd2.GetString("collector_code")
                             arr_total(batas) = rd2.GetString("debet2")
-                            arr_total2(batas) = rd2.GetString("bayar2")
-                            arr_invoice(batas) = rd2.GetString("kuitansi2")
+                            arr_bayar_status(batas) = rd2.GetString("bayar2")
+                            arr_kuitansi(batas) = rd2.GetString("kuitansi2")
                             arr_ins(batas) = rd2.GetString("installment2")
-                            arr_incentive(batas) = rd2.GetString("category")
+                            arr_category(batas) = rd2.GetString("category")
                             batas = batas + 1
                         Loop
                         rd2.Close()
@@ -271,7 +271,7 @@ Partial Public Class incentive_bonus_collector
 
                             debt_amount = arr_total(cc)
                             batas_install = arr_ins(cc)
-                            bayar_status = arr_total2(cc)
+                            bayar_status = arr_bayar_status(cc)
 
                             ' The installment list sets the number of receipts. The debet and
                             ' payment lists must have at least as many elements, or
@@ -284,7 +284,7 @@ Partial Public Class incentive_bonus_collector
 
                                 cmd2 = New MySqlCommand(sSQL2, conn2)
                                 cmd2.Parameters.AddWithValue("@incentive_number", ComboBox5.Text)
-                                cmd2.Parameters.AddWithValue("@category", arr_incentive(cc))
+                                cmd2.Parameters.AddWithValue("@category", arr_category(cc))
                                 cmd2.Parameters.AddWithValue("@installment", Split(arr_ins(cc), "|")(ic_pay))
                                 rd3 = cmd2.ExecuteReader
                                 bonus_temp = False
@@ -316,7 +316,7 @@ Partial Public Class incentive_bonus_collector
                                                     If rd3.GetString("non_target_per") = "kwitansi" Then
                                                         tot_ic_pay = tot_ic_pay - rd3.GetDouble("incentive")
                                                     Else
-                                                        message = False
+                                                        per_kwitansi = False
                                                     End If
                                                     bonus_temp = True
                                                     Exit Do
@@ -324,7 +324,7 @@ Partial Public Class incentive_bonus_collector
                                                     If rd3.GetString("incentive_per") = "kwitansi" Then
                                                         tot_ic_pay = tot_ic_pay + rd3.GetDouble("incentive")
                                                     Else
-                                                        message = False
+                                                        per_kwitansi = False
                                                     End If
                                                     bonus_temp = True
                                                     Exit Do
@@ -340,7 +340,7 @@ Partial Public Class incentive_bonus_collector
                                                     If rd3.GetString("non_target_per") = "kwitansi" Then
                                                         tot_ic_pay = tot_ic_pay - rd3.GetDouble("incentive")
                                                     Else
-                                                        message = False
+                                                        per_kwitansi = False
                                                     End If
                                                     bonus_temp = True
                                                     Exit Do
@@ -349,7 +349,7 @@ Partial Public Class incentive_bonus_collector
                                                     If rd3.GetString("incentive_per") = "kwitansi" Then
                                                         tot_ic_pay = tot_ic_pay + rd3.GetDouble("incentive")
                                                     Else
-                                                        message = False
+                                                        per_kwitansi = False
                                                     End If
                                                     bonus_temp = True
                                                     Exit Do
@@ -363,7 +363,7 @@ Partial Public Class incentive_bonus_collector
                                                     If rd3.GetString("non_target_per") = "kwitansi" Then
                                                         tot_ic_pay = tot_ic_pay - rd3.GetDouble("incentive")
                                                     Else
-                                                        message = False
+                                                        per_kwitansi = False
                                                     End If
                                                     bonus_temp = True
                                                     Exit Do
@@ -371,7 +371,7 @@ Partial Public Class incentive_bonus_collector
                                                     If rd3.GetString("incentive_per") = "kwitansi" Then
                                                         tot_ic_pay = tot_ic_pay + rd3.GetDouble("incentive")
                                                     Else
-                                                        message = False
+                                                        per_kwitansi = False
                                                     End If
                                                     bonus_temp = True
                                                     Exit Do
@@ -384,7 +384,7 @@ Partial Public Class incentive_bonus_collector
                                                     If rd3.GetString("non_target_per") = "kwitansi" Then
                                                         tot_ic_pay = tot_ic_pay - rd3.GetDouble("incentive")
                                                     Else
-                                                        message = False
+                                                        per_kwitansi = False
                                                     End If
                                                     bonus_temp = True
                                                     Exit Do
@@ -392,7 +392,7 @@ Partial Public Class incentive_bonus_collector
                                                     If rd3.GetString("incentive_per") = "kwitansi" Then
                                                         tot_ic_pay = tot_ic_pay + rd3.GetDouble("incentive")
                                                     Else
-                                                        message = False
+                                                        per_kwitansi = False
                                                     End If
                                                     bonus_temp = True
                                                     Exit Do
@@ -406,7 +406,7 @@ Partial Public Class incentive_bonus_collector
                                                     If rd3.GetString("non_target_per") = "kwitansi" Then
                                                         tot_ic_pay = tot_ic_pay - rd3.GetDouble("incentive")
                                                     Else
-                                                        message = False
+                                                        per_kwitansi = False
                                                     End If
                                                     bonus_temp = True
                                                     Exit Do
@@ -414,7 +414,7 @@ Partial Public Class incentive_bonus_collector
                                                     If rd3.GetString("incentive_per") = "kwitansi" Then
                                                         tot_ic_pay = tot_ic_pay + rd3.GetDouble("incentive")
                                                     Else
-                                                        message = False
+                                                        per_kwitansi = False
                                                     End If
                                                     bonus_temp = True
                                                     Exit Do
@@ -430,7 +430,7 @@ Partial Public Class incentive_bonus_collector
                                 ' receipt i, or "0" when no scheme row matched. With three
                                 ' receipts where the first two fell in scheme 4 and the third in
                                 ' none, it reads "4|4|0". The counting loop further down relies on
-                                ' this list lining up element for element with arr_total2(cc).
+                                ' this list lining up element for element with arr_bayar_status(cc).
                                 If bonus_temp = True Then
                                     If arr_id1(cc) = "" Then
                                         arr_id1(cc) = nomor_type
@@ -489,7 +489,7 @@ Partial Public Class incentive_bonus_collector
                                     ' month for that kwitansi and invoice, so the receipt counts
                                     ' as failed. Any date counts as paid.
                                     If Split(arr_id1(cc), "|")(co2) = rd2.GetString("nomor") Then
-                                        If Split(arr_total2(cc), "|")(co2) = "0" Then
+                                        If Split(arr_bayar_status(cc), "|")(co2) = "0" Then
                                             tot_batas4 = tot_batas4 + 1
                                         Else
                                             tot_batas3 = tot_batas3 + 1
@@ -642,12 +642,12 @@ Partial Public Class incentive_bonus_collector
 
                     Do While rd2.Read
                         arr_customer_code(batas) = rd2.GetString("customer2")
-                        arr_customer_code2(batas) = rd2.GetString("collector_code")
+                        arr_collector_code(batas) = rd2.GetString("collector_code")
                         arr_total(batas) = rd2.GetString("debet2")
-                        arr_total2(batas) = rd2.GetString("bayar2")
-                        arr_invoice(batas) = rd2.GetString("kuitansi2")
+                        arr_bayar_status(batas) = rd2.GetString("bayar2")
+                        arr_kuitansi(batas) = rd2.GetString("kuitansi2")
                         arr_ins(batas) = rd2.GetString("installment2")
-                        arr_incentive(batas) = rd2.GetString("category")
+                        arr_category(batas) = rd2.GetString("category")
                         batas = batas + 1
                     Loop
                     rd2.Close()
@@ -657,7 +657,7 @@ Partial Public Class incentive_bonus_collector
 
                         debt_amount = arr_total(cc)
                         batas_install = arr_ins(cc)
-                        bayar_status = arr_total2(cc)
+                        bayar_status = arr_bayar_status(cc)
 
 
                         For ic_pay = 0 To batas_install.Split("|").Length - 1
@@ -666,7 +666,7 @@ Partial Public Class incentive_bonus_collector
 
                             cmd2 = New MySqlCommand(sSQL2, conn2)
                             cmd2.Parameters.AddWithValue("@incentive_number", ComboBox5.Text)
-                            cmd2.Parameters.AddWithValue("@category", arr_incentive(cc))
+                            cmd2.Parameters.AddWithValue("@category", arr_category(cc))
                             cmd2.Parameters.AddWithValue("@installment", Split(arr_ins(cc), "|")(ic_pay))
                             rd3 = cmd2.ExecuteReader
                             bonus_temp = False
@@ -688,7 +688,7 @@ Partial Public Class incentive_bonus_collector
                                                 If rd3.GetString("non_target_per") = "kwitansi" Then
                                                     tot_ic_pay = tot_ic_pay - rd3.GetDouble("incentive")
                                                 Else
-                                                    message = False
+                                                    per_kwitansi = False
                                                 End If
 
                                                 bonus_temp = True
@@ -697,7 +697,7 @@ Partial Public Class incentive_bonus_collector
                                                 If rd3.GetString("incentive_per") = "kwitansi" Then
                                                     tot_ic_pay = tot_ic_pay + rd3.GetDouble("incentive")
                                                 Else
-                                                    message = False
+                                                    per_kwitansi = False
                                                 End If
                                                 bonus_temp = True
                                                 Exit Do
@@ -713,7 +713,7 @@ Partial Public Class incentive_bonus_collector
                                                 If rd3.GetString("non_target_per") = "kwitansi" Then
                                                     tot_ic_pay = tot_ic_pay - rd3.GetDouble("incentive")
                                                 Else
-                                                    message = False
+                                                    per_kwitansi = False
                                                 End If
                                                 bonus_temp = True
                                                 Exit Do
@@ -722,7 +722,7 @@ Partial Public Class incentive_bonus_collector
                                                 If rd3.GetString("incentive_per") = "kwitansi" Then
                                                     tot_ic_pay = tot_ic_pay + rd3.GetDouble("incentive")
                                                 Else
-                                                    message = False
+                                                    per_kwitansi = False
                                                 End If
                                                 bonus_temp = True
                                                 Exit Do
@@ -736,7 +736,7 @@ Partial Public Class incentive_bonus_collector
                                                 If rd3.GetString("non_target_per") = "kwitansi" Then
                                                     tot_ic_pay = tot_ic_pay - rd3.GetDouble("incentive")
                                                 Else
-                                                    message = False
+                                                    per_kwitansi = False
                                                 End If
                                                 bonus_temp = True
                                                 Exit Do
@@ -744,7 +744,7 @@ Partial Public Class incentive_bonus_collector
                                                 If rd3.GetString("incentive_per") = "kwitansi" Then
                                                     tot_ic_pay = tot_ic_pay + rd3.GetDouble("incentive")
                                                 Else
-                                                    message = False
+                                                    per_kwitansi = False
                                                 End If
                                                 bonus_temp = True
                                                 Exit Do
@@ -757,7 +757,7 @@ Partial Public Class incentive_bonus_collector
                                                 If rd3.GetString("non_target_per") = "kwitansi" Then
                                                     tot_ic_pay = tot_ic_pay - rd3.GetDouble("incentive")
                                                 Else
-                                                    message = False
+                                                    per_kwitansi = False
                                                 End If
                                                 bonus_temp = True
                                                 Exit Do
@@ -765,7 +765,7 @@ Partial Public Class incentive_bonus_collector
                                                 If rd3.GetString("incentive_per") = "kwitansi" Then
                                                     tot_ic_pay = tot_ic_pay + rd3.GetDouble("incentive")
                                                 Else
-                                                    message = False
+                                                    per_kwitansi = False
                                                 End If
                                                 bonus_temp = True
                                                 Exit Do
@@ -779,7 +779,7 @@ Partial Public Class incentive_bonus_collector
                                                 If rd3.GetString("non_target_per") = "kwitansi" Then
                                                     tot_ic_pay = tot_ic_pay - rd3.GetDouble("incentive")
                                                 Else
-                                                    message = False
+                                                    per_kwitansi = False
                                                 End If
                                                 bonus_temp = True
                                                 Exit Do
@@ -787,7 +787,7 @@ Partial Public Class incentive_bonus_collector
                                                 If rd3.GetString("incentive_per") = "kwitansi" Then
                                                     tot_ic_pay = tot_ic_pay + rd3.GetDouble("incentive")
                                                 Else
-                                                    message = False
+                                                    per_kwitansi = False
                                                 End If
                                                 bonus_temp = True
                                                 Exit Do
@@ -845,7 +845,7 @@ Partial Public Class incentive_bonus_collector
                                 ' as failed when their payment element is "0" and as paid
                                 ' otherwise.
                                 If Split(arr_id1(cc), "|")(co2) = rd2.GetString("nomor") Then
-                                    If Split(arr_total2(cc), "|")(co2) = "0" Then
+                                    If Split(arr_bayar_status(cc), "|")(co2) = "0" Then
                                         tot_batas4 = tot_batas4 + 1
                                     Else
                                         tot_batas3 = tot_batas3 + 1
@@ -1045,12 +1045,12 @@ Partial Public Class incentive_bonus_collector
                         ListView4.Items.Item(co).Font = New Font(ListView4.Font, FontStyle.Bold)
 
 
-                        ' cc1 records which section created the summary rows in ListView2: 2 for
+                        ' summary_filled_by records which section created the summary rows in ListView2: 2 for
                         ' other incentive, 3 for bonus, 0 for incentive or none yet. A section
                         ' appends new rows only while it is the one that created them. Otherwise it
                         ' updates the row with the same collector code.
                         If ListView2.Items.Count <> 0 Then
-                            If cc1 = 2 Then
+                            If summary_filled_by = 2 Then
                                 item2 = ListView2.Items.Add(rd.GetString("kode_collector"))
                                 item2.SubItems.Add(rd.GetString("nama_collector"))
                                 item2.SubItems.Add("")
@@ -1078,7 +1078,7 @@ Partial Public Class incentive_bonus_collector
                             End If
                         Else
                             ' The first collector to reach an empty summary creates the rows.
-                            ' Setting cc1 marks this section as the owner, so the next collectors
+                            ' Setting summary_filled_by marks this section as the owner, so the next collectors
                             ' are appended rather than looked up.
                             item2 = ListView2.Items.Add(rd.GetString("kode_collector"))
                             item2.SubItems.Add(rd.GetString("nama_collector"))
@@ -1091,7 +1091,7 @@ Partial Public Class incentive_bonus_collector
                             item2.SubItems.Add("") '"Achievement Collection
                             item2.SubItems.Add("")
                             item2.SubItems.Add("")
-                            cc1 = 2
+                            summary_filled_by = 2
                         End If
 
                         rd2.Close()
@@ -1187,7 +1187,7 @@ Partial Public Class incentive_bonus_collector
                     ' Same ownership rule as the all-collectors branch: append when this section
                     ' created the summary rows, otherwise update the row with the same code.
                     If ListView2.Items.Count <> 0 Then
-                        If cc1 = 2 Then
+                        If summary_filled_by = 2 Then
                             item2 = ListView2.Items.Add(Split(ComboBox1.Text, " - ")(0))
                             item2.SubItems.Add(Split(ComboBox1.Text, " - ")(1))
                             item2.SubItems.Add("")
@@ -1219,7 +1219,7 @@ Partial Public Class incentive_bonus_collector
                         item2.SubItems.Add("") '"Achievement Collection
                         item2.SubItems.Add("")
                         item2.SubItems.Add("")
-                        cc1 = 2
+                        summary_filled_by = 2
                     End If
 
                     rd2.Close()
@@ -1800,11 +1800,11 @@ Partial Public Class incentive_bonus_collector
 
                         End If
 
-                        ' If other incentive already created the summary rows (cc1 = 2), this
+                        ' If other incentive already created the summary rows (summary_filled_by = 2), this
                         ' section only updates them. Otherwise it appends its own rows and sets
-                        ' cc1 to 3.
+                        ' summary_filled_by to 3.
                         If ListView2.Items.Count <> 0 Then
-                            If cc1 = 3 Then
+                            If summary_filled_by = 3 Then
                                 item2 = ListView2.Items.Add(rd.GetString("kode_collector"))
                                 item2.SubItems.Add(rd.GetString("nama_collector"))
 
@@ -1856,7 +1856,7 @@ Partial Public Class incentive_bonus_collector
                             item2.SubItems.Add("")
                             item2.SubItems.Add("")
                             item2.SubItems.Add("")
-                            cc1 = 3
+                            summary_filled_by = 3
                         End If
 
                         rd2.Close()
@@ -2289,7 +2289,7 @@ Partial Public Class incentive_bonus_collector
                     End If
 
                     If ListView2.Items.Count <> 0 Then
-                        If cc1 = 3 Then
+                        If summary_filled_by = 3 Then
                             item2 = ListView2.Items.Add(Split(ComboBox1.Text, " - ")(0))
                             item2.SubItems.Add(Split(ComboBox1.Text, " - ")(1))
 
@@ -2340,7 +2340,7 @@ Partial Public Class incentive_bonus_collector
                         item2.SubItems.Add("")
                         item2.SubItems.Add("")
                         item2.SubItems.Add("")
-                        cc1 = 3
+                        summary_filled_by = 3
                     End If
 
                     rd2.Close()
