@@ -6,7 +6,7 @@ Partial Public Class Menu_Utama
     Inherits System.Windows.Forms.Form
 
     Public Function konek_database() As Boolean
-        Dim server, port, user, pass As String
+        Dim server, username, password, port As String
 
         If cek_file_koneksi("vndlnx.dll") = True Then
             ' "rusak" marks a setting that could not be read; it and a missing file both return
@@ -15,12 +15,12 @@ Partial Public Class Menu_Utama
                 Return False
             Else
                 ' The setting holds pipe-separated fields; index 0 is skipped and fields 1 to 4
-                ' are server, port, user and password, e.g. "?|localhost|3306|user|pass".
+                ' are server, user, password and port, e.g. "?|localhost|user|pass|3306".
                 server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                user = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                pass = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(server, port, user, pass) = True Then
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
                     Return False

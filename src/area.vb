@@ -60,9 +60,9 @@ Partial Public Class area
     ''' result gives False without raising an error, so callers must check the result.
     ''' </summary>
     Public Function konek_database() As Boolean
-        Dim myuser As String
-        Dim mypass As String
-        Dim myserver As String
+        Dim username As String
+        Dim password As String
+        Dim port As String
 
         If cek_file_koneksi("vndlnx.dll") = True Then
             ' The whole returned text must equal "rusak" exactly for this early exit. Any other
@@ -70,19 +70,19 @@ Partial Public Class area
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             End If
-            Dim file_crip As String
+            Dim server As String
 
             ' Field 0 of the "|"-separated text is never read; fields 1 to 4 go to
             ' connect_database1 in that order. Text with fewer than five fields makes the index
             ' throw IndexOutOfRangeException here instead of returning False.
-            file_crip = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+            server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
             ' baca_file_koneksi is called again for each field, so every value comes from a
             ' separate call. Reading once into a variable would keep all four fields from the same
             ' result.
-            myuser = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-            mypass = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-            myserver = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-            If connect_database1(file_crip, myuser, mypass, myserver) = True Then
+            username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+            password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+            port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+            If connect_database1(server, username, password, port) = True Then
                 Return True
             Else
                 Return False

@@ -30,23 +30,23 @@ Public Class area_list
 
   Public Function konek_database() As Boolean
 
-    ' Fields 1 to 4 of the "|"-split connection file are server, user, password and database. The
+    ' Fields 1 to 4 of the "|"-split connection file are server, user, password and port. The
     ' file is read again for each field.
     If connect.cek_file_koneksi("vndlnx.dll") = True Then
-      Dim dbname As String
+      Dim port As String
       Dim username As String
-      Dim passwd As String
-      Dim ipserver As String
+      Dim password As String
+      Dim server As String
       ' "rusak" is the reader's marker for a file it could not use; no connection is tried then.
       If connect.baca_file_koneksi("vndlnx.dll") = "rusak" Then
         Return 0
       Else
-        ipserver = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(1)
+        server = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(1)
         username = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(2)
-        passwd = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(3)
-        dbname = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(4)
+        password = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(3)
+        port = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(4)
         ' The Boolean result becomes 1 or 0 here, so callers compare it with True.
-        If connect.connect_database1(ipserver, username, passwd, dbname) = True Then
+        If connect.connect_database1(server, username, password, port) = True Then
           Return 1
         Else
           Return 0

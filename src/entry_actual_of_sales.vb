@@ -44,7 +44,7 @@ Partial Public Class entry_actual_of_sales
     Private cek_valid As Boolean
     Public Function konek_database() As Boolean
         If cek_file_koneksi("vndlnx.dll") = True Then
-            Dim server, database, user, pass As String
+            Dim server, username, password, port As String
             ' "rusak" is the failure value from baca_file_koneksi. No connection is attempted when
             ' it is returned.
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
@@ -53,10 +53,10 @@ Partial Public Class entry_actual_of_sales
                 ' The file text must split on "|" into at least five fields. Field 0 is not used
                 ' here.
                 server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                database = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                user = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                pass = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(server, database, user, pass) = True Then
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
                     Return False

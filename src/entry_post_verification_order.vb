@@ -16,18 +16,18 @@ Partial Public Class entry_post_verification_order
 #Region "Function"
     Function konek_database() As Boolean
         If (cek_file_koneksi("vndlnx.dll")) Then
-            Dim passwordDB, databaseDB, serverDB, portDB As String
+            Dim password, port, server, username As String
             If (baca_file_koneksi("vndlnx.dll") = "rusak") Then
                 konek_database = False
             Else
-                ' The connection file holds pipe-separated fields: server at 1, port at 2,
-                ' password at 3 and database at 4. The text "rusak" means the file could not be
+                ' The connection file holds pipe-separated fields: server at 1, user at 2,
+                ' password at 3 and port at 4. The text "rusak" means the file could not be
                 ' used.
-                serverDB = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                portDB = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                passwordDB = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                databaseDB = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(serverDB, portDB, passwordDB, databaseDB) = True Then
+                server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) = True Then
                     konek_database = True
                 Else
                     konek_database = False

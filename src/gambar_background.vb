@@ -17,7 +17,7 @@ Public Class gambar_background
     Public Function konek_database() As Boolean
         Dim lokasi_file_koneksi As String
         Dim sama_anda As String
-        Dim database, host, username, password As String
+        Dim username, server, port, password As String
         Dim cek_status As Boolean
         lokasi_file_koneksi = "vndlnx.dll"
         If cek_file_koneksi(lokasi_file_koneksi) = True Then
@@ -25,13 +25,13 @@ Public Class gambar_background
                 MsgBox("Koneksi Gagal", MsgBoxStyle.Information, "Information Data")
                 Return False
             Else
-                ' Fields 1 to 4 of the "|"-separated text give host, database, password and
-                ' username in that order; field 0 is not used.
-                host = Split(baca_file_koneksi(lokasi_file_koneksi), "|")(1)
-                database = Split(baca_file_koneksi(lokasi_file_koneksi), "|")(2)
+                ' Fields 1 to 4 of the "|"-separated text give host, user, password and
+                ' port in that order; field 0 is not used.
+                server = Split(baca_file_koneksi(lokasi_file_koneksi), "|")(1)
+                username = Split(baca_file_koneksi(lokasi_file_koneksi), "|")(2)
                 password = Split(baca_file_koneksi(lokasi_file_koneksi), "|")(3)
-                username = Split(baca_file_koneksi(lokasi_file_koneksi), "|")(4)
-                cek_status = connect_database1(host, database, password, username)
+                port = Split(baca_file_koneksi(lokasi_file_koneksi), "|")(4)
+                cek_status = connect_database1(server, username, password, port)
 
                 If cek_status Then
                     Return True

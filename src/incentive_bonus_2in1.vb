@@ -68,21 +68,21 @@ Partial Public Class incentive_bonus_2in1
     ''' is marked "rusak" or the connection fails.
     ''' </summary>
     Public Function konek_database() As Boolean
-        Dim server, username, password, database As String
+        Dim server, password, username, port As String
         If cek_file_koneksi("vndlnx.dll") Then
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
                 ' Fields are pipe-separated. Field 0 is skipped and fields 1 to 4 are server,
-                ' password, username and database in that order. A file with fewer than five
+                ' user, password and port in that order. A file with fewer than five
                 ' fields throws here instead of returning False.
                 server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                database = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                ' The arguments go in the same order as the fields are read: server, password,
-                ' username, database.
-                If connect_database1(server, password, username, database) Then
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                ' The arguments go in the same order as the fields are read: server, user,
+                ' password, port.
+                If connect_database1(server, username, password, port) Then
                     Return True
                 Else
                     Return False

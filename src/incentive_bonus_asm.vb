@@ -47,15 +47,15 @@ Partial Public Class incentive_bonus_asm
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             End If
-            Dim user_database, pass_database, server_database, nama_database As String
-            ' The file content is split on "|". Fields 1 to 4 are user, server, password and
-            ' database name, and field 0 is not read. With fewer than five fields, this indexing
+            Dim server, password, username, port As String
+            ' The file content is split on "|". Fields 1 to 4 are server, user, password and
+            ' port, and field 0 is not read. With fewer than five fields, this indexing
             ' throws instead of returning False.
-            user_database = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-            server_database = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-            pass_database = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-            nama_database = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-            If connect_database1(user_database, server_database, pass_database, nama_database) Then
+            server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+            username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+            password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+            port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+            If connect_database1(server, username, password, port) Then
                 Return True
             Else
                 Return False

@@ -41,20 +41,20 @@ Partial Public Class incentive_bonus_collector
     Dim kode_branc As String
     Public Function konek_database() As Boolean
         'koneksi ke dalam database
-        Dim server, port, user, pwd, db As String
+        Dim server, username, password, port, db As String
 
         If connect.cek_file_koneksi("vndlnx.dll") = True Then
             'jika string tidak sama dengan rusak
             If Not (connect.baca_file_koneksi("vndlnx.dll") = "rusak") Then
                 ' The connection file is read and split on "|" once per field. Fields 1 to 4 give
-                ' server, port, user and password, and field 0 is skipped. A file with fewer than
+                ' server, user, password and port, and field 0 is skipped. A file with fewer than
                 ' five fields throws IndexOutOfRangeException here instead of returning False.
                 server = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(1)
-                port = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(2)
-                user = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(3)
-                pwd = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(4)
+                username = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(4)
 
-                If connect.connect_database1(server, port, user, pwd) = True Then
+                If connect.connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
                     Return False

@@ -32,17 +32,17 @@ Public Class incentive_bonus_coordinator
     ''' </summary>
     Public Function konek_database() As Boolean
         If cek_file_koneksi("vndlnx.dll") = True Then
-            Dim sv, un, pwd, dtb As String
+            Dim server, password, port, username As String
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             End If
             ' The file is read again for each field. A file with fewer than five '|'-separated
             ' fields makes the index throw IndexOutOfRangeException instead of returning False.
-            sv = (Split((baca_file_koneksi("vndlnx.dll")), "|"))(1)
-            dtb = (Split((baca_file_koneksi("vndlnx.dll")), "|"))(2)
-            un = (Split((baca_file_koneksi("vndlnx.dll")), "|"))(3)
-            pwd = (Split((baca_file_koneksi("vndlnx.dll")), "|"))(4)
-            If connect_database1(sv, dtb, un, pwd) = True Then
+            server = (Split((baca_file_koneksi("vndlnx.dll")), "|"))(1)
+            username = (Split((baca_file_koneksi("vndlnx.dll")), "|"))(2)
+            password = (Split((baca_file_koneksi("vndlnx.dll")), "|"))(3)
+            port = (Split((baca_file_koneksi("vndlnx.dll")), "|"))(4)
+            If connect_database1(server, username, password, port) = True Then
                 Return True
             Else
                 Return False

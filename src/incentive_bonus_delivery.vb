@@ -37,12 +37,12 @@ Public Class incentive_bonus_delivery
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 konek_database = False
             Else
-                Dim server_name, port_name, uid, pwd As String
-                server_name = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                port_name = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                uid = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                pwd = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(server_name, port_name, uid, pwd) = True Then
+                Dim server, username, password, port As String
+                server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) = True Then
                     konek_database = True
                 Else
                     konek_database = False

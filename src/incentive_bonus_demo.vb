@@ -61,7 +61,7 @@ Partial Public Class incentive_bonus_demo
     Friend WithEvents Label10 As System.Windows.Forms.Label
 
     Public Function konek_database() As Boolean
-        Dim NmDB, NmServer, UserDB, PassDB As String
+        Dim server, username, password, port As String
         ' A missing connection file, a file marked "rusak" or a failed connection all return
         ' False, so callers cannot tell which one happened.
         If cek_file_koneksi("vndlnx.dll") = True Then
@@ -70,14 +70,14 @@ Partial Public Class incentive_bonus_demo
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
-                ' Fields are read by position, with index 0 skipped: 1 is the database name, 2 the
-                ' server, 3 the user and 4 the password. A file with fewer than five
+                ' Fields are read by position, with index 0 skipped: 1 is the server, 2 the
+                ' user, 3 the password and 4 the port. A file with fewer than five
                 ' pipe-separated fields throws here instead of returning False.
-                NmDB = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                NmServer = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                UserDB = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                PassDB = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(NmDB, NmServer, UserDB, PassDB) = True Then
+                server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
                     Return False

@@ -66,18 +66,18 @@ Partial Public Class incentive_bonus_demo_booker
     ''' </summary>
     Function konek_database() As Boolean
         If cek_file_koneksi("vndlnx.dll") = True Then
-            Dim cfgServer, cfgUser, cfgPassword, cfgDatabase As String
+            Dim server, username, password, port As String
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
                 ' The file text must hold at least five "|"-separated fields; field 0 is skipped
-                ' and fields 1 to 4 are server, user, password and database. Fewer fields throw
+                ' and fields 1 to 4 are server, user, password and port. Fewer fields throw
                 ' IndexOutOfRangeException. The file is read again for each field.
-                cfgServer = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                cfgUser = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                cfgPassword = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                cfgDatabase = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(cfgServer, cfgUser, cfgPassword, cfgDatabase) = True Then
+                server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
                     Return False

@@ -75,13 +75,13 @@ Partial Public Class incentive_bonus_tm
                 Return False
             Else
                 ' The connection record is pipe-separated: field 1 is the host, 2 the user, 3 the
-                ' password and 4 the database name, and field 0 is not read here. A record with
+                ' password and 4 the port, and field 0 is not read here. A record with
                 ' fewer than five fields raises an index error instead of returning False.
-                Dim alamat As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                Dim uid As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                Dim pas As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                Dim nm As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(alamat, uid, pas, nm) = True Then
+                Dim server As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                Dim username As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                Dim password As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                Dim port As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
                     Return False
