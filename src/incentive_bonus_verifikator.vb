@@ -29,17 +29,17 @@ Public Class incentive_bonus_verifikator
     ''' </summary>
     Function konek_database() As Boolean
         If (cek_file_koneksi("vndlnx.dll") = True) Then
-            Dim db, hst, username, pass As String
+            Dim port, password, server, username As String
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 konek_database = "0"
             Else
                 ' The file is read again for each field. It needs at least five fields, or
                 ' Split(...)(4) throws.
-                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                pass = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                hst = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                db = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(username, pass, hst, db) = True Then
+                server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) = True Then
                     konek_database = True
                 Else
                     konek_database = False

@@ -134,17 +134,17 @@ Public Class inquiry_statement_history
     ''' is missing, reads as "rusak" or the connect fails.
     ''' </summary>
     Public Function konek_database() As Boolean
-        Dim DatabaseName, Server, User, Password As String
+        Dim username, server, password, port As String
 
         If cek_file_koneksi("vndlnx.dll") Then
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 konek_database = False
             Else
-                Server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                DatabaseName = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                User = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                Password = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(Server, DatabaseName, User, Password) Then
+                server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) Then
                     konek_database = True
                 Else
                     konek_database = False

@@ -28,21 +28,21 @@ Public Class inquiry_statement_of_account_detail
     ''' missing file or the value "rusak" returns False.
     ''' </summary>
     Public Function konek_database() As Boolean
-        Dim namauser As String
-        Dim passworduser As String
-        Dim databasename As String
-        Dim servername As String
+        Dim username As String
+        Dim password As String
+        Dim port As String
+        Dim server As String
         If cek_file_koneksi("vndlnx.dll") Then
             If (baca_file_koneksi("vndlnx.dll") = "rusak") Then
                 Return False
             Else
 
-                servername = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                namauser = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                passworduser = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                databasename = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
 
-                If connect_database1(servername, namauser, passworduser, databasename) = True Then
+                If connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
                     Return False

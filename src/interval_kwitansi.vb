@@ -8,16 +8,16 @@ Public Class interval_kwitansi
             If connect.baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
-                Dim strServer As String
-                Dim strDtbs As String
-                Dim strUser As String
-                Dim strPassword As String
+                Dim server As String
+                Dim password As String
+                Dim username As String
+                Dim port As String
                 'membaca nama-nama server
-                strServer = Strings.Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(1)
-                strUser = Strings.Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(2)
-                strDtbs = Strings.Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(3)
-                strPassword = Strings.Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect.connect_database1(strServer, strUser, strDtbs, strPassword) = True Then
+                server = Strings.Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Strings.Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Strings.Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Strings.Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect.connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
                     Return False

@@ -9,7 +9,7 @@ Public Class invoice_number
     ''' </summary>
     Public hasil_invoice As String = ""
     Public Function konek_database() As Boolean
-        Dim pass, nama, server, user As String
+        Dim port, username, server, password As String
         If cek_file_koneksi("vndlnx.dll") = True Then
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
@@ -17,10 +17,10 @@ Public Class invoice_number
                 ' Fields sit at positions 1 to 4 of the "|"-separated text. Position 0 is not
                 ' used.
                 server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                nama = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                user = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                pass = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(server, nama, user, pass) = True Then
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
                     Return False

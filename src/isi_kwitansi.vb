@@ -15,10 +15,10 @@ Public Class isi_kwitansi
     Dim commandsql_umum, commandsql_umumqount As String
     Public Function konek_database() As Boolean
         If cek_file_koneksi("vndlnx.dll") Then
-            Dim servername As String
-            Dim userdatabase As String
-            Dim passworddatabase As String
-            Dim database As String
+            Dim server As String
+            Dim username As String
+            Dim password As String
+            Dim port As String
 
             ' The reader returns "rusak" when the file cannot be used, and no connection is
             ' attempted.
@@ -27,13 +27,13 @@ Public Class isi_kwitansi
                 Return False
             Else
                 ' Fields 1 to 4 of the pipe-separated connection file are server, user, password
-                ' and database. Field 0 is not used here.
-                servername = (Split((baca_file_koneksi("vndlnx.dll")), "|")(1))
-                userdatabase = (Split((baca_file_koneksi("vndlnx.dll")), "|")(2))
-                passworddatabase = (Split((baca_file_koneksi("vndlnx.dll")), "|")(3))
-                database = (Split((baca_file_koneksi("vndlnx.dll")), "|")(4))
+                ' and port. Field 0 is not used here.
+                server = (Split((baca_file_koneksi("vndlnx.dll")), "|")(1))
+                username = (Split((baca_file_koneksi("vndlnx.dll")), "|")(2))
+                password = (Split((baca_file_koneksi("vndlnx.dll")), "|")(3))
+                port = (Split((baca_file_koneksi("vndlnx.dll")), "|")(4))
 
-                If connect.connect_database1(servername, userdatabase, passworddatabase, database) = True Then
+                If connect.connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
 

@@ -16,20 +16,20 @@ Public Class lhi_list
     Private m_SortingColumn As ColumnHeader
 
     Public Function konek_database() As Boolean
-        Dim text_koneksi, database_server, database_username, database_password, database_databasename As String
+        Dim text_koneksi, server, password, port, username As String
         If cek_file_koneksi("vndlnx.dll") = True Then
             '== baca file config
             text_koneksi = baca_file_koneksi("vndlnx.dll")
             ' "rusak" is the marker for an unreadable config file. Give up before splitting, since
             ' the field indexes below would not hold.
             If text_koneksi = "rusak" Then Return False
-            ' Fields 1 to 4 of the pipe-separated config text are server, database name, user and
-            ' password, in that order. Field 0 is not read here.
-            database_server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-            database_databasename = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-            database_username = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-            database_password = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-            If connect_database1(database_server, database_databasename, database_username, database_password) = True Then
+            ' Fields 1 to 4 of the pipe-separated config text are server, user, password and
+            ' port, in that order. Field 0 is not read here.
+            server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+            username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+            password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+            port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+            If connect_database1(server, username, password, port) = True Then
                 Return True 'berhaslil
             Else
                 Return False

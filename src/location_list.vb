@@ -37,10 +37,10 @@ Partial Public Class location_list
                 ' Fields 1 to 4 of the "|"-separated connection file are used, and field 0 is
                 ' skipped. The return value "rusak" means the file cannot be used.
                 Dim server As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                Dim user As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                Dim username As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
                 Dim password As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                Dim database_name As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(server, user, password, database_name) = True Then
+                Dim port As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
                     Return False

@@ -14,10 +14,10 @@ Public Class master_perusahaan
 
     Public Function konek_database() As Boolean
         'melakukan autokoneksi
-        Dim db_tipe As String
-        Dim db_alamat As String
-        Dim db_user As String
-        Dim db_password As String
+        Dim server As String
+        Dim username As String
+        Dim password As String
+        Dim port As String
 
         If cek_file_koneksi("vndlnx.dll") Then
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
@@ -25,11 +25,11 @@ Public Class master_perusahaan
             Else
                 ' The file must yield at least five "|" fields; index 0 is skipped and fewer
                 ' fields throw IndexOutOfRangeException.
-                db_tipe = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                db_alamat = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                db_user = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                db_password = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect.connect_database1(db_tipe, db_alamat, db_user, db_password) Then
+                server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect.connect_database1(server, username, password, port) Then
                     Return True
                 Else
                     Return False

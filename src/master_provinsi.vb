@@ -28,7 +28,7 @@ Public Class master_provinsi
     ' aktifkan koneksi database ditempatkan di public
     '================================================================================================
     Public Function konek_database() As Boolean
-        Dim nama_sv, komputer_sv, password_sv, user_sv As String
+        Dim server, port, password, username As String
         ' The connection file holds "|"-separated fields; fields 1 to 4 are passed to
         ' connect_database1 and field 0 is not used here.
         If cek_file_koneksi("vndlnx.dll") = True Then
@@ -37,11 +37,11 @@ Public Class master_provinsi
                 Return False
             Else
 
-                nama_sv = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                user_sv = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                password_sv = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                komputer_sv = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(nama_sv, user_sv, password_sv, komputer_sv) = True Then
+                server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
                     Return False

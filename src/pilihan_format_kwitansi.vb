@@ -12,13 +12,13 @@ Public Class pilihan_format_kwitansi
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
-                ' Fields 1 to 4 hold server, user, password and database. Content with fewer than
+                ' Fields 1 to 4 hold server, user, password and port. Content with fewer than
                 ' five fields throws here.
-                Dim serv As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                Dim u_id As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                Dim p_w As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                Dim db_name As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(serv, u_id, p_w, db_name) = True Then
+                Dim server As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                Dim username As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                Dim password As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                Dim port As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
                     Return False

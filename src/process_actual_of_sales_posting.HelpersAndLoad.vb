@@ -6,22 +6,22 @@ Partial Public Class process_actual_of_sales_posting
 
     Public Function konek_database() As Boolean
         If cek_file_koneksi("vndlnx.dll") Then
-            Dim nama_database As String
-            Dim username As String
-            Dim alamat_ip_server As String
+            Dim password As String
             Dim port As String
+            Dim server As String
+            Dim username As String
             ' A "rusak" result returns False without trying to connect.
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return (False)
             Else
                 ' Field 0 of the connection text is not read here. Fields 1 to 4 are passed as
-                ' server address, port, database and user name, and the file is read again for
+                ' server address, user name, password and port, and the file is read again for
                 ' each field.
-                alamat_ip_server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                nama_database = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(alamat_ip_server, port, nama_database, username) Then
+                server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) Then
                     Return (True)
                 Else
                     Return (False)

@@ -37,18 +37,18 @@ Public Class process_approve_kwitansi
     '4. tanggal_approve'
 
     Public Function konek_database() As Boolean
-        ' Fields 1 to 4 of the connection file are server, user, password and database; field 0 is
+        ' Fields 1 to 4 of the connection file are server, user, password and port; field 0 is
         ' not read. A "rusak" result fails without trying to connect.
         If cek_file_koneksi("vndlnx.dll") = True Then
-            Dim server_name As String, user_name As String, password As String, database_name As String
+            Dim server As String, username As String, password As String, port As String
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
-                server_name = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                user_name = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
                 password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                database_name = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(server_name, user_name, password, database_name) = True Then
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
                     Return False

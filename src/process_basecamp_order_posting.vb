@@ -33,13 +33,13 @@ Public Class process_basecamp_order_posting
             Else
 
                 ' Fields 1 to 4 of the pipe-separated file content are used as host, user,
-                ' password and catalog. Field 0 is not read here.
-                Dim ip As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                Dim user As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                Dim pass As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                Dim catalog As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                ' password and port. Field 0 is not read here.
+                Dim server As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                Dim username As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                Dim password As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                Dim port As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
 
-                If connect_database1(ip, user, pass, catalog) = True Then
+                If connect_database1(server, username, password, port) = True Then
 
                     konek_database = True
 
