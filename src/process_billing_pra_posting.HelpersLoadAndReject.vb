@@ -14,12 +14,12 @@ Partial Public Class process_billing_pra_posting
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             End If
-            Dim ip_server, passwd, user_db, nama_db As String
-            ip_server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-            user_db = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-            passwd = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-            nama_db = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-            If connect_database1(ip_server, user_db, passwd, nama_db) = True Then
+            Dim server, password, username, port As String
+            server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+            username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+            password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+            port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+            If connect_database1(server, username, password, port) = True Then
                 Return True
             Else
                 Return False

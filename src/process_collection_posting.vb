@@ -33,12 +33,12 @@ Public Class process_collection_posting
                 Return False
             Else
 
-                Dim DatabaseName As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                Dim host As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                Dim user As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                Dim pass As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                Dim server As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                Dim username As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                Dim password As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                Dim port As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
 
-                If connect_database1(DatabaseName, host, user, pass) = True Then
+                If connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
                     Return False

@@ -28,20 +28,20 @@ Public Class process_collection_posting_back
         Return MySqlHelper.EscapeString(nilai)
     End Function
     Public Function konek_database() As Boolean
-        Dim strhost, strport, struser, strpass As String
+        Dim server, username, password, port As String
 
-        ' Fields 1 to 4 of the pipe-separated file are host, port, user and password. A result of
+        ' Fields 1 to 4 of the pipe-separated file are host, user, password and port. A result of
         ' "rusak" from baca_file_koneksi ends with False, and the file is read again for each
         ' field.
         If cek_file_koneksi("vndlnx.dll") Then
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
-                strhost = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                strport = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                struser = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                strpass = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(strhost, strport, struser, strpass) Then
+                server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) Then
                     Return True
                 Else
                     Return False

@@ -26,16 +26,16 @@ Public Class process_credit_notes_posting
     ''' and password. A missing file or a "rusak" result returns False.
     ''' </summary>
     Function konek_database() As Boolean
-        Dim server, username, password, database As String
+        Dim server, password, port, username As String
         If cek_file_koneksi("vndlnx.dll") = True Then
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
                 server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                database = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(server, database, username, password) = True Then
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
                     Return False

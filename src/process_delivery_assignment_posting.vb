@@ -33,19 +33,19 @@ Public Class process_delivery_assignment_posting
 
     Function konek_database() As Boolean
         If cek_file_koneksi("vndlnx.dll") = True Then
-            Dim user_, password_ As String
-            Dim server_, port_ As String
+            Dim password, port As String
+            Dim server, username As String
 
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             End If
 
-            server_ = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-            port_ = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-            user_ = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-            password_ = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+            server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+            username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+            password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+            port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
 
-            If connect_database1(server_, port_, user_, password_) = True Then
+            If connect_database1(server, username, password, port) = True Then
                 Return True
             Else
                 Return False

@@ -35,11 +35,11 @@ Public Class process_demokit_order_posting
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
-                Dim pc As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                Dim user As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                Dim server As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                Dim username As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
                 Dim password As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                Dim dbase As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(pc, user, password, dbase) Then
+                Dim port As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) Then
                     Return True
                 Else
                     Return False

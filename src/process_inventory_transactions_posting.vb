@@ -44,16 +44,16 @@ Public Class process_inventory_transactions_posting
                 Return False
             Else
 
-                Dim server(), user(), password(), database() As String
+                Dim server(), password(), port(), username() As String
 
                 server = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")
-                database = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")
-                user = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")
+                username = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")
                 password = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")
-                ' Fields 1 to 4 of the split line are passed as server, database, user and
-                ' password, and field 0 is not passed. The four arrays hold the same split, so
+                port = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")
+                ' Fields 1 to 4 of the split line are passed as server, user, password and
+                ' port, and field 0 is not passed. The four arrays hold the same split, so
                 ' each one only supplies its own index.
-                If connect.connect_database1(server(1), database(2), user(3), password(4)) = True Then
+                If connect.connect_database1(server(1), username(2), password(3), port(4)) = True Then
                     Return True
                 Else
                     Return False

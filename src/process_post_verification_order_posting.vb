@@ -21,12 +21,12 @@ Public Class process_post_verification_order_posting
                 Return False
             End If
             'Mengecek file koneksi telah tersedia.
-            Dim hostname, usernames, passwords, databases As String
-            hostname = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-            databases = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-            usernames = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-            passwords = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-            If connect_database1(hostname, databases, usernames, passwords) = True Then
+            Dim server, password, port, username As String
+            server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+            username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+            password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+            port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+            If connect_database1(server, username, password, port) = True Then
                 Return True
             Else
                 Return False

@@ -40,15 +40,15 @@ Public Class process_sales_order_posting
     ''' </summary>
     Public Function konek_database() As Boolean
         If connect.cek_file_koneksi("vndlnx.dll") = True Then
-            Dim server, port, user, pass As String
+            Dim server, username, password, port As String
             If connect.baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
                 server = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(1)
-                port = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(2)
-                user = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(3)
-                pass = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect.connect_database1(server, port, user, pass) = True Then
+                username = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect.connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
                     Return False

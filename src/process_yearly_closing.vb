@@ -28,19 +28,19 @@ Public Class process_yearly_closing
     ''' </summary>
     Function konek_database() As Boolean
         If cek_file_koneksi("vndlnx.dll") = True Then
-            Dim database As String
-            Dim user As String
-            Dim pass As String
+            Dim password As String
+            Dim username As String
+            Dim port As String
             Dim server As String
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
 
                 server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                user = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                database = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                pass = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(server, user, database, pass) = True Then
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
                     Return False

@@ -29,19 +29,19 @@ Public Class product_list
         'cek file koneksi
         If connect.cek_file_koneksi("vndlnx.dll") = True Then
 
-            Dim server_name, user_name, password, database_name As String
+            Dim server, password, port, username As String
             If connect.baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
-                ' The connection text is split on "|". Fields 1 to 4 are server, database, user
-                ' and password, and field 0 is not used here. Each field reads the file again.
-                server_name = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(1)
-                database_name = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(2)
-                user_name = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(3)
-                password = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(4)
+                ' The connection text is split on "|". Fields 1 to 4 are server, user, password
+                ' and port, and field 0 is not used here. Each field reads the file again.
+                server = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(4)
             End If
 
-            If connect.connect_database1(server_name, database_name, user_name, password) = True Then
+            If connect.connect_database1(server, username, password, port) = True Then
                 Return True
             Else
                 Return False

@@ -27,13 +27,13 @@ Public Class report_actual_of_sales
                 Return False
             Else
                 ' The file holds pipe-separated fields. Indexes 1 to 4 are server, user, password
-                ' and database, and index 0 is not used here.
-                Dim data_server As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                Dim data_user As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                Dim data_password As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                Dim data_database As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                ' and port, and index 0 is not used here.
+                Dim server As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                Dim username As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                Dim password As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                Dim port As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
 
-                If connect_database1(data_server, data_user, data_password, data_database) Then
+                If connect_database1(server, username, password, port) Then
                     Return True
                 Else
                     Return False

@@ -37,25 +37,25 @@ Public Class report_billing
     Dim kode_branc As String
 
     Public Function konek_database() As Boolean
-        ' The connection file holds pipe-separated fields. Fields 1 to 4 are host, database,
-        ' password and username, and the text "rusak" means the file could not be read. Each Split
+        ' The connection file holds pipe-separated fields. Fields 1 to 4 are host, user,
+        ' password and port, and the text "rusak" means the file could not be read. Each Split
         ' below reads the file again.
         If cek_file_koneksi("vndlnx.dll") = True Then
             Dim password As String
-            Dim nama_database As String
-            Dim host As String
             Dim username As String
+            Dim server As String
+            Dim port As String
 
 
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
-                host = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                nama_database = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
                 password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
 
-                If connect_database1(host, nama_database, password, username) = True Then
+                If connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
 

@@ -34,13 +34,13 @@ Public Class report_billing_process
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 konek_database = False
             Else
-                Dim user, pass, server, db As String
+                Dim password, port, server, username As String
                 server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                db = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                user = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                pass = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
 
-                If connect_database1(server, db, user, pass) = True Then
+                If connect_database1(server, username, password, port) = True Then
                     konek_database = True
                 Else
                     konek_database = False
