@@ -43,25 +43,25 @@ Partial Public Class report_collection_analysis
     ''' </summary>
     Public Function konek_database() As Boolean
         If (cek_file_koneksi("vndlnx.dll")) Then
-            Dim username As String
             Dim password As String
+            Dim port As String
             Dim server As String
-            Dim database As String
+            Dim username As String
             ' The "rusak" check runs before any Split, so that content never reaches the field
             ' indexing below.
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
                 ' Fields are separated by "|". Index 0 is skipped, and indexes 1 to 4 hold server,
-                ' database, username and password. Content with fewer than five fields throws
+                ' username, password and port. Content with fewer than five fields throws
                 ' IndexOutOfRangeException here instead of returning False.
                 server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                database = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
                 ' Success depends only on connect_database1's result. Nothing in this method
                 ' records which server was used.
-                If connect_database1(server, database, username, password) = True Then
+                If connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
                     Return False

@@ -39,7 +39,7 @@ Partial Public Class report_collection_analysis_back
     ''' connect_database1 succeeds. Every other path returns False without raising.
     ''' </summary>
     Public Function konek_database() As Boolean
-        Dim host, user, pass, db As String
+        Dim server, username, password, port As String
         If cek_file_koneksi("vndlnx.dll") = True Then
             ' A "rusak" result stops here, so no connection is tried with values from a file that
             ' could not be read.
@@ -47,13 +47,13 @@ Partial Public Class report_collection_analysis_back
                 Return False
             Else
                 ' The settings text must hold at least five pipe-separated fields. Field 0 is
-                ' skipped, and fields 1 to 4 give host, user, password and database, in that
+                ' skipped, and fields 1 to 4 give host, user, password and port, in that
                 ' order. Fewer fields throws IndexOutOfRangeException.
-                host = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                user = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                pass = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                db = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(host, user, pass, db) Then
+                server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) Then
                     Return True
                 Else
                     Return False

@@ -48,15 +48,15 @@ Partial Public Class report_collection_analysis_back2
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             End If
-            Dim host, buka, user, pass As String
-            ' Fields 1 to 4 of the "|"-separated record go to host, buka, user and pass, and field
+            Dim server, username, password, port As String
+            ' Fields 1 to 4 of the "|"-separated record go to server, username, password and port, and field
             ' 0 is not used here. A record with fewer than five fields throws
             ' IndexOutOfRangeException before any connection is tried.
-            host = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-            buka = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-            user = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-            pass = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-            If connect_database1(host, buka, user, pass) = True Then
+            server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+            username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+            password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+            port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+            If connect_database1(server, username, password, port) = True Then
                 Return True
             Else
                 Return False

@@ -15,16 +15,16 @@ Public Class report_collection_closing
         ' **************************************
         ' *** Modul untuk Koneksi ke Database ***
         ' **************************************
-        Dim database, host, username, password As String
+        Dim password, server, username, port As String
         If cek_file_koneksi("vndlnx.dll") = True Then
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then ' cek file konfig berisi data koneksi atau kosong
                 Return False
             Else
-                host = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
                 username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                database = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(host, username, database, password) = True Then
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
                     Return False

@@ -30,19 +30,19 @@ Public Class report_credit_notes
     ''' "rusak", or when connect_database1 fails.
     ''' </summary>
     Public Function konek_database() As Boolean
-        Dim namadb, userdb, pwddb, serverdb As String
+        Dim password, username, port, server As String
         If cek_file_koneksi("vndlnx.dll") = True Then
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             End If
             ' Index 0 of the file is not read here.
-            serverdb = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-            userdb = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-            namadb = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-            pwddb = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+            server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+            username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+            password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+            port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
 
 
-            If connect_database1(serverdb, userdb, namadb, pwddb) = True Then
+            If connect_database1(server, username, password, port) = True Then
                 Return True
             End If
             Return False

@@ -11,14 +11,14 @@ Public Class report_customer_ca
     Public Function konek_database() As Boolean
         If cek_file_koneksi("vndlnx.dll") = True Then
             Dim data_baca As String
-            Dim server_name, database_name, user_name, user_password As String
+            Dim server, username, password, port As String
             data_baca = baca_file_koneksi("vndlnx.dll")
             If data_baca <> "rusak" Then
-                server_name = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                database_name = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                user_name = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                user_password = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(server_name, database_name, user_name, user_password) = True Then
+                server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
                     Return False

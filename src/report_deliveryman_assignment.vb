@@ -24,18 +24,18 @@ Public Class report_deliveryman_assignment
     Dim kode_branc As String
 
     Public Function konek_database() As Boolean
-        ' The connection file holds pipe-delimited fields: host, port, user and password are
+        ' The connection file holds pipe-delimited fields: host, user, password and port are
         ' fields 1 to 4. "rusak" marks an unreadable file.
         If cek_file_koneksi("vndlnx.dll") = True Then
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
-                Dim IP_PC, port, user_ms, pass As String
-                IP_PC = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                user_ms = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                pass = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(IP_PC, port, user_ms, pass) = True Then
+                Dim server, username, password, port As String
+                server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
                     Return False

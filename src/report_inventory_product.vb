@@ -15,10 +15,10 @@ Public Class report_inventory_product
 
     Function konek_database() As Boolean
         ' Reads the connection settings from vndlnx.dll as a "|"-separated string. Fields 1 to 4
-        ' go to connect_database1 in the order nama_dsn, password, user_id, isi. Field 0 is not
+        ' go to connect_database1 in the order server, username, password, port. Field 0 is not
         ' passed. Returns False when the file is missing, when baca_file_koneksi reports "rusak",
         ' or when the connection fails.
-        Dim isi, user_id, password, nama_dsn As String
+        Dim port, password, username, server As String
         'jika file ada
         If cek_file_koneksi("vndlnx.dll") Then
             'jika file rusak
@@ -26,12 +26,12 @@ Public Class report_inventory_product
                 konek_database = False
             Else
                 'membaca data user dari file data
-                nama_dsn = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                user_id = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                isi = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
                 'koneksi database
-                If connect_database1(nama_dsn, password, user_id, isi) Then
+                If connect_database1(server, username, password, port) Then
                     'jika berhasil koneksi
                     konek_database = True
                 Else

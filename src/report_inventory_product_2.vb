@@ -39,17 +39,17 @@ Public Class report_inventory_product_2
     ''' </summary>
     Function konek_database() As Boolean
         If cek_file_koneksi("vndlnx.dll") = True Then
-            Dim db, user, pwd, port As String
+            Dim password, username, pwd, port As String
 
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 konek_database = False
                 Exit Function
             Else
-                Dim host As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                user = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                db = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                Dim server As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
                 port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(host, user, db, port) = True Then
+                If connect_database1(server, username, password, port) = True Then
                     konek_database = True
                 Else
                     konek_database = False

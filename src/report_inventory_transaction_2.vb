@@ -27,21 +27,21 @@ Public Class report_inventory_transaction_2
     End Sub
 
     Public Function konek_database() As Boolean
-        Dim server, port, username, password As String
+        Dim server, username, password, port As String
 
 
-        ' The connection file is a "|"-separated record. Fields 1 to 4 are server, port, user name
-        ' and password; field 0 is not used here. A missing file, a "rusak" result or a failed
+        ' The connection file is a "|"-separated record. Fields 1 to 4 are server, user name,
+        ' password and port; field 0 is not used here. A missing file, a "rusak" result or a failed
         ' connect all return False.
         If cek_file_koneksi("vndlnx.dll") = True Then
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
                 server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(server, port, username, password) = True Then
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
                     Return False

@@ -20,19 +20,19 @@ Public Class report_lhi
 
     Public Function konek_database() As Boolean
         If cek_file_koneksi("vndlnx.dll") Then
-            Dim servername, dbname As String
-            Dim username, password As String
+            Dim server, username As String
+            Dim password, port As String
             ' The connection file holds "|"-separated fields. Positions 1 to 4 are the server,
-            ' database, user and password. "rusak" marks a file that could not be read.
+            ' user, password and port. "rusak" marks a file that could not be read.
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
-                servername = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                dbname = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
 
-                If connect_database1(servername, dbname, username, password) Then
+                If connect_database1(server, username, password, port) Then
                     Return True
                 Else
                     Return False

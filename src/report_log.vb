@@ -11,11 +11,11 @@ Public Class report_log
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             End If
-            Dim ip_server1 = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-            Dim username1 = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-            Dim pwd1 = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-            Dim nama_db1 = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-            If connect_database1(ip_server1, username1, pwd1, nama_db1) = True Then
+            Dim server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+            Dim username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+            Dim password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+            Dim port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+            If connect_database1(server, username, password, port) = True Then
                 Return True
             Else
                 Return False

@@ -17,19 +17,19 @@ Public Class report_nomor_bank
     Dim kode_branc As String
 
     Public Function konek_database() As Boolean
-        Dim host, port, username, password As String
+        Dim server, username, password, port As String
         If cek_file_koneksi("vndlnx.dll") Then
             ' A "rusak" result ends the attempt before the content is split.
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
-                ' Fields 1 to 4 of the pipe-separated file content are host, port, user name and
-                ' password. Field 0 is not used here.
-                host = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(host, port, username, password) Then
+                ' Fields 1 to 4 of the pipe-separated file content are host, user name, password and
+                ' port. Field 0 is not used here.
+                server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) Then
                     Return True
                 Else
                     Return False

@@ -65,14 +65,14 @@ Partial Public Class report_populasi_product
             If connect.baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
-                Dim ip, nama_database, username_database, password_database As String
+                Dim server, username, password, port As String
                 ' The settings text must split on "|" into at least five fields. Fields 1 to 4 are
-                ' the host, database name, user name and password, and field 0 is not read here.
-                ip = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(1)
-                nama_database = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(2)
-                username_database = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(3)
-                password_database = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect.connect_database1(ip, nama_database, username_database, password_database) Then
+                ' the host, user name, password and port, and field 0 is not read here.
+                server = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect.connect_database1(server, username, password, port) Then
                     Return True
                 Else
                     Return False

@@ -49,21 +49,21 @@ Partial Public Class report_populasi_product_backup
 
     Public Function konek_database() As Boolean
         If cek_file_koneksi("vndlnx.dll") Then
-            Dim database, server, username, password As String
+            Dim port, server, username, password As String
             ' A result of "rusak" from the settings file ends the attempt with False before any
             ' field is split out.
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
                 ' The stored text is pipe-separated: fields 1 to 4 are server, username, password
-                ' and database, and field 0 is not read. Fewer than five fields raises
+                ' and port, and field 0 is not read. Fewer than five fields raises
                 ' IndexOutOfRangeException.
                 server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
                 username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
                 password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                database = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
 
-                If connect_database1(server, username, password, database) Then
+                If connect_database1(server, username, password, port) Then
                     Return True
                 Else
                     Return False
