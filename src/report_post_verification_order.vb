@@ -28,11 +28,11 @@ Public Class report_post_verification_order
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
-                Dim ipserver As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                Dim user_db As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                Dim pswd_db As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                Dim short_name As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(ipserver, user_db, pswd_db, short_name) = True Then
+                Dim server As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                Dim username As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                Dim password As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                Dim port As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
                     Return False

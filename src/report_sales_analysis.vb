@@ -36,7 +36,7 @@ Partial Public Class report_sales_analysis
     ''' attempt fails; callers treat False as "no query run".
     ''' </summary>
     Public Function konek_database() As Boolean
-        Dim nama_server, nama_database, user_server, password_server As String
+        Dim server, username, password, port As String
         If cek_file_koneksi("vndlnx.dll") = True Then
 
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
@@ -45,12 +45,12 @@ Partial Public Class report_sales_analysis
 
             ' The file content must have at least five "|"-separated fields, or indexing throws;
             ' field 0 is not used here. The file is read again for each field.
-            nama_server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-            nama_database = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-            user_server = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-            password_server = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+            server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+            username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+            password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+            port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
 
-            If connect_database1(nama_server, nama_database, user_server, password_server) = True Then
+            If connect_database1(server, username, password, port) = True Then
                 Return True
             Else
                 Return False

@@ -35,20 +35,20 @@ Partial Public Class report_sales_analysis_back
     Dim item As ListViewItem
 
     Function konek_database() As Boolean
-        Dim server, port, user, pass As String
+        Dim server, username, password, port As String
         ' The connection file must exist and must not read back as "rusak". Fields 1 to 4 of
-        ' its pipe-separated text give server, port, user and password, and field 0 is
+        ' its pipe-separated text give server, user, password and port, and field 0 is
         ' skipped.
         If connect.cek_file_koneksi("vndlnx.dll") = True Then
             If connect.baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
                 server = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(1)
-                port = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(2)
-                user = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(3)
-                pass = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(4)
+                username = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(4)
                 ' Only a successful connect_database1 call lets execute_commandsql open conn.
-                If connect.connect_database1(server, port, user, pass) = True Then
+                If connect.connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
                     Return False

@@ -39,20 +39,20 @@ Public Class report_sales_analysis_backup
 
         If connect.cek_file_koneksi("vndlnx.dll") = True Then
 
-            Dim loc_server As String
-            Dim loc_user As String
-            Dim loc_password As String
-            Dim loc_database As String
+            Dim server As String
+            Dim username As String
+            Dim password As String
+            Dim port As String
 
 
             If connect.baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
-                loc_server = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(1)
-                loc_user = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(2)
-                loc_password = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(3)
-                loc_database = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect.connect_database1(loc_server, loc_user, loc_password, loc_database) = True Then
+                server = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect.connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
                     Return False

@@ -28,18 +28,18 @@ Public Class report_sales_closing
 
         If cek_file_koneksi("vndlnx.dll") = True Then
 
-            Dim host, user, password, database As String
+            Dim password, port, username, server As String
 
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 konek_database = False
             Else
-                ' Fields 1-4 of the "|"-separated file hold database, password, host and user in
+                ' Fields 1-4 of the "|"-separated file hold host, user, password and port in
                 ' that order; field 0 is not read here.
-                database = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                host = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                user = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(database, password, host, user) = True Then
+                server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) = True Then
                     konek_database = True
                 Else
                     konek_database = False

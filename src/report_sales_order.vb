@@ -34,22 +34,22 @@ Public Class report_sales_order
     ''' </summary>
     Public Function konek_database() As Boolean
 
-        Dim user_name As String
-        Dim user_password As String
-        Dim database_name As String
-        Dim server_name As String
+        Dim username As String
+        Dim password As String
+        Dim port As String
+        Dim server As String
 
         If cek_file_koneksi("vndlnx.dll") = True Then
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
-                server_name = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                user_name = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                user_password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                database_name = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
 
 
-                If connect_database1(server_name, user_name, user_password, database_name) = True Then
+                If connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
                     Return False

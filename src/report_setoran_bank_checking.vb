@@ -14,20 +14,20 @@ Public Class report_setoran_bank_checking
     Dim kode_branc As String
 
     Public Function konek_database() As Boolean
-        Dim database, user, pass, host As String
+        Dim port, password, username, server As String
         If cek_file_koneksi("vndlnx.dll") = True Then
             ' The content "rusak" means the connection file could not be used, so no connection is
             ' attempted.
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
-                ' Fields 1 to 4 of the "|"-separated content are host, password, user and
-                ' database. Field 0 is not read here.
-                host = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                pass = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                user = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                database = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(host, pass, user, database) = True Then
+                ' Fields 1 to 4 of the "|"-separated content are host, user, password and
+                ' port. Field 0 is not read here.
+                server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
                     Return False

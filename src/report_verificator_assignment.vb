@@ -39,16 +39,16 @@ Public Class report_verificator_assignment
     ''' </summary>
     Public Function konek_database() As Boolean
         If cek_file_koneksi("vndlnx.dll") = True Then
-            Dim user, password, serverhost, database As String
+            Dim password, port, server, username As String
 
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
-                serverhost = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                database = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                user = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(serverhost, database, user, password) = True Then
+                server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
                     Return False

@@ -34,20 +34,20 @@ Public Class sales_pd_foto
     ''' </summary>
     Public Function konek_database() As Boolean
         If cek_file_koneksi("vndlnx.dll") = True Then
-            Dim host As String
-            Dim database As String
-            Dim username As String
+            Dim server As String
             Dim password As String
+            Dim username As String
+            Dim port As String
 
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 MsgBox("Koneksi Gagal", MsgBoxStyle.Information, "Konfirmasi Data")
                 Return False
             Else
-                host = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
                 username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                database = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(host, username, database, password) = True Then
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
                     MsgBox("Koneksi Gagal", MsgBoxStyle.Information, "Konfirmasi Data")

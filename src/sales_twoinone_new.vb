@@ -13,12 +13,12 @@ Public Class sales_twoinone_new
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
-                Dim pc_server_database, user, pass, nama_database As String
-                pc_server_database = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                nama_database = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                user = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                pass = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(pc_server_database, nama_database, user, pass) = True Then
+                Dim server, password, port, username As String
+                server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) = True Then
 
                     Return True
 

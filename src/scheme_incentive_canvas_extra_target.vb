@@ -25,7 +25,7 @@ Public Class scheme_incentive_canvas_extra_target
 ''' or the connection fails.
 ''' </summary>
 Public Function konek_database() As Boolean
-        Dim nama_server, pengguna, kata_kunci, nama_database As String
+        Dim username, password, port, server As String
 
         If cek_file_koneksi("vndlnx.dll") = True Then
 
@@ -34,12 +34,12 @@ Public Function konek_database() As Boolean
             Else
 
 
-                nama_database = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                nama_server = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                pengguna = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                kata_kunci = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
 
-                If connect_database1(nama_database, nama_server, pengguna, kata_kunci) = True Then
+                If connect_database1(server, username, password, port) = True Then
                     Return True
                 Else
 

@@ -31,17 +31,17 @@ Public Class term_list
         ' Returns False when the file is missing, when baca_file_koneksi reports "rusak", or when
         ' the connection fails.
         If connect.cek_file_koneksi("vndlnx.dll") Then
-            Dim password, database, host, username As String
+            Dim password, port, server, username As String
             If connect.baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
-                ' Fields 1 to 4 of the pipe-separated text are host, user, password and database.
+                ' Fields 1 to 4 of the pipe-separated text are host, user, password and port.
                 ' Field 0 is not read.
-                host = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(1)
+                server = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(1)
                 username = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(2)
                 password = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(3)
-                database = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect.connect_database1(host, username, password, database) Then
+                port = Split(connect.baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect.connect_database1(server, username, password, port) Then
                     Return True
                 Else
                     Return False

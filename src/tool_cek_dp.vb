@@ -28,11 +28,11 @@ Public Class tool_cek_dp
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 konek_database = False
             Else
-                Dim user As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                Dim pass As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                Dim catalog As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                Dim server As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(user, pass, catalog, server) Then
+                Dim server As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                Dim username As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                Dim password As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                Dim port As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) Then
                     Return True
                 Else
                     Return False

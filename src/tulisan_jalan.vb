@@ -13,17 +13,17 @@ Public Class tulisan_jalan
     Dim commandsql_umumqount As String
     Public Function konek_database() As Boolean
         ' The connection file is read once per field; the value "rusak" means it could not be
-        ' read, and fields 1 to 4 split on "|" hold server, database, user and password.
+        ' read, and fields 1 to 4 split on "|" hold server, user, password and port.
         If cek_file_koneksi("vndlnx.dll") Then
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
-                Dim server, database, user, password As String
+                Dim server, username, password, port As String
                 server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                database = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                user = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(server, database, user, password) Then
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) Then
                     Return True
                 Else
                     Return False
