@@ -29,7 +29,7 @@ Public Class prospect
                 Return False
             Else
                 Dim akses, user, pass, server As String
-                ' Fields 1 to 4 of the connection text are server, user, password and database.
+                ' Fields 1 to 4 of the connection text are server, user, password and port.
                 ' Field 0 is not read here.
                 server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
                 user = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
