@@ -11,7 +11,7 @@ Partial Public Class process_billing_pra_posting
         Dim discount As Double
         Dim spvcode, coordinatorcode, verifcode, colcode, asmcode, tmcode, dbcode, twoinonecode, pdcode, canvascode As String
         Dim uid As String
-        Dim no_order As String
+        Dim id_customer As String
         Dim Add_month As Date
         Dim tgl As Date
         Dim due_date As Date
@@ -42,7 +42,7 @@ Partial Public Class process_billing_pra_posting
         twoinonecode = ""
         pdcode = ""
         canvascode = ""
-        no_order = ""
+        id_customer = ""
         uid = ""
 
         ' This returns before the wait screen is shown, so nothing is posted and no log is written
@@ -206,14 +206,14 @@ Partial Public Class process_billing_pra_posting
                 End If
                 ' conn2 is closed for each order and reopened by the next order's count query.
                 conn2.Close()
-                no_order = ListView1.Items(itemListView).SubItems(1).Text
+                id_customer = ListView1.Items(itemListView).SubItems(1).Text
                 ' The billing header is written even when the order has no item rows. In that case
                 ' total_installment is 1 and no billing_detail rows follow, since printed stays
                 ' False.
                 command = "insert into billing (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,dp,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa) values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10,'0','',@p11,@p12,@p13,@p14," & lissue & ",@p15,@p16,@p17,@p18,@p19,@p20)"
-                ' Arguments map to @p0..@p20 in order, and @p15 (customer_code) gets no_order.
+                ' Arguments map to @p0..@p20 in order, and @p15 (customer_code) gets id_customer.
                 ' Dots are removed from columns 14 and 34 before storing.
-                Call execute_parameterized(command, ListView1.Items(itemListView).SubItems(ListView1.Columns.Count - 1).Text, ListView1.Items(itemListView).Text, ListView1.Items(itemListView).SubItems(2).Text, ListView1.Items(itemListView).SubItems(3).Text, ListView1.Items(itemListView).SubItems(4).Text, toSQLDate(due_date), toSQLDate(addDues), ListView1.Items(itemListView).SubItems(5).Text, ListView1.Items(itemListView).SubItems(8).Text, ListView1.Items(itemListView).SubItems(9).Text, ListView1.Items(itemListView).SubItems(10).Text, ListView1.Items(itemListView).SubItems(11).Text, ListView1.Items(itemListView).SubItems(12).Text, ListView1.Items(itemListView).SubItems(13).Text, Replace(ListView1.Items(itemListView).SubItems(14).Text, ".", ""), no_order, Replace(ListView1.Items(itemListView).SubItems(34).Text, ".", ""), ListView1.Items(itemListView).SubItems(17).Text, ListView1.Items(itemListView).SubItems(18).Text, ListView1.Items(itemListView).SubItems(19).Text, ListView1.Items(itemListView).SubItems(20).Text)
+                Call execute_parameterized(command, ListView1.Items(itemListView).SubItems(ListView1.Columns.Count - 1).Text, ListView1.Items(itemListView).Text, ListView1.Items(itemListView).SubItems(2).Text, ListView1.Items(itemListView).SubItems(3).Text, ListView1.Items(itemListView).SubItems(4).Text, toSQLDate(due_date), toSQLDate(addDues), ListView1.Items(itemListView).SubItems(5).Text, ListView1.Items(itemListView).SubItems(8).Text, ListView1.Items(itemListView).SubItems(9).Text, ListView1.Items(itemListView).SubItems(10).Text, ListView1.Items(itemListView).SubItems(11).Text, ListView1.Items(itemListView).SubItems(12).Text, ListView1.Items(itemListView).SubItems(13).Text, Replace(ListView1.Items(itemListView).SubItems(14).Text, ".", ""), id_customer, Replace(ListView1.Items(itemListView).SubItems(34).Text, ".", ""), ListView1.Items(itemListView).SubItems(17).Text, ListView1.Items(itemListView).SubItems(18).Text, ListView1.Items(itemListView).SubItems(19).Text, ListView1.Items(itemListView).SubItems(20).Text)
                 If printed = True Then
                     totalcount = total_psr
                     Add_month = Date.Parse("9998-12-31")
@@ -245,7 +245,7 @@ Partial Public Class process_billing_pra_posting
                             ' The @p values bind by position. lhi_date gets Add_month as text,
                             ' which is 9998-12-31 for row 1, while later rows get their own due
                             ' date.
-                            Call execute_parameterized(command, ListView1.Items(itemListView).SubItems(ListView1.Columns.Count - 1).Text, ListView1.Items(itemListView).Text, ListView1.Items(itemListView).SubItems(11).Text, ListView1.Items(itemListView).SubItems(12).Text, toSQLDate(addDues), CStr(Add_month), TerBilang1.Terbilang(total_psr + total_post), TerBilang1.Terbilang(k), spvcode, coordinatorcode, verifcode, colcode, asmcode, tmcode, dbcode, twoinonecode, pdcode, canvascode, no_order)
+                            Call execute_parameterized(command, ListView1.Items(itemListView).SubItems(ListView1.Columns.Count - 1).Text, ListView1.Items(itemListView).Text, ListView1.Items(itemListView).SubItems(11).Text, ListView1.Items(itemListView).SubItems(12).Text, toSQLDate(addDues), CStr(Add_month), TerBilang1.Terbilang(total_psr + total_post), TerBilang1.Terbilang(k), spvcode, coordinatorcode, verifcode, colcode, asmcode, tmcode, dbcode, twoinonecode, pdcode, canvascode, id_customer)
                         ElseIf k = 2 Then
                             If ListView1.Items(itemListView).SubItems(7).Text = "00/00/0000" Then
                                 If ListView1.Items(itemListView).SubItems(32).Text = "00/00/0000" Or ListView1.Items(itemListView).SubItems(32).Text = "9998-12-31" Then
@@ -279,7 +279,7 @@ Partial Public Class process_billing_pra_posting
                                 addDues = Date.Parse(ListView1.Items(itemListView).SubItems(7).Text)
                             End If
                             command = "insert into billing_detail (nomor_sales_order,no_order,invoice_number,kuitansi_number,due_date,installment,debet,kredit,balance,pay,note,lhi_no,lhi_date,cetak_kwitansi,terbilang,installment_text,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code) values (@p0,@p1,@p2,'',@p3," & k & "," & total_psr & ",0," & total_psr & "," & 0 & ",'','',@p4,'false',@p5,@p6,@p7,@p8,@p9,@p10,@p11,@p12,@p13,@p14,@p15,@p16,@p17)"
-                            Call execute_parameterized(command, ListView1.Items(itemListView).SubItems(ListView1.Columns.Count - 1).Text, ListView1.Items(itemListView).Text, ListView1.Items(itemListView).SubItems(11).Text, toSQLDate(addDues), CStr(addDues), TerBilang1.Terbilang(total_psr), TerBilang1.Terbilang(k), spvcode, coordinatorcode, verifcode, colcode, asmcode, tmcode, dbcode, twoinonecode, pdcode, canvascode, no_order)
+                            Call execute_parameterized(command, ListView1.Items(itemListView).SubItems(ListView1.Columns.Count - 1).Text, ListView1.Items(itemListView).Text, ListView1.Items(itemListView).SubItems(11).Text, toSQLDate(addDues), CStr(addDues), TerBilang1.Terbilang(total_psr), TerBilang1.Terbilang(k), spvcode, coordinatorcode, verifcode, colcode, asmcode, tmcode, dbcode, twoinonecode, pdcode, canvascode, id_customer)
                         Else
                             If ListView1.Items(itemListView).SubItems(7).Text = "00/00/0000" Then
                                 If ListView1.Items(itemListView).SubItems(32).Text = "00/00/0000" Or ListView1.Items(itemListView).SubItems(32).Text = "9998-12-31" Then
@@ -322,7 +322,7 @@ Partial Public Class process_billing_pra_posting
                                 End If
                             End If
                             command = "insert into billing_detail (nomor_sales_order,no_order,invoice_number,kuitansi_number,due_date,installment,debet,kredit,balance,pay,note,lhi_no,lhi_date,cetak_kwitansi,terbilang,installment_text,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code) values (@p0,@p1,@p2,'',@p3," & k & "," & total_psr & ",0," & total_psr & "," & 0 & ",'','',@p4,'false',@p5,@p6,@p7,@p8,@p9,@p10,@p11,@p12,@p13,@p14,@p15,@p16,@p17)"
-                            Call execute_parameterized(command, ListView1.Items(itemListView).SubItems(ListView1.Columns.Count - 1).Text, ListView1.Items(itemListView).Text, ListView1.Items(itemListView).SubItems(11).Text, toSQLDate(addDues), CStr(addDues), TerBilang1.Terbilang(total_psr), TerBilang1.Terbilang(k), spvcode, coordinatorcode, verifcode, colcode, asmcode, tmcode, dbcode, twoinonecode, pdcode, canvascode, no_order)
+                            Call execute_parameterized(command, ListView1.Items(itemListView).SubItems(ListView1.Columns.Count - 1).Text, ListView1.Items(itemListView).Text, ListView1.Items(itemListView).SubItems(11).Text, toSQLDate(addDues), CStr(addDues), TerBilang1.Terbilang(total_psr), TerBilang1.Terbilang(k), spvcode, coordinatorcode, verifcode, colcode, asmcode, tmcode, dbcode, twoinonecode, pdcode, canvascode, id_customer)
                         End If
                     Next
                 End If
