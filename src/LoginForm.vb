@@ -351,7 +351,7 @@ connect:
             Dim comandBuild As MySqlCommandBuilder
             Dim Rowz As DataRow
             Dim imageByte() As Byte
-            Dim FILE_NAME As FileStream
+            Dim fs As FileStream
             If konek_database() Then
 
                 LogoPictureBox.BackgroundImage = Nothing
@@ -366,20 +366,20 @@ connect:
                 imageByte = Rowz("login")
                 Dim x As Long
                 x = UBound(imageByte) + 1 ' Get the size of the file
-                Dim gamas As Boolean = True
+                Dim exit_while As Boolean = True
                 Dim r As Integer = 1
-                Do While gamas = True
+                Do While exit_while = True
                     If System.IO.File.Exists(path_temp + "\log" + CStr(r) + ".BMP") = True Then
                         r = r + 1
                     Else
-                        FILE_NAME = New FileStream(path_temp + "\log" + CStr(r) + ".BMP", FileMode.OpenOrCreate, FileAccess.ReadWrite)
-                        FILE_NAME.Write(imageByte, 0, x) ' Write the file to disk
-                        FILE_NAME.Close()
-                        FILE_NAME = Nothing
+                        fs = New FileStream(path_temp + "\log" + CStr(r) + ".BMP", FileMode.OpenOrCreate, FileAccess.ReadWrite)
+                        fs.Write(imageByte, 0, x) ' Write the file to disk
+                        fs.Close()
+                        fs = Nothing
 
                         LogoPictureBox.BackgroundImage = System.Drawing.Image.FromFile(path_temp + "/log" + CStr(r) + ".BMP")
                         LogoPictureBox.Refresh()
-                        gamas = False
+                        exit_while = False
                     End If
                 Loop
                 comandBuild = Nothing
