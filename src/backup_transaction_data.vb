@@ -54,9 +54,9 @@ Public Class backup_transaction_data
             Dim qry As String
             qry = ""
             If konek_database() = True Then
-                Dim v_login As Class_splash
-                v_login = New Class_splash()
-                v_login.ShowWaitScreen("Please Wait ")
+                Dim wait As Class_splash
+                wait = New Class_splash()
+                wait.ShowWaitScreen("Please Wait ")
 
                 ' No transaction is opened. Each copy and delete takes effect as it runs, in the
                 ' order written.
@@ -318,8 +318,8 @@ Public Class backup_transaction_data
                 ' The connection is closed before the wait screen is, so the screen stays up for
                 ' the whole run.
                 conn.Close()
-                v_login.CloseWaitScreen()
-                v_login = Nothing
+                wait.CloseWaitScreen()
+                wait = Nothing
                 MsgBox("Transfer Data Transaction Success", MsgBoxStyle.Information, "Konfirmasi Data")
                 logging("Transfer Data Transaction Success [Success]")
                 ' The form closes itself after a successful run, so it cannot be run twice without
