@@ -109,7 +109,7 @@ Public Class area_list
   End Function
   Public Function execute_commandsql(ByVal commandsql As String, ByVal jenis_query As String, ByVal nama_tabel As String) As String
 
-    Dim dataset As MySqlDataReader
+    Dim reader As MySqlDataReader
     Dim sethasil_function As String = ""
 
     ' Closed first so the Open below always starts from a closed connection; every successful path
@@ -126,27 +126,27 @@ Public Class area_list
         Case "select"
           ' Clearing first keeps ab equal to the index of the item just added.
           ListView1.Items.Clear()
-          dataset = myCommand.ExecuteReader()
+          reader = myCommand.ExecuteReader()
           Dim ab As Integer = 0
-          Do While dataset.Read
+          Do While reader.Read
 
-            item = ListView1.Items.Add(dataset.GetString("area_code"))
-            item.SubItems.Add(dataset.GetString("kode_provinsi"))
+            item = ListView1.Items.Add(reader.GetString("area_code"))
+            item.SubItems.Add(reader.GetString("kode_provinsi"))
             ' Uses the second "|"-separated field of the lookup result as the name. A result
             ' without "|" makes this index throw.
-            item.SubItems.Add(Split(province_detail1(dataset.GetString("kode_provinsi")), "|")(1))
-            item.SubItems.Add(dataset.GetString("kode_kabupaten"))
-            item.SubItems.Add(Split(kabupaten_detail1(dataset.GetString("kode_provinsi"), dataset.GetString("kode_kabupaten")), "|")(1))
-            item.SubItems.Add(dataset.GetString("kode_kecamatan"))
-            item.SubItems.Add(Split(kecamatan_detail1(dataset.GetString("kode_provinsi"), dataset.GetString("kode_kabupaten"), dataset.GetString("kode_kecamatan")), "|")(1))
-            item.SubItems.Add(dataset.GetString("kode_desa"))
-            item.SubItems.Add(Split(desa_detail1(dataset.GetString("kode_provinsi"), dataset.GetString("kode_kabupaten"), dataset.GetString("kode_kecamatan"), dataset.GetString("kode_desa")), "|")(1))
-            item.SubItems.Add(dataset.GetString("price_list"))
+            item.SubItems.Add(Split(province_detail1(reader.GetString("kode_provinsi")), "|")(1))
+            item.SubItems.Add(reader.GetString("kode_kabupaten"))
+            item.SubItems.Add(Split(kabupaten_detail1(reader.GetString("kode_provinsi"), reader.GetString("kode_kabupaten")), "|")(1))
+            item.SubItems.Add(reader.GetString("kode_kecamatan"))
+            item.SubItems.Add(Split(kecamatan_detail1(reader.GetString("kode_provinsi"), reader.GetString("kode_kabupaten"), reader.GetString("kode_kecamatan")), "|")(1))
+            item.SubItems.Add(reader.GetString("kode_desa"))
+            item.SubItems.Add(Split(desa_detail1(reader.GetString("kode_provinsi"), reader.GetString("kode_kabupaten"), reader.GetString("kode_kecamatan"), reader.GetString("kode_desa")), "|")(1))
+            item.SubItems.Add(reader.GetString("price_list"))
 
 
-            item.Tag = dataset.GetString(0)
+            item.Tag = reader.GetString(0)
             ' This overwrites the Tag set just above, so the Tag that stays is the nomor column.
-            item.Tag = dataset.GetString("nomor")
+            item.Tag = reader.GetString("nomor")
             ' Alternate rows are shaded so they are easy to tell apart.
             If ab Mod 2 = 0 Then
               item.BackColor = Color.Lavender
@@ -156,7 +156,7 @@ Public Class area_list
             ab = ab + 1
           Loop
 
-          dataset.Close()
+          reader.Close()
           myCommand.Dispose()
           sethasil_function = "done"
         Case "count"
@@ -220,8 +220,8 @@ Public Class area_list
           myCommand.Dispose()
           sethasil_function = "done"
         Case Else
-          dataset = myCommand.ExecuteReader()
-          dataset.Close()
+          reader = myCommand.ExecuteReader()
+          reader.Close()
           myCommand.Dispose()
           sethasil_function = "done"
       End Select
