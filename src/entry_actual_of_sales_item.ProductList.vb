@@ -200,14 +200,14 @@ Partial Public Class entry_actual_of_sales_item
 
                 lvItem = ListView1.GetItemAt(ListView1.SelectedItems(0).GetBounds(ItemBoundsPortion.Entire).X, ListView1.SelectedItems(0).GetBounds(ItemBoundsPortion.ItemOnly).Y)
 
-                Dim hitTestInfo As Rectangle = lvItem.Bounds
-                hitTestInfo.Width = ListView1.Columns.Item(0).Width
+                Dim cell As Rectangle = lvItem.Bounds
+                cell.Width = ListView1.Columns.Item(0).Width
                 ' Uses the same 2-pixel offset that the column-0 test compares against, so the
                 ' next key press is still treated as product entry.
-                hitTestInfo.X = 2
-                hitTestInfo.Y = hitTestInfo.Y + ListView1.Top
-                hitTestInfo.X = hitTestInfo.X + ListView1.Left
-                TextBox42.Bounds = hitTestInfo
+                cell.X = 2
+                cell.Y = cell.Y + ListView1.Top
+                cell.X = cell.X + ListView1.Left
+                TextBox42.Bounds = cell
                 TextBox42.Text = lvItem.Text
                 TextBox42.Visible = True
                 TextBox42.BringToFront()
