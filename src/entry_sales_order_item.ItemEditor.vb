@@ -7,30 +7,30 @@ Partial Public Class entry_sales_order_item
         conn.Close()
         Dim command_sql_cari As MySqlCommand
         Dim query_cari As String
-        Dim member As MySqlDataReader
+        Dim reader As MySqlDataReader
         Dim i As Integer
 
-        Dim list_member As New list_data
-        list_member.Text = "Master Term"
-        list_member.Label155.Text = "List Of Data"
-        list_member.ListView1.Columns.Clear()
+        Dim data_list As New list_data
+        data_list.Text = "Master Term"
+        data_list.Label155.Text = "List Of Data"
+        data_list.ListView1.Columns.Clear()
 
-        list_member.ListView1.View = View.Details
-        list_member.ListView1.GridLines = True
-        list_member.ListView1.Scrollable = True
-        list_member.ListView1.FullRowSelect = True
-        list_member.ListView1.Columns.Add("Term Code", pengaturan1(15), HorizontalAlignment.Left)
-        list_member.ListView1.Columns.Add("Term Name", pengaturan1(35), HorizontalAlignment.Left)
+        data_list.ListView1.View = View.Details
+        data_list.ListView1.GridLines = True
+        data_list.ListView1.Scrollable = True
+        data_list.ListView1.FullRowSelect = True
+        data_list.ListView1.Columns.Add("Term Code", pengaturan1(15), HorizontalAlignment.Left)
+        data_list.ListView1.Columns.Add("Term Name", pengaturan1(35), HorizontalAlignment.Left)
         ' The price column has width 0, so it is hidden but still part of each row. The list Tag
         ' repeats the column width arguments in order.
-        list_member.ListView1.Columns.Add("Price", pengaturan1(0), HorizontalAlignment.Left)
-        list_member.ListView1.Columns.Add("Category", pengaturan1(15), HorizontalAlignment.Left)
-        list_member.ListView1.Columns.Add("installment", pengaturan1(10), HorizontalAlignment.Left)
-        list_member.ListView1.Columns.Add("install interval", pengaturan1(10), HorizontalAlignment.Left)
-        list_member.ListView1.Columns.Add("interval unit", pengaturan1(15), HorizontalAlignment.Left)
-        list_member.ListView1.HeaderStyle = ColumnHeaderStyle.Clickable
-        list_member.ListView1.Items.Clear()
-        list_member.ListView1.Tag = "15|35|0|15|10|10|15"
+        data_list.ListView1.Columns.Add("Price", pengaturan1(0), HorizontalAlignment.Left)
+        data_list.ListView1.Columns.Add("Category", pengaturan1(15), HorizontalAlignment.Left)
+        data_list.ListView1.Columns.Add("installment", pengaturan1(10), HorizontalAlignment.Left)
+        data_list.ListView1.Columns.Add("install interval", pengaturan1(10), HorizontalAlignment.Left)
+        data_list.ListView1.Columns.Add("interval unit", pengaturan1(15), HorizontalAlignment.Left)
+        data_list.ListView1.HeaderStyle = ColumnHeaderStyle.Clickable
+        data_list.ListView1.Items.Clear()
+        data_list.ListView1.Tag = "15|35|0|15|10|10|15"
         conn.Open()
         query_cari = "select c.area_code,d.price_list_number,d.term_code,f.term_name,f.installment,f.install_interval,f.interval_unit,d.price,d.category,e.type_product " & _
                      "from area c,price_list d,product e,term f " & _
@@ -43,13 +43,13 @@ Partial Public Class entry_sales_order_item
         ' the Tag is shorter than six characters.
         command_sql_cari.Parameters.AddWithValue("@area_code", Mid(TextBox2.Tag, 1, Len(TextBox2.Tag) - 6))
         command_sql_cari.Parameters.AddWithValue("@product_code", ListView1.SelectedItems(0).Text)
-        member = command_sql_cari.ExecuteReader
+        reader = command_sql_cari.ExecuteReader
         i = 0
-        Do While member.Read
-            item = list_member.ListView1.Items.Add(member.GetString("term_code"))
-            item.SubItems.Add(member.GetString("term_name"))
-            item.SubItems.Add(format_currency(member.GetString("price")))
-            Select Case member.GetString("category")
+        Do While reader.Read
+            item = data_list.ListView1.Items.Add(reader.GetString("term_code"))
+            item.SubItems.Add(reader.GetString("term_name"))
+            item.SubItems.Add(format_currency(reader.GetString("price")))
+            Select Case reader.GetString("category")
                 Case "0"
                     item.SubItems.Add("Consumen")
                 Case "1"
@@ -61,34 +61,34 @@ Partial Public Class entry_sales_order_item
                 Case Else
                     item.SubItems.Add("-")
             End Select
-            item.SubItems.Add(member.GetString("installment"))
-            item.SubItems.Add(member.GetString("install_interval"))
-            item.SubItems.Add(member.GetString("interval_unit"))
-            item.Tag = member.GetString(0)
-            list_member.ListView1.Items(i).Tag = member.GetString("area_code")
+            item.SubItems.Add(reader.GetString("installment"))
+            item.SubItems.Add(reader.GetString("install_interval"))
+            item.SubItems.Add(reader.GetString("interval_unit"))
+            item.Tag = reader.GetString(0)
+            data_list.ListView1.Items(i).Tag = reader.GetString("area_code")
 
             ' Rows alternate between light blue and white.
             If i Mod 2 = 0 Then
-                list_member.ListView1.Items(i).BackColor = Color.FromArgb(223, 237, 254)
+                data_list.ListView1.Items(i).BackColor = Color.FromArgb(223, 237, 254)
             Else
-                list_member.ListView1.Items(i).BackColor = Color.White
+                data_list.ListView1.Items(i).BackColor = Color.White
             End If
             i = i + 1
         Loop
-        member.Close()
+        reader.Close()
         command_sql_cari.Dispose()
-        If list_member.ListView1.Items.Count <> 0 Then
-            list_member.ListView1.Items(0).Selected = True
+        If data_list.ListView1.Items.Count <> 0 Then
+            data_list.ListView1.Items(0).Selected = True
         End If
-        list_member.ShowDialog()
-        If list_member.value <> "" Then
+        data_list.ShowDialog()
+        If data_list.value <> "" Then
             Dim jabatan As String
             jabatan = ""
-            TextBox42.Text = Split(list_member.value, "|")(0)
+            TextBox42.Text = Split(data_list.value, "|")(0)
 
             ' The dialog returns the category as its display label, so it is mapped back to the
             ' stored code kept in the row Tag. An unknown label becomes "-".
-            Select Case Split(list_member.value, "|")(3)
+            Select Case Split(data_list.value, "|")(3)
                 Case "Consumen"
                     jabatan = "0"
                 Case "Coordinator"
@@ -103,9 +103,9 @@ Partial Public Class entry_sales_order_item
             ' The row Tag becomes category|installment|install interval|interval unit.
             ' jumlah_subtotal reads fields 1 and 2, and the ComboBox4 drop-down reads fields 2 and
             ' 3.
-            ListView1.SelectedItems(0).Tag = jabatan & "|" & Split(list_member.value, "|")(4) & "|" & Split(list_member.value, "|")(5) & "|" & Split(list_member.value, "|")(6)
-            ListView1.SelectedItems(0).SubItems(6).Text = Split(list_member.value, "|")(0)
-            ListView1.SelectedItems(0).SubItems(7).Text = Split(list_member.value, "|")(2)
+            ListView1.SelectedItems(0).Tag = jabatan & "|" & Split(data_list.value, "|")(4) & "|" & Split(data_list.value, "|")(5) & "|" & Split(data_list.value, "|")(6)
+            ListView1.SelectedItems(0).SubItems(6).Text = Split(data_list.value, "|")(0)
+            ListView1.SelectedItems(0).SubItems(7).Text = Split(data_list.value, "|")(2)
             ' Recomputes the line amount as quantity (column 3) times the chosen term's price
             ' (column 7), then recomputes the order totals.
             jumlah(ListView1.SelectedItems(0).Index, 3, ListView1.SelectedItems(0).Index, 7, ListView1.SelectedItems(0).Index, ListView1.SelectedItems(0).SubItems.Count - 1, "quantity")
