@@ -8,7 +8,7 @@ Partial Public Class entry_sales_order_item
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         ' The shared connection is closed first because Open on an already open connection throws.
         conn.Close()
-        Dim masuk_canvas As MySqlCommand
+        Dim cmd_canvas As MySqlCommand
         Dim str_canvas As String
         Dim hitung_canvas As Integer
 
@@ -30,8 +30,8 @@ Partial Public Class entry_sales_order_item
         list_canvas.ListView1.Tag = "25|75"
         conn.Open()
         str_canvas = "select *from sales_canvas order by canvas_code"
-        masuk_canvas = New MySqlCommand(str_canvas, conn)
-        dr_canvas = masuk_canvas.ExecuteReader
+        cmd_canvas = New MySqlCommand(str_canvas, conn)
+        dr_canvas = cmd_canvas.ExecuteReader
         Try
         hitung_canvas = 0
         Do While dr_canvas.Read
@@ -51,7 +51,7 @@ Partial Public Class entry_sales_order_item
         Loop
         Finally
         dr_canvas.Close()
-        masuk_canvas.Dispose()
+        cmd_canvas.Dispose()
         conn.Close()
         End Try
         If list_canvas.ListView1.Items.Count <> 0 Then
@@ -194,33 +194,33 @@ Partial Public Class entry_sales_order_item
     End Sub
 
     Private Sub ComboBox1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ComboBox1.MouseDown
-        Dim create_vc As String
+        Dim query As String
         prubahan_combo = ComboBox9.Text
 
         ComboBox1.Items.Clear()
-        create_vc = "select count(*) from sales_canvas "
+        query = "select count(*) from sales_canvas "
         ' The count runs first. When the table is empty, the drop-down is left cleared and no
         ' reader is opened.
-        If Val(execute_commandsql(create_vc, "count", "")) <> 0 Then
-            Dim get_id_canvas As MySqlCommand
-            Dim getir_canvas As String
-            Dim id_canvas As MySqlDataReader = Nothing
+        If Val(execute_commandsql(query, "count", "")) <> 0 Then
+            Dim cmd As MySqlCommand
+            Dim sql As String
+            Dim reader As MySqlDataReader = Nothing
             ' Unlike the list lookup, this opens the connection only when it is not already open.
             ' It is closed again after the read.
             If conn.State <> ConnectionState.Open Then
                 conn.Open()
             End If
-            getir_canvas = "select *from sales_canvas order by canvas_code asc"
-            get_id_canvas = New MySqlCommand(getir_canvas, conn)
+            sql = "select *from sales_canvas order by canvas_code asc"
+            cmd = New MySqlCommand(sql, conn)
             ComboBox1.Items.Clear()
             Try
-            id_canvas = get_id_canvas.ExecuteReader
-            Do While id_canvas.Read
-                ComboBox1.Items.Add(id_canvas.GetString("canvas_code"))
+            reader = cmd.ExecuteReader
+            Do While reader.Read
+                ComboBox1.Items.Add(reader.GetString("canvas_code"))
             Loop
             Finally
-            If id_canvas IsNot Nothing Then id_canvas.Close()
-            get_id_canvas.Dispose()
+            If reader IsNot Nothing Then reader.Close()
+            cmd.Dispose()
             conn.Close()
             End Try
         Else
