@@ -88,12 +88,12 @@ Partial Public Class entry_sales_order_item_lama_vat
                             ListView1.SelectedItems(0).SubItems(8).Text = "0"
 
                             ' After a valid code, the editor moves to column 2 of the same row.
-                            Dim atas As Rectangle = Locate(ListView1.SelectedItems(0).Index, 2)
-                            Dim hitung As ListViewHitTestInfo = ListView1.HitTest(atas.X, atas.Y)
-                            TextBox42.Left = ListView1.Left + hitung.SubItem.Bounds.Left
-                            TextBox42.Top = ListView1.Top + hitung.SubItem.Bounds.Top
-                            TextBox42.Width = hitung.SubItem.Bounds.Width
-                            TextBox42.Text = hitung.SubItem.Text
+                            Dim subItemRect As Rectangle = Locate(ListView1.SelectedItems(0).Index, 2)
+                            Dim selectedSubItem As ListViewHitTestInfo = ListView1.HitTest(subItemRect.X, subItemRect.Y)
+                            TextBox42.Left = ListView1.Left + selectedSubItem.SubItem.Bounds.Left
+                            TextBox42.Top = ListView1.Top + selectedSubItem.SubItem.Bounds.Top
+                            TextBox42.Width = selectedSubItem.SubItem.Bounds.Width
+                            TextBox42.Text = selectedSubItem.SubItem.Text
                             TextBox42.Visible = True
                             TextBox42.Focus()
                             TextBox42.SelectAll()
@@ -151,12 +151,12 @@ Partial Public Class entry_sales_order_item_lama_vat
                             jumlah(ListView1.SelectedItems(0).Index, 3, ListView1.SelectedItems(0).Index, 7, ListView1.SelectedItems(0).Index, ListView1.SelectedItems(0).SubItems.Count - 1, "quantity")
                             jumlah_subtotal()
 
-                            Dim atas As Rectangle = Locate(ListView1.SelectedItems(0).Index, 6)
-                            Dim hitung As ListViewHitTestInfo = ListView1.HitTest(atas.X, atas.Y)
-                            TextBox42.Left = ListView1.Left + hitung.SubItem.Bounds.Left
-                            TextBox42.Top = ListView1.Top + hitung.SubItem.Bounds.Top
-                            TextBox42.Width = hitung.SubItem.Bounds.Width
-                            TextBox42.Text = hitung.SubItem.Text
+                            Dim subItemRect As Rectangle = Locate(ListView1.SelectedItems(0).Index, 6)
+                            Dim selectedSubItem As ListViewHitTestInfo = ListView1.HitTest(subItemRect.X, subItemRect.Y)
+                            TextBox42.Left = ListView1.Left + selectedSubItem.SubItem.Bounds.Left
+                            TextBox42.Top = ListView1.Top + selectedSubItem.SubItem.Bounds.Top
+                            TextBox42.Width = selectedSubItem.SubItem.Bounds.Width
+                            TextBox42.Text = selectedSubItem.SubItem.Text
                             TextBox42.Visible = True
                             TextBox42.Focus()
                             TextBox42.SelectAll()
