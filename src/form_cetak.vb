@@ -32,11 +32,11 @@ Public Class form_cetak
                 ' The file is read again for each field. Field 0 of its content is ignored, and at
                 ' least five "|"-separated fields are required or the index throws.
                 Dim ip As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                Dim dbase As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                Dim user As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                Dim username As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                Dim password As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
                 Dim port As String = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
 
-                Return "True|" & ip & "|" & dbase & "|" & user & "|" & port
+                Return "True|" & ip & "|" & username & "|" & password & "|" & port
             End If
         Else
             Return "False||||"
