@@ -458,16 +458,16 @@ Public Class import_data_kwitansi
     ''' Tag.
     ''' </summary>
     Private Sub import_data_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim value As pilihan_cabang
+        Dim pilihan As pilihan_cabang
         autorisasi_user()
         If Menu_Utama.ToolStripStatusLabel5.Tag = "ADM" Then
-            value = New pilihan_cabang
-            value.ShowDialog()
-            If Not value.value_branc = "" Then
-                kode_branc = value.value_branc
+            pilihan = New pilihan_cabang
+            pilihan.ShowDialog()
+            If Not pilihan.value_branc = "" Then
+                kode_branc = pilihan.value_branc
                 ' value_branc is cleared after it is read so that a later opening of
                 ' pilihan_cabang does not start with the old choice.
-                value.value_branc = ""
+                pilihan.value_branc = ""
             Else
                 Button3.Enabled = False
             End If
