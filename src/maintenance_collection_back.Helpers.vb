@@ -7,12 +7,12 @@ Partial Public Class maintenance_collection_back
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
-                Dim akses, user, pass, server As String
+                Dim port, user, pass, server As String
                 server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
                 user = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
                 pass = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                akses = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(server, user, pass, akses) = True Then
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, user, pass, port) = True Then
                     Return True
                 Else
                     Return False

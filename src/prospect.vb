@@ -28,14 +28,14 @@ Public Class prospect
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
-                Dim akses, user, pass, server As String
+                Dim port, user, pass, server As String
                 ' Fields 1 to 4 of the connection text are server, user, password and port.
                 ' Field 0 is not read here.
                 server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
                 user = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
                 pass = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                akses = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(server, user, pass, akses) = True Then
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, user, pass, port) = True Then
                     Return True
                 Else
                     Return False
