@@ -17,8 +17,8 @@ Partial Public Class incentive_bonus_collector
         Dim rd, rd2, rd3 As MySqlDataReader
         Dim cmd, cmd2, com As MySqlCommand
         Dim sSQL, sSQL2, sSQL3 As String
-        Dim test47 As Integer
-        Dim duaharidap, montharising, tot, debt_amount, batas_install, bayar_status As String
+        Dim periode_tahun1 As Integer
+        Dim periode_bulan1, periode_bulan2, operator_str, debt_amount, batas_install, bayar_status As String
         Dim nomor_type As Integer
         Dim bonus_temp As Boolean
         Dim ic_pay As Integer
@@ -41,20 +41,20 @@ Partial Public Class incentive_bonus_collector
         ListView4.Items.Clear()
         ' The year text is converted to Integer here, so a non-numeric year raises an exception
         ' before any query runs.
-        test47 = TextBox2.Text
-        duaharidap = bulan(ComboBox11.Text, "huruf")
-        montharising = bulan(ComboBox11.Text, "huruf")
+        periode_tahun1 = TextBox2.Text
+        periode_bulan1 = bulan(ComboBox11.Text, "huruf")
+        periode_bulan2 = bulan(ComboBox11.Text, "huruf")
         ' The month from bulan is padded to two digits, so "3" becomes "03". The year text
         ' followed by it then matches the six-character '%Y%m' format used in the queries.
-        If Len(duaharidap) = 1 Then
-            duaharidap = "0" & duaharidap
+        If Len(periode_bulan1) = 1 Then
+            periode_bulan1 = "0" & periode_bulan1
         End If
-        If montharising = "1" Then
-            montharising = "12"
-            test47 = test47 - 1
+        If periode_bulan2 = "1" Then
+            periode_bulan2 = "12"
+            periode_tahun1 = periode_tahun1 - 1
         Else
-            If Len(montharising) = 1 Then
-                montharising = "0" & montharising - 1
+            If Len(periode_bulan2) = 1 Then
+                periode_bulan2 = "0" & periode_bulan2 - 1
             End If
         End If 'buat bulan 2 digit 
 
@@ -182,10 +182,10 @@ Partial Public Class incentive_bonus_collector
                             & "  min(duedatemin) as minduedate," _
                             & "  (case when (ins_ment = 1 ) then 'DP' " _
                             & "  when (PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),DATE_FORMAT(max(duedatemax),'%Y%m')) > 0 ) then ''" _
-                            & "   when (PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),DATE_FORMAT(max(duedatemax),'%Y%m')) = 0 and DATE_FORMAT(max(duedatemax),'%Y%m') = '" & TextBox2.Text & duaharidap & "' ) then 'CA' " _
-                            & "  when (PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),DATE_FORMAT(max(duedatemax),'%Y%m')) = 0 and DATE_FORMAT(max(duedatemax),'%Y%m') <> '" & TextBox2.Text & duaharidap & "' and PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),'" & TextBox2.Text & duaharidap & "') = -1 ) then 'CL' " _
-                            & "  when (PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),DATE_FORMAT(max(duedatemax),'%Y%m')) = 0 and DATE_FORMAT(max(duedatemax),'%Y%m') <> '" & TextBox2.Text & duaharidap & "' and PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),'" & TextBox2.Text & duaharidap & "') = -2 ) then 'TF' " _
-                            & "  when (PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),DATE_FORMAT(max(duedatemax),'%Y%m')) = 0 and DATE_FORMAT(max(duedatemax),'%Y%m') <> '" & TextBox2.Text & duaharidap & "' and PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),'" & TextBox2.Text & duaharidap & "') <= -3 ) then 'CC' " _
+                            & "   when (PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),DATE_FORMAT(max(duedatemax),'%Y%m')) = 0 and DATE_FORMAT(max(duedatemax),'%Y%m') = '" & TextBox2.Text & periode_bulan1 & "' ) then 'CA' " _
+                            & "  when (PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),DATE_FORMAT(max(duedatemax),'%Y%m')) = 0 and DATE_FORMAT(max(duedatemax),'%Y%m') <> '" & TextBox2.Text & periode_bulan1 & "' and PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),'" & TextBox2.Text & periode_bulan1 & "') = -1 ) then 'CL' " _
+                            & "  when (PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),DATE_FORMAT(max(duedatemax),'%Y%m')) = 0 and DATE_FORMAT(max(duedatemax),'%Y%m') <> '" & TextBox2.Text & periode_bulan1 & "' and PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),'" & TextBox2.Text & periode_bulan1 & "') = -2 ) then 'TF' " _
+                            & "  when (PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),DATE_FORMAT(max(duedatemax),'%Y%m')) = 0 and DATE_FORMAT(max(duedatemax),'%Y%m') <> '" & TextBox2.Text & periode_bulan1 & "' and PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),'" & TextBox2.Text & periode_bulan1 & "') <= -3 ) then 'CC' " _
                             & "  when (PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),DATE_FORMAT(max(duedatemax),'%Y%m')) = -1 ) then 'CL'" _
                             & " when (PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),DATE_FORMAT(max(duedatemax),'%Y%m')) = -2 ) then 'TF' " _
                             & "  when (PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),DATE_FORMAT(max(duedatemax),'%Y%m')) <= -3 ) then 'CC' end) as category  " _
@@ -200,16 +200,16 @@ Partial Public Class incentive_bonus_collector
                             & "  max(due_date) as duedatemax" _
                             & "  from(" _
                             & "  select customer_code,  due_date,  collector_code,  invoice_number,  debet, " _
-                            & " (select ifnull((select ifnull(bank_date,0) as tot_pay from entry_collection a,entry_collection_item b where a.nomor=b.nomor and b.kwitansi_number = kuitansi_number and (DATE_FORMAT(a.bank_date,'%Y%m') = '" & TextBox2.Text & duaharidap & "' or DATE_FORMAT(a.bank_date,'%Y%m') = '" & test47 & montharising & "') limit 1) ,'0')) as bayar_ato_tidak  , " _
+                            & " (select ifnull((select ifnull(bank_date,0) as tot_pay from entry_collection a,entry_collection_item b where a.nomor=b.nomor and b.kwitansi_number = kuitansi_number and (DATE_FORMAT(a.bank_date,'%Y%m') = '" & TextBox2.Text & periode_bulan1 & "' or DATE_FORMAT(a.bank_date,'%Y%m') = '" & periode_tahun1 & periode_bulan2 & "') limit 1) ,'0')) as bayar_ato_tidak  , " _
                             & " kuitansi_number,  installment  " _
                             & "  from outstanding_collection_lock " _
                             & " collector_code = '" & rd.GetString("kode_collector") & "' " _
                             & " and kuitansi_number <> '' " _
                             & " and installment <> 1 " _
-                            & "  and (DATE_FORMAT(due_date,'%Y%m') <= '" & TextBox2.Text & duaharidap & "') " _
+                            & "  and (DATE_FORMAT(due_date,'%Y%m') <= '" & TextBox2.Text & periode_bulan1 & "') " _
                             & "  and (DATE_FORMAT(collection_date,'%Y%m') >= DATE_FORMAT(due_date,'%Y%m') or collection_date = '0000-00-00')  " _
-                            & "  and ((debet <> kredit and ( collection_date = '0000-00-00' or DATE_FORMAT(collection_date,'%Y%m') <= '" & TextBox2.Text & duaharidap & "' )) or (debet = kredit and ( collection_date = '0000-00-00' or DATE_FORMAT(collection_date,'%Y%m') = '" & TextBox2.Text & duaharidap & "' )) or (debet = kredit and cn_pay <> 0 and cn_pay + pay = kredit and ( collection_date <> '0000-00-00' and (DATE_FORMAT(collection_date,'%Y%m') >= '" & TextBox2.Text & duaharidap & "' and DATE_FORMAT(due_date,'%Y%m') <= '" & TextBox2.Text & duaharidap & "')) and (select ifnull(1,0) as tot_pay from entry_credit_notes where invoice_number = billing_detail.invoice_number and DATE_FORMAT(credit_note_date,'%Y%m') >= '" & TextBox2.Text & duaharidap & "') = 1) or DATE_FORMAT(due_date,'%Y%m') = '" & TextBox2.Text & duaharidap & "' ) " _
-                            & "  and (((balance + pay)  <> 0) or ((balance = 0 and pay = 0) and DATE_FORMAT(due_date,'%Y%m') <= '" & TextBox2.Text & duaharidap & "' and (select ifnull(1,0) as tot_pay from entry_credit_notes where invoice_number = billing_detail.invoice_number and DATE_FORMAT(credit_note_date,'%Y%m') >= '" & TextBox2.Text & duaharidap & "') = 1))  " _
+                            & "  and ((debet <> kredit and ( collection_date = '0000-00-00' or DATE_FORMAT(collection_date,'%Y%m') <= '" & TextBox2.Text & periode_bulan1 & "' )) or (debet = kredit and ( collection_date = '0000-00-00' or DATE_FORMAT(collection_date,'%Y%m') = '" & TextBox2.Text & periode_bulan1 & "' )) or (debet = kredit and cn_pay <> 0 and cn_pay + pay = kredit and ( collection_date <> '0000-00-00' and (DATE_FORMAT(collection_date,'%Y%m') >= '" & TextBox2.Text & periode_bulan1 & "' and DATE_FORMAT(due_date,'%Y%m') <= '" & TextBox2.Text & periode_bulan1 & "')) and (select ifnull(1,0) as tot_pay from entry_credit_notes where invoice_number = billing_detail.invoice_number and DATE_FORMAT(credit_note_date,'%Y%m') >= '" & TextBox2.Text & periode_bulan1 & "') = 1) or DATE_FORMAT(due_date,'%Y%m') = '" & TextBox2.Text & periode_bulan1 & "' ) " _
+                            & "  and (((balance + pay)  <> 0) or ((balance = 0 and pay = 0) and DATE_FORMAT(due_date,'%Y%m') <= '" & TextBox2.Text & periode_bulan1 & "' and (select ifnull(1,0) as tot_pay from entry_credit_notes where invoice_number = billing_detail.invoice_number and DATE_FORMAT(credit_note_date,'%Y%m') >= '" & TextBox2.Text & periode_bulan1 & "') = 1))  " _
                             & " ) as tbl1 " _
                             & "  group by invoice_number  " _
                             & " ) as tbl2 " _
@@ -242,7 +242,7 @@ Partial Public Class incentive_bonus_collector
                         ' DATE_FORMAT(bank_date,'%Y%m'). @month and @year are the raw ComboBox and
                         ' TextBox texts that the lock tables are keyed by.
                         cmd = New MySqlCommand(sSQL, conn)
-                        cmd.Parameters.AddWithValue("@ym", TextBox2.Text & duaharidap)
+                        cmd.Parameters.AddWithValue("@ym", TextBox2.Text & periode_bulan1)
                         cmd.Parameters.AddWithValue("@month", ComboBox11.Text)
                         cmd.Parameters.AddWithValue("@year", TextBox2.Text)
                         ' The branch is matched with LIKE '%code%', so a branch code that appears
@@ -299,14 +299,14 @@ Partial Public Class incentive_bonus_collector
                                     ' must be numeric. If no row matches, bonus_temp stays False
                                     ' and the leftover value is not used.
                                     nomor_type = rd3.GetString("nomor")
-                                    tot = rd3.GetString("operator_value_kuitansi")
+                                    operator_str = rd3.GetString("operator_value_kuitansi")
                                     ' The amount rules by operator are as follows. "<" means bawah
                                     ' <= amount < atas. ">" means amount > atas, and bawah is
                                     ' ignored. "<=" means bawah <= amount <= atas. ">=" means
                                     ' amount >= atas. "=" means the amount equals either bound.
                                     ' With bawah 100000 and atas 500000, "<" takes 100000 but not
                                     ' 500000.
-                                    If tot = "<" Then
+                                    If operator_str = "<" Then
                                         If Split(debt_amount, "|")(ic_pay) >= rd3.GetDouble("value_kuitansi_bawah") And Split(debt_amount, "|")(ic_pay) < rd3.GetDouble("value_kuitansi_atas") Then
                                             ' The payment element is compared as text, so only an
                                             ' exact "0" takes the failed branch. A bank date in
@@ -332,7 +332,7 @@ Partial Public Class incentive_bonus_collector
 
                                         End If
 
-                                    ElseIf tot = ">" Then
+                                    ElseIf operator_str = ">" Then
                                         If Split(debt_amount, "|")(ic_pay) > rd3.GetDouble("value_kuitansi_atas") Then
                                             Select Case Split(bayar_status, "|")(ic_pay)
                                                 Case "0"
@@ -356,7 +356,7 @@ Partial Public Class incentive_bonus_collector
                                             End Select
 
                                         End If
-                                    ElseIf tot = "<=" Then
+                                    ElseIf operator_str = "<=" Then
                                         If Split(debt_amount, "|")(ic_pay) >= rd3.GetDouble("value_kuitansi_bawah") And Split(debt_amount, "|")(ic_pay) <= rd3.GetDouble("value_kuitansi_atas") Then
                                             Select Case Split(bayar_status, "|")(ic_pay)
                                                 Case "0"
@@ -377,7 +377,7 @@ Partial Public Class incentive_bonus_collector
                                                     Exit Do
                                             End Select
                                         End If
-                                    ElseIf tot = ">=" Then
+                                    ElseIf operator_str = ">=" Then
                                         If Split(debt_amount, "|")(ic_pay) >= rd3.GetDouble("value_kuitansi_atas") Then
                                             Select Case Split(bayar_status, "|")(ic_pay)
                                                 Case "0"
@@ -399,7 +399,7 @@ Partial Public Class incentive_bonus_collector
                                             End Select
 
                                         End If
-                                    ElseIf tot = "=" Then
+                                    ElseIf operator_str = "=" Then
                                         If Split(debt_amount, "|")(ic_pay) = rd3.GetDouble("value_kuitansi_bawah") Or Split(debt_amount, "|")(ic_pay) = rd3.GetDouble("value_kuitansi_atas") Then
                                             Select Case Split(bayar_status, "|")(ic_pay)
                                                 Case "0"
@@ -575,10 +575,10 @@ Partial Public Class incentive_bonus_collector
                         & "  min(duedatemin) as minduedate," _
                         & "  (case when (ins_ment = 1 ) then 'DP' " _
                         & "  when (PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),DATE_FORMAT(max(duedatemax),'%Y%m')) > 0 ) then ''" _
-                        & "   when (PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),DATE_FORMAT(max(duedatemax),'%Y%m')) = 0 and DATE_FORMAT(max(duedatemax),'%Y%m') = '" & TextBox2.Text & duaharidap & "' ) then 'CA' " _
-                        & "  when (PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),DATE_FORMAT(max(duedatemax),'%Y%m')) = 0 and DATE_FORMAT(max(duedatemax),'%Y%m') <> '" & TextBox2.Text & duaharidap & "' and PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),'" & TextBox2.Text & duaharidap & "') = -1 ) then 'CL' " _
-                        & "  when (PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),DATE_FORMAT(max(duedatemax),'%Y%m')) = 0 and DATE_FORMAT(max(duedatemax),'%Y%m') <> '" & TextBox2.Text & duaharidap & "' and PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),'" & TextBox2.Text & duaharidap & "') = -2 ) then 'TF' " _
-                        & "  when (PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),DATE_FORMAT(max(duedatemax),'%Y%m')) = 0 and DATE_FORMAT(max(duedatemax),'%Y%m') <> '" & TextBox2.Text & duaharidap & "' and PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),'" & TextBox2.Text & duaharidap & "') <= -3 ) then 'CC' " _
+                        & "   when (PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),DATE_FORMAT(max(duedatemax),'%Y%m')) = 0 and DATE_FORMAT(max(duedatemax),'%Y%m') = '" & TextBox2.Text & periode_bulan1 & "' ) then 'CA' " _
+                        & "  when (PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),DATE_FORMAT(max(duedatemax),'%Y%m')) = 0 and DATE_FORMAT(max(duedatemax),'%Y%m') <> '" & TextBox2.Text & periode_bulan1 & "' and PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),'" & TextBox2.Text & periode_bulan1 & "') = -1 ) then 'CL' " _
+                        & "  when (PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),DATE_FORMAT(max(duedatemax),'%Y%m')) = 0 and DATE_FORMAT(max(duedatemax),'%Y%m') <> '" & TextBox2.Text & periode_bulan1 & "' and PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),'" & TextBox2.Text & periode_bulan1 & "') = -2 ) then 'TF' " _
+                        & "  when (PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),DATE_FORMAT(max(duedatemax),'%Y%m')) = 0 and DATE_FORMAT(max(duedatemax),'%Y%m') <> '" & TextBox2.Text & periode_bulan1 & "' and PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),'" & TextBox2.Text & periode_bulan1 & "') <= -3 ) then 'CC' " _
                         & "  when (PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),DATE_FORMAT(max(duedatemax),'%Y%m')) = -1 ) then 'CL'" _
                         & " when (PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),DATE_FORMAT(max(duedatemax),'%Y%m')) = -2 ) then 'TF' " _
                         & "  when (PERIOD_DIFF(DATE_FORMAT(min(duedatemin),'%Y%m'),DATE_FORMAT(max(duedatemax),'%Y%m')) <= -3 ) then 'CC' end) as category  " _
@@ -593,16 +593,16 @@ Partial Public Class incentive_bonus_collector
                         & "  max(due_date) as duedatemax" _
                         & "  from(" _
                         & "  select customer_code,  due_date,  collector_code,  invoice_number,  debet, " _
-                        & " (select ifnull((select ifnull(bank_date,0) as tot_pay from entry_collection a,entry_collection_item b where a.nomor=b.nomor and b.kwitansi_number = kuitansi_number and (DATE_FORMAT(a.bank_date,'%Y%m') = '" & TextBox2.Text & duaharidap & "' or DATE_FORMAT(a.bank_date,'%Y%m') = '" & test47 & montharising & "') limit 1) ,'0')) as bayar_ato_tidak  , " _
+                        & " (select ifnull((select ifnull(bank_date,0) as tot_pay from entry_collection a,entry_collection_item b where a.nomor=b.nomor and b.kwitansi_number = kuitansi_number and (DATE_FORMAT(a.bank_date,'%Y%m') = '" & TextBox2.Text & periode_bulan1 & "' or DATE_FORMAT(a.bank_date,'%Y%m') = '" & periode_tahun1 & periode_bulan2 & "') limit 1) ,'0')) as bayar_ato_tidak  , " _
                         & " kuitansi_number,  installment  " _
                         & "  from  billing_detail where  " _
                         & " collector_code = '" & Split(ComboBox1.Text, " - ")(0) & "' " _
                         & " and kuitansi_number <> '' " _
                         & " and installment <> 1 " _
-                        & "  and (DATE_FORMAT(due_date,'%Y%m') <= '" & TextBox2.Text & duaharidap & "') " _
+                        & "  and (DATE_FORMAT(due_date,'%Y%m') <= '" & TextBox2.Text & periode_bulan1 & "') " _
                         & "  and (DATE_FORMAT(collection_date,'%Y%m') >= DATE_FORMAT(due_date,'%Y%m') or collection_date = '0000-00-00')  " _
-                        & "  and ((debet <> kredit and ( collection_date = '0000-00-00' or DATE_FORMAT(collection_date,'%Y%m') <= '" & TextBox2.Text & duaharidap & "' )) or (debet = kredit and ( collection_date = '0000-00-00' or DATE_FORMAT(collection_date,'%Y%m') = '" & TextBox2.Text & duaharidap & "' )) or (debet = kredit and cn_pay <> 0 and cn_pay + pay = kredit and ( collection_date <> '0000-00-00' and (DATE_FORMAT(collection_date,'%Y%m') >= '" & TextBox2.Text & duaharidap & "' and DATE_FORMAT(due_date,'%Y%m') <= '" & TextBox2.Text & duaharidap & "')) and (select ifnull(1,0) as tot_pay from entry_credit_notes where invoice_number = billing_detail.invoice_number and DATE_FORMAT(credit_note_date,'%Y%m') >= '" & TextBox2.Text & duaharidap & "') = 1) or DATE_FORMAT(due_date,'%Y%m') = '" & TextBox2.Text & duaharidap & "' ) " _
-                        & "  and (((balance + pay)  <> 0) or ((balance = 0 and pay = 0) and DATE_FORMAT(due_date,'%Y%m') <= '" & TextBox2.Text & duaharidap & "' and (select ifnull(1,0) as tot_pay from entry_credit_notes where invoice_number = billing_detail.invoice_number and DATE_FORMAT(credit_note_date,'%Y%m') >= '" & TextBox2.Text & duaharidap & "') = 1))  " _
+                        & "  and ((debet <> kredit and ( collection_date = '0000-00-00' or DATE_FORMAT(collection_date,'%Y%m') <= '" & TextBox2.Text & periode_bulan1 & "' )) or (debet = kredit and ( collection_date = '0000-00-00' or DATE_FORMAT(collection_date,'%Y%m') = '" & TextBox2.Text & periode_bulan1 & "' )) or (debet = kredit and cn_pay <> 0 and cn_pay + pay = kredit and ( collection_date <> '0000-00-00' and (DATE_FORMAT(collection_date,'%Y%m') >= '" & TextBox2.Text & periode_bulan1 & "' and DATE_FORMAT(due_date,'%Y%m') <= '" & TextBox2.Text & periode_bulan1 & "')) and (select ifnull(1,0) as tot_pay from entry_credit_notes where invoice_number = billing_detail.invoice_number and DATE_FORMAT(credit_note_date,'%Y%m') >= '" & TextBox2.Text & periode_bulan1 & "') = 1) or DATE_FORMAT(due_date,'%Y%m') = '" & TextBox2.Text & periode_bulan1 & "' ) " _
+                        & "  and (((balance + pay)  <> 0) or ((balance = 0 and pay = 0) and DATE_FORMAT(due_date,'%Y%m') <= '" & TextBox2.Text & periode_bulan1 & "' and (select ifnull(1,0) as tot_pay from entry_credit_notes where invoice_number = billing_detail.invoice_number and DATE_FORMAT(credit_note_date,'%Y%m') >= '" & TextBox2.Text & periode_bulan1 & "') = 1))  " _
                         & " ) as tbl1 " _
                         & "  group by invoice_number  " _
                         & " ) as tbl2 " _
@@ -632,7 +632,7 @@ Partial Public Class incentive_bonus_collector
                     ' placeholders.
                     TextBox1.Text = sSQL
                     cmd = New MySqlCommand(sSQL, conn)
-                    cmd.Parameters.AddWithValue("@ym", TextBox2.Text & duaharidap)
+                    cmd.Parameters.AddWithValue("@ym", TextBox2.Text & periode_bulan1)
                     cmd.Parameters.AddWithValue("@month", ComboBox11.Text)
                     cmd.Parameters.AddWithValue("@year", TextBox2.Text)
                     cmd.Parameters.AddWithValue("@cabang", kode_branc)
@@ -677,11 +677,11 @@ Partial Public Class incentive_bonus_collector
                             Do While rd3.Read
 
                                 nomor_type = rd3.GetString("nomor")
-                                tot = rd3.GetString("operator_value_kuitansi")
+                                operator_str = rd3.GetString("operator_value_kuitansi")
                                 ' Amount rules: "<" is bawah <= amount < atas, ">" is amount >
                                 ' atas, "<=" is inclusive between the bounds, ">=" is amount >=
                                 ' atas, and "=" means equal to either bound.
-                                If tot = "<" Then
+                                If operator_str = "<" Then
                                     If Split(debt_amount, "|")(ic_pay) >= rd3.GetDouble("value_kuitansi_bawah") And Split(debt_amount, "|")(ic_pay) < rd3.GetDouble("value_kuitansi_atas") Then
                                         Select Case Split(bayar_status, "|")(ic_pay)
                                             Case "0"
@@ -705,7 +705,7 @@ Partial Public Class incentive_bonus_collector
 
                                     End If
 
-                                ElseIf tot = ">" Then
+                                ElseIf operator_str = ">" Then
                                     If Split(debt_amount, "|")(ic_pay) > rd3.GetDouble("value_kuitansi_atas") Then
                                         Select Case Split(bayar_status, "|")(ic_pay)
                                             Case "0"
@@ -729,7 +729,7 @@ Partial Public Class incentive_bonus_collector
                                         End Select
 
                                     End If
-                                ElseIf tot = "<=" Then
+                                ElseIf operator_str = "<=" Then
                                     If Split(debt_amount, "|")(ic_pay) >= rd3.GetDouble("value_kuitansi_bawah") And Split(debt_amount, "|")(ic_pay) <= rd3.GetDouble("value_kuitansi_atas") Then
                                         Select Case Split(bayar_status, "|")(ic_pay)
                                             Case "0"
@@ -750,7 +750,7 @@ Partial Public Class incentive_bonus_collector
                                                 Exit Do
                                         End Select
                                     End If
-                                ElseIf tot = ">=" Then
+                                ElseIf operator_str = ">=" Then
                                     If Split(debt_amount, "|")(ic_pay) >= rd3.GetDouble("value_kuitansi_atas") Then
                                         Select Case Split(bayar_status, "|")(ic_pay)
                                             Case "0"
@@ -772,7 +772,7 @@ Partial Public Class incentive_bonus_collector
                                         End Select
 
                                     End If
-                                ElseIf tot = "=" Then
+                                ElseIf operator_str = "=" Then
                                     If Split(debt_amount, "|")(ic_pay) = rd3.GetDouble("value_kuitansi_bawah") Or Split(debt_amount, "|")(ic_pay) = rd3.GetDouble("value_kuitansi_atas") Then
                                         Select Case Split(bayar_status, "|")(ic_pay)
                                             Case "0"
