@@ -11,7 +11,7 @@ Partial Public Class incentive_bonus_collector_back
         Dim arr_kuitansi(10) As String
         Dim arr_ins(10) As String
         Dim query As String
-        Dim komen As MySqlCommand
+        Dim cmd As MySqlCommand
         Dim rd As MySqlDataReader
         Dim hitung_data As Integer
         Dim hitung_data_2 As Integer
@@ -128,11 +128,11 @@ Partial Public Class incentive_bonus_collector_back
                     conn.Open()
                 End If
                 query = "truncate incentive_bonus_collector_penampung"
-                komen = New MySqlCommand(query, conn)
-                rd = komen.ExecuteReader
+                cmd = New MySqlCommand(query, conn)
+                rd = cmd.ExecuteReader
 
                 rd.Close()
-                komen.Dispose()
+                cmd.Dispose()
 
                 If ComboBox1.Text = "all" Then
 
@@ -243,13 +243,13 @@ Partial Public Class incentive_bonus_collector_back
                               " ) as tbl3  " + _
                               " group by category"
 
-                        komen = New MySqlCommand(query, conn)
-                        komen.Parameters.AddWithValue("@periode", TextBox2.Text + periode_bulan1)
-                        komen.Parameters.AddWithValue("@bulan", ComboBox11.Text)
-                        komen.Parameters.AddWithValue("@tahun", TextBox2.Text)
-                        komen.Parameters.AddWithValue("@cabang", kode_branc)
-                        komen.Parameters.AddWithValue("@collector", readkol_r.GetString("kode_collector"))
-                        rd = komen.ExecuteReader
+                        cmd = New MySqlCommand(query, conn)
+                        cmd.Parameters.AddWithValue("@periode", TextBox2.Text + periode_bulan1)
+                        cmd.Parameters.AddWithValue("@bulan", ComboBox11.Text)
+                        cmd.Parameters.AddWithValue("@tahun", TextBox2.Text)
+                        cmd.Parameters.AddWithValue("@cabang", kode_branc)
+                        cmd.Parameters.AddWithValue("@collector", readkol_r.GetString("kode_collector"))
+                        rd = cmd.ExecuteReader
 
                         hitung_data = 0
 
@@ -265,7 +265,7 @@ Partial Public Class incentive_bonus_collector_back
                             hitung_data = hitung_data + 1
                         End While
                         rd.Close()
-                        komen.Dispose()
+                        cmd.Dispose()
 
                         If conn2.State <> ConnectionState.Open Then
                             conn2.Open()
@@ -424,9 +424,9 @@ Partial Public Class incentive_bonus_collector_back
                         conn2.Close()
 
                         query = "select * from scheme_incentive_collector where incentive_number = @incentive order by nomor"
-                        komen = New MySqlCommand(query, conn)
-                        komen.Parameters.AddWithValue("@incentive", ComboBox5.Text)
-                        rd = komen.ExecuteReader
+                        cmd = New MySqlCommand(query, conn)
+                        cmd.Parameters.AddWithValue("@incentive", ComboBox5.Text)
+                        rd = cmd.ExecuteReader
 
                         While rd.Read
                             reward_nilai = 0
@@ -580,13 +580,13 @@ Partial Public Class incentive_bonus_collector_back
                               " group by category"
 
                     TextBox1.Text = query
-                    komen = New MySqlCommand(query, conn)
-                    komen.Parameters.AddWithValue("@periode", TextBox2.Text + periode_bulan1)
-                    komen.Parameters.AddWithValue("@bulan", ComboBox11.Text)
-                    komen.Parameters.AddWithValue("@tahun", TextBox2.Text)
-                    komen.Parameters.AddWithValue("@cabang", kode_branc)
-                    komen.Parameters.AddWithValue("@collector", Split(ComboBox1.Text, " - ")(0))
-                    rd = komen.ExecuteReader
+                    cmd = New MySqlCommand(query, conn)
+                    cmd.Parameters.AddWithValue("@periode", TextBox2.Text + periode_bulan1)
+                    cmd.Parameters.AddWithValue("@bulan", ComboBox11.Text)
+                    cmd.Parameters.AddWithValue("@tahun", TextBox2.Text)
+                    cmd.Parameters.AddWithValue("@cabang", kode_branc)
+                    cmd.Parameters.AddWithValue("@collector", Split(ComboBox1.Text, " - ")(0))
+                    rd = cmd.ExecuteReader
 
                     hitung_data = 0
 
@@ -602,7 +602,7 @@ Partial Public Class incentive_bonus_collector_back
                         hitung_data = hitung_data + 1
                     End While
                     rd.Close()
-                    komen.Dispose()
+                    cmd.Dispose()
 
                     If conn2.State <> ConnectionState.Open Then
                         conn2.Open()
@@ -762,9 +762,9 @@ Partial Public Class incentive_bonus_collector_back
                     conn2.Close()
 
                     query = "select * from scheme_incentive_collector where incentive_number = @incentive order by nomor"
-                    komen = New MySqlCommand(query, conn)
-                    komen.Parameters.AddWithValue("@incentive", ComboBox5.Text)
-                    rd = komen.ExecuteReader
+                    cmd = New MySqlCommand(query, conn)
+                    cmd.Parameters.AddWithValue("@incentive", ComboBox5.Text)
+                    rd = cmd.ExecuteReader
 
                     While rd.Read
                         reward_nilai = 0
@@ -896,9 +896,9 @@ Partial Public Class incentive_bonus_collector_back
                         End If
 
                         query = "select * from scheme_incentive_collector_lain where incentive_number = @incentive"
-                        komen = New MySqlCommand(query, conn)
-                        komen.Parameters.AddWithValue("@incentive", ComboBox6.Text)
-                        rd = komen.ExecuteReader
+                        cmd = New MySqlCommand(query, conn)
+                        cmd.Parameters.AddWithValue("@incentive", ComboBox6.Text)
+                        rd = cmd.ExecuteReader
 
                         While rd.Read
                             no_coll = no_coll + 1
@@ -1006,7 +1006,7 @@ Partial Public Class incentive_bonus_collector_back
                         End If
 
                         rd.Close()
-                        komen.Dispose()
+                        cmd.Dispose()
                         connect.conn.Close()
 
                         jml_total_incentive = 0
@@ -1023,9 +1023,9 @@ Partial Public Class incentive_bonus_collector_back
                     End If
 
                     query = "select * from scheme_incentive_collector_lain where incentive_number = @incentive"
-                    komen = New MySqlCommand(query, conn)
-                    komen.Parameters.AddWithValue("@incentive", ComboBox6.Text)
-                    rd = komen.ExecuteReader
+                    cmd = New MySqlCommand(query, conn)
+                    cmd.Parameters.AddWithValue("@incentive", ComboBox6.Text)
+                    rd = cmd.ExecuteReader
 
                     While rd.Read
                         no_coll = no_coll + 1
@@ -1132,7 +1132,7 @@ Partial Public Class incentive_bonus_collector_back
                     End If
 
                     rd.Close()
-                    komen.Dispose()
+                    cmd.Dispose()
                     connect.conn.Close()
                     jml_total_incentive = 0
                 End If
@@ -1267,12 +1267,12 @@ Partial Public Class incentive_bonus_collector_back
                         " and a.status_lhi = '1' and a.collector_code = @collector" + _
                         " and b.installment <> 1 and b.nomor like CONCAT(@cabang, '%') group by collector_code "
 
-                        komen = New MySqlCommand(query, conn)
-                        komen.Parameters.AddWithValue("@bulan", bulan(ComboBox11.Text, "huruf"))
-                        komen.Parameters.AddWithValue("@tahun", TextBox2.Text)
-                        komen.Parameters.AddWithValue("@collector", readkol_r.GetString("kode_collector"))
-                        komen.Parameters.AddWithValue("@cabang", kode_branc)
-                        rd = komen.ExecuteReader
+                        cmd = New MySqlCommand(query, conn)
+                        cmd.Parameters.AddWithValue("@bulan", bulan(ComboBox11.Text, "huruf"))
+                        cmd.Parameters.AddWithValue("@tahun", TextBox2.Text)
+                        cmd.Parameters.AddWithValue("@collector", readkol_r.GetString("kode_collector"))
+                        cmd.Parameters.AddWithValue("@cabang", kode_branc)
+                        rd = cmd.ExecuteReader
 
                         While rd.Read
 
@@ -1727,7 +1727,7 @@ Partial Public Class incentive_bonus_collector_back
                         End If
 
                         rd.Close()
-                        komen.Dispose()
+                        cmd.Dispose()
                         connect.conn.Close()
                         jml_total_bonus = 0
                         nilai = 0
@@ -1747,12 +1747,12 @@ Partial Public Class incentive_bonus_collector_back
                     " and a.status_lhi = '1' and a.collector_code = @collector" + _
                     " and b.installment <> 1 and b.nomor like CONCAT(@cabang, '%') group by collector_code "
 
-                    komen = New MySqlCommand(query, conn)
-                    komen.Parameters.AddWithValue("@bulan", bulan(ComboBox11.Text, "huruf"))
-                    komen.Parameters.AddWithValue("@tahun", TextBox2.Text)
-                    komen.Parameters.AddWithValue("@collector", Split(ComboBox1.Text, " - ")(0))
-                    komen.Parameters.AddWithValue("@cabang", kode_branc)
-                    rd = komen.ExecuteReader
+                    cmd = New MySqlCommand(query, conn)
+                    cmd.Parameters.AddWithValue("@bulan", bulan(ComboBox11.Text, "huruf"))
+                    cmd.Parameters.AddWithValue("@tahun", TextBox2.Text)
+                    cmd.Parameters.AddWithValue("@collector", Split(ComboBox1.Text, " - ")(0))
+                    cmd.Parameters.AddWithValue("@cabang", kode_branc)
+                    rd = cmd.ExecuteReader
 
                     While rd.Read
 
@@ -2200,7 +2200,7 @@ Partial Public Class incentive_bonus_collector_back
                         summary_filled_by = 3
                     End If
                     rd.Close()
-                    komen.Dispose()
+                    cmd.Dispose()
                     connect.conn.Close()
                     jml_total_bonus = 0
                     nilai = 0
