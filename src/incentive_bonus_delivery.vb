@@ -229,7 +229,7 @@ End Sub
     Public Function execute_commandsql(ByVal commandsql As String, ByVal jenis_query As String, ByVal nama_tabel As String) As String
 
         Dim cmd As MySqlCommand
-        Dim nomor_record As String = ""
+        Dim status As String = ""
         Dim counter As Integer
         Dim date_value As String = ""
         Dim rd As MySqlDataReader
@@ -280,11 +280,11 @@ End Sub
                     End While
                     rd.Close()
                     cmd.Dispose()
-                    nomor_record = "done"
+                    status = "done"
                 Case "count"
                     ' count(*) comes back as a 64-bit value and is narrowed to Integer here.
                     jumlah_record = cmd.ExecuteScalar()
-                    nomor_record = Str(jumlah_record)
+                    status = Str(jumlah_record)
                     cmd.Dispose()
 
                 Case "navigasi"
@@ -343,23 +343,23 @@ End Sub
                         End If
                     End If
                     cmd.Dispose()
-                    nomor_record = "done"
+                    status = "done"
 
                 Case Else
                     rd = cmd.ExecuteReader
                     rd.Close()
                     cmd.Dispose()
-                    nomor_record = "done"
+                    status = "done"
             End Select
 
             conn.Close()
             conn2.Close()
 
         Else
-            nomor_record = "fail"
+            status = "fail"
         End If
 
-        execute_commandsql = nomor_record
+        execute_commandsql = status
     End Function
 
     ''' <summary>
@@ -755,15 +755,15 @@ keluar:
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
 
         If ListView1.Items.Count <> 0 Then
-            Dim about As New pilihan_cetak
+            Dim pilihan As New pilihan_cetak
 
-            about.RadioButton1.Text = "Show Detail"
-            about.RadioButton2.Text = "Not Show Detail"
+            pilihan.RadioButton1.Text = "Show Detail"
+            pilihan.RadioButton2.Text = "Not Show Detail"
 
-            about.ShowDialog()
+            pilihan.ShowDialog()
 
-            If Not about.value = "" Then
-                If about.value = "1" Then
+            If Not pilihan.value = "" Then
+                If pilihan.value = "1" Then
                     Dim rpt As New incentive_bonus_colection_cetak
                     Dim drow As DataRow = Nothing
                     Dim newdatatable As DataSet = New DataSet
@@ -808,7 +808,7 @@ keluar:
                     form_cetak.ShowDialog()
                     newdatatable.Dispose()
                     newdatatable = Nothing
-                ElseIf about.value = "2" Then
+                ElseIf pilihan.value = "2" Then
                     If ListView2.Items.Count <> 0 Then
                         Dim rpt As New incentive_bonus_collection_detail_cetak
                         Dim drow As DataRow = Nothing
