@@ -24,17 +24,17 @@ Partial Public Class incentive_bonus_asm
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         If ListView1.Items.Count = 0 Then
         Else
-            Dim frmStreet As New pilihan_cetak()
+            Dim pilihan As New pilihan_cetak()
 
-            frmStreet.RadioButton1.Text = "Show Detail"
-            frmStreet.RadioButton2.Text = "Not Show Detail"
-            frmStreet.ShowDialog()
+            pilihan.RadioButton1.Text = "Show Detail"
+            pilihan.RadioButton2.Text = "Not Show Detail"
+            pilihan.ShowDialog()
 
 
             ' An empty value means the dialog closed without a choice, and nothing is printed.
-            If Not frmStreet.value = "" Then
+            If Not pilihan.value = "" Then
                 'cetak report general
-                If frmStreet.value = "1" Then
+                If pilihan.value = "1" Then
                     Dim report_cetak As New incentive_bonus_demo_cetak
 
                     Dim RowDt As DataRow = Nothing
@@ -90,7 +90,7 @@ Partial Public Class incentive_bonus_asm
 
                     'end cetak report general
                 Else
-                    If frmStreet.value = "2" Then
+                    If pilihan.value = "2" Then
                         'cetak report detail
                         If ListView2.Items.Count = 0 Then
                         Else
