@@ -16,12 +16,12 @@ Partial Public Class incentive_bonus_asm
         Dim c2, c3 As MySqlCommand
         Dim reader2, reader3 As MySqlDataReader
 
-        Dim total_bonus_all, bonus_prestasi_all, bonus_extra_all, total_nota_credit As Double
+        Dim total_bonus_all, bonus_prestasi_all, bonus_extra_all, total_penjualan As Double
         Dim flag_oke As Boolean
         Dim flag_oke2 As Boolean
         Dim target, promotor_target As Double
         Dim achievement, total_cn As Double
-        Dim daysFast As Double
+        Dim persen_botton As Double
         Dim jumlah As Double
 
         ListView1.Items.Clear()
@@ -63,8 +63,8 @@ Partial Public Class incentive_bonus_asm
             achievement = 0
             promotor_target = 0
             total_cn = 0
-            total_nota_credit = 0
-            daysFast = 0
+            total_penjualan = 0
+            persen_botton = 0
 
             ' The period dates become text through VB's default Date-to-String conversion, so
             ' their format follows the machine's culture.
@@ -171,9 +171,9 @@ Partial Public Class incentive_bonus_asm
                 While reader3.Read
 
                     ' These are per-manager values and must be reset for every manager. jumlah and
-                    ' total_nota_credit are running sums over the sales rows below, and tampil
+                    ' total_penjualan are running sums over the sales rows below, and tampil
                     ' decides between the bonus row and the all-zero row.
-                    total_nota_credit = 0
+                    total_penjualan = 0
                     jumlah = 0
                     tampil = False
 
@@ -211,14 +211,14 @@ Partial Public Class incentive_bonus_asm
                     c1.Parameters.AddWithValue("@tm_code", reader3.GetString("kode_tm"))
                     reader = c1.ExecuteReader
 
-                    ' total_nota_credit collects gross sales over all groups, and jumlah counts
+                    ' total_penjualan collects gross sales over all groups, and jumlah counts
                     ' the groups whose own sales reach promotor_target. With groups of 12,000,
                     ' 8,000 and 15,000 and a promotor_target of 10,000, gross sales are 35,000 and
                     ' jumlah is 2. The test is inclusive, so a group exactly at the threshold
                     ' counts.
                     While reader.Read
                         tampil = True
-                        total_nota_credit = total_nota_credit + reader.GetDouble("total_penjualan")
+                        total_penjualan = total_penjualan + reader.GetDouble("total_penjualan")
                         If (reader.GetDouble("total_penjualan") >= promotor_target) Then
                             jumlah = jumlah + 1
                         End If
@@ -241,7 +241,7 @@ Partial Public Class incentive_bonus_asm
                         ' From here total_cn no longer holds the credit notes but net sales: gross
                         ' sales minus credit notes, e.g. 35,000 - 5,000 = 30,000. Every tier test
                         ' and percentage bonus below works on this net figure.
-                        total_cn = total_nota_credit - total_cn
+                        total_cn = total_penjualan - total_cn
 
                         item.SubItems.Add(format_currency(total_cn))
 
@@ -358,7 +358,7 @@ Partial Public Class incentive_bonus_asm
 
                                                 flag_oke2 = False
 
-                                                daysFast = 0
+                                                persen_botton = 0
 
                                                 ' Picks the highest condition row whose
                                                 ' persen_botton is at or below achievement and whose
@@ -375,10 +375,10 @@ Partial Public Class incentive_bonus_asm
                                                 reader = c1.ExecuteReader
                                                 While reader.Read
                                                     flag_oke2 = True
-                                                    ' With limit 1 this loop runs at most once. daysFast
-                                                    ' keeps that row's persen_botton for the tier lookup
+                                                    ' With limit 1 this loop runs at most once. persen_botton
+                                                    ' keeps that row's value for the tier lookup
                                                     ' that follows.
-                                                    daysFast = reader.GetDouble("persen_botton")
+                                                    persen_botton = reader.GetDouble("persen_botton")
                                                 End While
                                                 reader.Close()
                                                 c1.Dispose()
@@ -388,11 +388,11 @@ Partial Public Class incentive_bonus_asm
                                                     ' The chosen condition only counts if some ordinary
                                                     ' tier starts exactly at its persen_botton. The
                                                     ' match is by equality of mulai_achievement with
-                                                    ' daysFast.
+                                                    ' persen_botton.
                                                     sql = "select * from scheme_bonus_tm where bonus_number = @bonus_number and acuan_nilai_tertinggi = '0' and mulai_achievement = @days_fast"
                                                     c1 = New MySqlCommand(sql, conn)
                                                     c1.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                                    c1.Parameters.AddWithValue("@days_fast", daysFast)
+                                                    c1.Parameters.AddWithValue("@days_fast", persen_botton)
                                                     reader = c1.ExecuteReader
                                                     While reader.Read
                                                         flag_oke2 = True
@@ -460,7 +460,7 @@ Partial Public Class incentive_bonus_asm
 
                                                 flag_oke2 = False
 
-                                                daysFast = 0
+                                                persen_botton = 0
 
                                                 sql = "select * from scheme_bonus_tm_syarat_prestasi where bonus_number = @bonus_number and persen_botton <= @achievement and jumlah_promotor <= @jumlah order by persen_botton desc limit 1"
                                                 c1 = New MySqlCommand(sql, conn)
@@ -470,7 +470,7 @@ Partial Public Class incentive_bonus_asm
                                                 reader = c1.ExecuteReader
                                                 While reader.Read
                                                     flag_oke2 = True
-                                                    daysFast = reader.GetDouble("persen_botton")
+                                                    persen_botton = reader.GetDouble("persen_botton")
                                                 End While
                                                 reader.Close()
                                                 c1.Dispose()
@@ -480,7 +480,7 @@ Partial Public Class incentive_bonus_asm
                                                     sql = "select * from scheme_bonus_tm where bonus_number = @bonus_number and acuan_nilai_tertinggi = '0' and mulai_achievement = @days_fast"
                                                     c1 = New MySqlCommand(sql, conn)
                                                     c1.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                                    c1.Parameters.AddWithValue("@days_fast", daysFast)
+                                                    c1.Parameters.AddWithValue("@days_fast", persen_botton)
                                                     reader = c1.ExecuteReader
                                                     While reader.Read
                                                         flag_oke2 = True
@@ -539,7 +539,7 @@ Partial Public Class incentive_bonus_asm
 
                                                 flag_oke2 = False
 
-                                                daysFast = 0
+                                                persen_botton = 0
 
                                                 sql = "select * from scheme_bonus_tm_syarat_prestasi where bonus_number = @bonus_number and persen_botton <= @achievement and jumlah_promotor <= @jumlah order by persen_botton desc limit 1"
                                                 c1 = New MySqlCommand(sql, conn)
@@ -549,7 +549,7 @@ Partial Public Class incentive_bonus_asm
                                                 reader = c1.ExecuteReader
                                                 While reader.Read
                                                     flag_oke2 = True
-                                                    daysFast = reader.GetDouble("persen_botton")
+                                                    persen_botton = reader.GetDouble("persen_botton")
                                                 End While
                                                 reader.Close()
                                                 c1.Dispose()
@@ -559,7 +559,7 @@ Partial Public Class incentive_bonus_asm
                                                     sql = "select * from scheme_bonus_tm where bonus_number = @bonus_number and acuan_nilai_tertinggi = '0' and mulai_achievement = @days_fast"
                                                     c1 = New MySqlCommand(sql, conn)
                                                     c1.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                                    c1.Parameters.AddWithValue("@days_fast", daysFast)
+                                                    c1.Parameters.AddWithValue("@days_fast", persen_botton)
                                                     reader = c1.ExecuteReader
                                                     While reader.Read
                                                         flag_oke2 = True
@@ -616,7 +616,7 @@ Partial Public Class incentive_bonus_asm
 
                                                 flag_oke2 = False
 
-                                                daysFast = 0
+                                                persen_botton = 0
 
                                                 sql = "select * from scheme_bonus_tm_syarat_prestasi where bonus_number = @bonus_number and persen_botton <= @achievement and jumlah_promotor <= @jumlah order by persen_botton desc limit 1"
                                                 c1 = New MySqlCommand(sql, conn)
@@ -626,7 +626,7 @@ Partial Public Class incentive_bonus_asm
                                                 reader = c1.ExecuteReader
                                                 While reader.Read
                                                     flag_oke2 = True
-                                                    daysFast = reader.GetDouble("persen_botton")
+                                                    persen_botton = reader.GetDouble("persen_botton")
                                                 End While
                                                 reader.Close()
                                                 c1.Dispose()
@@ -636,7 +636,7 @@ Partial Public Class incentive_bonus_asm
                                                     sql = "select * from scheme_bonus_tm where bonus_number = @bonus_number and acuan_nilai_tertinggi = '0' and mulai_achievement = @days_fast"
                                                     c1 = New MySqlCommand(sql, conn)
                                                     c1.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                                    c1.Parameters.AddWithValue("@days_fast", daysFast)
+                                                    c1.Parameters.AddWithValue("@days_fast", persen_botton)
                                                     reader = c1.ExecuteReader
                                                     While reader.Read
                                                         flag_oke2 = True
@@ -695,7 +695,7 @@ Partial Public Class incentive_bonus_asm
 
                                                 flag_oke2 = False
 
-                                                daysFast = 0
+                                                persen_botton = 0
 
                                                 sql = "select * from scheme_bonus_tm_syarat_prestasi where bonus_number = @bonus_number and persen_botton <= @achievement and jumlah_promotor <= @jumlah order by persen_botton desc limit 1"
                                                 c1 = New MySqlCommand(sql, conn)
@@ -705,7 +705,7 @@ Partial Public Class incentive_bonus_asm
                                                 reader = c1.ExecuteReader
                                                 While reader.Read
                                                     flag_oke2 = True
-                                                    daysFast = reader.GetDouble("persen_botton")
+                                                    persen_botton = reader.GetDouble("persen_botton")
                                                 End While
                                                 reader.Close()
                                                 c1.Dispose()
@@ -715,7 +715,7 @@ Partial Public Class incentive_bonus_asm
                                                     sql = "select * from scheme_bonus_tm where bonus_number = @bonus_number and acuan_nilai_tertinggi = '0' and mulai_achievement = @days_fast"
                                                     c1 = New MySqlCommand(sql, conn)
                                                     c1.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                                    c1.Parameters.AddWithValue("@days_fast", daysFast)
+                                                    c1.Parameters.AddWithValue("@days_fast", persen_botton)
                                                     reader = c1.ExecuteReader
                                                     While reader.Read
                                                         flag_oke2 = True
@@ -878,7 +878,7 @@ lompat10:
 
                 ' The same per-manager steps as the loop above, applied to the single tm code in
                 ' ComboBox1.
-                total_nota_credit = 0
+                total_penjualan = 0
                 jumlah = 0
                 flag_oke = False
 
@@ -913,7 +913,7 @@ lompat10:
 
                 While reader.Read
                     flag_oke = True
-                    total_nota_credit = total_nota_credit + reader.GetDouble("total_penjualan")
+                    total_penjualan = total_penjualan + reader.GetDouble("total_penjualan")
                     If (reader.GetDouble("total_penjualan") >= promotor_target) Then
                         jumlah = jumlah + 1
                     End If
@@ -932,7 +932,7 @@ lompat10:
                     item.SubItems.Add(Label2.Text)
                     item.SubItems.Add("")
 
-                    total_cn = total_nota_credit - total_cn
+                    total_cn = total_penjualan - total_cn
 
                     item.SubItems.Add(format_currency(total_cn))
 
@@ -1016,7 +1016,7 @@ lompat10:
 
                                             flag_oke2 = False
 
-                                            daysFast = 0
+                                            persen_botton = 0
 
                                             sql = "select * from scheme_bonus_tm_syarat_prestasi where bonus_number = @bonus_number and persen_botton <= @achievement and jumlah_promotor <= @jumlah order by persen_botton desc limit 1"
                                             c1 = New MySqlCommand(sql, conn)
@@ -1026,7 +1026,7 @@ lompat10:
                                             reader = c1.ExecuteReader
                                             While reader.Read
                                                 flag_oke2 = True
-                                                daysFast = reader.GetDouble("persen_botton")
+                                                persen_botton = reader.GetDouble("persen_botton")
                                             End While
                                             reader.Close()
                                             c1.Dispose()
@@ -1036,7 +1036,7 @@ lompat10:
                                                 sql = "select * from scheme_bonus_tm where bonus_number = @bonus_number and acuan_nilai_tertinggi = '0' and mulai_achievement = @days_fast"
                                                 c1 = New MySqlCommand(sql, conn)
                                                 c1.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                                c1.Parameters.AddWithValue("@days_fast", daysFast)
+                                                c1.Parameters.AddWithValue("@days_fast", persen_botton)
                                                 reader = c1.ExecuteReader
                                                 While reader.Read
                                                     flag_oke2 = True
@@ -1094,7 +1094,7 @@ lompat10:
 
                                             flag_oke2 = False
 
-                                            daysFast = 0
+                                            persen_botton = 0
 
                                             sql = "select * from scheme_bonus_tm_syarat_prestasi where bonus_number = @bonus_number and persen_botton <= @achievement and jumlah_promotor <= @jumlah order by persen_botton desc limit 1"
                                             c1 = New MySqlCommand(sql, conn)
@@ -1104,7 +1104,7 @@ lompat10:
                                             reader = c1.ExecuteReader
                                             While reader.Read
                                                 flag_oke2 = True
-                                                daysFast = reader.GetDouble("persen_botton")
+                                                persen_botton = reader.GetDouble("persen_botton")
                                             End While
                                             reader.Close()
                                             c1.Dispose()
@@ -1114,7 +1114,7 @@ lompat10:
                                                 sql = "select * from scheme_bonus_tm where bonus_number = @bonus_number and acuan_nilai_tertinggi = '0' and mulai_achievement = @days_fast"
                                                 c1 = New MySqlCommand(sql, conn)
                                                 c1.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                                c1.Parameters.AddWithValue("@days_fast", daysFast)
+                                                c1.Parameters.AddWithValue("@days_fast", persen_botton)
                                                 reader = c1.ExecuteReader
                                                 While reader.Read
                                                     flag_oke2 = True
@@ -1168,7 +1168,7 @@ lompat10:
 
                                             flag_oke2 = False
 
-                                            daysFast = 0
+                                            persen_botton = 0
 
                                             sql = "select * from scheme_bonus_tm_syarat_prestasi where bonus_number = @bonus_number and persen_botton <= @achievement and jumlah_promotor <= @jumlah order by persen_botton desc limit 1"
                                             c1 = New MySqlCommand(sql, conn)
@@ -1178,7 +1178,7 @@ lompat10:
                                             reader = c1.ExecuteReader
                                             While reader.Read
                                                 flag_oke2 = True
-                                                daysFast = reader.GetDouble("persen_botton")
+                                                persen_botton = reader.GetDouble("persen_botton")
                                             End While
                                             reader.Close()
                                             c1.Dispose()
@@ -1188,7 +1188,7 @@ lompat10:
                                                 sql = "select * from scheme_bonus_tm where bonus_number = @bonus_number and acuan_nilai_tertinggi = '0' and mulai_achievement = @days_fast"
                                                 c1 = New MySqlCommand(sql, conn)
                                                 c1.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                                c1.Parameters.AddWithValue("@days_fast", daysFast)
+                                                c1.Parameters.AddWithValue("@days_fast", persen_botton)
                                                 reader = c1.ExecuteReader
                                                 While reader.Read
                                                     flag_oke2 = True
@@ -1245,7 +1245,7 @@ lompat10:
 
                                             flag_oke2 = False
 
-                                            daysFast = 0
+                                            persen_botton = 0
 
                                             sql = "select * from scheme_bonus_tm_syarat_prestasi where bonus_number = @bonus_number and persen_botton <= @achievement and jumlah_promotor <= @jumlah order by persen_botton desc limit 1"
                                             c1 = New MySqlCommand(sql, conn)
@@ -1255,7 +1255,7 @@ lompat10:
                                             reader = c1.ExecuteReader
                                             While reader.Read
                                                 flag_oke2 = True
-                                                daysFast = reader.GetDouble("persen_botton")
+                                                persen_botton = reader.GetDouble("persen_botton")
                                             End While
                                             reader.Close()
                                             c1.Dispose()
@@ -1265,7 +1265,7 @@ lompat10:
                                                 sql = "select * from scheme_bonus_tm where bonus_number = @bonus_number and acuan_nilai_tertinggi = '0' and mulai_achievement = @days_fast"
                                                 c1 = New MySqlCommand(sql, conn)
                                                 c1.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                                c1.Parameters.AddWithValue("@days_fast", daysFast)
+                                                c1.Parameters.AddWithValue("@days_fast", persen_botton)
                                                 reader = c1.ExecuteReader
                                                 While reader.Read
                                                     flag_oke2 = True
@@ -1320,7 +1320,7 @@ lompat10:
 
                                             flag_oke2 = False
 
-                                            daysFast = 0
+                                            persen_botton = 0
 
                                             sql = "select * from scheme_bonus_tm_syarat_prestasi where bonus_number = @bonus_number and persen_botton <= @achievement and jumlah_promotor <= @jumlah order by persen_botton desc limit 1"
                                             c1 = New MySqlCommand(sql, conn)
@@ -1330,7 +1330,7 @@ lompat10:
                                             reader = c1.ExecuteReader
                                             While reader.Read
                                                 flag_oke2 = True
-                                                daysFast = reader.GetDouble("persen_botton")
+                                                persen_botton = reader.GetDouble("persen_botton")
                                             End While
                                             reader.Close()
                                             c1.Dispose()
@@ -1340,7 +1340,7 @@ lompat10:
                                                 sql = "select * from scheme_bonus_tm where bonus_number = @bonus_number and acuan_nilai_tertinggi = '0' and mulai_achievement = @days_fast"
                                                 c1 = New MySqlCommand(sql, conn)
                                                 c1.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                                c1.Parameters.AddWithValue("@days_fast", daysFast)
+                                                c1.Parameters.AddWithValue("@days_fast", persen_botton)
                                                 reader = c1.ExecuteReader
                                                 While reader.Read
                                                     flag_oke2 = True
