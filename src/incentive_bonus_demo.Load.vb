@@ -40,7 +40,7 @@ Partial Public Class incentive_bonus_demo
 
         Dim command_sql, command_tabel As String
         Dim reader As MySqlDataReader
-        Dim connect As MySqlCommand
+        Dim command As MySqlCommand
 
         'incentive
         ComboBox5.Items.Clear()
@@ -54,14 +54,14 @@ Partial Public Class incentive_bonus_demo
             End If
 
             command_tabel = "select distinct(incentive_number) from scheme_incentive_demo "
-            connect = New MySqlCommand(command_tabel, conn)
-            reader = connect.ExecuteReader
+            command = New MySqlCommand(command_tabel, conn)
+            reader = command.ExecuteReader
 
             While reader.Read
                 ComboBox5.Items.Add(reader.GetString("incentive_number"))
             End While
             reader.Close()
-            connect.Dispose()
+            command.Dispose()
             conn.Close()
 
             If ComboBox5.Items.Count <> 0 Then
@@ -83,14 +83,14 @@ Partial Public Class incentive_bonus_demo
             End If
 
             command_tabel = "select distinct(incentive_number) from scheme_incentive_lain_demo"
-            connect = New MySqlCommand(command_tabel, conn)
-            reader = connect.ExecuteReader
+            command = New MySqlCommand(command_tabel, conn)
+            reader = command.ExecuteReader
 
             While reader.Read
                 ComboBox6.Items.Add(reader.GetString("incentive_number"))
             End While
             reader.Close()
-            connect.Dispose()
+            command.Dispose()
             conn.Close()
 
             If ComboBox6.Items.Count <> 0 Then
@@ -110,14 +110,14 @@ Partial Public Class incentive_bonus_demo
             End If
 
             command_tabel = "select distinct(bonus_number) from scheme_bonus_demo "
-            connect = New MySqlCommand(command_tabel, conn)
-            reader = connect.ExecuteReader
+            command = New MySqlCommand(command_tabel, conn)
+            reader = command.ExecuteReader
 
             While reader.Read
                 ComboBox7.Items.Add(reader.GetString("bonus_number"))
             End While
             reader.Close()
-            connect.Dispose()
+            command.Dispose()
             conn.Close()
 
             If ComboBox7.Items.Count <> 0 Then
@@ -137,14 +137,14 @@ Partial Public Class incentive_bonus_demo
             End If
 
             command_tabel = "select distinct(bonus_number) from scheme_bonus_triwulan_demo "
-            connect = New MySqlCommand(command_tabel, conn)
-            reader = connect.ExecuteReader
+            command = New MySqlCommand(command_tabel, conn)
+            reader = command.ExecuteReader
 
             While reader.Read
                 ComboBox8.Items.Add(reader.GetString("bonus_number"))
             End While
             reader.Close()
-            connect.Dispose()
+            command.Dispose()
             conn.Close()
 
             If ComboBox8.Items.Count <> 0 Then
@@ -164,14 +164,14 @@ Partial Public Class incentive_bonus_demo
             End If
 
             command_tabel = "select distinct(bonus_number) from scheme_bonus_semester_demo "
-            connect = New MySqlCommand(command_tabel, conn)
-            reader = connect.ExecuteReader
+            command = New MySqlCommand(command_tabel, conn)
+            reader = command.ExecuteReader
 
             While reader.Read
                 ComboBox9.Items.Add(reader.GetString("bonus_number"))
             End While
             reader.Close()
-            connect.Dispose()
+            command.Dispose()
             conn.Close()
 
             If ComboBox9.Items.Count <> 0 Then
@@ -191,14 +191,14 @@ Partial Public Class incentive_bonus_demo
             End If
 
             command_tabel = "select distinct(bonus_number) from scheme_bonus_year_demo "
-            connect = New MySqlCommand(command_tabel, conn)
-            reader = connect.ExecuteReader
+            command = New MySqlCommand(command_tabel, conn)
+            reader = command.ExecuteReader
 
             While reader.Read
                 ComboBox10.Items.Add(reader.GetString("bonus_number"))
             End While
             reader.Close()
-            connect.Dispose()
+            command.Dispose()
             conn.Close()
 
             If ComboBox10.Items.Count <> 0 Then
@@ -219,8 +219,8 @@ Partial Public Class incentive_bonus_demo
             End If
 
             command_tabel = "select *from sales_pd order by kode_pd"
-            connect = New MySqlCommand(command_tabel, conn)
-            reader = connect.ExecuteReader
+            command = New MySqlCommand(command_tabel, conn)
+            reader = command.ExecuteReader
             ' "all" is added before the codes, so it becomes the default selection and the count
             ' check at 245 is never zero on this path.
             ComboBox1.Items.Add("all")
@@ -232,7 +232,7 @@ Partial Public Class incentive_bonus_demo
                 End If
             End While
             reader.Close()
-            connect.Dispose()
+            command.Dispose()
             conn.Close()
 
             If ComboBox1.Items.Count <> 0 Then
@@ -266,26 +266,26 @@ Partial Public Class incentive_bonus_demo
         Dim hitung As String = ""
         Dim row As Integer = 0
         Dim last As String = ""
-        Dim getItem As Boolean
+        Dim konek As Boolean
         Dim reader As MySqlDataReader
         Dim data As String = ""
         ' Closing first matters because Open on a connection that is already open throws, and the
         ' Open at 277 runs unconditionally once konek_database succeeds.
         conn.Close()
-        Dim connect As MySqlCommand
+        Dim command As MySqlCommand
 
-        getItem = konek_database()
+        konek = konek_database()
 
         ' Nothing is executed on the failure path, and ListView1 and the pager keep their previous
         ' state.
-        If (getItem = True) Then
+        If (konek = True) Then
             conn.Open() 'Open connection to database
             'Setup command to execute
-            connect = New MySqlCommand(commandsql, conn)
+            command = New MySqlCommand(commandsql, conn)
             Select Case jenis_query
                 Case "select"
                     ListView1.Items.Clear()
-                    reader = connect.ExecuteReader
+                    reader = command.ExecuteReader
 
                     While reader.Read
                         ' The query must return columns with exactly these names, in this column
@@ -315,19 +315,19 @@ Partial Public Class incentive_bonus_demo
                         row = row + 1
                     End While
                     reader.Close()
-                    connect.Dispose()
+                    command.Dispose()
                     data = "done"
                 Case "count"
                     ' Every "count" call overwrites jumlah_record, the same field the "navigasi"
                     ' branch uses for the total. The scalar from count(*) is narrowed to Integer
                     ' here.
-                    jumlah_record = connect.ExecuteScalar()
+                    jumlah_record = command.ExecuteScalar()
                     ' Str puts a leading space before a non-negative number, for example " 5".
                     ' Callers compare the result numerically with 0 rather than as text.
                     data = Str(jumlah_record)
-                    connect.Dispose()
+                    command.Dispose()
                 Case "navigasi"
-                    jumlah_record = connect.ExecuteScalar()
+                    jumlah_record = command.ExecuteScalar()
                     ' When the offset is at or past the total, all buttons are disabled. With 0
                     ' records and offset 0 the label reads "0 - 0 dari 0", the same as the text
                     ' set on load.
@@ -385,12 +385,12 @@ Partial Public Class incentive_bonus_demo
                             last1.Enabled = True
                         End If
                     End If
-                    connect.Dispose()
+                    command.Dispose()
                     data = "done"
                 Case Else
-                    reader = connect.ExecuteReader
+                    reader = command.ExecuteReader
                     reader.Close()
-                    connect.Dispose()
+                    command.Dispose()
                     data = "done"
             End Select
             ' Both connections are closed after every call, so callers must reopen conn before
