@@ -104,10 +104,10 @@ Partial Public Class incentive_bonus_demo_booker_backup
 
     End Function
     Function pengaturan(ByVal persen As Integer) As Integer
-        Dim besar_cetakan As Integer = ListView1.Width
+        Dim lebar As Integer = ListView1.Width
         ' Int truncates the result. For example, a width of 805 at 15% gives 120.75, which becomes
         ' 120. The columns can therefore total a few pixels less than the list's width.
-        Return CInt(Int(besar_cetakan * persen / 100))
+        Return CInt(Int(lebar * persen / 100))
 
     End Function
     Function autorisasi_user() As Boolean
