@@ -162,7 +162,7 @@ Partial Public Class incentive_bonus_tm
     Function execute_commandsql(ByVal commandsql As String, ByVal jenis_query As String, ByVal nama_tabel As String) As String
         Dim cmd As MySql.Data.MySqlClient.MySqlCommand
         Dim kode_temp As String = ""
-        Dim hasil As Integer
+        Dim i As Integer
         Dim temp_kode As String = ""
         Dim rd As MySql.Data.MySqlClient.MySqlDataReader
         Dim pesan As String = ""
@@ -178,11 +178,11 @@ Partial Public Class incentive_bonus_tm
             Select Case jenis_query
 
                 Case "select"
-                    ' hasil is the row's index only because the list is emptied first; even
+                    ' i is the row's index only because the list is emptied first; even
                     ' indexes get the blue shade, e.g. rows 0, 2, 4.
                     ListView1.Items.Clear()
                     rd = cmd.ExecuteReader()
-                    hasil = 0
+                    i = 0
                     While rd.Read()
                         ' The query must return code_tm, nama_tm, incentive, incentive_lain,
                         ' bonus, bonus_bulanan, bonus_semester and bonus_tahunan; GetString throws
@@ -197,14 +197,14 @@ Partial Public Class incentive_bonus_tm
                         item.SubItems.Add(rd.GetString("bonus_tahunan"))
                         item.Tag = rd.GetString("code_tm")
 
-                        ListView1.Items(hasil).Tag = rd.GetString("code_tm")
-                        If hasil Mod 2 = 0 Then
-                            ListView1.Items(hasil).BackColor = Color.FromArgb(223, 237, 254)
+                        ListView1.Items(i).Tag = rd.GetString("code_tm")
+                        If i Mod 2 = 0 Then
+                            ListView1.Items(i).BackColor = Color.FromArgb(223, 237, 254)
                         Else
-                            ListView1.Items(hasil).BackColor = Color.White
+                            ListView1.Items(i).BackColor = Color.White
                         End If
 
-                        hasil = hasil + 1
+                        i = i + 1
                     End While
                     rd.Close()
                     cmd.Dispose()
