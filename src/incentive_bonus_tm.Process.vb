@@ -44,9 +44,9 @@ Partial Public Class incentive_bonus_tm
         Dim L2 As Boolean
 
         ' untuk bonus
-        Dim total_incentivesa, bonus_extra, bonus_prestasi, txt, persen_prestasi As Double
+        Dim total_incentivesa, bonus_extra, bonus_prestasi, persen_botton, jumlah_promotor As Double
         Dim sesudah_bonus As Boolean
-        Dim bonus_akhir, count_promotor, total As Double
+        Dim target, promotor_target, total As Double
         Dim counts, counts1 As Integer
 
         ' semester
@@ -55,7 +55,7 @@ Partial Public Class incentive_bonus_tm
         Dim sesudah_interval, nilai_cummulative As Boolean
         Dim sesudah_databulan As Integer
         Dim total_penjualan2, target_bulan1 As Double
-        Dim x1, x2, nomjo, sesudah_j As Integer
+        Dim x1, x2, sebelum_j, sesudah_j As Integer
 
         ' year
         Dim total_year As Double
@@ -800,11 +800,11 @@ Partial Public Class incentive_bonus_tm
                 total_incentivesa = 0
                 bonus_prestasi = 0
                 bonus_extra = 0
-                bonus_akhir = 0
-                count_promotor = 0
+                target = 0
+                promotor_target = 0
                 total = 0
-                persen_prestasi = 0
-                txt = 0
+                jumlah_promotor = 0
+                persen_botton = 0
                 ' The title names the month in ComboBox13 and the year in TextBox4, which drive
                 ' every sales query of this section.
                 item = ListView1.Items.Add("Bonus Of Month [ " & ComboBox13.Text & " " & TextBox4.Text & " ] :")
@@ -844,16 +844,16 @@ Partial Public Class incentive_bonus_tm
                     cmd7.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
                     dr7 = cmd7.ExecuteReader
 
-                    ' bonus_akhir is the monthly target of the scheme in ComboBox7, and
-                    ' count_promotor is the per-group sales threshold. Without a target row both
+                    ' target is the monthly target of the scheme in ComboBox7, and
+                    ' promotor_target is the per-group sales threshold. Without a target row both
                     ' are 0. Every achievement below then becomes Infinity, or NaN when the total
                     ' is also 0.
                     If dr7.Read = True Then
-                        bonus_akhir = dr7.GetString("bonus")
-                        count_promotor = dr7.GetString("promotor_target")
+                        target = dr7.GetString("bonus")
+                        promotor_target = dr7.GetString("promotor_target")
                     Else
-                        bonus_akhir = 0
-                        count_promotor = 0
+                        target = 0
+                        promotor_target = 0
                     End If
 
                     dr7.Close()
@@ -862,20 +862,20 @@ Partial Public Class incentive_bonus_tm
                     baris_tm = "select * from sales_tm order by kode_tm"
                     cmd7 = New MySqlCommand(baris_tm, conn3)
                     dr7 = cmd7.ExecuteReader
-                    ' total, persen_prestasi and sesudah_bonus start fresh for each manager.
+                    ' total, jumlah_promotor and sesudah_bonus start fresh for each manager.
                     ' sesudah_bonus first means "the manager has sales rows" and is later reused
                     ' as a match flag.
                     Do While dr7.Read
                         total = 0
-                        persen_prestasi = 0
+                        jumlah_promotor = 0
                         sesudah_bonus = False
 
                         If conn.State <> ConnectionState.Open Then conn.Open()
                         ' This returns one row per pd_code and twoinone_code pair of the manager.
-                        ' The manager's total is the sum of these rows, and persen_prestasi counts
-                        ' the rows that reach count_promotor. Example: rows of 12,000,000,
-                        ' 8,000,000 and 15,000,000 with count_promotor 10,000,000 give a total of
-                        ' 35,000,000 and persen_prestasi 2.
+                        ' The manager's total is the sum of these rows, and jumlah_promotor counts
+                        ' the rows that reach promotor_target. Example: rows of 12,000,000,
+                        ' 8,000,000 and 15,000,000 with promotor_target 10,000,000 give a total of
+                        ' 35,000,000 and jumlah_promotor 2.
                         baris = "select twoinone_code,pd_code,tm_code, sum(unit_price) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and  month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and tm_code = @tm_code group by tm_code,pd_code,twoinone_code "
                         cmd = New MySqlCommand(baris, conn)
                         cmd.Parameters.AddWithValue("@bulan", bulan(ComboBox13.Text, "huruf"))
@@ -888,8 +888,8 @@ Partial Public Class incentive_bonus_tm
                             total = total + dr.GetDouble("total_penjualan")
                             ' A group exactly at the threshold still counts, because the test is
                             ' ">=".
-                            If dr.GetDouble("total_penjualan") >= count_promotor Then
-                                persen_prestasi = persen_prestasi + 1
+                            If dr.GetDouble("total_penjualan") >= promotor_target Then
+                                jumlah_promotor = jumlah_promotor + 1
                             End If
                         Loop
                         dr.Close()
@@ -906,7 +906,7 @@ Partial Public Class incentive_bonus_tm
                             item = ListView1.Items.Add(dr7.GetString("kode_tm"))
                             item.SubItems.Add(dr7.GetString("nama_tm"))
                             ' Column 2 shows the raw total. The achievement used below is total /
-                            ' bonus_akhir * 100, so 35,000,000 against a target of 50,000,000
+                            ' target * 100, so 35,000,000 against a target of 50,000,000
                             ' gives 70.
                             item.SubItems.Add(format_currency(total))
 
@@ -921,7 +921,7 @@ Partial Public Class incentive_bonus_tm
                             cmdincent.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
                             ' The achievement goes in as a Double parameter, so the comparison
                             ' with sampai_achievement is done by MySQL.
-                            cmdincent.Parameters.AddWithValue("@achievement", total / bonus_akhir * 100)
+                            cmdincent.Parameters.AddWithValue("@achievement", total / target * 100)
                             drincent = cmdincent.ExecuteReader
 
                             If drincent.Read = True Then
@@ -982,7 +982,7 @@ Partial Public Class incentive_bonus_tm
                                 Do While drincent.Read
                                     operator_str = drincent.GetString("operator")
                                     If operator_str = "<" Then
-                                        If total / bonus_akhir * 100 > drincent.GetDouble("mulai_achievement") And total / bonus_akhir * 100 < drincent.GetDouble("sampai_achievement") Then
+                                        If total / target * 100 > drincent.GetDouble("mulai_achievement") And total / target * 100 < drincent.GetDouble("sampai_achievement") Then
                                             'percentage
                                             If drincent.GetString("nilai_persen") = "1" Then
 
@@ -1005,36 +1005,36 @@ Partial Public Class incentive_bonus_tm
                                                 ' before Exit Do. conn was closed after the sales
                                                 ' query and is reopened just above.
                                                 sesudah_bonus = False
-                                                txt = 0
+                                                persen_botton = 0
                                                 ' This finds the highest persen_botton the manager
                                                 ' has reached whose jumlah_promotor requirement is
-                                                ' met by persen_prestasi. Example: achievement 112
+                                                ' met by the count in jumlah_promotor. Example: achievement 112
                                                 ' with 3 qualifying groups, and requirement rows
                                                 ' (100, 2 promoters) and (110, 4 promoters). Only
-                                                ' the first row passes, so txt becomes 100. With no
-                                                ' passing row, txt stays 0 and sesudah_bonus stays
+                                                ' the first row passes, so persen_botton becomes 100. With no
+                                                ' passing row, persen_botton stays 0 and sesudah_bonus stays
                                                 ' False.
                                                 baris = "select * from scheme_bonus_tm_syarat_prestasi where bonus_number = @bonus_number and persen_botton <= @achievement and jumlah_promotor <= @jumlah_promotor order by persen_botton desc limit 1"
                                                 cmd = New MySqlCommand(baris, conn)
                                                 cmd.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                                cmd.Parameters.AddWithValue("@achievement", total / bonus_akhir * 100)
-                                                ' persen_prestasi holds a count of qualifying
-                                                ' groups, not a percentage. It is compared with
-                                                ' jumlah_promotor.
-                                                cmd.Parameters.AddWithValue("@jumlah_promotor", persen_prestasi)
+                                                cmd.Parameters.AddWithValue("@achievement", total / target * 100)
+                                                ' jumlah_promotor holds a count of qualifying
+                                                ' groups. It is compared with the scheme's
+                                                ' jumlah_promotor column.
+                                                cmd.Parameters.AddWithValue("@jumlah_promotor", jumlah_promotor)
                                                 dr = cmd.ExecuteReader
                                                 Do While dr.Read
                                                     sesudah_bonus = True
-                                                    txt = dr.GetDouble("persen_botton")
+                                                    persen_botton = dr.GetDouble("persen_botton")
                                                 Loop
                                                 dr.Close()
                                                 cmd.Dispose()
 
                                                 ' The prestasi bonus also needs a band row whose
-                                                ' mulai_achievement equals txt exactly. The amount
+                                                ' mulai_achievement equals persen_botton exactly. The amount
                                                 ' shown is still the bonus_prestasi of the band that
                                                 ' matched in the outer loop; this second query only
-                                                ' checks that a band starting at txt exists.
+                                                ' checks that a band starting at persen_botton exists.
                                                 If sesudah_bonus = True Then
                                                     sesudah_bonus = False
                                                     ' The check looks for a band row that starts exactly
@@ -1043,7 +1043,7 @@ Partial Public Class incentive_bonus_tm
                                                     baris = "select * from scheme_bonus_tm where bonus_number = @bonus_number and acuan_nilai_tertinggi = '0' and mulai_achievement = @mulai_achievement"
                                                     cmd = New MySqlCommand(baris, conn)
                                                     cmd.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                                    cmd.Parameters.AddWithValue("@mulai_achievement", txt)
+                                                    cmd.Parameters.AddWithValue("@mulai_achievement", persen_botton)
                                                     ' This runs on conn while drincent is still open on
                                                     ' conn2. The previous reader on conn was closed
                                                     ' first, since conn can hold only one reader.
@@ -1087,7 +1087,7 @@ Partial Public Class incentive_bonus_tm
                                     ElseIf operator_str = ">" Then
                                         ' ">" looks only at sampai_achievement, as in the product
                                         ' incentive.
-                                        If total / bonus_akhir * 100 > drincent.GetDouble("sampai_achievement") Then
+                                        If total / target * 100 > drincent.GetDouble("sampai_achievement") Then
 
                                             'percentage
                                             If drincent.GetString("nilai_persen") = "1" Then
@@ -1105,16 +1105,16 @@ Partial Public Class incentive_bonus_tm
                                                 'syarat jumlah promotor
                                                 If conn.State <> ConnectionState.Open Then conn.Open()
                                                 sesudah_bonus = False
-                                                txt = 0
+                                                persen_botton = 0
                                                 baris = "select * from scheme_bonus_tm_syarat_prestasi where bonus_number = @bonus_number and persen_botton <= @achievement and jumlah_promotor <= @jumlah_promotor order by persen_botton desc limit 1"
                                                 cmd = New MySqlCommand(baris, conn)
                                                 cmd.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                                cmd.Parameters.AddWithValue("@achievement", total / bonus_akhir * 100)
-                                                cmd.Parameters.AddWithValue("@jumlah_promotor", persen_prestasi)
+                                                cmd.Parameters.AddWithValue("@achievement", total / target * 100)
+                                                cmd.Parameters.AddWithValue("@jumlah_promotor", jumlah_promotor)
                                                 dr = cmd.ExecuteReader
                                                 Do While dr.Read
                                                     sesudah_bonus = True
-                                                    txt = dr.GetDouble("persen_botton")
+                                                    persen_botton = dr.GetDouble("persen_botton")
                                                 Loop
                                                 dr.Close()
                                                 cmd.Dispose()
@@ -1124,7 +1124,7 @@ Partial Public Class incentive_bonus_tm
                                                     baris = "select * from scheme_bonus_tm where bonus_number = @bonus_number and acuan_nilai_tertinggi = '0' and mulai_achievement = @mulai_achievement"
                                                     cmd = New MySqlCommand(baris, conn)
                                                     cmd.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                                    cmd.Parameters.AddWithValue("@mulai_achievement", txt)
+                                                    cmd.Parameters.AddWithValue("@mulai_achievement", persen_botton)
                                                     dr = cmd.ExecuteReader
                                                     Do While dr.Read
                                                         sesudah_bonus = True
@@ -1155,7 +1155,7 @@ Partial Public Class incentive_bonus_tm
                                     ElseIf operator_str = "<=" Then
                                         ' "<=" includes both bounds. An achievement exactly at
                                         ' mulai_achievement or sampai_achievement matches.
-                                        If total / bonus_akhir * 100 >= drincent.GetDouble("mulai_achievement") And total / bonus_akhir * 100 <= drincent.GetDouble("sampai_achievement") Then
+                                        If total / target * 100 >= drincent.GetDouble("mulai_achievement") And total / target * 100 <= drincent.GetDouble("sampai_achievement") Then
 
                                             'percentage
                                             If drincent.GetString("nilai_persen") = "1" Then
@@ -1172,16 +1172,16 @@ Partial Public Class incentive_bonus_tm
                                                 'syarat jumlah promotor
                                                 If conn.State <> ConnectionState.Open Then conn.Open()
                                                 sesudah_bonus = False
-                                                txt = 0
+                                                persen_botton = 0
                                                 baris = "select * from scheme_bonus_tm_syarat_prestasi where bonus_number = @bonus_number and persen_botton <= @achievement and jumlah_promotor <= @jumlah_promotor order by persen_botton desc limit 1"
                                                 cmd = New MySqlCommand(baris, conn)
                                                 cmd.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                                cmd.Parameters.AddWithValue("@achievement", total / bonus_akhir * 100)
-                                                cmd.Parameters.AddWithValue("@jumlah_promotor", persen_prestasi)
+                                                cmd.Parameters.AddWithValue("@achievement", total / target * 100)
+                                                cmd.Parameters.AddWithValue("@jumlah_promotor", jumlah_promotor)
                                                 dr = cmd.ExecuteReader
                                                 Do While dr.Read
                                                     sesudah_bonus = True
-                                                    txt = dr.GetDouble("persen_botton")
+                                                    persen_botton = dr.GetDouble("persen_botton")
                                                 Loop
                                                 dr.Close()
                                                 cmd.Dispose()
@@ -1191,7 +1191,7 @@ Partial Public Class incentive_bonus_tm
                                                     baris = "select * from scheme_bonus_tm where bonus_number = @bonus_number and acuan_nilai_tertinggi = '0' and mulai_achievement = @mulai_achievement"
                                                     cmd = New MySqlCommand(baris, conn)
                                                     cmd.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                                    cmd.Parameters.AddWithValue("@mulai_achievement", txt)
+                                                    cmd.Parameters.AddWithValue("@mulai_achievement", persen_botton)
                                                     dr = cmd.ExecuteReader
                                                     Do While dr.Read
                                                         sesudah_bonus = True
@@ -1222,7 +1222,7 @@ Partial Public Class incentive_bonus_tm
                                     ElseIf operator_str = ">=" Then
                                         ' ">=" matches from sampai_achievement upward, the bound
                                         ' included.
-                                        If total / bonus_akhir * 100 >= drincent.GetDouble("sampai_achievement") Then
+                                        If total / target * 100 >= drincent.GetDouble("sampai_achievement") Then
 
                                             'percentage
                                             If drincent.GetString("nilai_persen") = "1" Then
@@ -1239,16 +1239,16 @@ Partial Public Class incentive_bonus_tm
                                                 'syarat jumlah promotor
                                                 If conn.State <> ConnectionState.Open Then conn.Open()
                                                 sesudah_bonus = False
-                                                txt = 0
+                                                persen_botton = 0
                                                 baris = "select * from scheme_bonus_tm_syarat_prestasi where bonus_number = @bonus_number and persen_botton <= @achievement and jumlah_promotor <= @jumlah_promotor order by persen_botton desc limit 1"
                                                 cmd = New MySqlCommand(baris, conn)
                                                 cmd.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                                cmd.Parameters.AddWithValue("@achievement", total / bonus_akhir * 100)
-                                                cmd.Parameters.AddWithValue("@jumlah_promotor", persen_prestasi)
+                                                cmd.Parameters.AddWithValue("@achievement", total / target * 100)
+                                                cmd.Parameters.AddWithValue("@jumlah_promotor", jumlah_promotor)
                                                 dr = cmd.ExecuteReader
                                                 Do While dr.Read
                                                     sesudah_bonus = True
-                                                    txt = dr.GetDouble("persen_botton")
+                                                    persen_botton = dr.GetDouble("persen_botton")
                                                 Loop
                                                 dr.Close()
                                                 cmd.Dispose()
@@ -1258,7 +1258,7 @@ Partial Public Class incentive_bonus_tm
                                                     baris = "select * from scheme_bonus_tm where bonus_number = @bonus_number and acuan_nilai_tertinggi = '0' and mulai_achievement = @mulai_achievement"
                                                     cmd = New MySqlCommand(baris, conn)
                                                     cmd.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                                    cmd.Parameters.AddWithValue("@mulai_achievement", txt)
+                                                    cmd.Parameters.AddWithValue("@mulai_achievement", persen_botton)
                                                     dr = cmd.ExecuteReader
                                                     Do While dr.Read
                                                         sesudah_bonus = True
@@ -1290,7 +1290,7 @@ Partial Public Class incentive_bonus_tm
 
                                         ' "=" needs the Double achievement to equal a bound
                                         ' exactly.
-                                        If total / bonus_akhir * 100 = drincent.GetDouble("mulai_achievement") Or total / bonus_akhir * 100 = drincent.GetDouble("sampai_achievement") Then
+                                        If total / target * 100 = drincent.GetDouble("mulai_achievement") Or total / target * 100 = drincent.GetDouble("sampai_achievement") Then
 
                                             'percentage
                                             If drincent.GetString("nilai_persen") = "1" Then
@@ -1307,16 +1307,16 @@ Partial Public Class incentive_bonus_tm
                                                 'syarat jumlah promotor
                                                 If conn.State <> ConnectionState.Open Then conn.Open()
                                                 sesudah_bonus = False
-                                                txt = 0
+                                                persen_botton = 0
                                                 baris = "select * from scheme_bonus_tm_syarat_prestasi where bonus_number = @bonus_number and persen_botton <= @achievement and jumlah_promotor <= @jumlah_promotor order by persen_botton desc limit 1"
                                                 cmd = New MySqlCommand(baris, conn)
                                                 cmd.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                                cmd.Parameters.AddWithValue("@achievement", total / bonus_akhir * 100)
-                                                cmd.Parameters.AddWithValue("@jumlah_promotor", persen_prestasi)
+                                                cmd.Parameters.AddWithValue("@achievement", total / target * 100)
+                                                cmd.Parameters.AddWithValue("@jumlah_promotor", jumlah_promotor)
                                                 dr = cmd.ExecuteReader
                                                 Do While dr.Read
                                                     sesudah_bonus = True
-                                                    txt = dr.GetDouble("persen_botton")
+                                                    persen_botton = dr.GetDouble("persen_botton")
                                                 Loop
                                                 dr.Close()
                                                 cmd.Dispose()
@@ -1326,7 +1326,7 @@ Partial Public Class incentive_bonus_tm
                                                     baris = "select * from scheme_bonus_tm where bonus_number = @bonus_number and acuan_nilai_tertinggi = '0' and mulai_achievement = @mulai_achievement"
                                                     cmd = New MySqlCommand(baris, conn)
                                                     cmd.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                                    cmd.Parameters.AddWithValue("@mulai_achievement", txt)
+                                                    cmd.Parameters.AddWithValue("@mulai_achievement", persen_botton)
                                                     dr = cmd.ExecuteReader
                                                     Do While dr.Read
                                                         sesudah_bonus = True
@@ -1455,11 +1455,11 @@ Partial Public Class incentive_bonus_tm
                     dr7 = cmd7.ExecuteReader
 
                     If dr7.Read = True Then
-                        bonus_akhir = dr7.GetString("bonus")
-                        count_promotor = dr7.GetString("promotor_target")
+                        target = dr7.GetString("bonus")
+                        promotor_target = dr7.GetString("promotor_target")
                     Else
-                        bonus_akhir = 0
-                        count_promotor = 0
+                        target = 0
+                        promotor_target = 0
                     End If
 
                     dr7.Close()
@@ -1468,7 +1468,7 @@ Partial Public Class incentive_bonus_tm
                     ' The per-manager values are set once here, because only one manager is
                     ' processed in this branch.
                     total = 0
-                    persen_prestasi = 0
+                    jumlah_promotor = 0
                     sesudah_bonus = False
 
                     If conn.State <> ConnectionState.Open Then conn.Open()
@@ -1484,8 +1484,8 @@ Partial Public Class incentive_bonus_tm
                     Do While dr.Read
                         sesudah_bonus = True
                         total = total + dr.GetDouble("total_penjualan")
-                        If dr.GetDouble("total_penjualan") >= count_promotor Then
-                            persen_prestasi = persen_prestasi + 1
+                        If dr.GetDouble("total_penjualan") >= promotor_target Then
+                            jumlah_promotor = jumlah_promotor + 1
                         End If
                     Loop
                     dr.Close()
@@ -1505,7 +1505,7 @@ Partial Public Class incentive_bonus_tm
                         incentive_menu = "select * from scheme_bonus_tm where bonus_number = @bonus_number and acuan_nilai_tertinggi = '1' and sampai_achievement <= @achievement"
                         cmdincent = New MySqlCommand(incentive_menu, conn2)
                         cmdincent.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                        cmdincent.Parameters.AddWithValue("@achievement", total / bonus_akhir * 100)
+                        cmdincent.Parameters.AddWithValue("@achievement", total / target * 100)
                         drincent = cmdincent.ExecuteReader
 
                         If drincent.Read = True Then
@@ -1543,7 +1543,7 @@ Partial Public Class incentive_bonus_tm
                             Do While drincent.Read
                                 operator_str = drincent.GetString("operator")
                                 If operator_str = "<" Then
-                                    If total / bonus_akhir * 100 > drincent.GetDouble("mulai_achievement") And total / bonus_akhir * 100 < drincent.GetDouble("sampai_achievement") Then
+                                    If total / target * 100 > drincent.GetDouble("mulai_achievement") And total / target * 100 < drincent.GetDouble("sampai_achievement") Then
                                         'percentage
                                         If drincent.GetString("nilai_persen") = "1" Then
 
@@ -1559,16 +1559,16 @@ Partial Public Class incentive_bonus_tm
                                             'syarat jumlah promotor
                                             If conn.State <> ConnectionState.Open Then conn.Open()
                                             sesudah_bonus = False
-                                            txt = 0
+                                            persen_botton = 0
                                             baris = "select * from scheme_bonus_tm_syarat_prestasi where bonus_number = @bonus_number and persen_botton <= @achievement and jumlah_promotor <= @jumlah_promotor order by persen_botton desc limit 1"
                                             cmd = New MySqlCommand(baris, conn)
                                             cmd.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                            cmd.Parameters.AddWithValue("@achievement", total / bonus_akhir * 100)
-                                            cmd.Parameters.AddWithValue("@jumlah_promotor", persen_prestasi)
+                                            cmd.Parameters.AddWithValue("@achievement", total / target * 100)
+                                            cmd.Parameters.AddWithValue("@jumlah_promotor", jumlah_promotor)
                                             dr = cmd.ExecuteReader
                                             Do While dr.Read
                                                 sesudah_bonus = True
-                                                txt = dr.GetDouble("persen_botton")
+                                                persen_botton = dr.GetDouble("persen_botton")
                                             Loop
                                             dr.Close()
                                             cmd.Dispose()
@@ -1578,7 +1578,7 @@ Partial Public Class incentive_bonus_tm
                                                 baris = "select * from scheme_bonus_tm where bonus_number = @bonus_number and acuan_nilai_tertinggi = '0' and mulai_achievement = @mulai_achievement"
                                                 cmd = New MySqlCommand(baris, conn)
                                                 cmd.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                                cmd.Parameters.AddWithValue("@mulai_achievement", txt)
+                                                cmd.Parameters.AddWithValue("@mulai_achievement", persen_botton)
                                                 dr = cmd.ExecuteReader
                                                 Do While dr.Read
                                                     sesudah_bonus = True
@@ -1607,7 +1607,7 @@ Partial Public Class incentive_bonus_tm
                                         Exit Do
                                     End If
                                 ElseIf operator_str = ">" Then
-                                    If total / bonus_akhir * 100 > drincent.GetDouble("sampai_achievement") Then
+                                    If total / target * 100 > drincent.GetDouble("sampai_achievement") Then
 
                                         'percentage
                                         If drincent.GetString("nilai_persen") = "1" Then
@@ -1624,16 +1624,16 @@ Partial Public Class incentive_bonus_tm
                                             'syarat jumlah promotor
                                             If conn.State <> ConnectionState.Open Then conn.Open()
                                             sesudah_bonus = False
-                                            txt = 0
+                                            persen_botton = 0
                                             baris = "select * from scheme_bonus_tm_syarat_prestasi where bonus_number = @bonus_number and persen_botton <= @achievement and jumlah_promotor <= @jumlah_promotor order by persen_botton desc limit 1"
                                             cmd = New MySqlCommand(baris, conn)
                                             cmd.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                            cmd.Parameters.AddWithValue("@achievement", total / bonus_akhir * 100)
-                                            cmd.Parameters.AddWithValue("@jumlah_promotor", persen_prestasi)
+                                            cmd.Parameters.AddWithValue("@achievement", total / target * 100)
+                                            cmd.Parameters.AddWithValue("@jumlah_promotor", jumlah_promotor)
                                             dr = cmd.ExecuteReader
                                             Do While dr.Read
                                                 sesudah_bonus = True
-                                                txt = dr.GetDouble("persen_botton")
+                                                persen_botton = dr.GetDouble("persen_botton")
                                             Loop
                                             dr.Close()
                                             cmd.Dispose()
@@ -1643,7 +1643,7 @@ Partial Public Class incentive_bonus_tm
                                                 baris = "select * from scheme_bonus_tm where bonus_number = @bonus_number and acuan_nilai_tertinggi = '0' and mulai_achievement = @mulai_achievement"
                                                 cmd = New MySqlCommand(baris, conn)
                                                 cmd.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                                cmd.Parameters.AddWithValue("@mulai_achievement", txt)
+                                                cmd.Parameters.AddWithValue("@mulai_achievement", persen_botton)
                                                 dr = cmd.ExecuteReader
                                                 Do While dr.Read
                                                     sesudah_bonus = True
@@ -1672,7 +1672,7 @@ Partial Public Class incentive_bonus_tm
                                         Exit Do
                                     End If
                                 ElseIf operator_str = "<=" Then
-                                    If total / bonus_akhir * 100 >= drincent.GetDouble("mulai_achievement") And total / bonus_akhir * 100 <= drincent.GetDouble("sampai_achievement") Then
+                                    If total / target * 100 >= drincent.GetDouble("mulai_achievement") And total / target * 100 <= drincent.GetDouble("sampai_achievement") Then
 
                                         'percentage
                                         If drincent.GetString("nilai_persen") = "1" Then
@@ -1689,16 +1689,16 @@ Partial Public Class incentive_bonus_tm
                                             'syarat jumlah promotor
                                             If conn.State <> ConnectionState.Open Then conn.Open()
                                             sesudah_bonus = False
-                                            txt = 0
+                                            persen_botton = 0
                                             baris = "select * from scheme_bonus_tm_syarat_prestasi where bonus_number = @bonus_number and persen_botton <= @achievement and jumlah_promotor <= @jumlah_promotor order by persen_botton desc limit 1"
                                             cmd = New MySqlCommand(baris, conn)
                                             cmd.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                            cmd.Parameters.AddWithValue("@achievement", total / bonus_akhir * 100)
-                                            cmd.Parameters.AddWithValue("@jumlah_promotor", persen_prestasi)
+                                            cmd.Parameters.AddWithValue("@achievement", total / target * 100)
+                                            cmd.Parameters.AddWithValue("@jumlah_promotor", jumlah_promotor)
                                             dr = cmd.ExecuteReader
                                             Do While dr.Read
                                                 sesudah_bonus = True
-                                                txt = dr.GetDouble("persen_botton")
+                                                persen_botton = dr.GetDouble("persen_botton")
                                             Loop
                                             dr.Close()
                                             cmd.Dispose()
@@ -1708,7 +1708,7 @@ Partial Public Class incentive_bonus_tm
                                                 baris = "select * from scheme_bonus_tm where bonus_number = @bonus_number and acuan_nilai_tertinggi = '0' and mulai_achievement = @mulai_achievement"
                                                 cmd = New MySqlCommand(baris, conn)
                                                 cmd.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                                cmd.Parameters.AddWithValue("@mulai_achievement", txt)
+                                                cmd.Parameters.AddWithValue("@mulai_achievement", persen_botton)
                                                 dr = cmd.ExecuteReader
                                                 Do While dr.Read
                                                     sesudah_bonus = True
@@ -1737,7 +1737,7 @@ Partial Public Class incentive_bonus_tm
                                         Exit Do
                                     End If
                                 ElseIf operator_str = ">=" Then
-                                    If total / bonus_akhir * 100 >= drincent.GetDouble("sampai_achievement") Then
+                                    If total / target * 100 >= drincent.GetDouble("sampai_achievement") Then
 
                                         'percentage
                                         If drincent.GetString("nilai_persen") = "1" Then
@@ -1754,16 +1754,16 @@ Partial Public Class incentive_bonus_tm
                                             'syarat jumlah promotor
                                             If conn.State <> ConnectionState.Open Then conn.Open()
                                             sesudah_bonus = False
-                                            txt = 0
+                                            persen_botton = 0
                                             baris = "select * from scheme_bonus_tm_syarat_prestasi where bonus_number = @bonus_number and persen_botton <= @achievement and jumlah_promotor <= @jumlah_promotor order by persen_botton desc limit 1"
                                             cmd = New MySqlCommand(baris, conn)
                                             cmd.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                            cmd.Parameters.AddWithValue("@achievement", total / bonus_akhir * 100)
-                                            cmd.Parameters.AddWithValue("@jumlah_promotor", persen_prestasi)
+                                            cmd.Parameters.AddWithValue("@achievement", total / target * 100)
+                                            cmd.Parameters.AddWithValue("@jumlah_promotor", jumlah_promotor)
                                             dr = cmd.ExecuteReader
                                             Do While dr.Read
                                                 sesudah_bonus = True
-                                                txt = dr.GetDouble("persen_botton")
+                                                persen_botton = dr.GetDouble("persen_botton")
                                             Loop
                                             dr.Close()
                                             cmd.Dispose()
@@ -1773,7 +1773,7 @@ Partial Public Class incentive_bonus_tm
                                                 baris = "select * from scheme_bonus_tm where bonus_number = @bonus_number and acuan_nilai_tertinggi = '0' and mulai_achievement = @mulai_achievement"
                                                 cmd = New MySqlCommand(baris, conn)
                                                 cmd.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                                cmd.Parameters.AddWithValue("@mulai_achievement", txt)
+                                                cmd.Parameters.AddWithValue("@mulai_achievement", persen_botton)
                                                 dr = cmd.ExecuteReader
                                                 Do While dr.Read
                                                     sesudah_bonus = True
@@ -1803,7 +1803,7 @@ Partial Public Class incentive_bonus_tm
                                     End If
                                 ElseIf operator_str = "=" Then
 
-                                    If total / bonus_akhir * 100 = drincent.GetDouble("mulai_achievement") Or total / bonus_akhir * 100 = drincent.GetDouble("sampai_achievement") Then
+                                    If total / target * 100 = drincent.GetDouble("mulai_achievement") Or total / target * 100 = drincent.GetDouble("sampai_achievement") Then
 
                                         'percentage
                                         If drincent.GetString("nilai_persen") = "1" Then
@@ -1820,16 +1820,16 @@ Partial Public Class incentive_bonus_tm
                                             'syarat jumlah promotor
                                             If conn.State <> ConnectionState.Open Then conn.Open()
                                             sesudah_bonus = False
-                                            txt = 0
+                                            persen_botton = 0
                                             baris = "select * from scheme_bonus_tm_syarat_prestasi where bonus_number = @bonus_number and persen_botton <= @achievement and jumlah_promotor <= @jumlah_promotor order by persen_botton desc limit 1"
                                             cmd = New MySqlCommand(baris, conn)
                                             cmd.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                            cmd.Parameters.AddWithValue("@achievement", total / bonus_akhir * 100)
-                                            cmd.Parameters.AddWithValue("@jumlah_promotor", persen_prestasi)
+                                            cmd.Parameters.AddWithValue("@achievement", total / target * 100)
+                                            cmd.Parameters.AddWithValue("@jumlah_promotor", jumlah_promotor)
                                             dr = cmd.ExecuteReader
                                             Do While dr.Read
                                                 sesudah_bonus = True
-                                                txt = dr.GetDouble("persen_botton")
+                                                persen_botton = dr.GetDouble("persen_botton")
                                             Loop
                                             dr.Close()
                                             cmd.Dispose()
@@ -1839,7 +1839,7 @@ Partial Public Class incentive_bonus_tm
                                                 baris = "select * from scheme_bonus_tm where bonus_number = @bonus_number and acuan_nilai_tertinggi = '0' and mulai_achievement = @mulai_achievement"
                                                 cmd = New MySqlCommand(baris, conn)
                                                 cmd.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
-                                                cmd.Parameters.AddWithValue("@mulai_achievement", txt)
+                                                cmd.Parameters.AddWithValue("@mulai_achievement", persen_botton)
                                                 dr = cmd.ExecuteReader
                                                 Do While dr.Read
                                                     sesudah_bonus = True
@@ -2980,11 +2980,11 @@ Partial Public Class incentive_bonus_tm
                         achievement_interval1 = 0
                         target_interval1 = 0
                         If conn2.State <> ConnectionState.Open Then conn2.Open()
-                        ' nomjo marks the last row before this manager's month rows. After both
-                        ' intervals, sesudah_j marks the last month row, so rows nomjo + 1 to
-                        ' sesudah_j are this manager's months. nomjo must be taken before any
+                        ' sebelum_j marks the last row before this manager's month rows. After both
+                        ' intervals, sesudah_j marks the last month row, so rows sebelum_j + 1 to
+                        ' sesudah_j are this manager's months. sebelum_j must be taken before any
                         ' month row is added.
-                        nomjo = j 'last 1
+                        sebelum_j = j 'last 1
                         incentive_menu = "select * from scheme_bonus_year_tm where bonus_number = @bonus_number "
                         cmdincent = New MySqlCommand(incentive_menu, conn2)
                         cmdincent.Parameters.AddWithValue("@bonus_number", ComboBox10.Text)
@@ -3257,9 +3257,9 @@ Partial Public Class incentive_bonus_tm
 
                             'last 2
                             sesudah_j = j 'last 2
-                            ' sesudah_j equals nomjo only when no month rows were added. Both
+                            ' sesudah_j equals sebelum_j only when no month rows were added. Both
                             ' summary rows then show 0.
-                            If nomjo = sesudah_j Then
+                            If sebelum_j = sesudah_j Then
                                 '6bulan
                                 j = j + 1
                                 item = ListView1.Items.Add(dr7.GetString("kode_tm"))
@@ -3313,13 +3313,13 @@ Partial Public Class incentive_bonus_tm
                                     interval2 = 0
                                     second1 = 0
 
-                                    For j2 = (nomjo + 1) To CInt(nomjo + 1 + Int((sesudah_j - (nomjo + 1)) / 2) + 1)
-                                        If j2 - sesudah_j = Int(nomjo / 2) Then
+                                    For j2 = (sebelum_j + 1) To CInt(sebelum_j + 1 + Int((sesudah_j - (sebelum_j + 1)) / 2) + 1)
+                                        If j2 - sesudah_j = Int(sebelum_j / 2) Then
                                             Exit For
                                         Else
                                             L3 = True
 
-                                            For j3 = (j2) To CInt(j2 + Int((sesudah_j - (nomjo + 1)) / 2))
+                                            For j3 = (j2) To CInt(j2 + Int((sesudah_j - (sebelum_j + 1)) / 2))
 
                                                 If ListView1.Items(j3).SubItems(8).Text = "No Target" Then
                                                     L3 = False
@@ -3400,14 +3400,14 @@ Partial Public Class incentive_bonus_tm
                                     second1 = 0
 
                                     ' These are sliding windows over this manager's month rows.
-                                    ' With n = sesudah_j - nomjo rows, each window spans Int((n -
+                                    ' With n = sesudah_j - sebelum_j rows, each window spans Int((n -
                                     ' 1) / 2) + 1 rows, and the start moves one row at a time.
-                                    ' Example: 12 month rows at indices 11 to 22 (nomjo 10) give
+                                    ' Example: 12 month rows at indices 11 to 22 (sebelum_j 10) give
                                     ' Int(11 / 2) + 1 = 6 rows per window. The windows start at 11
                                     ' through 17, seven in all, and the last covers 17 to 22.
-                                    For j2 = (nomjo + 1) To CInt(nomjo + 1 + Int((sesudah_j - (nomjo + 1)) / 2) + 1)
+                                    For j2 = (sebelum_j + 1) To CInt(sebelum_j + 1 + Int((sesudah_j - (sebelum_j + 1)) / 2) + 1)
                                         'buat nilai cummulative persen_tertinggi
-                                        For j3 = j2 To CInt(j2 + Int((sesudah_j - (nomjo + 1)) / 2))
+                                        For j3 = j2 To CInt(j2 + Int((sesudah_j - (sebelum_j + 1)) / 2))
                                             ' The window sums use the same text read-back as
                                             ' above: columns 5 and 6 with "." removed.
                                             first1 = first1 + Int(Replace(ListView1.Items(j3).SubItems(5).Text, ".", ""))
@@ -3490,7 +3490,7 @@ Partial Public Class incentive_bonus_tm
 
                                     ' cummulative
                                     L3 = True
-                                    For j2 = (nomjo + 1) To sesudah_j
+                                    For j2 = (sebelum_j + 1) To sesudah_j
                                         ' The status text is compared exactly, so the "No Target"
                                         ' label written for the month rows must stay the same.
                                         If ListView1.Items(j2).SubItems(8).Text = "No Target" Then
@@ -3633,9 +3633,9 @@ Partial Public Class incentive_bonus_tm
                     achievement_interval1 = 0
                     target_interval1 = 0
                     If conn2.State <> ConnectionState.Open Then conn2.Open()
-                    ' nomjo is taken before any month row of this manager, so the read-backs below
+                    ' sebelum_j is taken before any month row of this manager, so the read-backs below
                     ' cover exactly the rows this branch adds.
-                    nomjo = j 'last 1
+                    sebelum_j = j 'last 1
                     incentive_menu = "select * from scheme_bonus_year_tm where bonus_number = @bonus_number "
                     cmdincent = New MySqlCommand(incentive_menu, conn2)
                     cmdincent.Parameters.AddWithValue("@bonus_number", ComboBox10.Text)
@@ -3888,9 +3888,9 @@ Partial Public Class incentive_bonus_tm
 
                         'last 2
                         sesudah_j = j 'last 2
-                        ' As in the "all" branch, equality with nomjo means no month rows were
+                        ' As in the "all" branch, equality with sebelum_j means no month rows were
                         ' added.
-                        If nomjo = sesudah_j Then
+                        If sebelum_j = sesudah_j Then
                             '6bulan
                             j = j + 1
                             item = ListView1.Items.Add(ComboBox1.Text)
@@ -3941,13 +3941,13 @@ Partial Public Class incentive_bonus_tm
                                 interval2 = 0
                                 second1 = 0
 
-                                For j2 = (nomjo + 1) To CInt(nomjo + 1 + Int((sesudah_j - (nomjo + 1)) / 2) + 1)
-                                    If j2 - sesudah_j = Int(nomjo / 2) Then
+                                For j2 = (sebelum_j + 1) To CInt(sebelum_j + 1 + Int((sesudah_j - (sebelum_j + 1)) / 2) + 1)
+                                    If j2 - sesudah_j = Int(sebelum_j / 2) Then
                                         Exit For
                                     Else
                                         L3 = True
 
-                                        For j3 = (j2) To CInt(j2 + Int((sesudah_j - (nomjo + 1)) / 2))
+                                        For j3 = (j2) To CInt(j2 + Int((sesudah_j - (sebelum_j + 1)) / 2))
 
                                             If ListView1.Items(j3).SubItems(8).Text = "No Target" Then
                                                 L3 = False
@@ -4009,9 +4009,9 @@ Partial Public Class incentive_bonus_tm
                                 second1 = 0
                                 ' The same windows apply: Int((n - 1) / 2) + 1 rows each, where n
                                 ' is the number of month rows.
-                                For j2 = (nomjo + 1) To CInt(nomjo + 1 + Int((sesudah_j - (nomjo + 1)) / 2) + 1)
+                                For j2 = (sebelum_j + 1) To CInt(sebelum_j + 1 + Int((sesudah_j - (sebelum_j + 1)) / 2) + 1)
                                     'buat nilai cummulative persen_tertinggi
-                                    For j3 = j2 To CInt(j2 + Int((sesudah_j - (nomjo + 1)) / 2))
+                                    For j3 = j2 To CInt(j2 + Int((sesudah_j - (sebelum_j + 1)) / 2))
                                         first1 = first1 + Int(Replace(ListView1.Items(j3).SubItems(5).Text, ".", ""))
                                         second1 = second1 + Int(Replace(ListView1.Items(j3).SubItems(6).Text, ".", ""))
                                     Next
@@ -4081,7 +4081,7 @@ Partial Public Class incentive_bonus_tm
 
                                 ' cummulative
                                 L3 = True
-                                For j2 = (nomjo + 1) To sesudah_j
+                                For j2 = (sebelum_j + 1) To sesudah_j
                                     If ListView1.Items(j2).SubItems(8).Text = "No Target" Then
                                         L3 = False
                                         Exit For
