@@ -304,47 +304,47 @@ Partial Public Class incentive_bonus_2in1
         Dim kode As String = ""
         ' Both bounds are inclusive. An ending date with no time part converts to 00:00:00, so
         ' deliveries later on that day fall outside the range.
-        Dim checking_stock As String = "select distinct b.product_code from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.deli_date >= '" & toSQLDate(starting_date) & "' and a.deli_date <= '" & toSQLDate(ending_date) & "'"
-        Dim selected_stock As New MySqlCommand(checking_stock, conn)
-        Dim do_stock As MySqlDataReader = selected_stock.ExecuteReader
-        Dim jumlah_stock As Integer = 0
-        Do While do_stock.Read
+        Dim commandsql As String = "select distinct b.product_code from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.deli_date >= '" & toSQLDate(starting_date) & "' and a.deli_date <= '" & toSQLDate(ending_date) & "'"
+        Dim command As New MySqlCommand(commandsql, conn)
+        Dim reader As MySqlDataReader = command.ExecuteReader
+        Dim jumlah As Integer = 0
+        Do While reader.Read
             If kode = "" Then
-                kode = do_stock.GetString("product_code")
+                kode = reader.GetString("product_code")
             Else
-                kode = kode & "|" & do_stock.GetString("product_code")
+                kode = kode & "|" & reader.GetString("product_code")
             End If
-            jumlah_stock += 1
+            jumlah += 1
         Loop
         ' Connector/NET allows one open reader per connection, so the reader is closed before conn
         ' can run another command.
-        do_stock.Close()
-        selected_stock.Dispose()
+        reader.Close()
+        command.Dispose()
         ' The row count is placed straight in front of the codes with no separator. Three codes A,
         ' B and C give "3A|B|C", and no rows give "0". A caller has to split off the leading
         ' digits itself.
-        Return jumlah_stock & kode
+        Return jumlah & kode
     End Function
 
     Function checking_product_compound(ByVal starting_date As String, ByVal ending_date As String) As String
         Dim kode As String = ""
         ' This runs the same query as checking_product and returns the same count-then-codes
         ' string.
-        Dim checking_stock As String = "select distinct b.product_code from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.deli_date >= '" & toSQLDate(starting_date) & "' and a.deli_date <= '" & toSQLDate(ending_date) & "'"
-        Dim selected_stock As New MySqlCommand(checking_stock, conn)
-        Dim do_stock As MySqlDataReader = selected_stock.ExecuteReader
-        Dim jumlah_stock As Integer = 0
-        Do While do_stock.Read
+        Dim commandsql As String = "select distinct b.product_code from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.deli_date >= '" & toSQLDate(starting_date) & "' and a.deli_date <= '" & toSQLDate(ending_date) & "'"
+        Dim command As New MySqlCommand(commandsql, conn)
+        Dim reader As MySqlDataReader = command.ExecuteReader
+        Dim jumlah As Integer = 0
+        Do While reader.Read
             If kode = "" Then
-                kode = do_stock.GetString("product_code")
+                kode = reader.GetString("product_code")
             Else
-                kode = kode & "|" & do_stock.GetString("product_code")
+                kode = kode & "|" & reader.GetString("product_code")
             End If
-            jumlah_stock += 1
+            jumlah += 1
         Loop
-        do_stock.Close()
-        selected_stock.Dispose()
-        Return jumlah_stock & kode
+        reader.Close()
+        command.Dispose()
+        Return jumlah & kode
     End Function
 
     Private Sub TextBox3_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox3.KeyPress
