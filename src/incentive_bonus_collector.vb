@@ -170,7 +170,7 @@ Partial Public Class incentive_bonus_collector
 
         ComboBox5.Items.Clear()
         Dim jumlah_data_incentive As Double
-        Dim perintah_sql, kode As String
+        Dim perintah_sql, sql As String
         Dim perintah_combo As MySql.Data.MySqlClient.MySqlCommand
         Dim data_combo As MySql.Data.MySqlClient.MySqlDataReader
 
@@ -182,8 +182,8 @@ Partial Public Class incentive_bonus_collector
         If Not jumlah_data_incentive = 0 Then
             'jika ada data dalam table
             If Not conn.State = ConnectionState.Open Then conn.Open()
-            kode = "select distinct(incentive_number) from scheme_incentive_collector " 'menampilkan datafiled kolom tertentu
-            perintah_combo = New MySqlCommand(kode, conn)
+            sql = "select distinct(incentive_number) from scheme_incentive_collector " 'menampilkan datafiled kolom tertentu
+            perintah_combo = New MySqlCommand(sql, conn)
             data_combo = perintah_combo.ExecuteReader
             While data_combo.Read
                 ComboBox5.Items.Add(data_combo.GetString("incentive_number"))
@@ -206,8 +206,8 @@ Partial Public Class incentive_bonus_collector
         If Not jumlah_data_incentive = 0 Then
             'jika ada data dalam table
             If Not conn.State = ConnectionState.Open Then conn.Open()
-            kode = "select distinct(incentive_number) from scheme_incentive_collector_lain" 'menampilkan datafiled kolom tertentu
-            perintah_combo = New MySqlCommand(kode, conn)
+            sql = "select distinct(incentive_number) from scheme_incentive_collector_lain" 'menampilkan datafiled kolom tertentu
+            perintah_combo = New MySqlCommand(sql, conn)
             data_combo = perintah_combo.ExecuteReader
             While data_combo.Read
                 ComboBox6.Items.Add(data_combo.GetString("incentive_number"))
@@ -228,8 +228,8 @@ Partial Public Class incentive_bonus_collector
         If Not jumlah_data_incentive = 0 Then
             'jika ada data dalam table
             If Not conn.State = ConnectionState.Open Then conn.Open()
-            kode = "select distinct(bonus_number) from scheme_bonus_collector " 'menampilkan datafiled kolom tertentu
-            perintah_combo = New MySqlCommand(kode, conn)
+            sql = "select distinct(bonus_number) from scheme_bonus_collector " 'menampilkan datafiled kolom tertentu
+            perintah_combo = New MySqlCommand(sql, conn)
             data_combo = perintah_combo.ExecuteReader
             While data_combo.Read
                 ComboBox7.Items.Add(data_combo.GetString("bonus_number"))
@@ -251,8 +251,8 @@ Partial Public Class incentive_bonus_collector
         If Not jumlah_data_incentive = 0 Then
             'jika ada data dalam table
             If Not conn.State = ConnectionState.Open Then conn.Open()
-            kode = "select *from operation_collector " 'menampilkan datafiled kolom tertentu
-            perintah_combo = New MySqlCommand(kode, conn)
+            sql = "select *from operation_collector " 'menampilkan datafiled kolom tertentu
+            perintah_combo = New MySqlCommand(sql, conn)
             data_combo = perintah_combo.ExecuteReader
             ' "all" is added before the collectors so it becomes item 0 and is the default
             ' selection.
