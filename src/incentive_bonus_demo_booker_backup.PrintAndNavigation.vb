@@ -390,8 +390,7 @@ Partial Public Class incentive_bonus_demo_booker_backup
     End Sub
 
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
-        ' 1 is ConnectionState.Open.
-        If conn.State <> 1 Then
+        If conn.State <> ConnectionState.Open Then
             conn.Open()
         End If
         Dim commandsql As String
