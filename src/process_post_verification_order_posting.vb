@@ -457,7 +457,7 @@ Public Class process_post_verification_order_posting
     ''' 09:07:03" after the year.
     ''' </summary>
     Public Function toSQLDate(ByVal dateInput)
-        Dim tanggal As String = Microsoft.VisualBasic.Year(CDate(dateInput))
+        Dim tahun As String = Microsoft.VisualBasic.Year(CDate(dateInput))
         Dim bulan As String = Microsoft.VisualBasic.Month(CDate(dateInput))
         Dim hari As String = Microsoft.VisualBasic.Day(CDate(dateInput))
         Dim jam As String = Microsoft.VisualBasic.Hour(CDate(dateInput))
@@ -494,7 +494,7 @@ Public Class process_post_verification_order_posting
             bulan = "00"
         End If
 
-        Dim dateOutput As Object = (tanggal & "-" & bulan & "-" & hari & " " & jam & ":" & menit & ":" & detik)
+        Dim dateOutput As Object = (tahun & "-" & bulan & "-" & hari & " " & jam & ":" & menit & ":" & detik)
         Return dateOutput
     End Function
 
