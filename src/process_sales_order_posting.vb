@@ -395,7 +395,7 @@ Public Class process_sales_order_posting
 
     Private Sub yes1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles yes1.Click
         Dim sql As String
-        Dim username As String = ""
+        Dim datas As String = ""
         Dim counter As Integer
         Dim dd As Date
         If ListView1.CheckedItems.Count = 0 Then
@@ -444,11 +444,11 @@ Public Class process_sales_order_posting
 
 
                     ' Collects the order numbers of the handled rows for the log entry.
-                    username = username + " " + ListView1.Items.Item(counter).Text
+                    datas = datas + " " + ListView1.Items.Item(counter).Text
                 End If
             Next
 
-            logging("approve yes for data process sales order posting [" + username + "]")
+            logging("approve yes for data process sales order posting [" + datas + "]")
             refreshall()
             frmsp.CloseWaitScreen()
             frmsp = Nothing
@@ -545,7 +545,7 @@ Public Class process_sales_order_posting
     Private Sub yestoall1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles yestoall1.Click
         Dim sql As String
         Dim counter As Integer
-        Dim username As String
+        Dim datas As String
         Dim dd As Date
         If ListView1.Items.Count = 0 Then
 
@@ -553,7 +553,7 @@ Public Class process_sales_order_posting
             ' Reloads first, so the approval covers what is currently pending on this page rather
             ' than a stale list. Only the loaded page is approved, not every pending order.
             refreshall()
-            username = ""
+            datas = ""
             Dim frmsp As New Class_splash
             frmsp.ShowWaitScreen("Please Wait ")
 
@@ -593,9 +593,9 @@ Public Class process_sales_order_posting
                 execute_commandsql(sql, "insert", "")
 
 
-                username = username + " " + ListView1.Items.Item(counter).Text
+                datas = datas + " " + ListView1.Items.Item(counter).Text
             Next
-            logging("approve yes to all for data process sales order posting [" + username + "]")
+            logging("approve yes to all for data process sales order posting [" + datas + "]")
             refreshall()
             frmsp.CloseWaitScreen()
             frmsp = Nothing
@@ -725,7 +725,7 @@ Public Class process_sales_order_posting
 
     Private Sub reject_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles reject.Click
         Dim sql As String
-        Dim username As String = ""
+        Dim datas As String = ""
         Dim counter As Integer
         If ListView1.CheckedItems.Count = 0 Then
 
@@ -739,10 +739,10 @@ Public Class process_sales_order_posting
                     sql = "update entry_sales_order set status_sales_order = '2' where nomor = '" + MySqlHelper.EscapeString(ListView1.Items.Item(counter).SubItems(ListView1.Columns.Count - 1).Text) + "'"
                     execute_commandsql(sql, "update", "")
 
-                    username = username + " " + ListView1.Items.Item(counter).Text
+                    datas = datas + " " + ListView1.Items.Item(counter).Text
                 End If
             Next
-            logging("reject for data process sales order posting [" + username + "]")
+            logging("reject for data process sales order posting [" + datas + "]")
             refreshall()
             frmsp.CloseWaitScreen()
             frmsp = Nothing
@@ -751,7 +751,7 @@ Public Class process_sales_order_posting
 
     Private Sub cancel1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cancel1.Click
         Dim sql As String
-        Dim username As String = ""
+        Dim datas As String = ""
         Dim counter As Integer
         If ListView1.CheckedItems.Count = 0 Then
 
@@ -765,10 +765,10 @@ Public Class process_sales_order_posting
                     sql = "update entry_sales_order set status_sales_order = '3' where nomor = '" + MySqlHelper.EscapeString(ListView1.Items.Item(counter).SubItems(ListView1.Columns.Count - 1).Text) + "'"
                     execute_commandsql(sql, "update", "")
 
-                    username = username + " " + ListView1.Items.Item(counter).Text
+                    datas = datas + " " + ListView1.Items.Item(counter).Text
                 End If
             Next
-            logging("cancel for data process sales order posting [" + username + "]")
+            logging("cancel for data process sales order posting [" + datas + "]")
             refreshall()
             frmsp.CloseWaitScreen()
             frmsp = Nothing
