@@ -345,8 +345,8 @@ Public Class process_yearly_closing
                 Exit Sub
             End If
             Dim total As Double = 0
-            Dim baru As New Class_splash
-            baru.ShowWaitScreen("Please Wait ")
+            Dim splash As New Class_splash
+            splash.ShowWaitScreen("Please Wait ")
             ' execute_commandsql may have left "conn" closed, so it is reopened for the sum query.
             If conn.State <> ConnectionState.Open Then conn.Open()
             ' Sums the remaining balance of each invoice, then adds those sums up. Only sales
@@ -375,13 +375,13 @@ Public Class process_yearly_closing
             execute_commandsql(queryc, "insert", "")
             Call logging("approve process yearly closing [" & Year(Now) - 1 & "]")
             refreshall()
-            baru.CloseWaitScreen()
-            baru = Nothing
+            splash.CloseWaitScreen()
+            splash = Nothing
         Else
             ' This path runs when the list is empty.
             Dim total As Double = 0
-            Dim baru As New Class_splash
-            baru.ShowWaitScreen("Please Wait ")
+            Dim splash As New Class_splash
+            splash.ShowWaitScreen("Please Wait ")
             If conn.State <> ConnectionState.Open Then conn.Open()
             queryc = "select sum(totala) as total_piutang from (select sum(b.balance) as totala from billing a,billing_detail b where  b.nomor_sales_order = a.nomor_sales_order and a.nomor_sales_order like '" & MySqlHelper.EscapeString(kode_branc) & "-%' and year(a.deli_date) = '" & Year(Now) - 1 & "' and balance <> 0  group by a.invoice_number ) piutang "
             Dim mycommand As New MySqlCommand(queryc, conn)
@@ -410,8 +410,8 @@ Public Class process_yearly_closing
             execute_commandsql(queryc, "insert", "")
             Call logging("approve process yearly closing [" & Year(Now) - 1 & "]")
             refreshall()
-            baru.CloseWaitScreen()
-            baru = Nothing
+            splash.CloseWaitScreen()
+            splash = Nothing
         End If
         refreshall()
     End Sub
@@ -465,8 +465,8 @@ Public Class process_yearly_closing
             mon_baru = "00"
         End If
 
-        Dim tes As Object = year_baru & "-" & mon_baru & "-" & day_baru & " " & hour_baru & ":" & min_baru & ":" & sec_baru
-        toSQLDate = CObj(tes)
+        Dim dateOutput As Object = year_baru & "-" & mon_baru & "-" & day_baru & " " & hour_baru & ":" & min_baru & ":" & sec_baru
+        toSQLDate = CObj(dateOutput)
         Return toSQLDate
     End Function
 
