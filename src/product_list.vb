@@ -120,7 +120,7 @@ Public Class product_list
         connect.conn.Close()
         Dim command As MySqlCommand
         Dim reader As MySqlDataReader
-        Dim kontruksi_sql As Integer
+        Dim baris As Integer
 
         'connect database 
         If konek_database() = True Then
@@ -140,7 +140,7 @@ Public Class product_list
 
                     ' The list was just cleared, so this counter matches each new item's index.
                     ' Even rows get the light blue background and odd rows white.
-                    kontruksi_sql = 0
+                    baris = 0
                     While reader.Read
 
                         ' membuat kontrusi listview
@@ -157,17 +157,17 @@ Public Class product_list
                         item.SubItems.Add(reader.GetString("note"))
 
                         item.Tag = reader.GetString("nomor")
-                        ListView1.Items(kontruksi_sql).Tag = reader.GetString("nomor")
+                        ListView1.Items(baris).Tag = reader.GetString("nomor")
                         ' mengatur warna listview
-                        If kontruksi_sql Mod 2 = 0 Then
-                            ListView1.Items(kontruksi_sql).BackColor = System.Drawing.Color.FromArgb(223, 237, 254)
+                        If baris Mod 2 = 0 Then
+                            ListView1.Items(baris).BackColor = System.Drawing.Color.FromArgb(223, 237, 254)
 
                         Else
-                            ListView1.Items(kontruksi_sql).BackColor = System.Drawing.Color.White
+                            ListView1.Items(baris).BackColor = System.Drawing.Color.White
 
                         End If
 
-                        kontruksi_sql = kontruksi_sql + 1
+                        baris = baris + 1
                     End While
                     ' The reader must be closed before the shared connection runs another command.
                     reader.Close()
