@@ -166,7 +166,7 @@ Public Class report_billing
 
         Dim hasil As String = ""
         Dim sqlcommand As MySqlCommand
-        Dim cb As MySqlDataReader
+        Dim rd As MySqlDataReader
         Dim status As String = ""
 
         ' Closes the shared connection before konek_database reconnects. A reader still open from
@@ -183,53 +183,53 @@ Public Class report_billing
                     ' can index rows for the alternating colours.
                     ListView1.Items.Clear()
 
-                    cb = sqlcommand.ExecuteReader
+                    rd = sqlcommand.ExecuteReader
                     Dim i As Integer = 0
                     Dim tgl As Date
-                    Do While cb.Read
+                    Do While rd.Read
                         ' Sub-items are added in the same order as the columns in
                         ' DataGrid_datafield. Adding, removing or reordering a column in one place
                         ' shifts every later column unless the other changes too.
-                        item = ListView1.Items.Add(cb.GetString("no_order"))
-                        item.SubItems.Add(cb.GetString("deliveryman_code"))
+                        item = ListView1.Items.Add(rd.GetString("no_order"))
+                        item.SubItems.Add(rd.GetString("deliveryman_code"))
                         ' The detail lookups return pipe-separated text, and field 1 is taken as
                         ' the display name.
-                        item.SubItems.Add(Split(deliveryman_detail(cb.GetString("deliveryman_code")), "|")(1))
-                        item.SubItems.Add(cb.GetString("helper_code"))
+                        item.SubItems.Add(Split(deliveryman_detail(rd.GetString("deliveryman_code")), "|")(1))
+                        item.SubItems.Add(rd.GetString("helper_code"))
 
-                        item.SubItems.Add(Split(helper_detail(cb.GetString("helper_code")), "|")(1))
-                        item.SubItems.Add(cb.GetString("warehouse_code"))
+                        item.SubItems.Add(Split(helper_detail(rd.GetString("helper_code")), "|")(1))
+                        item.SubItems.Add(rd.GetString("warehouse_code"))
 
-                        item.SubItems.Add(Split(warehouse_detail(cb.GetString("warehouse_code")), "|")(1))
-                        item.SubItems.Add(cb.GetString("truck_number"))
+                        item.SubItems.Add(Split(warehouse_detail(rd.GetString("warehouse_code")), "|")(1))
+                        item.SubItems.Add(rd.GetString("truck_number"))
 
-                        item.SubItems.Add(cb.GetString("no_spb"))
-                        item.SubItems.Add(cb.GetString("no_ro"))
+                        item.SubItems.Add(rd.GetString("no_spb"))
+                        item.SubItems.Add(rd.GetString("no_ro"))
                         ' Dates come back as text and go through CDate, so they must be in a form
                         ' the current culture can parse.
-                        tgl = CDate(cb.GetString("deli_date"))
+                        tgl = CDate(rd.GetString("deli_date"))
                         item.SubItems.Add(Format(tgl, "dd/MM/yyyy"))
 
-                        tgl = CDate(cb.GetString("due_date"))
+                        tgl = CDate(rd.GetString("due_date"))
                         item.SubItems.Add(Format(tgl, "dd/MM/yyyy"))
-                        item.SubItems.Add(cb.GetString("invoice_number"))
-                        item.SubItems.Add(cb.GetString("dp_receipt"))
+                        item.SubItems.Add(rd.GetString("invoice_number"))
+                        item.SubItems.Add(rd.GetString("dp_receipt"))
 
-                        If cb.GetString("status_billing") = "0" Then
+                        If rd.GetString("status_billing") = "0" Then
                             item.SubItems.Add("Process")
-                        ElseIf cb.GetString("status_billing") = "1" Then
+                        ElseIf rd.GetString("status_billing") = "1" Then
                             item.SubItems.Add("Accept")
-                        ElseIf cb.GetString("status_billing") = "2" Then
+                        ElseIf rd.GetString("status_billing") = "2" Then
                             item.SubItems.Add("Reject")
-                        ElseIf cb.GetString("status_billing") = "3" Then
+                        ElseIf rd.GetString("status_billing") = "3" Then
                             item.SubItems.Add("Cancel")
-                        ElseIf cb.GetString("status_billing") = "4" Then
+                        ElseIf rd.GetString("status_billing") = "4" Then
                             item.SubItems.Add("Posting")
                         End If
-                        item.SubItems.Add(cb.GetString("note"))
+                        item.SubItems.Add(rd.GetString("note"))
 
-                        item.Tag = cb.GetString(0)
-                        ListView1.Items(i).Tag = cb.GetString(0)
+                        item.Tag = rd.GetString(0)
+                        ListView1.Items(i).Tag = rd.GetString(0)
                         If (i Mod 2) = 0 Then
                             ListView1.Items(i).BackColor = Color.Lavender
                         Else
@@ -238,7 +238,7 @@ Public Class report_billing
                         i = i + 1
 
                     Loop
-                    cb.Close()
+                    rd.Close()
                     sqlcommand.Dispose()
 
                     hasil = "done"
@@ -312,8 +312,8 @@ Public Class report_billing
                 ' Any other mode only executes the statement. The reader is opened and closed
                 ' without reading anything.
                 Case Else
-                    cb = sqlcommand.ExecuteReader
-                    cb.Close()
+                    rd = sqlcommand.ExecuteReader
+                    rd.Close()
                     sqlcommand.Dispose()
                     hasil = "done"
             End Select
