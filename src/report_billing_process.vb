@@ -446,7 +446,7 @@ Public Class report_billing_process
         Dim pencarian As String = ""
         Dim commandsql As String
         Dim pencarian_cr As String = ""
-        Dim judul As String = ""
+        Dim formula As String = ""
         Dim des As String = "4"
         limit_awal = 0
         limit_akhir = interval
@@ -534,11 +534,11 @@ Public Class report_billing_process
             commandsql_umumqount = "select count(*) from billing_pra " & pencarian & " order by no_order,deli_date asc "
 
             execute_commandsql(commandsql_umumqount, "navigasi", "")
-            judul = pencarian_cr
+            formula = pencarian_cr
             ' Tag fields in order: title | report file path | selection formula | des | status
             ' strip tag followed by the branch name. The list only gets the first page, while the
             ' report receives the whole filter as a formula.
-            form_cetak.Tag = "Print Of Billing Proses|" & App_Path() & "billing_process_cetak.rpt" & "|" & judul & "|" & des & "|" & Menu_Utama.StatusStrip.Tag & " " & ComboBox3.Text
+            form_cetak.Tag = "Print Of Billing Proses|" & App_Path() & "billing_process_cetak.rpt" & "|" & formula & "|" & des & "|" & Menu_Utama.StatusStrip.Tag & " " & ComboBox3.Text
             form_cetak.ShowDialog()
         Else
             commandsql_umum = "select * from billing_pra_backup " & pencarian & " order by no_order,deli_date asc "
@@ -550,8 +550,8 @@ Public Class report_billing_process
             commandsql_umumqount = "select count(*) from billing_pra_backup " & pencarian & " order by no_order,deli_date asc "
 
             execute_commandsql(commandsql_umumqount, "navigasi", "")
-            judul = pencarian_cr
-            form_cetak.Tag = "Print Of Billing Proses|" & App_Path() & "billing_process_cetak.rpt" & "|" & judul & "|" & des & "|" & Menu_Utama.StatusStrip.Tag & " " & ComboBox3.Text
+            formula = pencarian_cr
+            form_cetak.Tag = "Print Of Billing Proses|" & App_Path() & "billing_process_cetak.rpt" & "|" & formula & "|" & des & "|" & Menu_Utama.StatusStrip.Tag & " " & ComboBox3.Text
             form_cetak.ShowDialog()
         End If
 
