@@ -150,7 +150,7 @@ Public Class report_collection_closing
     Public Function execute_commandsql(ByVal commandsql As String, ByVal jenis_query As String, ByVal nama_tabel As String) As String
         Dim cmd As MySql.Data.MySqlClient.MySqlCommand
         Dim nama_collector, hasil1, hasil2 As String
-        Dim limit As Integer
+        Dim i As Integer
         Dim data As System.DateTime
         Dim reader As MySql.Data.MySqlClient.MySqlDataReader
         Dim kondisi As String = ""
@@ -168,7 +168,7 @@ Public Class report_collection_closing
 
                     reader = cmd.ExecuteReader()
 
-                    limit = 0
+                    i = 0
                     Do While (reader.Read())
                         item = ListView1.Items.Add(reader.GetString("nomor_lhi"))
                         data = reader.GetString("bank_date")
@@ -195,15 +195,15 @@ Public Class report_collection_closing
                             item.SubItems.Add("Cancel")
                         End If
                         item.Tag = reader.GetString("nomor")
-                        ListView1.Items(limit).Tag = reader.GetString("nomor")
+                        ListView1.Items(i).Tag = reader.GetString("nomor")
                         ' Even rows get a light blue background and odd rows white.
-                        If (limit Mod 2 = 0) Then
-                            ListView1.Items(limit).BackColor = Color.FromArgb(223, 237, 254)
+                        If (i Mod 2 = 0) Then
+                            ListView1.Items(i).BackColor = Color.FromArgb(223, 237, 254)
                         Else
-                            ListView1.Items(limit).BackColor = Color.White
+                            ListView1.Items(i).BackColor = Color.White
                         End If
 
-                        limit += 1
+                        i += 1
                     Loop
                     reader.Close()
                     cmd.Dispose()
@@ -878,8 +878,8 @@ Public Class report_collection_closing
         Dim cmd As MySql.Data.MySqlClient.MySqlCommand
         Dim reader As MySql.Data.MySqlClient.MySqlDataReader
         Dim commandsql As String
-        Dim pencocokan As Integer
-        Dim saatInil As DateTime = New DateTime
+        Dim i As Integer
+        Dim tanggal As DateTime = New DateTime
 
 
         If conn.State <> ConnectionState.Open Then
@@ -890,57 +890,57 @@ Public Class report_collection_closing
         cmd = New MySql.Data.MySqlClient.MySqlCommand(commandsql, conn)
         cmd.Parameters.AddWithValue("@year", TextBox3.Text)
         reader = cmd.ExecuteReader()
-        pencocokan = 0
+        i = 0
         DataGrid_datafield2()
         ListView2.Items.Clear()
         Do While (reader.Read())
             item = ListView2.Items.Add(bulan(reader.GetString("month"), "angka"))
-            saatInil = reader.GetString("starting_date")
-            item.SubItems.Add(Format(saatInil, ("dd/MM/yyyy")))
-            saatInil = reader.GetString("ending_date")
-            item.SubItems.Add(Format(saatInil, ("dd/MM/yyyy")))
-            saatInil = reader.GetString("end_of_week1")
+            tanggal = reader.GetString("starting_date")
+            item.SubItems.Add(Format(tanggal, ("dd/MM/yyyy")))
+            tanggal = reader.GetString("ending_date")
+            item.SubItems.Add(Format(tanggal, ("dd/MM/yyyy")))
+            tanggal = reader.GetString("end_of_week1")
             ' A week-end date whose year is 9998 is shown as an empty cell.
-            If saatInil.Year = 9998 Then
+            If tanggal.Year = 9998 Then
                 item.SubItems.Add("")
             Else
-                item.SubItems.Add(Format(saatInil, ("dd/MM/yyyy")))
+                item.SubItems.Add(Format(tanggal, ("dd/MM/yyyy")))
             End If
-            saatInil = reader.GetString("end_of_week2")
-            If saatInil.Year = 9998 Then
+            tanggal = reader.GetString("end_of_week2")
+            If tanggal.Year = 9998 Then
                 item.SubItems.Add("")
             Else
-                item.SubItems.Add(Format(saatInil, ("dd/MM/yyyy")))
+                item.SubItems.Add(Format(tanggal, ("dd/MM/yyyy")))
             End If
-            saatInil = reader.GetString("end_of_week3")
-            If saatInil.Year = 9998 Then
+            tanggal = reader.GetString("end_of_week3")
+            If tanggal.Year = 9998 Then
                 item.SubItems.Add("")
             Else
-                item.SubItems.Add(Format(saatInil, ("dd/MM/yyyy")))
+                item.SubItems.Add(Format(tanggal, ("dd/MM/yyyy")))
             End If
-            saatInil = reader.GetString("end_of_week4")
-            If saatInil.Year = 9998 Then
+            tanggal = reader.GetString("end_of_week4")
+            If tanggal.Year = 9998 Then
                 item.SubItems.Add("")
             Else
-                item.SubItems.Add(Format(saatInil, ("dd/MM/yyyy")))
+                item.SubItems.Add(Format(tanggal, ("dd/MM/yyyy")))
             End If
-            saatInil = reader.GetString("end_of_week5")
-            If saatInil.Year = 9998 Then
+            tanggal = reader.GetString("end_of_week5")
+            If tanggal.Year = 9998 Then
                 item.SubItems.Add("")
             Else
-                item.SubItems.Add(Format(saatInil, ("dd/MM/yyyy")))
+                item.SubItems.Add(Format(tanggal, ("dd/MM/yyyy")))
             End If
             item.Tag = reader.GetString(0)
 
             ' This overwrites the Tag set just above with the nomor column.
-            ListView2.Items(pencocokan).Tag = reader.GetString("nomor")
-            If (pencocokan Mod 2 = 0) Then
-                ListView2.Items(pencocokan).BackColor = Color.FromArgb(223, 237, 254)
+            ListView2.Items(i).Tag = reader.GetString("nomor")
+            If (i Mod 2 = 0) Then
+                ListView2.Items(i).BackColor = Color.FromArgb(223, 237, 254)
             Else
-                ListView2.Items(pencocokan).BackColor = Color.White
+                ListView2.Items(i).BackColor = Color.White
             End If
 
-            pencocokan += 1
+            i += 1
         Loop
 
         reader.Close()
