@@ -330,7 +330,7 @@ Public Class report_customer_ca
         Dim data_baca As String
         Dim baca As MySqlDataReader
         Dim datagrid_, query, query2, where1, where_cabang As String
-        Dim award1, akhir1 As Integer
+        Dim awal1, akhir1 As Integer
         Dim order_by_query2, group_by_query2 As String
         Dim awalan As String = ""
         Dim a1 As Integer = 0
@@ -351,7 +351,7 @@ Public Class report_customer_ca
         Dim where_product As String = ""
         Dim where_provinsi As String = ""
 
-        award1 = Val(TextBox2.Text)
+        awal1 = Val(TextBox2.Text)
         akhir1 = Val(TextBox4.Text)
 
         datagrid_ = ""
@@ -363,7 +363,7 @@ Public Class report_customer_ca
 
         limit_awal = 0
 
-        If TextBox2.Text = "" Or award1 = 0 Then
+        If TextBox2.Text = "" Or awal1 = 0 Then
             MsgBox("Please check installment", vbOKOnly + vbInformation, "Information")
             Exit Sub
         End If
@@ -569,7 +569,7 @@ Public Class report_customer_ca
 
 
             If kode_cabang_select = "" Then
-                If award1 = 0 Then
+                If awal1 = 0 Then
                     query = "insert into outstanding_collection( select *from (select a.bulan, a.bulan_angka, a.tahun, a.code_collector, a.nama_collector, a.duedatemin, a.duedatemax, a.invoice_number, " & _
                         " a.customer_code, a.identitas_customer, a.category, b.installment  " & _
                           " from outstanding_collection_lock a, outstanding_collection_detail_lock b where (a.month = b.month and a.year = b.year and a.customer_code =b.customer_code and a.cabang=b.cabang) and (a.month = '" & ComboBox2.Text & "' and  a.year = '" & MySqlHelper.EscapeString(TextBox3.Text) & "') and a.customer_code like '" & where_provinsi & "%' and a.category = 'CA'  " & _
@@ -577,11 +577,11 @@ Public Class report_customer_ca
                 Else
                     query = "insert into outstanding_collection( select *from (select a.bulan, a.bulan_angka, a.tahun, a.code_collector, a.nama_collector, a.duedatemin, a.duedatemax, a.invoice_number, " & _
                        " a.customer_code, a.identitas_customer, a.category, b.installment  " & _
-                         " from outstanding_collection_lock a, outstanding_collection_detail_lock b where (a.month = b.month and a.year = b.year and a.customer_code =b.customer_code and a.cabang=b.cabang) and (a.month = '" & ComboBox2.Text & "' and  a.year = '" & MySqlHelper.EscapeString(TextBox3.Text) & "') and a.customer_code like '" & where_provinsi & "%' and a.category = 'CA' and (b.installment >= " & award1 & " and b.installment <= " & akhir1 & ")" & _
+                         " from outstanding_collection_lock a, outstanding_collection_detail_lock b where (a.month = b.month and a.year = b.year and a.customer_code =b.customer_code and a.cabang=b.cabang) and (a.month = '" & ComboBox2.Text & "' and  a.year = '" & MySqlHelper.EscapeString(TextBox3.Text) & "') and a.customer_code like '" & where_provinsi & "%' and a.category = 'CA' and (b.installment >= " & awal1 & " and b.installment <= " & akhir1 & ")" & _
                          " order by a.cabang asc) as temp1 group by customer_code)"
                 End If
             Else
-                If award1 = 0 Then
+                If awal1 = 0 Then
                     query = "insert into outstanding_collection( select *from (select a.bulan, a.bulan_angka, a.tahun, a.code_collector, a.nama_collector, a.duedatemin, a.duedatemax, a.invoice_number, " & _
                         " a.customer_code, a.identitas_customer, a.category, b.installment  " & _
                           " from outstanding_collection_lock a, outstanding_collection_detail_lock b where (a.month = b.month and a.year = b.year and a.customer_code =b.customer_code and a.cabang=b.cabang) and (a.month = '" & ComboBox2.Text & "' and  a.year = '" & MySqlHelper.EscapeString(TextBox3.Text) & "') and a.customer_code like '" & where_provinsi & "%'  and a.cabang = '" & kode_branc & "' and a.category = 'CA'  " & _
@@ -589,7 +589,7 @@ Public Class report_customer_ca
                 Else
                     query = "insert into outstanding_collection( select *from (select a.bulan, a.bulan_angka, a.tahun, a.code_collector, a.nama_collector, a.duedatemin, a.duedatemax, a.invoice_number, " & _
                        " a.customer_code, a.identitas_customer, a.category, b.installment  " & _
-                         " from outstanding_collection_lock a, outstanding_collection_detail_lock b where (a.month = b.month and a.year = b.year and a.customer_code =b.customer_code and a.cabang=b.cabang) and (a.month = '" & ComboBox2.Text & "' and  a.year = '" & MySqlHelper.EscapeString(TextBox3.Text) & "') and a.customer_code like '" & where_provinsi & "%'  and a.cabang = '" & kode_branc & "' and a.category = 'CA' and (b.installment >= " & award1 & " and b.installment <= " & akhir1 & ")" & _
+                         " from outstanding_collection_lock a, outstanding_collection_detail_lock b where (a.month = b.month and a.year = b.year and a.customer_code =b.customer_code and a.cabang=b.cabang) and (a.month = '" & ComboBox2.Text & "' and  a.year = '" & MySqlHelper.EscapeString(TextBox3.Text) & "') and a.customer_code like '" & where_provinsi & "%'  and a.cabang = '" & kode_branc & "' and a.category = 'CA' and (b.installment >= " & awal1 & " and b.installment <= " & akhir1 & ")" & _
                          " order by a.cabang asc) as temp1 group by customer_code)"
                 End If
             End If
@@ -813,7 +813,7 @@ Public Class report_customer_ca
         Dim command1 As MySqlCommand
         Dim data_baca As String
         Dim reader As MySqlDataReader
-        Dim awal_ As Integer = 0
+        Dim nomor As Integer = 0
         conn.Open()
         data_baca = "select *from master_cabang"
         command1 = New MySqlCommand(data_baca, conn)
@@ -1065,7 +1065,7 @@ Public Class report_customer_ca
         Dim data_baca As String
         Dim command1 As MySqlCommand
         Dim reader As MySqlDataReader
-        Dim awal_ As Integer = 0
+        Dim nomor As Integer = 0
 
         Dim form As New list_data
 
@@ -1090,21 +1090,21 @@ Public Class report_customer_ca
         data_baca = "select *from master_provinsi "
         command1 = New MySqlCommand(data_baca, connect.conn)
         reader = command1.ExecuteReader
-        awal_ = 0
+        nomor = 0
 
         Do While reader.Read
             item = form.ListView1.Items.Add(reader.GetString("kode_provinsi"))
 
             item.SubItems.Add(reader.GetString("nama_provinsi"))
             item.Tag = reader.GetString(0)
-            form.ListView1.Items(awal_).Tag = reader.GetString("nomor")
-            If awal_ Mod 2 = 0 Then
-                form.ListView1.Items(awal_).BackColor = Color.FromArgb(223, 237, 254)
+            form.ListView1.Items(nomor).Tag = reader.GetString("nomor")
+            If nomor Mod 2 = 0 Then
+                form.ListView1.Items(nomor).BackColor = Color.FromArgb(223, 237, 254)
             Else
-                form.ListView1.Items(awal_).BackColor = Color.White
+                form.ListView1.Items(nomor).BackColor = Color.White
             End If
 
-            awal_ = awal_ + 1
+            nomor = nomor + 1
 
         Loop
 
@@ -1244,7 +1244,7 @@ Public Class report_customer_ca
         Dim data_baca As String
         Dim command1 As MySqlCommand
         Dim reader As MySqlDataReader
-        Dim awal_ As Integer = 0
+        Dim nomor As Integer = 0
 
         Dim form As New list_data
 
@@ -1272,7 +1272,7 @@ Public Class report_customer_ca
         data_baca = "select *from master_kabupaten where kode_provinsi = '" & ComboBox8.Tag & "'"
         command1 = New MySqlCommand(data_baca, connect.conn)
         reader = command1.ExecuteReader
-        awal_ = 0
+        nomor = 0
 
         Do While reader.Read
             item = form.ListView1.Items.Add(reader.GetString("kode_provinsi"))
@@ -1283,14 +1283,14 @@ Public Class report_customer_ca
 
 
             item.Tag = reader.GetString("nomor")
-            form.ListView1.Items(awal_).Tag = reader.GetString("nomor")
-            If awal_ Mod 2 = 0 Then
-                form.ListView1.Items(awal_).BackColor = Color.FromArgb(223, 237, 254)
+            form.ListView1.Items(nomor).Tag = reader.GetString("nomor")
+            If nomor Mod 2 = 0 Then
+                form.ListView1.Items(nomor).BackColor = Color.FromArgb(223, 237, 254)
             Else
-                form.ListView1.Items(awal_).BackColor = Color.White
+                form.ListView1.Items(nomor).BackColor = Color.White
             End If
 
-            awal_ = awal_ + 1
+            nomor = nomor + 1
 
         Loop
 
@@ -1401,7 +1401,7 @@ Public Class report_customer_ca
         Dim data_baca As String
         Dim command1 As MySqlCommand
         Dim reader As MySqlDataReader
-        Dim awal_ As Integer = 0
+        Dim nomor As Integer = 0
 
         Dim form As New list_data
         form.Text = "Master Kecamatan"
@@ -1428,7 +1428,7 @@ Public Class report_customer_ca
         data_baca = "select *from master_kecamatan where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "'"
         command1 = New MySqlCommand(data_baca, connect.conn)
         reader = command1.ExecuteReader
-        awal_ = 0
+        nomor = 0
 
         Do While reader.Read
             item = form.ListView1.Items.Add(reader.GetString("kode_provinsi"))
@@ -1438,14 +1438,14 @@ Public Class report_customer_ca
             item.SubItems.Add(Split(kabupaten_detail1(reader.GetString("kode_provinsi"), reader.GetString("kode_kabupaten")), "|")(1))
             item.SubItems.Add(reader.GetString("kode_kecamatan"))
             item.SubItems.Add(reader.GetString("nama_kecamatan"))
-            form.ListView1.Items(awal_).Tag = reader.GetString("nomor")
-            If awal_ Mod 2 = 0 Then
-                form.ListView1.Items(awal_).BackColor = Color.FromArgb(223, 237, 254)
+            form.ListView1.Items(nomor).Tag = reader.GetString("nomor")
+            If nomor Mod 2 = 0 Then
+                form.ListView1.Items(nomor).BackColor = Color.FromArgb(223, 237, 254)
             Else
-                form.ListView1.Items(awal_).BackColor = Color.White
+                form.ListView1.Items(nomor).BackColor = Color.White
             End If
 
-            awal_ = awal_ + 1
+            nomor = nomor + 1
 
         Loop
 
@@ -1518,7 +1518,7 @@ Public Class report_customer_ca
         Dim data_baca As String
         Dim command1 As MySqlCommand
         Dim reader As MySqlDataReader
-        Dim awal_ As Integer = 0
+        Dim nomor As Integer = 0
 
         Dim form As New list_data
         form.Text = "Master Desa"
@@ -1547,7 +1547,7 @@ Public Class report_customer_ca
         data_baca = "select *from master_desa where kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "'"
         command1 = New MySqlCommand(data_baca, connect.conn)
         reader = command1.ExecuteReader
-        awal_ = 0
+        nomor = 0
 
         Do While reader.Read
             item = form.ListView1.Items.Add(reader.GetString("kode_provinsi"))
@@ -1560,14 +1560,14 @@ Public Class report_customer_ca
             item.SubItems.Add(reader.GetString("kode_desa"))
             item.SubItems.Add(reader.GetString("nama_desa"))
 
-            form.ListView1.Items(awal_).Tag = reader.GetString("nomor")
-            If awal_ Mod 2 = 0 Then
-                form.ListView1.Items(awal_).BackColor = Color.FromArgb(223, 237, 254)
+            form.ListView1.Items(nomor).Tag = reader.GetString("nomor")
+            If nomor Mod 2 = 0 Then
+                form.ListView1.Items(nomor).BackColor = Color.FromArgb(223, 237, 254)
             Else
-                form.ListView1.Items(awal_).BackColor = Color.White
+                form.ListView1.Items(nomor).BackColor = Color.White
             End If
 
-            awal_ = awal_ + 1
+            nomor = nomor + 1
 
         Loop
 
