@@ -381,8 +381,8 @@ Public Class report_deliveryman_assignment
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim where_mysql As String = ""
         Dim where_mysql2 As String = ""
-        Dim command_sql2, where_command2 As String
-        where_command2 = "1"
+        Dim command_sql2, kategori_filter As String
+        kategori_filter = "1"
         conn.Close()
         limit_awal = 0
         limit_akhir = interval
@@ -469,7 +469,7 @@ Public Class report_deliveryman_assignment
             commandsql_umumqount = "select count(*) from entry_deliveryman_assignment " & where_mysql & " order by no_order,deli_date asc "
             execute_commandsql(commandsql_umumqount, "navigasi", "")
             command_sql2 = where_mysql2
-            where_command2 = "4"
+            kategori_filter = "4"
             Dim lihat_detail As pilihan_cetak = New pilihan_cetak
             lihat_detail.RadioButton1.Text = "Not Show Detail"
             lihat_detail.RadioButton2.Text = "Show Detail"
@@ -479,10 +479,10 @@ Public Class report_deliveryman_assignment
             If lihat_detail.value <> "" Then
                 If lihat_detail.value = "1" Then
                     ' form_cetak.Tag is pipe-delimited: title, report file path, selection
-                    ' formula, where_command2, and header text with the branch.
-                    form_cetak.Tag = "Print Of Deliveryman Assignment|" & App_Path() & "entry_deliveryman_assignment_cetak.rpt|" & command_sql2 & "|" & where_command2 & "|" & Menu_Utama.StatusStrip.Tag & " " & branc2
+                    ' formula, kategori_filter, and header text with the branch.
+                    form_cetak.Tag = "Print Of Deliveryman Assignment|" & App_Path() & "entry_deliveryman_assignment_cetak.rpt|" & command_sql2 & "|" & kategori_filter & "|" & Menu_Utama.StatusStrip.Tag & " " & branc2
                 ElseIf lihat_detail.value = "2" Then
-                    form_cetak.Tag = "Print Of Deliveryman Assignment|" & App_Path() & "entry_deliveryman_assignment_cetak_detail.rpt|" & command_sql2 & "|" & where_command2 & "|" & Menu_Utama.StatusStrip.Tag & " " & branc2
+                    form_cetak.Tag = "Print Of Deliveryman Assignment|" & App_Path() & "entry_deliveryman_assignment_cetak_detail.rpt|" & command_sql2 & "|" & kategori_filter & "|" & Menu_Utama.StatusStrip.Tag & " " & branc2
                 End If
                 form_cetak.ShowDialog()
             End If
@@ -495,16 +495,16 @@ Public Class report_deliveryman_assignment
             commandsql_umumqount = "select count(*) from entry_deliveryman_assignment_backup " & where_mysql & " order by no_order,deli_date asc "
             execute_commandsql(commandsql_umumqount, "navigasi", "")
             command_sql2 = where_mysql2
-            where_command2 = "4"
+            kategori_filter = "4"
             Dim lihat_detail As pilihan_cetak = New pilihan_cetak
             lihat_detail.RadioButton1.Text = "Not Show Detail"
             lihat_detail.RadioButton2.Text = "Show Detail"
             lihat_detail.ShowDialog()
             If lihat_detail.value <> "" Then
                 If lihat_detail.value = "1" Then
-                    form_cetak.Tag = "Print Of Deliveryman Assignment|" & App_Path() & "entry_deliveryman_assignment_cetak.rpt|" & command_sql2 & "|" & where_command2 & "|" & Menu_Utama.StatusStrip.Tag & " " & branc2
+                    form_cetak.Tag = "Print Of Deliveryman Assignment|" & App_Path() & "entry_deliveryman_assignment_cetak.rpt|" & command_sql2 & "|" & kategori_filter & "|" & Menu_Utama.StatusStrip.Tag & " " & branc2
                 ElseIf lihat_detail.value = "2" Then
-                    form_cetak.Tag = "Print Of Deliveryman Assignment|" & App_Path() & "entry_deliveryman_assignment_cetak_detail.rpt|" & command_sql2 & "|" & where_command2 & "|" & Menu_Utama.StatusStrip.Tag & " " & branc2
+                    form_cetak.Tag = "Print Of Deliveryman Assignment|" & App_Path() & "entry_deliveryman_assignment_cetak_detail.rpt|" & command_sql2 & "|" & kategori_filter & "|" & Menu_Utama.StatusStrip.Tag & " " & branc2
                 End If
                 form_cetak.ShowDialog()
             End If
