@@ -119,7 +119,7 @@ Public Class report_inventory_product_2
         Dim command As MySqlCommand
         Dim reader As MySqlDataReader
         Dim jumlah As Integer
-        Dim tag As String = ""
+        Dim isi As String = ""
         execute_commandsql = ""
         ' conn is closed first so each call starts from a connection set up by konek_database.
         ' Both conn and conn2 are closed again before returning.
@@ -137,17 +137,17 @@ Public Class report_inventory_product_2
                     While reader.Read
                         item = ListView1.Items.Add(reader.GetString("warehouse_code"))
 
-                        ' Field 1 of the pipe-separated tag is taken as the name, so a tag without
+                        ' Field 1 of the pipe-separated isi is taken as the name, so an isi without
                         ' "|" throws here.
-                        tag = warehouse_detail(reader.GetString("warehouse_code"))
+                        isi = warehouse_detail(reader.GetString("warehouse_code"))
 
-                        item.SubItems.Add(Split(tag, "|")(1))
+                        item.SubItems.Add(Split(isi, "|")(1))
 
                         item.SubItems.Add(reader.GetString("product_code"))
 
-                        tag = product_detail(reader.GetString("product_code"))
+                        isi = product_detail(reader.GetString("product_code"))
 
-                        item.SubItems.Add(Split(tag, "|")(1))
+                        item.SubItems.Add(Split(isi, "|")(1))
                         item.SubItems.Add(reader.GetString("qty_pembelian"))
                         item.SubItems.Add(reader.GetString("qty_retur_beli"))
                         item.SubItems.Add(reader.GetString("qty_in_lain2"))
@@ -362,7 +362,7 @@ Public Class report_inventory_product_2
 
         Dim cs As String
 
-        Dim tag As String
+        Dim isi As String
 
         Dim string_khusus As String
         string_khusus = ""
@@ -416,7 +416,7 @@ Public Class report_inventory_product_2
 
                         Dim product_code As String = ""
                         Dim warehouse_code As String = ""
-                        tag = ""
+                        isi = ""
                         commandsql = "select *from inventory_product where warehouse_code like '%" & MySqlHelper.EscapeString(TextBox33.Text) & "%' order by warehouse_code asc"
                         ' The outer reader stays open on conn while each row's sums run, so those
                         ' queries go through conn2. Connector/NET allows only one open reader per
@@ -678,15 +678,15 @@ Public Class report_inventory_product_2
 
                             item = ListView1.Items.Add(reader_product_code.GetString("warehouse_code"))
 
-                            tag = warehouse_detail(reader_product_code.GetString("warehouse_code"))
+                            isi = warehouse_detail(reader_product_code.GetString("warehouse_code"))
 
-                            item.SubItems.Add(Split(tag, "|")(1))
+                            item.SubItems.Add(Split(isi, "|")(1))
 
                             item.SubItems.Add(reader_product_code.GetString("product_code"))
 
-                            tag = product_detail(reader_product_code.GetString("product_code"))
+                            isi = product_detail(reader_product_code.GetString("product_code"))
 
-                            item.SubItems.Add(Split(tag, "|")(1))
+                            item.SubItems.Add(Split(isi, "|")(1))
 
                             item.SubItems.Add(jumlah_pembelian)
                             item.SubItems.Add(jumlah_retur_beli)
@@ -743,7 +743,7 @@ Public Class report_inventory_product_2
         Dim reader_khusus As MySqlDataReader
 
         Dim cs As String
-        Dim tag As String
+        Dim isi As String
 
         Dim string_khusus As String
         string_khusus = ""
@@ -794,7 +794,7 @@ Public Class report_inventory_product_2
                         Dim product_code, warehouse_code As String
                         product_code = ""
                         warehouse_code = ""
-                        tag = ""
+                        isi = ""
                         commandsql = "select *from inventory_product where warehouse_code like '%" & MySqlHelper.EscapeString(TextBox33.Text) & "%' order by warehouse_code asc"
                         command_product_code = New MySqlCommand(commandsql, conn)
                         reader_product_code = command_product_code.ExecuteReader
@@ -1023,15 +1023,15 @@ Public Class report_inventory_product_2
 
                             item = ListView1.Items.Add(reader_product_code.GetString("warehouse_code"))
 
-                            tag = warehouse_detail(reader_product_code.GetString("warehouse_code"))
+                            isi = warehouse_detail(reader_product_code.GetString("warehouse_code"))
 
-                            item.SubItems.Add(Split(tag, "|")(1))
+                            item.SubItems.Add(Split(isi, "|")(1))
 
                             item.SubItems.Add(reader_product_code.GetString("product_code"))
 
-                            tag = product_detail(reader_product_code.GetString("product_code"))
+                            isi = product_detail(reader_product_code.GetString("product_code"))
 
-                            item.SubItems.Add(Split(tag, "|")(1))
+                            item.SubItems.Add(Split(isi, "|")(1))
 
                             item.SubItems.Add(jumlah_pembelian)
                             item.SubItems.Add(jumlah_retur_beli)
