@@ -402,12 +402,12 @@ Public Class report_lhi
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Dim where_utama As String = ""
         Dim where_utama_agregate_dataset As String = ""
-        Dim tanggal_cetak As String
-        Dim lampiran As String
+        Dim formula As String
+        Dim kategori_filter As String
         Dim commandsql_limit As String
         Dim nama_branc As String
 
-        lampiran = "4"
+        kategori_filter = "4"
 
         connect.conn.Close()
 
@@ -500,10 +500,10 @@ Public Class report_lhi
 
             commandsql_umumqount = "select count(*) from entry_lembar_hasil_inkaso " & where_utama & " order by nomor_lhi,lhi_date asc "
             execute_commandsql(commandsql_umumqount, "navigasi", "")
-            tanggal_cetak = where_utama_agregate_dataset
+            formula = where_utama_agregate_dataset
             ' The print form receives its settings as one "|"-separated string: title, report file
-            ' path, selection formula, lampiran, then the status-strip tag and the branch name.
-            form_cetak.Tag = "Print Of entry_lembar_hasil_inkaso|" & App_Path() & "entry_lembar_hasil_inkaso_cetak.rpt" & "|" & tanggal_cetak & "|" & lampiran & "|" & Menu_Utama.StatusStrip.Tag & " " & nama_branc
+            ' path, selection formula, print mode, then the status-strip tag and the branch name.
+            form_cetak.Tag = "Print Of entry_lembar_hasil_inkaso|" & App_Path() & "entry_lembar_hasil_inkaso_cetak.rpt" & "|" & formula & "|" & kategori_filter & "|" & Menu_Utama.StatusStrip.Tag & " " & nama_branc
             form_cetak.ShowDialog()
 
         Else
@@ -516,8 +516,8 @@ Public Class report_lhi
             commandsql_umumqount = "select count(*) from entry_lembar_hasil_inkaso_backup " & where_utama & " order by nomor_lhi,lhi_date asc "
             execute_commandsql(commandsql_umumqount, "navigasi", "")
 
-            tanggal_cetak = where_utama_agregate_dataset
-            form_cetak.Tag = "Print Of entry_lembar_hasil_inkaso|" & App_Path() & "entry_lembar_hasil_inkaso_cetak.rpt" & "|" & tanggal_cetak & "|" & lampiran & "|" & Menu_Utama.StatusStrip.Tag & " " & nama_branc
+            formula = where_utama_agregate_dataset
+            form_cetak.Tag = "Print Of entry_lembar_hasil_inkaso|" & App_Path() & "entry_lembar_hasil_inkaso_cetak.rpt" & "|" & formula & "|" & kategori_filter & "|" & Menu_Utama.StatusStrip.Tag & " " & nama_branc
             form_cetak.ShowDialog()
         End If
     End Sub
