@@ -380,7 +380,7 @@ Public Class report_nomor_bank
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim where_condition As String = ""
         Dim where_condition2 As String = ""
-        Dim buat_Aslinya As String = "1"
+        Dim kategori_filter As String = "1"
         Dim commandsql As String
         Dim commandsql_report As String
         Dim nama_cabang As String
@@ -471,10 +471,10 @@ Public Class report_nomor_bank
             execute_commandsql(commandsql_umumqount, "navigasi", "")
             commandsql_report = where_condition2
 
-            buat_Aslinya = "4"
+            kategori_filter = "4"
             ' The Tag packs five pipe-separated fields in this order: title, report file path,
-            ' selection formula, buat_Aslinya and the status tag followed by the branch name.
-            form_cetak.Tag = "Print Of Bank Number|" & App_Path() & "nomor_bank_cetak.rpt" & "|" & commandsql_report & "|" & buat_Aslinya & "|" & Menu_Utama.StatusStrip.Tag & " " & nama_cabang
+            ' selection formula, kategori_filter and the status tag followed by the branch name.
+            form_cetak.Tag = "Print Of Bank Number|" & App_Path() & "nomor_bank_cetak.rpt" & "|" & commandsql_report & "|" & kategori_filter & "|" & Menu_Utama.StatusStrip.Tag & " " & nama_cabang
             form_cetak.ShowDialog()
         Else
             commandsql_umum = "select * from nomor_bank_backup " & where_condition & " order by tanggal_create asc "
@@ -486,8 +486,8 @@ Public Class report_nomor_bank
             execute_commandsql(commandsql_umumqount, "navigasi", "")
             commandsql_report = where_condition2
 
-            buat_Aslinya = "4"
-            form_cetak.Tag = "Print Of Bank Number|" & App_Path() & "nomor_bank_cetak.rpt" & "|" & commandsql_report & "|" & buat_Aslinya & "|" & Menu_Utama.StatusStrip.Tag & " " & nama_cabang
+            kategori_filter = "4"
+            form_cetak.Tag = "Print Of Bank Number|" & App_Path() & "nomor_bank_cetak.rpt" & "|" & commandsql_report & "|" & kategori_filter & "|" & Menu_Utama.StatusStrip.Tag & " " & nama_cabang
             form_cetak.ShowDialog()
         End If
     End Sub
@@ -663,8 +663,8 @@ Public Class report_nomor_bank
     ''' Process ("0").
     ''' </summary>
     Private Sub ToolStripComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripComboBox1.SelectedIndexChanged
-        Dim contoh_text As String = ToolStripComboBox1.Text
-        Select Case contoh_text
+        Dim status As String = ToolStripComboBox1.Text
+        Select Case status
             Case "Process"
                 ToolStripComboBox1.Tag = "0"
             Case "Done"
