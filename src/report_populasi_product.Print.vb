@@ -6,22 +6,22 @@ Partial Public Class report_populasi_product
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim kondisi_where As String = ""
         Dim limit_lokal As Integer = 0
-        Dim kondisi_kode_barang As String = ""
-        Dim kondisi_jenis_report As String = ""
+        Dim kondisi_cabang As String = ""
+        Dim kondisi_cabang_cn As String = ""
         Dim kondisi_status As String = ""
-        Dim clause_range_date As String = ""
+        Dim population_column_group As String = ""
         Dim status_cetak As String = "1"
         Dim kondisi_periode As String = ""
-        Dim kondisi_deli_date1 As String = ""
+        Dim i_periode As String = ""
         Dim report_periode As String = ""
         Dim cari_range As String
-        Dim kondisi_credit_date1 As String
-        Dim kondisi_credit_date2 As String
-        Dim kondisi_credit_date3 As String
-        Dim kondisi_credit_date4 As String
-        Dim kondisi_credit_date5 As String
-        Dim kondisi_credit_date6 As String
-        Dim kondisi_credit_date7 As String
+        Dim start_date_char As String
+        Dim end_date_char As String
+        Dim end_of_week1 As String
+        Dim end_of_week2 As String
+        Dim end_of_week3 As String
+        Dim end_of_week4 As String
+        Dim end_of_week5 As String
         Dim perintah As String
         Dim cmd As MySqlCommand
         Dim dr As MySqlDataReader
@@ -35,12 +35,12 @@ Partial Public Class report_populasi_product
         conn.Close()
         limit_awal = 0
 
-        Dim new_branc_code_usedbycompnumberformaster As String = ""
+        Dim nama_branc As String = ""
         Dim status_ppn_branc As Char
         If Menu_Utama.ToolStripStatusLabel5.Tag = "ADM" Then
-            new_branc_code_usedbycompnumberformaster = ComboBox5.Text
+            nama_branc = ComboBox5.Text
         Else
-            new_branc_code_usedbycompnumberformaster = Split(Menu_Utama.ToolStripStatusLabel5.Text, " : ")(1)
+            nama_branc = Split(Menu_Utama.ToolStripStatusLabel5.Text, " : ")(1)
         End If
 
         If Button6.Text = "Choice 1" Then
@@ -56,8 +56,8 @@ Partial Public Class report_populasi_product
                     End If
                 End If
             End If
-            kondisi_credit_date1 = toSQLDate(DateTimePicker1.Value.Date)
-            kondisi_credit_date2 = toSQLDate(DateTimePicker2.Value.Date)
+            start_date_char = toSQLDate(DateTimePicker1.Value.Date)
+            end_date_char = toSQLDate(DateTimePicker2.Value.Date)
         ElseIf Button6.Text = "Choice 2" Then
             If Replace(TextBox3.Text, " ", "") = "" Then
                 MsgBox("Please, Fill of Year", MsgBoxStyle.Information, "Information")
@@ -74,45 +74,45 @@ Partial Public Class report_populasi_product
             report_periode = Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3)
 
             If Split(cari_range, "|")(2) = "" Then
-                kondisi_credit_date1 = "0000-00-00"
+                start_date_char = "0000-00-00"
             Else
-                kondisi_credit_date1 = toSQLDate2(Split(cari_range, "|")(2))
+                start_date_char = toSQLDate2(Split(cari_range, "|")(2))
             End If
 
             If Split(cari_range, "|")(3) = "" Then
-                kondisi_credit_date2 = "0000-00-00"
+                end_date_char = "0000-00-00"
             Else
-                kondisi_credit_date2 = toSQLDate2(Split(cari_range, "|")(3))
+                end_date_char = toSQLDate2(Split(cari_range, "|")(3))
             End If
 
             If Split(cari_range, "|")(4) = "" Then
-                kondisi_credit_date3 = "0000-00-00"
+                end_of_week1 = "0000-00-00"
             Else
-                kondisi_credit_date3 = toSQLDate2(Split(cari_range, "|")(4))
+                end_of_week1 = toSQLDate2(Split(cari_range, "|")(4))
             End If
 
             If Split(cari_range, "|")(5) = "" Then
-                kondisi_credit_date4 = "0000-00-00"
+                end_of_week2 = "0000-00-00"
             Else
-                kondisi_credit_date4 = toSQLDate2(Split(cari_range, "|")(5))
+                end_of_week2 = toSQLDate2(Split(cari_range, "|")(5))
             End If
 
             If Split(cari_range, "|")(6) = "" Then
-                kondisi_credit_date5 = "0000-00-00"
+                end_of_week3 = "0000-00-00"
             Else
-                kondisi_credit_date5 = toSQLDate2(Split(cari_range, "|")(6))
+                end_of_week3 = toSQLDate2(Split(cari_range, "|")(6))
             End If
 
             If Split(cari_range, "|")(7) = "" Then
-                kondisi_credit_date6 = "0000-00-00"
+                end_of_week4 = "0000-00-00"
             Else
-                kondisi_credit_date6 = toSQLDate2(Split(cari_range, "|")(7))
+                end_of_week4 = toSQLDate2(Split(cari_range, "|")(7))
             End If
 
             If Split(cari_range, "|")(8) = "" Then
-                kondisi_credit_date7 = "0000-00-00"
+                end_of_week5 = "0000-00-00"
             Else
-                kondisi_credit_date7 = toSQLDate2(Split(cari_range, "|")(8))
+                end_of_week5 = toSQLDate2(Split(cari_range, "|")(8))
             End If
         End If
 
@@ -145,32 +145,32 @@ Partial Public Class report_populasi_product
 
 
         If kode_branc <> "" Then
-            kondisi_kode_barang = " and a.nomor_sales_order like '" & kode_branc & "-%'"
-            kondisi_jenis_report = " and a.nomor like '" & kode_branc & "-%'"
+            kondisi_cabang = " and a.nomor_sales_order like '" & kode_branc & "-%'"
+            kondisi_cabang_cn = " and a.nomor like '" & kode_branc & "-%'"
         End If
 
         Select Case ComboBox1.Text
             Case "Provinsi"
                 If ComboBox8.Text = "" Then
-                    clause_range_date = " group by a.kode_provinsi, b.product_code"
+                    population_column_group = " group by a.kode_provinsi, b.product_code"
                 Else
                     kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "'"
-                    clause_range_date = " and a.kode_provinsi = '" & ComboBox8.Tag & "' group by a.kode_provinsi, b.product_code"
+                    population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' group by a.kode_provinsi, b.product_code"
                 End If
             Case "Kabupaten"
                 If ComboBox8.Text = "" Then
                     If ComboBox7.Text = "" Then
-                        clause_range_date = " group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
+                        population_column_group = " group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
                     Else
-                        clause_range_date = " and a.kode_kabupaten = '" & ComboBox7.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
+                        population_column_group = " and a.kode_kabupaten = '" & ComboBox7.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
                         kondisi_where = " kode_kabupaten = '" & ComboBox7.Tag & "'"
                     End If
                 Else
                     If ComboBox7.Text = "" Then
                         kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "'"
-                        clause_range_date = " and a.kode_provinsi = '" & ComboBox8.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
+                        population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
                     Else
-                        clause_range_date = "  and a.kode_provinsi = '" & ComboBox8.Tag & "'  and a.kode_kabupaten = '" & ComboBox7.Tag & "'  group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
+                        population_column_group = "  and a.kode_provinsi = '" & ComboBox8.Tag & "'  and a.kode_kabupaten = '" & ComboBox7.Tag & "'  group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
                         kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "'"
                     End If
                 End If
@@ -179,17 +179,17 @@ Partial Public Class report_populasi_product
                 If ComboBox8.Text = "" Then
                     If ComboBox7.Text = "" Then
                         If ComboBox6.Text = "" Then
-                            clause_range_date = " group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,b.product_code"
+                            population_column_group = " group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,b.product_code"
                         Else
-                            clause_range_date = " and a.kode_kecamatan = '" & ComboBox6.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,b.product_code"
+                            population_column_group = " and a.kode_kecamatan = '" & ComboBox6.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,b.product_code"
                             kondisi_where = " kode_kecamatan = '" & ComboBox6.Tag & "'"
                         End If
                     Else
                         If ComboBox6.Text = "" Then
-                            clause_range_date = " and a.kode_kabupaten = '" & ComboBox7.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,b.product_code"
+                            population_column_group = " and a.kode_kabupaten = '" & ComboBox7.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,b.product_code"
                             kondisi_where = " kode_kabupaten = '" & ComboBox7.Tag & "'"
                         Else
-                            clause_range_date = " and a.kode_kabupaten = '" & ComboBox7.Tag & "' and a.kode_kecamatan = '" & ComboBox6.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,b.product_code"
+                            population_column_group = " and a.kode_kabupaten = '" & ComboBox7.Tag & "' and a.kode_kecamatan = '" & ComboBox6.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,b.product_code"
                             kondisi_where = " kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "'"
                         End If
                     End If
@@ -197,17 +197,17 @@ Partial Public Class report_populasi_product
                     If ComboBox7.Text = "" Then
                         If ComboBox6.Text = "" Then
                             kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "'"
-                            clause_range_date = " and a.kode_provinsi = '" & ComboBox8.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,b.product_code"
+                            population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,b.product_code"
                         Else
-                            clause_range_date = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_kecamatan = '" & ComboBox6.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,b.product_code"
+                            population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_kecamatan = '" & ComboBox6.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,b.product_code"
                             kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "'"
                         End If
                     Else
                         If ComboBox6.Text = "" Then
-                            clause_range_date = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_kabupaten = '" & ComboBox7.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,b.product_code"
+                            population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_kabupaten = '" & ComboBox7.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,b.product_code"
                             kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "'"
                         Else
-                            clause_range_date = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_kabupaten = '" & ComboBox7.Tag & "' and a.kode_kecamatan = '" & ComboBox6.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,b.product_code"
+                            population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_kabupaten = '" & ComboBox7.Tag & "' and a.kode_kecamatan = '" & ComboBox6.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,b.product_code"
                             kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "'"
                         End If
                     End If
@@ -218,35 +218,35 @@ Partial Public Class report_populasi_product
                     If ComboBox7.Text = "" Then
                         If ComboBox6.Text = "" Then
                             If ComboBox4.Text = "" Then
-                                clause_range_date = " group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
+                                population_column_group = " group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
                             Else
-                                clause_range_date = " and a.kode_desa = '" & ComboBox4.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
+                                population_column_group = " and a.kode_desa = '" & ComboBox4.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
                                 kondisi_where = " kode_desa = '" & ComboBox4.Tag & "'"
                             End If
                         Else
                             If ComboBox4.Text = "" Then
-                                clause_range_date = " and a.kode_kecamatan = '" & ComboBox6.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
+                                population_column_group = " and a.kode_kecamatan = '" & ComboBox6.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
                                 kondisi_where = " kode_kecamatan = '" & ComboBox6.Tag & "'"
                             Else
-                                clause_range_date = " and a.kode_kecamatan = '" & ComboBox6.Tag & "' and a.kode_desa = '" & ComboBox4.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
+                                population_column_group = " and a.kode_kecamatan = '" & ComboBox6.Tag & "' and a.kode_desa = '" & ComboBox4.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
                                 kondisi_where = " kode_kecamatan = '" & ComboBox6.Tag & "' and kode_desa = '" & ComboBox4.Tag & "'"
                             End If
                         End If
                     Else
                         If ComboBox6.Text = "" Then
                             If ComboBox4.Text = "" Then
-                                clause_range_date = " and a.kode_kabupaten = '" & ComboBox7.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
+                                population_column_group = " and a.kode_kabupaten = '" & ComboBox7.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
                                 kondisi_where = " kode_kabupaten = '" & ComboBox7.Tag & "'"
                             Else
-                                clause_range_date = " and a.kode_kabupaten = '" & ComboBox7.Tag & "' and a.kode_desa = '" & ComboBox4.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
+                                population_column_group = " and a.kode_kabupaten = '" & ComboBox7.Tag & "' and a.kode_desa = '" & ComboBox4.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
                                 kondisi_where = " kode_kabupaten = '" & ComboBox7.Tag & "' and kode_desa = '" & ComboBox4.Tag & "'"
                             End If
                         Else
                             If ComboBox4.Text = "" Then
-                                clause_range_date = " and a.kode_kabupaten = '" & ComboBox7.Tag & "' and a.kode_kecamatan = '" & ComboBox6.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
+                                population_column_group = " and a.kode_kabupaten = '" & ComboBox7.Tag & "' and a.kode_kecamatan = '" & ComboBox6.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
                                 kondisi_where = " kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "'"
                             Else
-                                clause_range_date = " and a.kode_kabupaten = '" & ComboBox7.Tag & "' and a.kode_kecamatan = '" & ComboBox6.Tag & "' and a.kode_desa = '" & ComboBox4.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
+                                population_column_group = " and a.kode_kabupaten = '" & ComboBox7.Tag & "' and a.kode_kecamatan = '" & ComboBox6.Tag & "' and a.kode_desa = '" & ComboBox4.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
                                 kondisi_where = " kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "' and  kode_desa = '" & ComboBox4.Tag & "' "
                             End If
                         End If
@@ -255,36 +255,36 @@ Partial Public Class report_populasi_product
                     If ComboBox7.Text = "" Then
                         If ComboBox6.Text = "" Then
                             If ComboBox4.Text = "" Then
-                                clause_range_date = " and a.kode_provinsi = '" & ComboBox8.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
+                                population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
                                 kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "'"
                             Else
-                                clause_range_date = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_desa = '" & ComboBox4.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
+                                population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_desa = '" & ComboBox4.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
                                 kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_desa = '" & ComboBox4.Tag & "'"
                             End If
                         Else
                             If ComboBox4.Text = "" Then
-                                clause_range_date = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_kecamatan = '" & ComboBox6.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
+                                population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_kecamatan = '" & ComboBox6.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
                                 kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "'"
                             Else
-                                clause_range_date = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_kecamatan = '" & ComboBox6.Tag & "' and a.kode_desa = '" & ComboBox4.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
+                                population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_kecamatan = '" & ComboBox6.Tag & "' and a.kode_desa = '" & ComboBox4.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
                                 kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "' and kode_desa = '" & ComboBox4.Tag & "'"
                             End If
                         End If
                     Else
                         If ComboBox6.Text = "" Then
                             If ComboBox4.Text = "" Then
-                                clause_range_date = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_kabupaten = '" & ComboBox7.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
+                                population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_kabupaten = '" & ComboBox7.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
                                 kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "'"
                             Else
-                                clause_range_date = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_kabupaten = '" & ComboBox7.Tag & "' and a.kode_desa = '" & ComboBox4.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
+                                population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_kabupaten = '" & ComboBox7.Tag & "' and a.kode_desa = '" & ComboBox4.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
                                 kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_desa = '" & ComboBox4.Tag & "'"
                             End If
                         Else
                             If ComboBox4.Text = "" Then
-                                clause_range_date = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_kabupaten = '" & ComboBox7.Tag & "' and a.kode_kecamatan = '" & ComboBox6.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
+                                population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_kabupaten = '" & ComboBox7.Tag & "' and a.kode_kecamatan = '" & ComboBox6.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
                                 kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "'"
                             Else
-                                clause_range_date = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_kabupaten = '" & ComboBox7.Tag & "' and a.kode_kecamatan = '" & ComboBox6.Tag & "' and a.kode_desa = '" & ComboBox4.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
+                                population_column_group = " and a.kode_provinsi = '" & ComboBox8.Tag & "' and a.kode_kabupaten = '" & ComboBox7.Tag & "' and a.kode_kecamatan = '" & ComboBox6.Tag & "' and a.kode_desa = '" & ComboBox4.Tag & "' group by a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,b.product_code"
                                 kondisi_where = " kode_provinsi = '" & ComboBox8.Tag & "' and kode_kabupaten = '" & ComboBox7.Tag & "' and kode_kecamatan = '" & ComboBox6.Tag & "' and  kode_desa = '" & ComboBox4.Tag & "' "
                             End If
                         End If
@@ -316,9 +316,9 @@ Partial Public Class report_populasi_product
         If Button6.Text = "Choice 1" Then
 
             If kondisi_where = "" Then
-                kondisi_where = " (deli_date >= '" & kondisi_credit_date1 & "' and deli_date <= '" & kondisi_credit_date2 & "') "
+                kondisi_where = " (deli_date >= '" & start_date_char & "' and deli_date <= '" & end_date_char & "') "
             Else
-                kondisi_where = kondisi_where & " and (deli_date >= '" & kondisi_credit_date1 & "' and deli_date <= '" & kondisi_credit_date2 & "') "
+                kondisi_where = kondisi_where & " and (deli_date >= '" & start_date_char & "' and deli_date <= '" & end_date_char & "') "
             End If
 
             perintah = "truncate population_product"
@@ -329,89 +329,89 @@ Partial Public Class report_populasi_product
             If ToolStripComboBox1.Tag <> 4 Then
                 If status_ppn_branc = "1" Then
                     perintah = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten, kode_kecamatan, kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
-                                "'" & kondisi_credit_date1 & " - " & kondisi_credit_date2 & "'," & _
-                                "'" & kondisi_credit_date1 & " - " & kondisi_credit_date2 & "','All',@periode, " & _
+                                "'" & start_date_char & " - " & end_date_char & "'," & _
+                                "'" & start_date_char & " - " & end_date_char & "','All',@periode, " & _
                                 "product_code,product_name, qty_current_week, (amount_current_week div qty_current_week) as price_current_week, amount_current_week, ppn_current_week, qty_current_month, (amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                                 "from (select a.asm_code,a.kode_provinsi,a.kode_kabupaten, a.kode_kecamatan, a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                "product_code,product_name,sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date2 & "') " & _
+                                "product_code,product_name,sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') " & _
                                 ",b.quantity,0)) as qty_current_week, " & _
-                                "sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date2 & "') " & _
+                                "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') " & _
                                 ",round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
-                                "sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date2 & "') " & _
+                                "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') " & _
                                 ",b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                                 "sum(b.quantity) as qty_current_month, " & _
                                 "sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, " & _
                                 "sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
                                 "from " & actual_of_sales & " a, " & actual_of_sales_item & " b " & _
-                                "where b.nomor = a.nomor_sales_order  " & kondisi_kode_barang & " " & _
-                                "and (a.deli_date >= '" & kondisi_credit_date1 & "' " & _
-                                "and a.deli_date <= '" & kondisi_credit_date2 & "') " & _
-                                "and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & clause_range_date & " ) as tbl2"
+                                "where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " " & _
+                                "and (a.deli_date >= '" & start_date_char & "' " & _
+                                "and a.deli_date <= '" & end_date_char & "') " & _
+                                "and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
 
                 Else
                     perintah = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten, kode_kecamatan, kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
-                                "'" & kondisi_credit_date1 & " - " & kondisi_credit_date2 & "'," & _
-                                "'" & kondisi_credit_date1 & " - " & kondisi_credit_date2 & "','All',@periode, " & _
+                                "'" & start_date_char & " - " & end_date_char & "'," & _
+                                "'" & start_date_char & " - " & end_date_char & "','All',@periode, " & _
                                 "product_code,product_name, qty_current_week, (amount_current_week div qty_current_week) as price_current_week, amount_current_week, ppn_current_week, qty_current_month, (amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                                 "from (select a.asm_code,a.kode_provinsi,a.kode_kabupaten, a.kode_kecamatan, a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                "product_code,product_name,sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date2 & "') " & _
+                                "product_code,product_name,sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') " & _
                                 ",b.quantity,0)) as qty_current_week, " & _
-                                "sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date2 & "') " & _
+                                "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') " & _
                                 ",b.total ,0)) as amount_current_week, " & _
-                                "sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date2 & "') " & _
+                                "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') " & _
                                 ", 0 ,0)) as ppn_current_week," & _
                                 "sum(b.quantity) as qty_current_month, " & _
                                 "sum(b.total) as amount_current_month, " & _
                                 "(0) as ppn_current_month " & _
                                 "from " & actual_of_sales & " a, " & actual_of_sales_item & " b " & _
-                                "where b.nomor = a.nomor_sales_order  " & kondisi_kode_barang & " " & _
-                                "and (a.deli_date >= '" & kondisi_credit_date1 & "' " & _
-                                "and a.deli_date <= '" & kondisi_credit_date2 & "') " & _
-                                "and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & clause_range_date & " ) as tbl2"
+                                "where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " " & _
+                                "and (a.deli_date >= '" & start_date_char & "' " & _
+                                "and a.deli_date <= '" & end_date_char & "') " & _
+                                "and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                 End If
             Else
                 If status_ppn_branc = "1" Then
 
                     perintah = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten, kode_kecamatan, kode_desa, tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
-                                "'" & kondisi_credit_date1 & " - " & kondisi_credit_date2 & "'," & _
-                                "'" & kondisi_credit_date1 & " - " & kondisi_credit_date2 & "','All',@periode, " & _
+                                "'" & start_date_char & " - " & end_date_char & "'," & _
+                                "'" & start_date_char & " - " & end_date_char & "','All',@periode, " & _
                                 "product_code,product_name, qty_current_week, (amount_current_week div qty_current_week) as price_current_week, amount_current_week, ppn_current_week, qty_current_month, (amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                                 "from (select a.asm_code,a.kode_provinsi,a.kode_kabupaten, a.kode_kecamatan, a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                "product_code,product_name,sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date2 & "') " & _
+                                "product_code,product_name,sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') " & _
                                 ",b.quantity,0)) as qty_current_week, " & _
-                                "sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date2 & "') " & _
+                                "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') " & _
                                 ",round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
-                                "sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date2 & "') " & _
+                                "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') " & _
                                 ",b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                                 "sum(b.quantity) as qty_current_month, " & _
                                 "sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, " & _
                                 "sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
                                 "from " & actual_of_sales & " a, " & actual_of_sales_item & " b " & _
-                                "where b.nomor = a.nomor_sales_order  " & kondisi_kode_barang & " " & _
-                                "and (a.deli_date >= '" & kondisi_credit_date1 & "' " & _
-                                "and a.deli_date <= '" & kondisi_credit_date2 & "') " & _
-                                clause_range_date & " ) as tbl2"
+                                "where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " " & _
+                                "and (a.deli_date >= '" & start_date_char & "' " & _
+                                "and a.deli_date <= '" & end_date_char & "') " & _
+                                population_column_group & " ) as tbl2"
 
                 Else
                     perintah = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten, kode_kecamatan, kode_desa, tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
-                                "'" & kondisi_credit_date1 & " - " & kondisi_credit_date2 & "'," & _
-                                "'" & kondisi_credit_date1 & " - " & kondisi_credit_date2 & "','All',@periode, " & _
+                                "'" & start_date_char & " - " & end_date_char & "'," & _
+                                "'" & start_date_char & " - " & end_date_char & "','All',@periode, " & _
                                 "product_code,product_name, qty_current_week, (amount_current_week div qty_current_week) as price_current_week, amount_current_week, ppn_current_week, qty_current_month, (amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                                 "from (select a.asm_code,a.kode_provinsi,a.kode_kabupaten, a.kode_kecamatan, a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                "product_code,product_name,sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date2 & "') " & _
+                                "product_code,product_name,sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') " & _
                                 ",b.quantity,0)) as qty_current_week, " & _
-                                "sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date2 & "') " & _
+                                "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') " & _
                                 ",b.total ,0)) as amount_current_week, " & _
-                                "sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date2 & "') " & _
+                                "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') " & _
                                 ", 0 ,0)) as ppn_current_week," & _
                                 "sum(b.quantity) as qty_current_month, " & _
                                 "sum(b.total) as amount_current_month, " & _
                                 "(0) as ppn_current_month " & _
                                 "from " & actual_of_sales & " a, " & actual_of_sales_item & " b " & _
-                                "where b.nomor = a.nomor_sales_order  " & kondisi_kode_barang & " " & _
-                                "and (a.deli_date >= '" & kondisi_credit_date1 & "' " & _
-                                "and a.deli_date <= '" & kondisi_credit_date2 & "') " & _
-                                clause_range_date & " ) as tbl2"
+                                "where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " " & _
+                                "and (a.deli_date >= '" & start_date_char & "' " & _
+                                "and a.deli_date <= '" & end_date_char & "') " & _
+                                population_column_group & " ) as tbl2"
 
                 End If
             End If
@@ -423,38 +423,38 @@ Partial Public Class report_populasi_product
 
             If ToolStripComboBox1.Tag <> 4 Then
                 perintah = "insert into population_product select 'cn',asm_code,kode_provinsi,kode_kabupaten, kode_kecamatan, kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
-                            "'" & kondisi_credit_date1 & " - " & kondisi_credit_date2 & "'," & _
-                            "'" & kondisi_credit_date1 & " - " & kondisi_credit_date2 & "','All',@periode, " & _
+                            "'" & start_date_char & " - " & end_date_char & "'," & _
+                            "'" & start_date_char & " - " & end_date_char & "','All',@periode, " & _
                             "product_code,product_name, qty_current_week, '0',amount_current_week,'0', qty_current_month,'0', amount_current_month,'0' " & _
                             "from (select a.asm_code,a.kode_provinsi, a.kode_kabupaten, a.kode_kecamatan, a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                            "product_code,product_name,sum(if((a.credit_note_date  >= '" & kondisi_credit_date1 & "' AND  a.credit_note_date  <= '" & kondisi_credit_date2 & "') " & _
+                            "product_code,product_name,sum(if((a.credit_note_date  >= '" & start_date_char & "' AND  a.credit_note_date  <= '" & end_date_char & "') " & _
                             ",b.quantity,0)) as qty_current_week, " & _
-                            "sum(if((a.credit_note_date >= '" & kondisi_credit_date1 & "' AND  a.credit_note_date <= '" & kondisi_credit_date2 & "') " & _
+                            "sum(if((a.credit_note_date >= '" & start_date_char & "' AND  a.credit_note_date <= '" & end_date_char & "') " & _
                             ",b.total ,0)) as amount_current_week, " & _
                             "sum(b.quantity) as qty_current_month, " & _
                             "sum(b.total) as amount_current_month " & _
                             "from " & credit_notes & " a, " & credit_notes_item & " b " & _
-                            "where b.nomor = a.nomor  " & kondisi_jenis_report & " " & _
-                            "and (a.credit_note_date >= '" & kondisi_credit_date1 & "' " & _
-                            "and a.credit_note_date <= '" & kondisi_credit_date2 & "') " & _
-                            "and a.status = '" & ToolStripComboBox1.Tag & "' " & clause_range_date & " ) as tbl2"
+                            "where b.nomor = a.nomor  " & kondisi_cabang_cn & " " & _
+                            "and (a.credit_note_date >= '" & start_date_char & "' " & _
+                            "and a.credit_note_date <= '" & end_date_char & "') " & _
+                            "and a.status = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
             Else
                 perintah = "insert into population_product select 'cn',asm_code,kode_provinsi,kode_kabupaten, kode_kecamatan, kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
-                            "'" & kondisi_credit_date1 & " - " & kondisi_credit_date2 & "'," & _
-                            "'" & kondisi_credit_date1 & " - " & kondisi_credit_date2 & "','All',@periode, " & _
+                            "'" & start_date_char & " - " & end_date_char & "'," & _
+                            "'" & start_date_char & " - " & end_date_char & "','All',@periode, " & _
                             "product_code,product_name, qty_current_week, '0',amount_current_week,'0', qty_current_month,'0', amount_current_month,'0' " & _
                             "from (select a.asm_code,a.kode_provinsi, a.kode_kabupaten, a.kode_kecamatan, a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                            "product_code,product_name,sum(if((a.credit_note_date  >= '" & kondisi_credit_date1 & "' AND  a.credit_note_date  <= '" & kondisi_credit_date2 & "') " & _
+                            "product_code,product_name,sum(if((a.credit_note_date  >= '" & start_date_char & "' AND  a.credit_note_date  <= '" & end_date_char & "') " & _
                             ",b.quantity,0)) as qty_current_week, " & _
-                            "sum(if((a.credit_note_date >= '" & kondisi_credit_date1 & "' AND  a.credit_note_date <= '" & kondisi_credit_date2 & "') " & _
+                            "sum(if((a.credit_note_date >= '" & start_date_char & "' AND  a.credit_note_date <= '" & end_date_char & "') " & _
                             ",b.total ,0)) as amount_current_week, " & _
                             "sum(b.quantity) as qty_current_month, " & _
                             "sum(b.total) as amount_current_month " & _
                             "from " & credit_notes & " a, " & credit_notes_item & " b " & _
-                            "where b.nomor = a.nomor  " & kondisi_jenis_report & " " & _
-                            "and (a.credit_note_date >= '" & kondisi_credit_date1 & "' " & _
-                            "and a.credit_note_date <= '" & kondisi_credit_date2 & "') " & _
-                            clause_range_date & " ) as tbl2"
+                            "where b.nomor = a.nomor  " & kondisi_cabang_cn & " " & _
+                            "and (a.credit_note_date >= '" & start_date_char & "' " & _
+                            "and a.credit_note_date <= '" & end_date_char & "') " & _
+                            population_column_group & " ) as tbl2"
 
             End If
 
@@ -463,7 +463,7 @@ Partial Public Class report_populasi_product
             dr = cmd.ExecuteReader
             dr.Close()
             cmd.Dispose()
-            kondisi_deli_date1 = DateTimePicker1.Value.Date & " - " & DateTimePicker2.Value.Date
+            i_periode = DateTimePicker1.Value.Date & " - " & DateTimePicker2.Value.Date
         ElseIf Button6.Text = "Choice 2" Then
             Select Case ComboBox3.Text
                 Case "Week 1"
@@ -492,40 +492,40 @@ Partial Public Class report_populasi_product
                                         "'" & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(4) & "','1',@periode, " & _
                                         "product_code,product_name, qty_current_week, (amount_current_week div qty_current_week) as price_current_week, amount_current_week, ppn_current_week, qty_current_month, (amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                                         "from (select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                        "product_code,product_name,sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date3 & "') " & _
+                                        "product_code,product_name,sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_of_week1 & "') " & _
                                         ",b.quantity,0)) as qty_current_week, " & _
-                                        "sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date3 & "') " & _
+                                        "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_of_week1 & "') " & _
                                         ",round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
-                                        "sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date3 & "') " & _
+                                        "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_of_week1 & "') " & _
                                         ",b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                                         "sum(b.quantity) as qty_current_month, " & _
                                         "sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, " & _
                                         "sum(b.total) - (sum(round(((100/(100 + b.taxable)) * b.total)))) as ppn_current_month " & _
                                         "from " & actual_of_sales & " a, " & actual_of_sales_item & " b " & _
-                                        "where b.nomor = a.nomor_sales_order " & kondisi_kode_barang & " " & _
-                                        "and (a.deli_date >= '" & kondisi_credit_date1 & "' " & _
-                                        "and a.deli_date <= '" & kondisi_credit_date2 & "') " & _
-                                        "and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & clause_range_date & " ) as tbl2"
+                                        "where b.nomor = a.nomor_sales_order " & kondisi_cabang & " " & _
+                                        "and (a.deli_date >= '" & start_date_char & "' " & _
+                                        "and a.deli_date <= '" & end_date_char & "') " & _
+                                        "and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         Else
                             perintah = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
                                         "'" & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & "'," & _
                                         "'" & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(4) & "','1',@periode, " & _
                                         "product_code,product_name, qty_current_week, (amount_current_week div qty_current_week) as price_current_week, amount_current_week, ppn_current_week, qty_current_month, (amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                                         "from (select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                        "product_code,product_name,sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date3 & "') " & _
+                                        "product_code,product_name,sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_of_week1 & "') " & _
                                         ",b.quantity,0)) as qty_current_week, " & _
-                                        "sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date3 & "') " & _
+                                        "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_of_week1 & "') " & _
                                         ",b.total ,0)) as amount_current_week, " & _
-                                        "sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date3 & "') " & _
+                                        "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_of_week1 & "') " & _
                                         ", 0,0)) as ppn_current_week," & _
                                         "sum(b.quantity) as qty_current_month, " & _
                                         "sum(b.total) as amount_current_month, " & _
                                         "(0) as ppn_current_month " & _
                                         "from " & actual_of_sales & " a, " & actual_of_sales_item & " b " & _
-                                        "where b.nomor = a.nomor_sales_order " & kondisi_kode_barang & " " & _
-                                        "and (a.deli_date >= '" & kondisi_credit_date1 & "' " & _
-                                        "and a.deli_date <= '" & kondisi_credit_date2 & "') " & _
-                                        "and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & clause_range_date & " ) as tbl2"
+                                        "where b.nomor = a.nomor_sales_order " & kondisi_cabang & " " & _
+                                        "and (a.deli_date >= '" & start_date_char & "' " & _
+                                        "and a.deli_date <= '" & end_date_char & "') " & _
+                                        "and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
 
                         End If
                     Else
@@ -536,20 +536,20 @@ Partial Public Class report_populasi_product
                                         "'" & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(4) & "','1',@periode, " & _
                                         "product_code,product_name, qty_current_week, (amount_current_week div qty_current_week) as price_current_week, amount_current_week, ppn_current_week, qty_current_month, (amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                                         "from (select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                        "product_code,product_name,sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date3 & "') " & _
+                                        "product_code,product_name,sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_of_week1 & "') " & _
                                         ",b.quantity,0)) as qty_current_week, " & _
-                                        "sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date3 & "') " & _
+                                        "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_of_week1 & "') " & _
                                         ",round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
-                                        "sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date3 & "') " & _
+                                        "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_of_week1 & "') " & _
                                         ",b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                                         "sum(b.quantity) as qty_current_month, " & _
                                         "sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, " & _
                                         "sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
                                         "from " & actual_of_sales & " a, " & actual_of_sales_item & " b " & _
-                                        "where b.nomor = a.nomor_sales_order " & kondisi_kode_barang & " " & _
-                                        "and (a.deli_date >= '" & kondisi_credit_date1 & "' " & _
-                                        "and a.deli_date <= '" & kondisi_credit_date2 & "') " & _
-                                        clause_range_date & " ) as tbl2"
+                                        "where b.nomor = a.nomor_sales_order " & kondisi_cabang & " " & _
+                                        "and (a.deli_date >= '" & start_date_char & "' " & _
+                                        "and a.deli_date <= '" & end_date_char & "') " & _
+                                        population_column_group & " ) as tbl2"
                         Else
 
                             perintah = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
@@ -557,20 +557,20 @@ Partial Public Class report_populasi_product
                                         "'" & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(4) & "','1',@periode, " & _
                                         "product_code,product_name, qty_current_week, (amount_current_week div qty_current_week) as price_current_week, amount_current_week, ppn_current_week, qty_current_month, (amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                                         "from (select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                        "product_code,product_name,sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date3 & "') " & _
+                                        "product_code,product_name,sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_of_week1 & "') " & _
                                         ",b.quantity,0)) as qty_current_week, " & _
-                                        "sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date3 & "') " & _
+                                        "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_of_week1 & "') " & _
                                         ",b.total ,0)) as amount_current_week, " & _
-                                        "sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date3 & "') " & _
+                                        "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_of_week1 & "') " & _
                                         ", 0,0)) as ppn_current_week," & _
                                         "sum(b.quantity) as qty_current_month, " & _
                                         "sum(b.total) as amount_current_month, " & _
                                         "(0) as ppn_current_month " & _
                                         "from " & actual_of_sales & " a, " & actual_of_sales_item & " b " & _
-                                        "where b.nomor = a.nomor_sales_order " & kondisi_kode_barang & " " & _
-                                        "and (a.deli_date >= '" & kondisi_credit_date1 & "' " & _
-                                        "and a.deli_date <= '" & kondisi_credit_date2 & "') " & _
-                                        clause_range_date & " ) as tbl2"
+                                        "where b.nomor = a.nomor_sales_order " & kondisi_cabang & " " & _
+                                        "and (a.deli_date >= '" & start_date_char & "' " & _
+                                        "and a.deli_date <= '" & end_date_char & "') " & _
+                                        population_column_group & " ) as tbl2"
                         End If
                     End If
 
@@ -586,34 +586,34 @@ Partial Public Class report_populasi_product
                                     "'" & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(4) & "','1',@periode, " & _
                                     "product_code,product_name, qty_current_week, '0',amount_current_week,'0', qty_current_month,'0', amount_current_month,'0' " & _
                                     "from (select a.asm_code, a.kode_provinsi, a.kode_kabupaten,a.kode_kecamatan,a.kode_desa, a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                    "product_code,product_name,sum(if((credit_note_date >= '" & kondisi_credit_date1 & "' AND a.credit_note_date <= '" & kondisi_credit_date3 & "') " & _
+                                    "product_code,product_name,sum(if((credit_note_date >= '" & start_date_char & "' AND a.credit_note_date <= '" & end_of_week1 & "') " & _
                                     ",b.quantity,0)) as qty_current_week, " & _
-                                    "sum(if((a.credit_note_date >= '" & kondisi_credit_date1 & "' AND a.credit_note_date <= '" & kondisi_credit_date3 & "') " & _
+                                    "sum(if((a.credit_note_date >= '" & start_date_char & "' AND a.credit_note_date <= '" & end_of_week1 & "') " & _
                                     ",b.total ,0)) as amount_current_week, " & _
                                     "sum(b.quantity) as qty_current_month, " & _
                                     "sum(b.total) as amount_current_month " & _
                                     "from " & credit_notes & " a, " & credit_notes_item & " b " & _
-                                    "where b.nomor = a.nomor  " & kondisi_jenis_report & " " & _
-                                    "and (a.credit_note_date >= '" & kondisi_credit_date1 & "' " & _
-                                    "and a.credit_note_date <= '" & kondisi_credit_date2 & "') " & _
-                                    "and a.status = '" & ToolStripComboBox1.Tag & "' " & clause_range_date & " ) as tbl2"
+                                    "where b.nomor = a.nomor  " & kondisi_cabang_cn & " " & _
+                                    "and (a.credit_note_date >= '" & start_date_char & "' " & _
+                                    "and a.credit_note_date <= '" & end_date_char & "') " & _
+                                    "and a.status = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                     Else
                         perintah = "insert into population_product select 'cn',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
                                     "'" & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & "'," & _
                                     "'" & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(4) & "','1',@periode, " & _
                                     "product_code,product_name, qty_current_week, '0',amount_current_week,'0', qty_current_month,'0', amount_current_month,'0' " & _
                                     "from (select a.asm_code, a.kode_provinsi, a.kode_kabupaten,a.kode_kecamatan,a.kode_desa, a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                    "product_code,product_name,sum(if((credit_note_date >= '" & kondisi_credit_date1 & "' AND a.credit_note_date <= '" & kondisi_credit_date3 & "') " & _
+                                    "product_code,product_name,sum(if((credit_note_date >= '" & start_date_char & "' AND a.credit_note_date <= '" & end_of_week1 & "') " & _
                                     ",b.quantity,0)) as qty_current_week, " & _
-                                    "sum(if((a.credit_note_date >= '" & kondisi_credit_date1 & "' AND a.credit_note_date <= '" & kondisi_credit_date3 & "') " & _
+                                    "sum(if((a.credit_note_date >= '" & start_date_char & "' AND a.credit_note_date <= '" & end_of_week1 & "') " & _
                                     ",b.total ,0)) as amount_current_week, " & _
                                     "sum(b.quantity) as qty_current_month, " & _
                                     "sum(b.total) as amount_current_month " & _
                                     "from " & credit_notes & " a, " & credit_notes_item & " b " & _
-                                    "where b.nomor = a.nomor  " & kondisi_jenis_report & " " & _
-                                    "and (a.credit_note_date >= '" & kondisi_credit_date1 & "' " & _
-                                    "and a.credit_note_date <= '" & kondisi_credit_date2 & "') " & _
-                                    clause_range_date & " ) as tbl2"
+                                    "where b.nomor = a.nomor  " & kondisi_cabang_cn & " " & _
+                                    "and (a.credit_note_date >= '" & start_date_char & "' " & _
+                                    "and a.credit_note_date <= '" & end_date_char & "') " & _
+                                    population_column_group & " ) as tbl2"
                     End If
 
                     cmd = New MySqlCommand(perintah, conn)
@@ -621,7 +621,7 @@ Partial Public Class report_populasi_product
                     dr = cmd.ExecuteReader
                     dr.Close()
                     cmd.Dispose()
-                    kondisi_deli_date1 = "Week 1 , " & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(4) & "[ " & ComboBox2.Text & " , " & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & " ]"
+                    i_periode = "Week 1 , " & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(4) & "[ " & ComboBox2.Text & " , " & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & " ]"
                 Case "Week 2"
 
                     If Split(cari_range, "|")(4) = "" Or Split(cari_range, "|")(5) = "" Then
@@ -651,40 +651,40 @@ Partial Public Class report_populasi_product
                                         "'" & tomorrow & " - " & Split(cari_range, "|")(5) & "','2',@periode, " & _
                                         "product_code,product_name, qty_current_week, (amount_current_week div qty_current_week) as price_current_week, amount_current_week, ppn_current_week, qty_current_month, (amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                                         "from (select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                        "product_code,product_name,sum(if((a.deli_date > '" & kondisi_credit_date3 & "' AND a.deli_date <= '" & kondisi_credit_date4 & "') " & _
+                                        "product_code,product_name,sum(if((a.deli_date > '" & end_of_week1 & "' AND a.deli_date <= '" & end_of_week2 & "') " & _
                                         ",b.quantity,0)) as qty_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date3 & "' AND a.deli_date <= '" & kondisi_credit_date4 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week1 & "' AND a.deli_date <= '" & end_of_week2 & "') " & _
                                         ",round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date3 & "' AND a.deli_date <= '" & kondisi_credit_date4 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week1 & "' AND a.deli_date <= '" & end_of_week2 & "') " & _
                                         ",b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                                         "sum(b.quantity) as qty_current_month, " & _
                                         "sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, " & _
                                         "sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
                                         "from " & actual_of_sales & " a, " & actual_of_sales_item & " b " & _
-                                        "where b.nomor = a.nomor_sales_order  " & kondisi_kode_barang & " " & _
-                                        "and (a.deli_date >= '" & kondisi_credit_date1 & "' " & _
-                                        "and a.deli_date <= '" & kondisi_credit_date2 & "') " & _
-                                        "and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & clause_range_date & " ) as tbl2"
+                                        "where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " " & _
+                                        "and (a.deli_date >= '" & start_date_char & "' " & _
+                                        "and a.deli_date <= '" & end_date_char & "') " & _
+                                        "and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         Else
                             perintah = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
                                         "'" & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & "'," & _
                                         "'" & tomorrow & " - " & Split(cari_range, "|")(5) & "','2',@periode, " & _
                                         "product_code,product_name, qty_current_week, (amount_current_week div qty_current_week) as price_current_week, amount_current_week, ppn_current_week, qty_current_month, (amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                                         "from (select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                        "product_code,product_name,sum(if((a.deli_date > '" & kondisi_credit_date3 & "' AND a.deli_date <= '" & kondisi_credit_date4 & "') " & _
+                                        "product_code,product_name,sum(if((a.deli_date > '" & end_of_week1 & "' AND a.deli_date <= '" & end_of_week2 & "') " & _
                                         ",b.quantity,0)) as qty_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date3 & "' AND a.deli_date <= '" & kondisi_credit_date4 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week1 & "' AND a.deli_date <= '" & end_of_week2 & "') " & _
                                         ",b.total ,0)) as amount_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date3 & "' AND a.deli_date <= '" & kondisi_credit_date4 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week1 & "' AND a.deli_date <= '" & end_of_week2 & "') " & _
                                         ",0 ,0)) as ppn_current_week," & _
                                         "sum(b.quantity) as qty_current_month, " & _
                                         "sum(b.total) as amount_current_month, " & _
                                         "(0) as ppn_current_month " & _
                                         "from " & actual_of_sales & " a, " & actual_of_sales_item & " b " & _
-                                        "where b.nomor = a.nomor_sales_order  " & kondisi_kode_barang & " " & _
-                                        "and (a.deli_date >= '" & kondisi_credit_date1 & "' " & _
-                                        "and a.deli_date <= '" & kondisi_credit_date2 & "') " & _
-                                        "and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & clause_range_date & " ) as tbl2"
+                                        "where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " " & _
+                                        "and (a.deli_date >= '" & start_date_char & "' " & _
+                                        "and a.deli_date <= '" & end_date_char & "') " & _
+                                        "and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         End If
                     Else
                         If status_ppn_branc = "1" Then
@@ -694,40 +694,40 @@ Partial Public Class report_populasi_product
                                         "'" & tomorrow & " - " & Split(cari_range, "|")(5) & "','2',@periode, " & _
                                         "product_code,product_name, qty_current_week, (amount_current_week div qty_current_week) as price_current_week, amount_current_week, ppn_current_week, qty_current_month, (amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                                         "from (select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                        "product_code,product_name,sum(if((a.deli_date > '" & kondisi_credit_date3 & "' AND a.deli_date <= '" & kondisi_credit_date4 & "') " & _
+                                        "product_code,product_name,sum(if((a.deli_date > '" & end_of_week1 & "' AND a.deli_date <= '" & end_of_week2 & "') " & _
                                         ",b.quantity,0)) as qty_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date3 & "' AND a.deli_date <= '" & kondisi_credit_date4 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week1 & "' AND a.deli_date <= '" & end_of_week2 & "') " & _
                                         ",round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date3 & "' AND a.deli_date <= '" & kondisi_credit_date4 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week1 & "' AND a.deli_date <= '" & end_of_week2 & "') " & _
                                         ",b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                                         "sum(b.quantity) as qty_current_month, " & _
                                         "sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, " & _
                                         "sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
                                         "from " & actual_of_sales & " a, " & actual_of_sales_item & " b " & _
-                                        "where b.nomor = a.nomor_sales_order  " & kondisi_kode_barang & " " & _
-                                        "and (a.deli_date >= '" & kondisi_credit_date1 & "' " & _
-                                        "and a.deli_date <= '" & kondisi_credit_date2 & "') " & _
-                                        clause_range_date & " ) as tbl2"
+                                        "where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " " & _
+                                        "and (a.deli_date >= '" & start_date_char & "' " & _
+                                        "and a.deli_date <= '" & end_date_char & "') " & _
+                                        population_column_group & " ) as tbl2"
                         Else
                             perintah = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
                                         "'" & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & "'," & _
                                         "'" & tomorrow & " - " & Split(cari_range, "|")(5) & "','2',@periode, " & _
                                         "product_code,product_name, qty_current_week, (amount_current_week div qty_current_week) as price_current_week, amount_current_week, ppn_current_week, qty_current_month, (amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                                         "from (select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                        "product_code,product_name,sum(if((a.deli_date > '" & kondisi_credit_date3 & "' AND a.deli_date <= '" & kondisi_credit_date4 & "') " & _
+                                        "product_code,product_name,sum(if((a.deli_date > '" & end_of_week1 & "' AND a.deli_date <= '" & end_of_week2 & "') " & _
                                         ",b.quantity,0)) as qty_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date3 & "' AND a.deli_date <= '" & kondisi_credit_date4 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week1 & "' AND a.deli_date <= '" & end_of_week2 & "') " & _
                                         ",b.total ,0)) as amount_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date3 & "' AND a.deli_date <= '" & kondisi_credit_date4 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week1 & "' AND a.deli_date <= '" & end_of_week2 & "') " & _
                                         ",0 ,0)) as ppn_current_week," & _
                                         "sum(b.quantity) as qty_current_month, " & _
                                         "sum(b.total) as amount_current_month, " & _
                                         "(0) as ppn_current_month " & _
                                         "from " & actual_of_sales & " a, " & actual_of_sales_item & " b " & _
-                                        "where b.nomor = a.nomor_sales_order  " & kondisi_kode_barang & " " & _
-                                        "and (a.deli_date >= '" & kondisi_credit_date1 & "' " & _
-                                        "and a.deli_date <= '" & kondisi_credit_date2 & "') " & _
-                                        clause_range_date & " ) as tbl2"
+                                        "where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " " & _
+                                        "and (a.deli_date >= '" & start_date_char & "' " & _
+                                        "and a.deli_date <= '" & end_date_char & "') " & _
+                                        population_column_group & " ) as tbl2"
 
                         End If
                     End If
@@ -742,34 +742,34 @@ Partial Public Class report_populasi_product
                                     "'" & tomorrow & " - " & Split(cari_range, "|")(5) & "','2',@periode, " & _
                                     "product_code,product_name, qty_current_week, '0',amount_current_week,'0', qty_current_month,'0', amount_current_month,'0' " & _
                                     "from (select a.asm_code,a.kode_provinsi, a.kode_kabupaten,a.kode_kecamatan,a.kode_desa, a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                    "product_code,product_name,sum(if((a.credit_note_date > '" & kondisi_credit_date3 & "' AND a.credit_note_date <= '" & kondisi_credit_date4 & "') " & _
+                                    "product_code,product_name,sum(if((a.credit_note_date > '" & end_of_week1 & "' AND a.credit_note_date <= '" & end_of_week2 & "') " & _
                                     ",b.quantity,0)) as qty_current_week, " & _
-                                    "sum(if((a.credit_note_date > '" & kondisi_credit_date3 & "' AND a.credit_note_date <= '" & kondisi_credit_date4 & "') " & _
+                                    "sum(if((a.credit_note_date > '" & end_of_week1 & "' AND a.credit_note_date <= '" & end_of_week2 & "') " & _
                                     ",b.total ,0)) as amount_current_week, " & _
                                     "sum(b.quantity) as qty_current_month, " & _
                                     "sum(b.total) as amount_current_month " & _
                                     "from " & credit_notes & " a, " & credit_notes_item & " b " & _
-                                    "where b.nomor = a.nomor  " & kondisi_jenis_report & " " & _
-                                    "and (a.credit_note_date >= '" & kondisi_credit_date1 & "' " & _
-                                    "and a.credit_note_date <= '" & kondisi_credit_date2 & "') " & _
-                                    "and a.status = '" & ToolStripComboBox1.Tag & "' " & clause_range_date & " ) as tbl2"
+                                    "where b.nomor = a.nomor  " & kondisi_cabang_cn & " " & _
+                                    "and (a.credit_note_date >= '" & start_date_char & "' " & _
+                                    "and a.credit_note_date <= '" & end_date_char & "') " & _
+                                    "and a.status = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                     Else
                         perintah = "insert into population_product select 'cn',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
                                     "'" & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & "'," & _
                                     "'" & tomorrow & " - " & Split(cari_range, "|")(5) & "','2',@periode, " & _
                                     "product_code,product_name, qty_current_week, '0',amount_current_week,'0', qty_current_month,'0', amount_current_month,'0' " & _
                                     "from (select a.asm_code,a.kode_provinsi, a.kode_kabupaten,a.kode_kecamatan,a.kode_desa, a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                    "product_code,product_name,sum(if((a.credit_note_date > '" & kondisi_credit_date3 & "' AND a.credit_note_date <= '" & kondisi_credit_date4 & "') " & _
+                                    "product_code,product_name,sum(if((a.credit_note_date > '" & end_of_week1 & "' AND a.credit_note_date <= '" & end_of_week2 & "') " & _
                                     ",b.quantity,0)) as qty_current_week, " & _
-                                    "sum(if((a.credit_note_date > '" & kondisi_credit_date3 & "' AND a.credit_note_date <= '" & kondisi_credit_date4 & "') " & _
+                                    "sum(if((a.credit_note_date > '" & end_of_week1 & "' AND a.credit_note_date <= '" & end_of_week2 & "') " & _
                                     ",b.total ,0)) as amount_current_week, " & _
                                     "sum(b.quantity) as qty_current_month, " & _
                                     "sum(b.total) as amount_current_month " & _
                                     "from " & credit_notes & " a, " & credit_notes_item & " b " & _
-                                    "where b.nomor = a.nomor  " & kondisi_jenis_report & " " & _
-                                    "and (a.credit_note_date >= '" & kondisi_credit_date1 & "' " & _
-                                    "and a.credit_note_date <= '" & kondisi_credit_date2 & "') " & _
-                                    clause_range_date & " ) as tbl2"
+                                    "where b.nomor = a.nomor  " & kondisi_cabang_cn & " " & _
+                                    "and (a.credit_note_date >= '" & start_date_char & "' " & _
+                                    "and a.credit_note_date <= '" & end_date_char & "') " & _
+                                    population_column_group & " ) as tbl2"
                     End If
 
                     cmd = New MySqlCommand(perintah, conn)
@@ -777,7 +777,7 @@ Partial Public Class report_populasi_product
                     dr = cmd.ExecuteReader
                     dr.Close()
                     cmd.Dispose()
-                    kondisi_deli_date1 = "Week 2 , " & tomorrow & " - " & Split(cari_range, "|")(5) & "[ " & ComboBox2.Text & " , " & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & " ]"
+                    i_periode = "Week 2 , " & tomorrow & " - " & Split(cari_range, "|")(5) & "[ " & ComboBox2.Text & " , " & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & " ]"
                 Case "Week 3"
 
                     If Split(cari_range, "|")(5) = "" Or Split(cari_range, "|")(6) = "" Then
@@ -807,40 +807,40 @@ Partial Public Class report_populasi_product
                                         "'" & tomorrow1 & " - " & Split(cari_range, "|")(6) & "','3',@periode, " & _
                                         "product_code,product_name, qty_current_week, (amount_current_week div qty_current_week) as price_current_week, amount_current_week, ppn_current_week, qty_current_month, (amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                                         "from (select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                        "product_code,product_name,sum(if((a.deli_date > '" & kondisi_credit_date4 & "' AND a.deli_date <= '" & kondisi_credit_date5 & "') " & _
+                                        "product_code,product_name,sum(if((a.deli_date > '" & end_of_week2 & "' AND a.deli_date <= '" & end_of_week3 & "') " & _
                                         ",b.quantity,0)) as qty_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date4 & "' AND a.deli_date <= '" & kondisi_credit_date5 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week2 & "' AND a.deli_date <= '" & end_of_week3 & "') " & _
                                         ",round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date4 & "' AND a.deli_date <= '" & kondisi_credit_date5 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week2 & "' AND a.deli_date <= '" & end_of_week3 & "') " & _
                                         ",b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                                         "sum(b.quantity) as qty_current_month, " & _
                                         "sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, " & _
                                         "sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
                                         "from " & actual_of_sales & " a, " & actual_of_sales_item & " b " & _
-                                        "where b.nomor = a.nomor_sales_order  " & kondisi_kode_barang & " " & _
-                                        "and (a.deli_date >= '" & kondisi_credit_date1 & "' " & _
-                                        "and a.deli_date <= '" & kondisi_credit_date2 & "') " & _
-                                        "and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & clause_range_date & " ) as tbl2"
+                                        "where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " " & _
+                                        "and (a.deli_date >= '" & start_date_char & "' " & _
+                                        "and a.deli_date <= '" & end_date_char & "') " & _
+                                        "and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         Else
                             perintah = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
                                         "'" & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & "'," & _
                                         "'" & tomorrow1 & " - " & Split(cari_range, "|")(6) & "','3',@periode, " & _
                                         "product_code,product_name, qty_current_week, (amount_current_week div qty_current_week) as price_current_week, amount_current_week, ppn_current_week, qty_current_month, (amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                                         "from (select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                        "product_code,product_name,sum(if((a.deli_date > '" & kondisi_credit_date4 & "' AND a.deli_date <= '" & kondisi_credit_date5 & "') " & _
+                                        "product_code,product_name,sum(if((a.deli_date > '" & end_of_week2 & "' AND a.deli_date <= '" & end_of_week3 & "') " & _
                                         ",b.quantity,0)) as qty_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date4 & "' AND a.deli_date <= '" & kondisi_credit_date5 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week2 & "' AND a.deli_date <= '" & end_of_week3 & "') " & _
                                         ",b.total ,0)) as amount_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date4 & "' AND a.deli_date <= '" & kondisi_credit_date5 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week2 & "' AND a.deli_date <= '" & end_of_week3 & "') " & _
                                         ", 0,0)) as ppn_current_week," & _
                                         "sum(b.quantity) as qty_current_month, " & _
                                         "sum(b.total) as amount_current_month, " & _
                                         "(0) as ppn_current_month " & _
                                         "from " & actual_of_sales & " a, " & actual_of_sales_item & " b " & _
-                                        "where b.nomor = a.nomor_sales_order  " & kondisi_kode_barang & " " & _
-                                        "and (a.deli_date >= '" & kondisi_credit_date1 & "' " & _
-                                        "and a.deli_date <= '" & kondisi_credit_date2 & "') " & _
-                                        "and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & clause_range_date & " ) as tbl2"
+                                        "where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " " & _
+                                        "and (a.deli_date >= '" & start_date_char & "' " & _
+                                        "and a.deli_date <= '" & end_date_char & "') " & _
+                                        "and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         End If
                     Else
                         If status_ppn_branc = "1" Then
@@ -849,40 +849,40 @@ Partial Public Class report_populasi_product
                                         "'" & tomorrow1 & " - " & Split(cari_range, "|")(6) & "','3',@periode, " & _
                                         "product_code,product_name, qty_current_week, (amount_current_week div qty_current_week) as price_current_week, amount_current_week, ppn_current_week, qty_current_month, (amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                                         "from (select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                        "product_code,product_name,sum(if((a.deli_date > '" & kondisi_credit_date4 & "' AND a.deli_date <= '" & kondisi_credit_date5 & "') " & _
+                                        "product_code,product_name,sum(if((a.deli_date > '" & end_of_week2 & "' AND a.deli_date <= '" & end_of_week3 & "') " & _
                                         ",b.quantity,0)) as qty_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date4 & "' AND a.deli_date <= '" & kondisi_credit_date5 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week2 & "' AND a.deli_date <= '" & end_of_week3 & "') " & _
                                         ",round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date4 & "' AND a.deli_date <= '" & kondisi_credit_date5 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week2 & "' AND a.deli_date <= '" & end_of_week3 & "') " & _
                                         ",b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                                         "sum(b.quantity) as qty_current_month, " & _
                                         "sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, " & _
                                         "sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
                                         "from " & actual_of_sales & " a, " & actual_of_sales_item & " b " & _
-                                        "where b.nomor = a.nomor_sales_order  " & kondisi_kode_barang & " " & _
-                                        "and (a.deli_date >= '" & kondisi_credit_date1 & "' " & _
-                                        "and a.deli_date <= '" & kondisi_credit_date2 & "') " & _
-                                        clause_range_date & " ) as tbl2"
+                                        "where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " " & _
+                                        "and (a.deli_date >= '" & start_date_char & "' " & _
+                                        "and a.deli_date <= '" & end_date_char & "') " & _
+                                        population_column_group & " ) as tbl2"
                         Else
                             perintah = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
                                         "'" & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & "'," & _
                                         "'" & tomorrow1 & " - " & Split(cari_range, "|")(6) & "','3',@periode, " & _
                                         "product_code,product_name, qty_current_week, (amount_current_week div qty_current_week) as price_current_week, amount_current_week, ppn_current_week, qty_current_month, (amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                                         "from (select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                        "product_code,product_name,sum(if((a.deli_date > '" & kondisi_credit_date4 & "' AND a.deli_date <= '" & kondisi_credit_date5 & "') " & _
+                                        "product_code,product_name,sum(if((a.deli_date > '" & end_of_week2 & "' AND a.deli_date <= '" & end_of_week3 & "') " & _
                                         ",b.quantity,0)) as qty_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date4 & "' AND a.deli_date <= '" & kondisi_credit_date5 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week2 & "' AND a.deli_date <= '" & end_of_week3 & "') " & _
                                         ",b.total ,0)) as amount_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date4 & "' AND a.deli_date <= '" & kondisi_credit_date5 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week2 & "' AND a.deli_date <= '" & end_of_week3 & "') " & _
                                         ", 0,0)) as ppn_current_week," & _
                                         "sum(b.quantity) as qty_current_month, " & _
                                         "sum(b.total) as amount_current_month, " & _
                                         "(0) as ppn_current_month " & _
                                         "from " & actual_of_sales & " a, " & actual_of_sales_item & " b " & _
-                                        "where b.nomor = a.nomor_sales_order  " & kondisi_kode_barang & " " & _
-                                        "and (a.deli_date >= '" & kondisi_credit_date1 & "' " & _
-                                        "and a.deli_date <= '" & kondisi_credit_date2 & "') " & _
-                                        clause_range_date & " ) as tbl2"
+                                        "where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " " & _
+                                        "and (a.deli_date >= '" & start_date_char & "' " & _
+                                        "and a.deli_date <= '" & end_date_char & "') " & _
+                                        population_column_group & " ) as tbl2"
                         End If
                     End If
                     cmd = New MySqlCommand(perintah, conn)
@@ -897,41 +897,41 @@ Partial Public Class report_populasi_product
                                     "'" & tomorrow1 & " - " & Split(cari_range, "|")(6) & "','3',@periode, " & _
                                     "product_code,product_name, qty_current_week, '0',amount_current_week,'0', qty_current_month,'0', amount_current_month,'0' " & _
                                     "from (select a.asm_code,a.kode_provinsi, a.kode_kabupaten,a.kode_kecamatan,a.kode_desa, a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                    "product_code,product_name,sum(if((a.credit_note_date > '" & kondisi_credit_date4 & "' AND a.credit_note_date <= '" & kondisi_credit_date5 & "') " & _
+                                    "product_code,product_name,sum(if((a.credit_note_date > '" & end_of_week2 & "' AND a.credit_note_date <= '" & end_of_week3 & "') " & _
                                     ",b.quantity,0)) as qty_current_week, " & _
-                                    "sum(if((a.credit_note_date > '" & kondisi_credit_date4 & "' AND a.credit_note_date <= '" & kondisi_credit_date5 & "') " & _
+                                    "sum(if((a.credit_note_date > '" & end_of_week2 & "' AND a.credit_note_date <= '" & end_of_week3 & "') " & _
                                     ",b.total ,0)) as amount_current_week, " & _
                                     "sum(b.quantity) as qty_current_month, " & _
                                     "sum(b.total) as amount_current_month " & _
                                     "from " & credit_notes & " a, " & credit_notes_item & " b " & _
-                                    "where b.nomor = a.nomor  " & kondisi_jenis_report & " " & _
-                                    "and (a.credit_note_date >= '" & kondisi_credit_date1 & "' " & _
-                                    "and a.credit_note_date <= '" & kondisi_credit_date2 & "') " & _
-                                    "and a.status = '" & ToolStripComboBox1.Tag & "' " & clause_range_date & " ) as tbl2"
+                                    "where b.nomor = a.nomor  " & kondisi_cabang_cn & " " & _
+                                    "and (a.credit_note_date >= '" & start_date_char & "' " & _
+                                    "and a.credit_note_date <= '" & end_date_char & "') " & _
+                                    "and a.status = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                     Else
                         perintah = "insert into population_product select 'cn',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
                                     "'" & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & "'," & _
                                     "'" & tomorrow1 & " - " & Split(cari_range, "|")(6) & "','3',@periode, " & _
                                     "product_code,product_name, qty_current_week, '0',amount_current_week,'0', qty_current_month,'0', amount_current_month,'0' " & _
                                     "from (select a.asm_code,a.kode_provinsi, a.kode_kabupaten,a.kode_kecamatan,a.kode_desa, a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                    "product_code,product_name,sum(if((a.credit_note_date > '" & kondisi_credit_date4 & "' AND a.credit_note_date <= '" & kondisi_credit_date5 & "') " & _
+                                    "product_code,product_name,sum(if((a.credit_note_date > '" & end_of_week2 & "' AND a.credit_note_date <= '" & end_of_week3 & "') " & _
                                     ",b.quantity,0)) as qty_current_week, " & _
-                                    "sum(if((a.credit_note_date > '" & kondisi_credit_date4 & "' AND a.credit_note_date <= '" & kondisi_credit_date5 & "') " & _
+                                    "sum(if((a.credit_note_date > '" & end_of_week2 & "' AND a.credit_note_date <= '" & end_of_week3 & "') " & _
                                     ",b.total ,0)) as amount_current_week, " & _
                                     "sum(b.quantity) as qty_current_month, " & _
                                     "sum(b.total) as amount_current_month " & _
                                     "from " & credit_notes & " a, " & credit_notes_item & " b " & _
-                                    "where b.nomor = a.nomor  " & kondisi_jenis_report & " " & _
-                                    "and (a.credit_note_date >= '" & kondisi_credit_date1 & "' " & _
-                                    "and a.credit_note_date <= '" & kondisi_credit_date2 & "') " & _
-                                    clause_range_date & " ) as tbl2"
+                                    "where b.nomor = a.nomor  " & kondisi_cabang_cn & " " & _
+                                    "and (a.credit_note_date >= '" & start_date_char & "' " & _
+                                    "and a.credit_note_date <= '" & end_date_char & "') " & _
+                                    population_column_group & " ) as tbl2"
                     End If
                     cmd = New MySqlCommand(perintah, conn)
                     cmd.Parameters.AddWithValue("@periode", ComboBox2.Text)
                     dr = cmd.ExecuteReader
                     dr.Close()
                     cmd.Dispose()
-                    kondisi_deli_date1 = "Week 3 , " & tomorrow1 & " - " & Split(cari_range, "|")(6) & "[ " & ComboBox2.Text & " , " & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & " ]"
+                    i_periode = "Week 3 , " & tomorrow1 & " - " & Split(cari_range, "|")(6) & "[ " & ComboBox2.Text & " , " & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & " ]"
                 Case "Week 4"
 
                     If Split(cari_range, "|")(6) = "" Or Split(cari_range, "|")(7) = "" Then
@@ -961,40 +961,40 @@ Partial Public Class report_populasi_product
                                         "'" & tomorrow2 & " - " & Split(cari_range, "|")(7) & "','4',@periode, " & _
                                         "product_code,product_name, qty_current_week, (amount_current_week div qty_current_week) as price_current_week, amount_current_week, ppn_current_week, qty_current_month, (amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                                         "from (select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                        "product_code,product_name,sum(if((a.deli_date > '" & kondisi_credit_date5 & "' AND a.deli_date <= '" & kondisi_credit_date6 & "') " & _
+                                        "product_code,product_name,sum(if((a.deli_date > '" & end_of_week3 & "' AND a.deli_date <= '" & end_of_week4 & "') " & _
                                         ",b.quantity,0)) as qty_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date5 & "' AND a.deli_date <= '" & kondisi_credit_date6 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week3 & "' AND a.deli_date <= '" & end_of_week4 & "') " & _
                                         ",round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date5 & "' AND a.deli_date <= '" & kondisi_credit_date6 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week3 & "' AND a.deli_date <= '" & end_of_week4 & "') " & _
                                         ",b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                                         "sum(b.quantity) as qty_current_month, " & _
                                         "sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, " & _
                                         "sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
                                         "from " & actual_of_sales & " a, " & actual_of_sales_item & " b " & _
-                                        "where b.nomor = a.nomor_sales_order  " & kondisi_kode_barang & " " & _
-                                        "and (a.deli_date >= '" & kondisi_credit_date1 & "' " & _
-                                        "and a.deli_date <= '" & kondisi_credit_date2 & "') " & _
-                                        "and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & clause_range_date & " ) as tbl2"
+                                        "where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " " & _
+                                        "and (a.deli_date >= '" & start_date_char & "' " & _
+                                        "and a.deli_date <= '" & end_date_char & "') " & _
+                                        "and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         Else
                             perintah = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
                                         "'" & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & "'," & _
                                         "'" & tomorrow2 & " - " & Split(cari_range, "|")(7) & "','4',@periode, " & _
                                         "product_code,product_name, qty_current_week, (amount_current_week div qty_current_week) as price_current_week, amount_current_week, ppn_current_week, qty_current_month, (amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                                         "from (select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                        "product_code,product_name,sum(if((a.deli_date > '" & kondisi_credit_date5 & "' AND a.deli_date <= '" & kondisi_credit_date6 & "') " & _
+                                        "product_code,product_name,sum(if((a.deli_date > '" & end_of_week3 & "' AND a.deli_date <= '" & end_of_week4 & "') " & _
                                         ",b.quantity,0)) as qty_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date5 & "' AND a.deli_date <= '" & kondisi_credit_date6 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week3 & "' AND a.deli_date <= '" & end_of_week4 & "') " & _
                                         ",b.total ,0)) as amount_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date5 & "' AND a.deli_date <= '" & kondisi_credit_date6 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week3 & "' AND a.deli_date <= '" & end_of_week4 & "') " & _
                                         ",0 ,0)) as ppn_current_week," & _
                                         "sum(b.quantity) as qty_current_month, " & _
                                         "sum(b.total) as amount_current_month, " & _
                                         "(0) as ppn_current_month " & _
                                         "from " & actual_of_sales & " a, " & actual_of_sales_item & " b " & _
-                                        "where b.nomor = a.nomor_sales_order  " & kondisi_kode_barang & " " & _
-                                        "and (a.deli_date >= '" & kondisi_credit_date1 & "' " & _
-                                        "and a.deli_date <= '" & kondisi_credit_date2 & "') " & _
-                                        "and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & clause_range_date & " ) as tbl2"
+                                        "where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " " & _
+                                        "and (a.deli_date >= '" & start_date_char & "' " & _
+                                        "and a.deli_date <= '" & end_date_char & "') " & _
+                                        "and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         End If
                     Else
                         If status_ppn_branc = "1" Then
@@ -1003,40 +1003,40 @@ Partial Public Class report_populasi_product
                                         "'" & tomorrow2 & " - " & Split(cari_range, "|")(7) & "','4',@periode, " & _
                                         "product_code,product_name, qty_current_week, (amount_current_week div qty_current_week) as price_current_week, amount_current_week, ppn_current_week, qty_current_month, (amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                                         "from (select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                        "product_code,product_name,sum(if((a.deli_date > '" & kondisi_credit_date5 & "' AND a.deli_date <= '" & kondisi_credit_date6 & "') " & _
+                                        "product_code,product_name,sum(if((a.deli_date > '" & end_of_week3 & "' AND a.deli_date <= '" & end_of_week4 & "') " & _
                                         ",b.quantity,0)) as qty_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date5 & "' AND a.deli_date <= '" & kondisi_credit_date6 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week3 & "' AND a.deli_date <= '" & end_of_week4 & "') " & _
                                         ",round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date5 & "' AND a.deli_date <= '" & kondisi_credit_date6 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week3 & "' AND a.deli_date <= '" & end_of_week4 & "') " & _
                                         ",b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                                         "sum(b.quantity) as qty_current_month, " & _
                                         "sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, " & _
                                         "sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
                                         "from " & actual_of_sales & " a, " & actual_of_sales_item & " b " & _
-                                        "where b.nomor = a.nomor_sales_order  " & kondisi_kode_barang & " " & _
-                                        "and (a.deli_date >= '" & kondisi_credit_date1 & "' " & _
-                                        "and a.deli_date <= '" & kondisi_credit_date2 & "') " & _
-                                        clause_range_date & " ) as tbl2"
+                                        "where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " " & _
+                                        "and (a.deli_date >= '" & start_date_char & "' " & _
+                                        "and a.deli_date <= '" & end_date_char & "') " & _
+                                        population_column_group & " ) as tbl2"
                         Else
                             perintah = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
                                         "'" & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & "'," & _
                                         "'" & tomorrow2 & " - " & Split(cari_range, "|")(7) & "','4',@periode, " & _
                                         "product_code,product_name, qty_current_week, (amount_current_week div qty_current_week) as price_current_week, amount_current_week, ppn_current_week, qty_current_month, (amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                                         "from (select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                        "product_code,product_name,sum(if((a.deli_date > '" & kondisi_credit_date5 & "' AND a.deli_date <= '" & kondisi_credit_date6 & "') " & _
+                                        "product_code,product_name,sum(if((a.deli_date > '" & end_of_week3 & "' AND a.deli_date <= '" & end_of_week4 & "') " & _
                                         ",b.quantity,0)) as qty_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date5 & "' AND a.deli_date <= '" & kondisi_credit_date6 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week3 & "' AND a.deli_date <= '" & end_of_week4 & "') " & _
                                         ",b.total ,0)) as amount_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date5 & "' AND a.deli_date <= '" & kondisi_credit_date6 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week3 & "' AND a.deli_date <= '" & end_of_week4 & "') " & _
                                         ",0 ,0)) as ppn_current_week," & _
                                         "sum(b.quantity) as qty_current_month, " & _
                                         "sum(b.total) as amount_current_month, " & _
                                         "(0) as ppn_current_month " & _
                                         "from " & actual_of_sales & " a, " & actual_of_sales_item & " b " & _
-                                        "where b.nomor = a.nomor_sales_order  " & kondisi_kode_barang & " " & _
-                                        "and (a.deli_date >= '" & kondisi_credit_date1 & "' " & _
-                                        "and a.deli_date <= '" & kondisi_credit_date2 & "') " & _
-                                        clause_range_date & " ) as tbl2"
+                                        "where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " " & _
+                                        "and (a.deli_date >= '" & start_date_char & "' " & _
+                                        "and a.deli_date <= '" & end_date_char & "') " & _
+                                        population_column_group & " ) as tbl2"
 
                         End If
                     End If
@@ -1052,34 +1052,34 @@ Partial Public Class report_populasi_product
                                     "'" & tomorrow2 & " - " & Split(cari_range, "|")(7) & "','4',@periode, " & _
                                     "product_code,product_name, qty_current_week, '0',amount_current_week,'0', qty_current_month,'0', amount_current_month,'0' " & _
                                     "from (select a.asm_code,a.kode_provinsi, a.kode_kabupaten,a.kode_kecamatan,a.kode_desa, a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                    "product_code,product_name,sum(if((a.credit_note_date > '" & kondisi_credit_date5 & "' AND a.credit_note_date <= '" & kondisi_credit_date6 & "') " & _
+                                    "product_code,product_name,sum(if((a.credit_note_date > '" & end_of_week3 & "' AND a.credit_note_date <= '" & end_of_week4 & "') " & _
                                     ",b.quantity,0)) as qty_current_week, " & _
-                                    "sum(if((a.credit_note_date > '" & kondisi_credit_date5 & "' AND a.credit_note_date <= '" & kondisi_credit_date6 & "') " & _
+                                    "sum(if((a.credit_note_date > '" & end_of_week3 & "' AND a.credit_note_date <= '" & end_of_week4 & "') " & _
                                     ",b.total ,0)) as amount_current_week, " & _
                                     "sum(b.quantity) as qty_current_month, " & _
                                     "sum(b.total) as amount_current_month " & _
                                     "from " & credit_notes & " a, " & credit_notes_item & " b " & _
-                                    "where b.nomor = a.nomor  " & kondisi_jenis_report & " " & _
-                                    "and (a.credit_note_date >= '" & kondisi_credit_date1 & "' " & _
-                                    "and a.credit_note_date <= '" & kondisi_credit_date2 & "') " & _
-                                    "and a.status = '" & ToolStripComboBox1.Tag & "' " & clause_range_date & " ) as tbl2"
+                                    "where b.nomor = a.nomor  " & kondisi_cabang_cn & " " & _
+                                    "and (a.credit_note_date >= '" & start_date_char & "' " & _
+                                    "and a.credit_note_date <= '" & end_date_char & "') " & _
+                                    "and a.status = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                     Else
                         perintah = "insert into population_product select 'cn',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
                                     "'" & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & "'," & _
                                     "'" & tomorrow2 & " - " & Split(cari_range, "|")(7) & "','4',@periode, " & _
                                     "product_code,product_name, qty_current_week, '0',amount_current_week,'0', qty_current_month,'0', amount_current_month,'0' " & _
                                     "from (select a.asm_code,a.kode_provinsi, a.kode_kabupaten,a.kode_kecamatan,a.kode_desa, a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                    "product_code,product_name,sum(if((a.credit_note_date > '" & kondisi_credit_date5 & "' AND a.credit_note_date <= '" & kondisi_credit_date6 & "') " & _
+                                    "product_code,product_name,sum(if((a.credit_note_date > '" & end_of_week3 & "' AND a.credit_note_date <= '" & end_of_week4 & "') " & _
                                     ",b.quantity,0)) as qty_current_week, " & _
-                                    "sum(if((a.credit_note_date > '" & kondisi_credit_date5 & "' AND a.credit_note_date <= '" & kondisi_credit_date6 & "') " & _
+                                    "sum(if((a.credit_note_date > '" & end_of_week3 & "' AND a.credit_note_date <= '" & end_of_week4 & "') " & _
                                     ",b.total ,0)) as amount_current_week, " & _
                                     "sum(b.quantity) as qty_current_month, " & _
                                     "sum(b.total) as amount_current_month " & _
                                     "from " & credit_notes & " a, " & credit_notes_item & " b " & _
-                                    "where b.nomor = a.nomor  " & kondisi_jenis_report & " " & _
-                                    "and (a.credit_note_date >= '" & kondisi_credit_date1 & "' " & _
-                                    "and a.credit_note_date <= '" & kondisi_credit_date2 & "') " & _
-                                    clause_range_date & " ) as tbl2"
+                                    "where b.nomor = a.nomor  " & kondisi_cabang_cn & " " & _
+                                    "and (a.credit_note_date >= '" & start_date_char & "' " & _
+                                    "and a.credit_note_date <= '" & end_date_char & "') " & _
+                                    population_column_group & " ) as tbl2"
 
                     End If
 
@@ -1089,7 +1089,7 @@ Partial Public Class report_populasi_product
                     dr = cmd.ExecuteReader
                     dr.Close()
                     cmd.Dispose()
-                    kondisi_deli_date1 = "Week 4 , " & tomorrow2 & " - " & Split(cari_range, "|")(7) & "[ " & ComboBox2.Text & " , " & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & " ]"
+                    i_periode = "Week 4 , " & tomorrow2 & " - " & Split(cari_range, "|")(7) & "[ " & ComboBox2.Text & " , " & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & " ]"
                 Case "Week 5"
 
                     If Split(cari_range, "|")(7) = "" Or Split(cari_range, "|")(8) = "" Then
@@ -1119,40 +1119,40 @@ Partial Public Class report_populasi_product
                                         "'" & tomorrow3 & " - " & Split(cari_range, "|")(8) & "','5',@periode, " & _
                                         "product_code,product_name, qty_current_week, (amount_current_week div qty_current_week) as price_current_week, amount_current_week, ppn_current_week, qty_current_month, (amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                                         "from (select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                        "product_code,product_name,sum(if((a.deli_date > '" & kondisi_credit_date6 & "' AND a.deli_date <= '" & kondisi_credit_date7 & "') " & _
+                                        "product_code,product_name,sum(if((a.deli_date > '" & end_of_week4 & "' AND a.deli_date <= '" & end_of_week5 & "') " & _
                                         ",b.quantity,0)) as qty_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date6 & "' AND a.deli_date <= '" & kondisi_credit_date7 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week4 & "' AND a.deli_date <= '" & end_of_week5 & "') " & _
                                         ",round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date6 & "' AND a.deli_date <= '" & kondisi_credit_date7 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week4 & "' AND a.deli_date <= '" & end_of_week5 & "') " & _
                                         ",b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                                         "sum(b.quantity) as qty_current_month, " & _
                                         "sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, " & _
                                         "sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
                                         "from " & actual_of_sales & " a, " & actual_of_sales_item & " b " & _
-                                        "where b.nomor = a.nomor_sales_order  " & kondisi_kode_barang & " " & _
-                                        "and (a.deli_date >= '" & kondisi_credit_date1 & "' " & _
-                                        "and a.deli_date <= '" & kondisi_credit_date2 & "') " & _
-                                        "and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & clause_range_date & " ) as tbl2"
+                                        "where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " " & _
+                                        "and (a.deli_date >= '" & start_date_char & "' " & _
+                                        "and a.deli_date <= '" & end_date_char & "') " & _
+                                        "and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         Else
                             perintah = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
                                         "'" & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & "'," & _
                                         "'" & tomorrow3 & " - " & Split(cari_range, "|")(8) & "','5',@periode, " & _
                                         "product_code,product_name, qty_current_week, (amount_current_week div qty_current_week) as price_current_week, amount_current_week, ppn_current_week, qty_current_month, (amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                                         "from (select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                        "product_code,product_name,sum(if((a.deli_date > '" & kondisi_credit_date6 & "' AND a.deli_date <= '" & kondisi_credit_date7 & "') " & _
+                                        "product_code,product_name,sum(if((a.deli_date > '" & end_of_week4 & "' AND a.deli_date <= '" & end_of_week5 & "') " & _
                                         ",b.quantity,0)) as qty_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date6 & "' AND a.deli_date <= '" & kondisi_credit_date7 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week4 & "' AND a.deli_date <= '" & end_of_week5 & "') " & _
                                         ",b.total ,0)) as amount_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date6 & "' AND a.deli_date <= '" & kondisi_credit_date7 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week4 & "' AND a.deli_date <= '" & end_of_week5 & "') " & _
                                         ", 0,0)) as ppn_current_week," & _
                                         "sum(b.quantity) as qty_current_month, " & _
                                         "sum(b.total) as amount_current_month, " & _
                                         "(0) as ppn_current_month " & _
                                         "from " & actual_of_sales & " a, " & actual_of_sales_item & " b " & _
-                                        "where b.nomor = a.nomor_sales_order  " & kondisi_kode_barang & " " & _
-                                        "and (a.deli_date >= '" & kondisi_credit_date1 & "' " & _
-                                        "and a.deli_date <= '" & kondisi_credit_date2 & "') " & _
-                                        "and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & clause_range_date & " ) as tbl2"
+                                        "where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " " & _
+                                        "and (a.deli_date >= '" & start_date_char & "' " & _
+                                        "and a.deli_date <= '" & end_date_char & "') " & _
+                                        "and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         End If
                     Else
                         If status_ppn_branc = "1" Then
@@ -1161,40 +1161,40 @@ Partial Public Class report_populasi_product
                                         "'" & tomorrow3 & " - " & Split(cari_range, "|")(8) & "','5',@periode, " & _
                                         "product_code,product_name, qty_current_week, (amount_current_week div qty_current_week) as price_current_week, amount_current_week, ppn_current_week, qty_current_month, (amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                                         "from (select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                        "product_code,product_name,sum(if((a.deli_date > '" & kondisi_credit_date6 & "' AND a.deli_date <= '" & kondisi_credit_date7 & "') " & _
+                                        "product_code,product_name,sum(if((a.deli_date > '" & end_of_week4 & "' AND a.deli_date <= '" & end_of_week5 & "') " & _
                                         ",b.quantity,0)) as qty_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date6 & "' AND a.deli_date <= '" & kondisi_credit_date7 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week4 & "' AND a.deli_date <= '" & end_of_week5 & "') " & _
                                         ",round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date6 & "' AND a.deli_date <= '" & kondisi_credit_date7 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week4 & "' AND a.deli_date <= '" & end_of_week5 & "') " & _
                                         ",b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                                         "sum(b.quantity) as qty_current_month, " & _
                                         "sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, " & _
                                         "sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
                                         "from " & actual_of_sales & " a, " & actual_of_sales_item & " b " & _
-                                        "where b.nomor = a.nomor_sales_order  " & kondisi_kode_barang & " " & _
-                                        "and (a.deli_date >= '" & kondisi_credit_date1 & "' " & _
-                                        "and a.deli_date <= '" & kondisi_credit_date2 & "') " & _
-                                        clause_range_date & " ) as tbl2"
+                                        "where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " " & _
+                                        "and (a.deli_date >= '" & start_date_char & "' " & _
+                                        "and a.deli_date <= '" & end_date_char & "') " & _
+                                        population_column_group & " ) as tbl2"
                         Else
                             perintah = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
                                         "'" & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & "'," & _
                                         "'" & tomorrow3 & " - " & Split(cari_range, "|")(8) & "','5',@periode, " & _
                                         "product_code,product_name, qty_current_week, (amount_current_week div qty_current_week) as price_current_week, amount_current_week, ppn_current_week, qty_current_month, (amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                                         "from (select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                        "product_code,product_name,sum(if((a.deli_date > '" & kondisi_credit_date6 & "' AND a.deli_date <= '" & kondisi_credit_date7 & "') " & _
+                                        "product_code,product_name,sum(if((a.deli_date > '" & end_of_week4 & "' AND a.deli_date <= '" & end_of_week5 & "') " & _
                                         ",b.quantity,0)) as qty_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date6 & "' AND a.deli_date <= '" & kondisi_credit_date7 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week4 & "' AND a.deli_date <= '" & end_of_week5 & "') " & _
                                         ",b.total ,0)) as amount_current_week, " & _
-                                        "sum(if((a.deli_date > '" & kondisi_credit_date6 & "' AND a.deli_date <= '" & kondisi_credit_date7 & "') " & _
+                                        "sum(if((a.deli_date > '" & end_of_week4 & "' AND a.deli_date <= '" & end_of_week5 & "') " & _
                                         ", 0,0)) as ppn_current_week," & _
                                         "sum(b.quantity) as qty_current_month, " & _
                                         "sum(b.total) as amount_current_month, " & _
                                         "(0) as ppn_current_month " & _
                                         "from " & actual_of_sales & " a, " & actual_of_sales_item & " b " & _
-                                        "where b.nomor = a.nomor_sales_order  " & kondisi_kode_barang & " " & _
-                                        "and (a.deli_date >= '" & kondisi_credit_date1 & "' " & _
-                                        "and a.deli_date <= '" & kondisi_credit_date2 & "') " & _
-                                        clause_range_date & " ) as tbl2"
+                                        "where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " " & _
+                                        "and (a.deli_date >= '" & start_date_char & "' " & _
+                                        "and a.deli_date <= '" & end_date_char & "') " & _
+                                        population_column_group & " ) as tbl2"
                         End If
                     End If
                     cmd = New MySqlCommand(perintah, conn)
@@ -1209,34 +1209,34 @@ Partial Public Class report_populasi_product
                                     "'" & tomorrow3 & " - " & Split(cari_range, "|")(8) & "','5',@periode, " & _
                                     "product_code,product_name, qty_current_week, '0',amount_current_week,'0', qty_current_month,'0', amount_current_month,'0' " & _
                                     "from (select a.asm_code,a.kode_provinsi, a.kode_kabupaten,a.kode_kecamatan,a.kode_desa, a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                    "product_code,product_name,sum(if((a.credit_note_date > '" & kondisi_credit_date6 & "' AND a.credit_note_date <= '" & kondisi_credit_date7 & "') " & _
+                                    "product_code,product_name,sum(if((a.credit_note_date > '" & end_of_week4 & "' AND a.credit_note_date <= '" & end_of_week5 & "') " & _
                                     ",b.quantity,0)) as qty_current_week, " & _
-                                    "sum(if((a.credit_note_date > '" & kondisi_credit_date6 & "' AND a.credit_note_date <= '" & kondisi_credit_date7 & "') " & _
+                                    "sum(if((a.credit_note_date > '" & end_of_week4 & "' AND a.credit_note_date <= '" & end_of_week5 & "') " & _
                                     ",b.total ,0)) as amount_current_week, " & _
                                     "sum(b.quantity) as qty_current_month, " & _
                                     "sum(b.total) as amount_current_month " & _
                                     "from " & credit_notes & " a, " & credit_notes_item & " b " & _
-                                    "where b.nomor = a.nomor  " & kondisi_jenis_report & " " & _
-                                    "and (a.credit_note_date >= '" & kondisi_credit_date1 & "' " & _
-                                    "and a.credit_note_date <= '" & kondisi_credit_date2 & "') " & _
-                                    "and a.status = '" & ToolStripComboBox1.Tag & "' " & clause_range_date & " ) as tbl2"
+                                    "where b.nomor = a.nomor  " & kondisi_cabang_cn & " " & _
+                                    "and (a.credit_note_date >= '" & start_date_char & "' " & _
+                                    "and a.credit_note_date <= '" & end_date_char & "') " & _
+                                    "and a.status = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                     Else
                         perintah = "insert into population_product select 'cn',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
                                     "'" & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & "'," & _
                                     "'" & tomorrow3 & " - " & Split(cari_range, "|")(8) & "','5',@periode, " & _
                                     "product_code,product_name, qty_current_week, '0',amount_current_week,'0', qty_current_month,'0', amount_current_month,'0' " & _
                                     "from (select a.asm_code,a.kode_provinsi, a.kode_kabupaten,a.kode_kecamatan,a.kode_desa, a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                    "product_code,product_name,sum(if((a.credit_note_date > '" & kondisi_credit_date6 & "' AND a.credit_note_date <= '" & kondisi_credit_date7 & "') " & _
+                                    "product_code,product_name,sum(if((a.credit_note_date > '" & end_of_week4 & "' AND a.credit_note_date <= '" & end_of_week5 & "') " & _
                                     ",b.quantity,0)) as qty_current_week, " & _
-                                    "sum(if((a.credit_note_date > '" & kondisi_credit_date6 & "' AND a.credit_note_date <= '" & kondisi_credit_date7 & "') " & _
+                                    "sum(if((a.credit_note_date > '" & end_of_week4 & "' AND a.credit_note_date <= '" & end_of_week5 & "') " & _
                                     ",b.total ,0)) as amount_current_week, " & _
                                     "sum(b.quantity) as qty_current_month, " & _
                                     "sum(b.total) as amount_current_month " & _
                                     "from " & credit_notes & " a, " & credit_notes_item & " b " & _
-                                    "where b.nomor = a.nomor  " & kondisi_jenis_report & " " & _
-                                    "and (a.credit_note_date >= '" & kondisi_credit_date1 & "' " & _
-                                    "and a.credit_note_date <= '" & kondisi_credit_date2 & "') " & _
-                                    clause_range_date & " ) as tbl2"
+                                    "where b.nomor = a.nomor  " & kondisi_cabang_cn & " " & _
+                                    "and (a.credit_note_date >= '" & start_date_char & "' " & _
+                                    "and a.credit_note_date <= '" & end_date_char & "') " & _
+                                    population_column_group & " ) as tbl2"
 
                     End If
                     cmd = New MySqlCommand(perintah, conn)
@@ -1244,7 +1244,7 @@ Partial Public Class report_populasi_product
                     dr = cmd.ExecuteReader
                     dr.Close()
                     cmd.Dispose()
-                    kondisi_deli_date1 = "Week 5 , " & tomorrow3 & " - " & Split(cari_range, "|")(8) & "[ " & ComboBox2.Text & " , " & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & " ]"
+                    i_periode = "Week 5 , " & tomorrow3 & " - " & Split(cari_range, "|")(8) & "[ " & ComboBox2.Text & " , " & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & " ]"
 
                 Case "All"
                     If Split(cari_range, "|")(2) = "" Or Split(cari_range, "|")(3) = "" Then
@@ -1271,20 +1271,20 @@ Partial Public Class report_populasi_product
                                         "'" & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & "','All',@periode, " & _
                                         "product_code,product_name, qty_current_week, (amount_current_week div qty_current_week) as price_current_week, amount_current_week, ppn_current_week, qty_current_month, (amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                                         "from (select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                        "product_code,product_name,sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date2 & "') " & _
+                                        "product_code,product_name,sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') " & _
                                         ",b.quantity,0)) as qty_current_week, " & _
-                                        "sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date2 & "') " & _
+                                        "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') " & _
                                         ",round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
-                                        "sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date2 & "') " & _
+                                        "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') " & _
                                         ",b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                                         "sum(b.quantity) as qty_current_month, " & _
                                         "sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, " & _
                                         "sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
                                         "from " & actual_of_sales & " a, " & actual_of_sales_item & " b " & _
-                                        "where b.nomor = a.nomor_sales_order  " & kondisi_kode_barang & " " & _
-                                        "and (a.deli_date >= '" & kondisi_credit_date1 & "' " & _
-                                        "and a.deli_date <= '" & kondisi_credit_date2 & "') " & _
-                                        "and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & clause_range_date & " ) as tbl2"
+                                        "where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " " & _
+                                        "and (a.deli_date >= '" & start_date_char & "' " & _
+                                        "and a.deli_date <= '" & end_date_char & "') " & _
+                                        "and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
 
                         Else
                             perintah = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
@@ -1292,20 +1292,20 @@ Partial Public Class report_populasi_product
                                         "'" & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & "','All',@periode, " & _
                                         "product_code,product_name, qty_current_week, (amount_current_week div qty_current_week) as price_current_week, amount_current_week, ppn_current_week, qty_current_month, (amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                                         "from (select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                        "product_code,product_name,sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date2 & "') " & _
+                                        "product_code,product_name,sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') " & _
                                         ",b.quantity,0)) as qty_current_week, " & _
-                                        "sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date2 & "') " & _
+                                        "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') " & _
                                         ",b.total ,0)) as amount_current_week, " & _
-                                        "sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date2 & "') " & _
+                                        "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') " & _
                                         ", 0 ,0)) as ppn_current_week," & _
                                         "sum(b.quantity) as qty_current_month, " & _
                                         "sum(b.total) as amount_current_month, " & _
                                         "(0) as ppn_current_month " & _
                                         "from " & actual_of_sales & " a, " & actual_of_sales_item & " b " & _
-                                        "where b.nomor = a.nomor_sales_order  " & kondisi_kode_barang & " " & _
-                                        "and (a.deli_date >= '" & kondisi_credit_date1 & "' " & _
-                                        "and a.deli_date <= '" & kondisi_credit_date2 & "') " & _
-                                        "and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & clause_range_date & " ) as tbl2"
+                                        "where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " " & _
+                                        "and (a.deli_date >= '" & start_date_char & "' " & _
+                                        "and a.deli_date <= '" & end_date_char & "') " & _
+                                        "and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         End If
                     Else
                         If status_ppn_branc = "1" Then
@@ -1314,20 +1314,20 @@ Partial Public Class report_populasi_product
                                         "'" & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & "','All',@periode, " & _
                                         "product_code,product_name, qty_current_week, (amount_current_week div qty_current_week) as price_current_week, amount_current_week, ppn_current_week, qty_current_month, (amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                                         "from (select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                        "product_code,product_name,sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date2 & "') " & _
+                                        "product_code,product_name,sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') " & _
                                         ",b.quantity,0)) as qty_current_week, " & _
-                                        "sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date2 & "') " & _
+                                        "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') " & _
                                         ",round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
-                                        "sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date2 & "') " & _
+                                        "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') " & _
                                         ",b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                                         "sum(b.quantity) as qty_current_month, " & _
                                         "sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, " & _
                                         "sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
                                         "from " & actual_of_sales & " a, " & actual_of_sales_item & " b " & _
-                                        "where b.nomor = a.nomor_sales_order  " & kondisi_kode_barang & " " & _
-                                        "and (a.deli_date >= '" & kondisi_credit_date1 & "' " & _
-                                        "and a.deli_date <= '" & kondisi_credit_date2 & "') " & _
-                                        clause_range_date & " ) as tbl2"
+                                        "where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " " & _
+                                        "and (a.deli_date >= '" & start_date_char & "' " & _
+                                        "and a.deli_date <= '" & end_date_char & "') " & _
+                                        population_column_group & " ) as tbl2"
 
                         Else
                             perintah = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
@@ -1335,20 +1335,20 @@ Partial Public Class report_populasi_product
                                         "'" & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & "','All',@periode, " & _
                                         "product_code,product_name, qty_current_week, (amount_current_week div qty_current_week) as price_current_week, amount_current_week, ppn_current_week, qty_current_month, (amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                                         "from (select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                        "product_code,product_name,sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date2 & "') " & _
+                                        "product_code,product_name,sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') " & _
                                         ",b.quantity,0)) as qty_current_week, " & _
-                                        "sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date2 & "') " & _
+                                        "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') " & _
                                         ",b.total ,0)) as amount_current_week, " & _
-                                        "sum(if((a.deli_date >= '" & kondisi_credit_date1 & "' AND a.deli_date <= '" & kondisi_credit_date2 & "') " & _
+                                        "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') " & _
                                         ", 0 ,0)) as ppn_current_week," & _
                                         "sum(b.quantity) as qty_current_month, " & _
                                         "sum(b.total) as amount_current_month, " & _
                                         "(0) as ppn_current_month " & _
                                         "from " & actual_of_sales & " a, " & actual_of_sales_item & " b " & _
-                                        "where b.nomor = a.nomor_sales_order  " & kondisi_kode_barang & " " & _
-                                        "and (a.deli_date >= '" & kondisi_credit_date1 & "' " & _
-                                        "and a.deli_date <= '" & kondisi_credit_date2 & "') " & _
-                                        clause_range_date & " ) as tbl2"
+                                        "where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " " & _
+                                        "and (a.deli_date >= '" & start_date_char & "' " & _
+                                        "and a.deli_date <= '" & end_date_char & "') " & _
+                                        population_column_group & " ) as tbl2"
 
                         End If
                     End If
@@ -1364,34 +1364,34 @@ Partial Public Class report_populasi_product
                                     "'" & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & "','All',@periode, " & _
                                     "product_code,product_name, qty_current_week, '0',amount_current_week,'0', qty_current_month,'0', amount_current_month,'0' " & _
                                     "from (select a.asm_code,a.kode_provinsi, a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                    "product_code,product_name,sum(if((a.credit_note_date  >= '" & kondisi_credit_date1 & "' AND  a.credit_note_date  <= '" & kondisi_credit_date2 & "') " & _
+                                    "product_code,product_name,sum(if((a.credit_note_date  >= '" & start_date_char & "' AND  a.credit_note_date  <= '" & end_date_char & "') " & _
                                     ",b.quantity,0)) as qty_current_week, " & _
-                                    "sum(if((a.credit_note_date >= '" & kondisi_credit_date1 & "' AND  a.credit_note_date <= '" & kondisi_credit_date2 & "') " & _
+                                    "sum(if((a.credit_note_date >= '" & start_date_char & "' AND  a.credit_note_date <= '" & end_date_char & "') " & _
                                     ",b.total ,0)) as amount_current_week, " & _
                                     "sum(b.quantity) as qty_current_month, " & _
                                     "sum(b.total) as amount_current_month " & _
                                     "from " & credit_notes & " a, " & credit_notes_item & " b " & _
-                                    "where b.nomor = a.nomor  " & kondisi_jenis_report & " " & _
-                                    "and (a.credit_note_date >= '" & kondisi_credit_date1 & "' " & _
-                                    "and a.credit_note_date <= '" & kondisi_credit_date2 & "') " & _
-                                    "and a.status = '" & ToolStripComboBox1.Tag & "' " & clause_range_date & " ) as tbl2"
+                                    "where b.nomor = a.nomor  " & kondisi_cabang_cn & " " & _
+                                    "and (a.credit_note_date >= '" & start_date_char & "' " & _
+                                    "and a.credit_note_date <= '" & end_date_char & "') " & _
+                                    "and a.status = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                     Else
                         perintah = "insert into population_product select 'cn',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
                                     "'" & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & "'," & _
                                     "'" & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3) & "','All',@periode, " & _
                                     "product_code,product_name, qty_current_week, '0',amount_current_week,'0', qty_current_month,'0', amount_current_month,'0' " & _
                                     "from (select a.asm_code,a.kode_provinsi, a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, " & _
-                                    "product_code,product_name,sum(if((a.credit_note_date  >= '" & kondisi_credit_date1 & "' AND  a.credit_note_date  <= '" & kondisi_credit_date2 & "') " & _
+                                    "product_code,product_name,sum(if((a.credit_note_date  >= '" & start_date_char & "' AND  a.credit_note_date  <= '" & end_date_char & "') " & _
                                     ",b.quantity,0)) as qty_current_week, " & _
-                                    "sum(if((a.credit_note_date >= '" & kondisi_credit_date1 & "' AND  a.credit_note_date <= '" & kondisi_credit_date2 & "') " & _
+                                    "sum(if((a.credit_note_date >= '" & start_date_char & "' AND  a.credit_note_date <= '" & end_date_char & "') " & _
                                     ",b.total ,0)) as amount_current_week, " & _
                                     "sum(b.quantity) as qty_current_month, " & _
                                     "sum(b.total) as amount_current_month " & _
                                     "from " & credit_notes & " a, " & credit_notes_item & " b " & _
-                                    "where b.nomor = a.nomor  " & kondisi_jenis_report & " " & _
-                                    "and (a.credit_note_date >= '" & kondisi_credit_date1 & "' " & _
-                                    "and a.credit_note_date <= '" & kondisi_credit_date2 & "') " & _
-                                    clause_range_date & " ) as tbl2"
+                                    "where b.nomor = a.nomor  " & kondisi_cabang_cn & " " & _
+                                    "and (a.credit_note_date >= '" & start_date_char & "' " & _
+                                    "and a.credit_note_date <= '" & end_date_char & "') " & _
+                                    population_column_group & " ) as tbl2"
 
                     End If
                     cmd = New MySqlCommand(perintah, conn)
@@ -1399,7 +1399,7 @@ Partial Public Class report_populasi_product
                     dr = cmd.ExecuteReader
                     dr.Close()
                     cmd.Dispose()
-                    kondisi_deli_date1 = "All , " & ComboBox2.Text & " , " & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3)
+                    i_periode = "All , " & ComboBox2.Text & " , " & Split(cari_range, "|")(2) & " - " & Split(cari_range, "|")(3)
             End Select
         End If
 
@@ -1440,30 +1440,30 @@ Partial Public Class report_populasi_product
             Select Case ComboBox1.Text
                 Case "Provinsi"
                     If grup_cetak.value = "1" Then
-                        form_cetak.Tag = "Print Of Product Population|" & App_Path() & "report_populasi_product_provinsi_set.rpt" & "||6|" & kondisi_periode & "|" & kondisi_deli_date1 & "|" & Menu_Utama.StatusStrip.Tag & " " & new_branc_code_usedbycompnumberformaster
+                        form_cetak.Tag = "Print Of Product Population|" & App_Path() & "report_populasi_product_provinsi_set.rpt" & "||6|" & kondisi_periode & "|" & i_periode & "|" & Menu_Utama.StatusStrip.Tag & " " & nama_branc
                     ElseIf grup_cetak.value = "2" Then
-                        form_cetak.Tag = "Print Of Product Population|" & App_Path() & "report_populasi_product_provinsi_item.rpt" & "||6|" & kondisi_periode & "|" & kondisi_deli_date1 & "|" & Menu_Utama.StatusStrip.Tag & " " & new_branc_code_usedbycompnumberformaster
+                        form_cetak.Tag = "Print Of Product Population|" & App_Path() & "report_populasi_product_provinsi_item.rpt" & "||6|" & kondisi_periode & "|" & i_periode & "|" & Menu_Utama.StatusStrip.Tag & " " & nama_branc
                     End If
                     form_cetak.ShowDialog()
                 Case "Kabupaten"
                     If grup_cetak.value = "1" Then
-                        form_cetak.Tag = "Print Of Product Population|" & App_Path() & "report_populasi_product_kabupaten_set.rpt" & "||6|" & kondisi_periode & "|" & kondisi_deli_date1 & "|" & Menu_Utama.StatusStrip.Tag & " " & new_branc_code_usedbycompnumberformaster
+                        form_cetak.Tag = "Print Of Product Population|" & App_Path() & "report_populasi_product_kabupaten_set.rpt" & "||6|" & kondisi_periode & "|" & i_periode & "|" & Menu_Utama.StatusStrip.Tag & " " & nama_branc
                     ElseIf grup_cetak.value = "2" Then
-                        form_cetak.Tag = "Print Of Product Population|" & App_Path() & "report_populasi_product_kabupaten_item.rpt" & "||6|" & kondisi_periode & "|" & kondisi_deli_date1 & "|" & Menu_Utama.StatusStrip.Tag & " " & new_branc_code_usedbycompnumberformaster
+                        form_cetak.Tag = "Print Of Product Population|" & App_Path() & "report_populasi_product_kabupaten_item.rpt" & "||6|" & kondisi_periode & "|" & i_periode & "|" & Menu_Utama.StatusStrip.Tag & " " & nama_branc
                     End If
                     form_cetak.ShowDialog()
                 Case "Kecamatan"
                     If grup_cetak.value = "1" Then
-                        form_cetak.Tag = "Print Of Product Population|" & App_Path() & "report_populasi_product_kecamatan_set.rpt" & "||6|" & kondisi_periode & "|" & kondisi_deli_date1 & "|" & Menu_Utama.StatusStrip.Tag & " " & new_branc_code_usedbycompnumberformaster
+                        form_cetak.Tag = "Print Of Product Population|" & App_Path() & "report_populasi_product_kecamatan_set.rpt" & "||6|" & kondisi_periode & "|" & i_periode & "|" & Menu_Utama.StatusStrip.Tag & " " & nama_branc
                     ElseIf grup_cetak.value = "2" Then
-                        form_cetak.Tag = "Print Of Product Population|" & App_Path() & "report_populasi_product_kecamatan_item.rpt" & "||6|" & kondisi_periode & "|" & kondisi_deli_date1 & "|" & Menu_Utama.StatusStrip.Tag & " " & new_branc_code_usedbycompnumberformaster
+                        form_cetak.Tag = "Print Of Product Population|" & App_Path() & "report_populasi_product_kecamatan_item.rpt" & "||6|" & kondisi_periode & "|" & i_periode & "|" & Menu_Utama.StatusStrip.Tag & " " & nama_branc
                     End If
                     form_cetak.ShowDialog()
                 Case "Desa"
                     If grup_cetak.value = "1" Then
-                        form_cetak.Tag = "Print Of Product Population|" & App_Path() & "report_populasi_product_desa_set.rpt" & "||6|" & kondisi_periode & "|" & kondisi_deli_date1 & "|" & Menu_Utama.StatusStrip.Tag & " " & new_branc_code_usedbycompnumberformaster
+                        form_cetak.Tag = "Print Of Product Population|" & App_Path() & "report_populasi_product_desa_set.rpt" & "||6|" & kondisi_periode & "|" & i_periode & "|" & Menu_Utama.StatusStrip.Tag & " " & nama_branc
                     ElseIf grup_cetak.value = "2" Then
-                        form_cetak.Tag = "Print Of Product Population|" & App_Path() & "report_populasi_product_desa_item.rpt" & "||6|" & kondisi_periode & "|" & kondisi_deli_date1 & "|" & Menu_Utama.StatusStrip.Tag & " " & new_branc_code_usedbycompnumberformaster
+                        form_cetak.Tag = "Print Of Product Population|" & App_Path() & "report_populasi_product_desa_item.rpt" & "||6|" & kondisi_periode & "|" & i_periode & "|" & Menu_Utama.StatusStrip.Tag & " " & nama_branc
                     End If
                     form_cetak.ShowDialog()
             End Select
