@@ -4,15 +4,15 @@ Partial Public Class report_populasi_product_backup
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim kondisi_where As String = "" ' utk where query region dan range date
         Dim i As Integer = 0
-        Dim asm_code_qrys As String = ""
-        Dim asm_code_cn As String = ""
+        Dim kondisi_cabang As String = ""
+        Dim kondisi_cabang_cn As String = ""
         Dim population_column As String = ""
         Dim population_column_group As String = ""
         Dim index_period As String = "1"
         Dim population_where As String = ""
         Dim i_periode As String = ""
         Dim periode_cut_off As String = ""
-        Dim asm_code_ind As String
+        Dim nama_branc As String
         Dim dt_raw As String
         Dim start_date_char, end_date_char, start_char_week_1, end_char_week_1, start_char_week_2, end_char_week_2, start_char_week_3 As String
 
@@ -21,16 +21,16 @@ Partial Public Class report_populasi_product_backup
 
         connect.conn.Close()
         limit_awal = 0
-        asm_code_ind = ""
+        nama_branc = ""
 
         Dim Cmd As MySql.Data.MySqlClient.MySqlCommand
         Dim DR As MySql.Data.MySqlClient.MySqlDataReader
         Dim SQLquery As String
 
         If Menu_Utama.ToolStripStatusLabel5.Tag = "ADM" Then
-            asm_code_ind = ComboBox5.Text
+            nama_branc = ComboBox5.Text
         Else
-            asm_code_ind = Split(Menu_Utama.ToolStripStatusLabel5.Text, " : ")(1)
+            nama_branc = Split(Menu_Utama.ToolStripStatusLabel5.Text, " : ")(1)
         End If
 
         If Button6.Text = "Choice 1" Then
@@ -126,8 +126,8 @@ Partial Public Class report_populasi_product_backup
         End If
 
         If kode_branc <> "" Then
-            asm_code_qrys = " and a.nomor_sales_order like '" & kode_branc & "-%'"
-            asm_code_cn = " and a.nomor like '" & kode_branc & "-%'"
+            kondisi_cabang = " and a.nomor_sales_order like '" & kode_branc & "-%'"
+            kondisi_cabang_cn = " and a.nomor like '" & kode_branc & "-%'"
         End If
 
         '##################### WHERE QUERY KODE REGION /LOCATION ########################
@@ -337,7 +337,7 @@ Partial Public Class report_populasi_product_backup
                           "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
                           "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                           "sum(b.quantity) as qty_current_month, sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
-                          "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & asm_code_qrys & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
+                          "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                 Else
                     SQLquery = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten, kode_kecamatan, kode_desa," & _
                            "tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code,'" & start_date_char & " - " & end_date_char & "','" & start_date_char & " - " & end_date_char & "','All',@periode_bulan, product_code,product_name, " & _
@@ -352,7 +352,7 @@ Partial Public Class report_populasi_product_backup
                           "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') ,b.total ,0)) as amount_current_week, " & _
                           "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') , 0 ,0)) as ppn_current_week," & _
                           "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, (0) as ppn_current_month " & _
-                          "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & asm_code_qrys & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
+                          "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                 End If
             Else
                 If jenis_tax = "1" Then
@@ -369,7 +369,7 @@ Partial Public Class report_populasi_product_backup
                     "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
                     "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                     "sum(b.quantity) as qty_current_month, sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
-                    "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & asm_code_qrys & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
+                    "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                 Else
                     SQLquery = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten, kode_kecamatan, kode_desa, " & _
                    "tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code,'" & start_date_char & " - " & end_date_char & "','" & start_date_char & " - " & end_date_char & "','All',@periode_bulan, product_code,product_name, " & _
@@ -384,7 +384,7 @@ Partial Public Class report_populasi_product_backup
                     "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') ,b.total ,0)) as amount_current_week, " & _
                     "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') , 0 ,0)) as ppn_current_week," & _
                     "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, (0) as ppn_current_month " & _
-                    "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & asm_code_qrys & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
+                    "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                 End If
 
             End If
@@ -410,7 +410,7 @@ Partial Public Class report_populasi_product_backup
                           "sum(if((a.credit_note_date  >= '" & start_date_char & "' AND  a.credit_note_date  <= '" & end_date_char & "') ,b.quantity,0)) as qty_current_week, " & _
                           "sum(if((a.credit_note_date >= '" & start_date_char & "' AND  a.credit_note_date <= '" & end_date_char & "') ,b.total ,0)) as amount_current_week, " & _
                           "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month " & _
-                          "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & asm_code_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
+                          "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & kondisi_cabang_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
             Else
                 SQLquery = "insert into population_product select 'cn',asm_code,kode_provinsi,kode_kabupaten, kode_kecamatan, kode_desa," & _
                          "tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code,'" & start_date_char & " - " & end_date_char & "','" & start_date_char & " - " & end_date_char & "','All',@periode_bulan, product_code,product_name, " & _
@@ -423,7 +423,7 @@ Partial Public Class report_populasi_product_backup
                         "sum(if((a.credit_note_date  >= '" & start_date_char & "' AND  a.credit_note_date  <= '" & end_date_char & "') ,b.quantity,0)) as qty_current_week, " & _
                         "sum(if((a.credit_note_date >= '" & start_date_char & "' AND  a.credit_note_date <= '" & end_date_char & "') ,b.total ,0)) as amount_current_week, " & _
                         "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month " & _
-                        "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & asm_code_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
+                        "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & kondisi_cabang_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
             End If
 
             Cmd = New MySql.Data.MySqlClient.MySqlCommand(SQLquery, connect.conn)
@@ -467,7 +467,7 @@ Partial Public Class report_populasi_product_backup
                             "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & start_char_week_1 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
                             "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & start_char_week_1 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                             "sum(b.quantity) as qty_current_month, sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, sum(b.total) - (sum(round(((100/(100 + b.taxable)) * b.total)))) as ppn_current_month " & _
-                            "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order " & asm_code_qrys & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
+                            "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         Else
                             SQLquery = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code,'" & Split(dt_raw, "|")(2) & " - " & Split(dt_raw, "|")(3) & "','" & Split(dt_raw, "|")(2) & " - " & Split(dt_raw, "|")(4) & "','1',@periode_bulan, product_code,product_name, " & _
                            "qty_current_week, " & _
@@ -480,7 +480,7 @@ Partial Public Class report_populasi_product_backup
                            "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & start_char_week_1 & "') ,b.total ,0)) as amount_current_week, " & _
                            "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & start_char_week_1 & "') , 0,0)) as ppn_current_week," & _
                            "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, (0) as ppn_current_month " & _
-                           "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order " & asm_code_qrys & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
+                           "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         End If
 
                     Else
@@ -496,7 +496,7 @@ Partial Public Class report_populasi_product_backup
                             "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & start_char_week_1 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
                             "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & start_char_week_1 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                             "sum(b.quantity) as qty_current_month, sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
-                            "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order " & asm_code_qrys & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
+                            "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                         Else
                             SQLquery = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code,'" & Split(dt_raw, "|")(2) & " - " & Split(dt_raw, "|")(3) & "','" & Split(dt_raw, "|")(2) & " - " & Split(dt_raw, "|")(4) & "','1',@periode_bulan, product_code,product_name, " & _
                           "qty_current_week, " & _
@@ -509,7 +509,7 @@ Partial Public Class report_populasi_product_backup
                           "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & start_char_week_1 & "') ,b.total ,0)) as amount_current_week, " & _
                           "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & start_char_week_1 & "') , 0,0)) as ppn_current_week," & _
                           "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, (0) as ppn_current_month " & _
-                          "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order " & asm_code_qrys & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
+                          "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                         End If
 
                     End If
@@ -533,7 +533,7 @@ Partial Public Class report_populasi_product_backup
                             "sum(if((credit_note_date >= '" & start_date_char & "' AND a.credit_note_date <= '" & start_char_week_1 & "') ,b.quantity,0)) as qty_current_week, " & _
                             "sum(if((a.credit_note_date >= '" & start_date_char & "' AND a.credit_note_date <= '" & start_char_week_1 & "') ,b.total ,0)) as amount_current_week, " & _
                             "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month " & _
-                            "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & asm_code_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
+                            "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & kondisi_cabang_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                     Else
                         SQLquery = "insert into population_product select 'cn',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code,'" & Split(dt_raw, "|")(2) & " - " & Split(dt_raw, "|")(3) & "','" & Split(dt_raw, "|")(2) & " - " & Split(dt_raw, "|")(4) & "','1',@periode_bulan, product_code,product_name, " & _
                           "qty_current_week, '0'," & _
@@ -544,7 +544,7 @@ Partial Public Class report_populasi_product_backup
                           "sum(if((credit_note_date >= '" & start_date_char & "' AND a.credit_note_date <= '" & start_char_week_1 & "') ,b.quantity,0)) as qty_current_week, " & _
                           "sum(if((a.credit_note_date >= '" & start_date_char & "' AND a.credit_note_date <= '" & start_char_week_1 & "') ,b.total ,0)) as amount_current_week, " & _
                           "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month " & _
-                          "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & asm_code_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
+                          "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & kondisi_cabang_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                     End If
                     Cmd = New MySql.Data.MySqlClient.MySqlCommand(SQLquery, connect.conn)
                     Cmd.Parameters.AddWithValue("@periode_bulan", ComboBox2.Text)
@@ -595,7 +595,7 @@ Partial Public Class report_populasi_product_backup
                             "sum(if((a.deli_date > '" & start_char_week_1 & "' AND a.deli_date <= '" & end_char_week_1 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
                             "sum(if((a.deli_date > '" & start_char_week_1 & "' AND a.deli_date <= '" & end_char_week_1 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                             "sum(b.quantity) as qty_current_month, sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
-                            "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & asm_code_qrys & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
+                            "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         Else
                             SQLquery = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code,'" & Split(dt_raw, "|")(2) & " - " & Split(dt_raw, "|")(3) & "','" & start_char_week_2_dt_add1 & " - " & Split(dt_raw, "|")(5) & "','2',@periode_bulan, product_code,product_name, " & _
                            "qty_current_week, " & _
@@ -608,7 +608,7 @@ Partial Public Class report_populasi_product_backup
                            "sum(if((a.deli_date > '" & start_char_week_1 & "' AND a.deli_date <= '" & end_char_week_1 & "') ,b.total ,0)) as amount_current_week, " & _
                            "sum(if((a.deli_date > '" & start_char_week_1 & "' AND a.deli_date <= '" & end_char_week_1 & "') ,0 ,0)) as ppn_current_week," & _
                            "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, (0) as ppn_current_month " & _
-                           "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & asm_code_qrys & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
+                           "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         End If
 
                     Else
@@ -625,7 +625,7 @@ Partial Public Class report_populasi_product_backup
                             "sum(if((a.deli_date > '" & start_char_week_1 & "' AND a.deli_date <= '" & end_char_week_1 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
                             "sum(if((a.deli_date > '" & start_char_week_1 & "' AND a.deli_date <= '" & end_char_week_1 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                             "sum(b.quantity) as qty_current_month, sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
-                            "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & asm_code_qrys & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
+                            "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
 
                         Else
                             SQLquery = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code,'" & Split(dt_raw, "|")(2) & " - " & Split(dt_raw, "|")(3) & "','" & start_char_week_2_dt_add1 & " - " & Split(dt_raw, "|")(5) & "','2',@periode_bulan, product_code,product_name, " & _
@@ -639,7 +639,7 @@ Partial Public Class report_populasi_product_backup
                             "sum(if((a.deli_date > '" & start_char_week_1 & "' AND a.deli_date <= '" & end_char_week_1 & "') ,b.total ,0)) as amount_current_week, " & _
                             "sum(if((a.deli_date > '" & start_char_week_1 & "' AND a.deli_date <= '" & end_char_week_1 & "') ,0 ,0)) as ppn_current_week," & _
                             "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, (0) as ppn_current_month " & _
-                            "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & asm_code_qrys & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
+                            "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                         End If
 
                     End If
@@ -662,7 +662,7 @@ Partial Public Class report_populasi_product_backup
                             "sum(if((a.credit_note_date > '" & start_char_week_1 & "' AND a.credit_note_date <= '" & end_char_week_1 & "') ,b.quantity,0)) as qty_current_week, " & _
                             "sum(if((a.credit_note_date > '" & start_char_week_1 & "' AND a.credit_note_date <= '" & end_char_week_1 & "') ,b.total ,0)) as amount_current_week, " & _
                             "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month " & _
-                            "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & asm_code_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
+                            "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & kondisi_cabang_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                     Else
                         SQLquery = "insert into population_product select 'cn',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code,'" & Split(dt_raw, "|")(2) & " - " & Split(dt_raw, "|")(3) & "','" & start_char_week_2_dt_add1 & " - " & Split(dt_raw, "|")(5) & "','2',@periode_bulan, product_code,product_name, " & _
                          "qty_current_week, '0'," & _
@@ -673,7 +673,7 @@ Partial Public Class report_populasi_product_backup
                          "sum(if((a.credit_note_date > '" & start_char_week_1 & "' AND a.credit_note_date <= '" & end_char_week_1 & "') ,b.quantity,0)) as qty_current_week, " & _
                          "sum(if((a.credit_note_date > '" & start_char_week_1 & "' AND a.credit_note_date <= '" & end_char_week_1 & "') ,b.total ,0)) as amount_current_week, " & _
                          "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month " & _
-                         "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & asm_code_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
+                         "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & kondisi_cabang_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                     End If
 
 
@@ -724,7 +724,7 @@ Partial Public Class report_populasi_product_backup
                              "sum(if((a.deli_date > '" & end_char_week_1 & "' AND a.deli_date <= '" & start_char_week_2 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
                              "sum(if((a.deli_date > '" & end_char_week_1 & "' AND a.deli_date <= '" & start_char_week_2 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                              "sum(b.quantity) as qty_current_month, sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
-                             "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & asm_code_qrys & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
+                             "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         Else
                             SQLquery = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code,'" & Split(dt_raw, "|")(2) & " - " & Split(dt_raw, "|")(3) & "','" & start_char_week_3_dt_add1 & " - " & Split(dt_raw, "|")(6) & "','3',@periode_bulan, product_code,product_name, " & _
                              "qty_current_week, " & _
@@ -737,7 +737,7 @@ Partial Public Class report_populasi_product_backup
                              "sum(if((a.deli_date > '" & end_char_week_1 & "' AND a.deli_date <= '" & start_char_week_2 & "') ,b.total ,0)) as amount_current_week, " & _
                              "sum(if((a.deli_date > '" & end_char_week_1 & "' AND a.deli_date <= '" & start_char_week_2 & "') , 0,0)) as ppn_current_week," & _
                              "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, (0) as ppn_current_month " & _
-                             "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & asm_code_qrys & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
+                             "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         End If
 
                     Else
@@ -753,7 +753,7 @@ Partial Public Class report_populasi_product_backup
                             "sum(if((a.deli_date > '" & end_char_week_1 & "' AND a.deli_date <= '" & start_char_week_2 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
                             "sum(if((a.deli_date > '" & end_char_week_1 & "' AND a.deli_date <= '" & start_char_week_2 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                             "sum(b.quantity) as qty_current_month, sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
-                            "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & asm_code_qrys & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
+                            "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                         Else
                             SQLquery = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code,'" & Split(dt_raw, "|")(2) & " - " & Split(dt_raw, "|")(3) & "','" & start_char_week_3_dt_add1 & " - " & Split(dt_raw, "|")(6) & "','3',@periode_bulan, product_code,product_name, " & _
                            "qty_current_week, " & _
@@ -766,7 +766,7 @@ Partial Public Class report_populasi_product_backup
                            "sum(if((a.deli_date > '" & end_char_week_1 & "' AND a.deli_date <= '" & start_char_week_2 & "') ,b.total ,0)) as amount_current_week, " & _
                            "sum(if((a.deli_date > '" & end_char_week_1 & "' AND a.deli_date <= '" & start_char_week_2 & "') , 0,0)) as ppn_current_week," & _
                            "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, (0) as ppn_current_month " & _
-                           "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & asm_code_qrys & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
+                           "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                         End If
 
                     End If
@@ -788,7 +788,7 @@ Partial Public Class report_populasi_product_backup
                         "sum(if((a.credit_note_date > '" & end_char_week_1 & "' AND a.credit_note_date <= '" & start_char_week_2 & "') ,b.quantity,0)) as qty_current_week, " & _
                         "sum(if((a.credit_note_date > '" & end_char_week_1 & "' AND a.credit_note_date <= '" & start_char_week_2 & "') ,b.total ,0)) as amount_current_week, " & _
                         "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month " & _
-                        "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & asm_code_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
+                        "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & kondisi_cabang_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                     Else
                         SQLquery = "insert into population_product select 'cn',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code,'" & Split(dt_raw, "|")(2) & " - " & Split(dt_raw, "|")(3) & "','" & start_char_week_3_dt_add1 & " - " & Split(dt_raw, "|")(6) & "','3',@periode_bulan, product_code,product_name, " & _
                          "qty_current_week, '0'," & _
@@ -799,7 +799,7 @@ Partial Public Class report_populasi_product_backup
                          "sum(if((a.credit_note_date > '" & end_char_week_1 & "' AND a.credit_note_date <= '" & start_char_week_2 & "') ,b.quantity,0)) as qty_current_week, " & _
                          "sum(if((a.credit_note_date > '" & end_char_week_1 & "' AND a.credit_note_date <= '" & start_char_week_2 & "') ,b.total ,0)) as amount_current_week, " & _
                          "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month " & _
-                         "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & asm_code_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
+                         "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & kondisi_cabang_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                     End If
                     Cmd = New MySql.Data.MySqlClient.MySqlCommand(SQLquery, connect.conn)
                     Cmd.Parameters.AddWithValue("@periode_bulan", ComboBox2.Text)
@@ -849,7 +849,7 @@ Partial Public Class report_populasi_product_backup
                              "sum(if((a.deli_date > '" & start_char_week_2 & "' AND a.deli_date <= '" & end_char_week_2 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
                              "sum(if((a.deli_date > '" & start_char_week_2 & "' AND a.deli_date <= '" & end_char_week_2 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                              "sum(b.quantity) as qty_current_month, sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
-                             "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & asm_code_qrys & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
+                             "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         Else
                             SQLquery = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code,'" & Split(dt_raw, "|")(2) & " - " & Split(dt_raw, "|")(3) & "','" & start_char_week_4_dt_add1 & " - " & Split(dt_raw, "|")(7) & "','4',@periode_bulan, product_code,product_name, " & _
                          "qty_current_week, " & _
@@ -862,7 +862,7 @@ Partial Public Class report_populasi_product_backup
                          "sum(if((a.deli_date > '" & start_char_week_2 & "' AND a.deli_date <= '" & end_char_week_2 & "') ,b.total ,0)) as amount_current_week, " & _
                          "sum(if((a.deli_date > '" & start_char_week_2 & "' AND a.deli_date <= '" & end_char_week_2 & "') ,0 ,0)) as ppn_current_week," & _
                          "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, (0) as ppn_current_month " & _
-                         "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & asm_code_qrys & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
+                         "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         End If
 
                     Else
@@ -878,7 +878,7 @@ Partial Public Class report_populasi_product_backup
                             "sum(if((a.deli_date > '" & start_char_week_2 & "' AND a.deli_date <= '" & end_char_week_2 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
                             "sum(if((a.deli_date > '" & start_char_week_2 & "' AND a.deli_date <= '" & end_char_week_2 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                             "sum(b.quantity) as qty_current_month, sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
-                            "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & asm_code_qrys & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
+                            "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                         Else
                             SQLquery = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code,'" & Split(dt_raw, "|")(2) & " - " & Split(dt_raw, "|")(3) & "','" & start_char_week_4_dt_add1 & " - " & Split(dt_raw, "|")(7) & "','4',@periode_bulan, product_code,product_name, " & _
                              "qty_current_week, " & _
@@ -891,7 +891,7 @@ Partial Public Class report_populasi_product_backup
                              "sum(if((a.deli_date > '" & start_char_week_2 & "' AND a.deli_date <= '" & end_char_week_2 & "') ,b.total ,0)) as amount_current_week, " & _
                              "sum(if((a.deli_date > '" & start_char_week_2 & "' AND a.deli_date <= '" & end_char_week_2 & "') ,0 ,0)) as ppn_current_week," & _
                              "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, (0) as ppn_current_month " & _
-                             "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & asm_code_qrys & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
+                             "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                         End If
 
                     End If
@@ -915,7 +915,7 @@ Partial Public Class report_populasi_product_backup
                             "sum(if((a.credit_note_date > '" & start_char_week_2 & "' AND a.credit_note_date <= '" & end_char_week_2 & "') ,b.quantity,0)) as qty_current_week, " & _
                             "sum(if((a.credit_note_date > '" & start_char_week_2 & "' AND a.credit_note_date <= '" & end_char_week_2 & "') ,b.total ,0)) as amount_current_week, " & _
                             "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month " & _
-                            "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & asm_code_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
+                            "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & kondisi_cabang_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                     Else
                         SQLquery = "insert into population_product select 'cn',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code,'" & Split(dt_raw, "|")(2) & " - " & Split(dt_raw, "|")(3) & "','" & start_char_week_4_dt_add1 & " - " & Split(dt_raw, "|")(7) & "','4',@periode_bulan, product_code,product_name, " & _
                                "qty_current_week, '0'," & _
@@ -926,7 +926,7 @@ Partial Public Class report_populasi_product_backup
                                "sum(if((a.credit_note_date > '" & start_char_week_2 & "' AND a.credit_note_date <= '" & end_char_week_2 & "') ,b.quantity,0)) as qty_current_week, " & _
                                "sum(if((a.credit_note_date > '" & start_char_week_2 & "' AND a.credit_note_date <= '" & end_char_week_2 & "') ,b.total ,0)) as amount_current_week, " & _
                                "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month " & _
-                               "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & asm_code_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
+                               "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & kondisi_cabang_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                     End If
 
                     Cmd = New MySql.Data.MySqlClient.MySqlCommand(SQLquery, connect.conn)
@@ -978,7 +978,7 @@ Partial Public Class report_populasi_product_backup
                              "sum(if((a.deli_date > '" & end_char_week_2 & "' AND a.deli_date <= '" & start_char_week_3 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
                              "sum(if((a.deli_date > '" & end_char_week_2 & "' AND a.deli_date <= '" & start_char_week_3 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                              "sum(b.quantity) as qty_current_month, sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
-                             "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & asm_code_qrys & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
+                             "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         Else
                             SQLquery = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code,'" & Split(dt_raw, "|")(2) & " - " & Split(dt_raw, "|")(3) & "','" & start_char_week_5_dt_add1 & " - " & Split(dt_raw, "|")(8) & "','5',@periode_bulan, product_code,product_name, " & _
                              "qty_current_week, " & _
@@ -991,7 +991,7 @@ Partial Public Class report_populasi_product_backup
                              "sum(if((a.deli_date > '" & end_char_week_2 & "' AND a.deli_date <= '" & start_char_week_3 & "') ,b.total ,0)) as amount_current_week, " & _
                              "sum(if((a.deli_date > '" & end_char_week_2 & "' AND a.deli_date <= '" & start_char_week_3 & "') , 0,0)) as ppn_current_week," & _
                              "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, (0) as ppn_current_month " & _
-                             "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & asm_code_qrys & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
+                             "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         End If
 
                     Else
@@ -1007,7 +1007,7 @@ Partial Public Class report_populasi_product_backup
                             "sum(if((a.deli_date > '" & end_char_week_2 & "' AND a.deli_date <= '" & start_char_week_3 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
                             "sum(if((a.deli_date > '" & end_char_week_2 & "' AND a.deli_date <= '" & start_char_week_3 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                             "sum(b.quantity) as qty_current_month, sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
-                            "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & asm_code_qrys & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
+                            "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                         Else
                             SQLquery = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code,'" & Split(dt_raw, "|")(2) & " - " & Split(dt_raw, "|")(3) & "','" & start_char_week_5_dt_add1 & " - " & Split(dt_raw, "|")(8) & "','5',@periode_bulan, product_code,product_name, " & _
                            "qty_current_week, " & _
@@ -1020,7 +1020,7 @@ Partial Public Class report_populasi_product_backup
                            "sum(if((a.deli_date > '" & end_char_week_2 & "' AND a.deli_date <= '" & start_char_week_3 & "') ,b.total ,0)) as amount_current_week, " & _
                            "sum(if((a.deli_date > '" & end_char_week_2 & "' AND a.deli_date <= '" & start_char_week_3 & "') , 0,0)) as ppn_current_week," & _
                            "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, (0) as ppn_current_month " & _
-                           "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & asm_code_qrys & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
+                           "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                         End If
 
                     End If
@@ -1043,7 +1043,7 @@ Partial Public Class report_populasi_product_backup
                           "sum(if((a.credit_note_date > '" & end_char_week_2 & "' AND a.credit_note_date <= '" & start_char_week_3 & "') ,b.quantity,0)) as qty_current_week, " & _
                           "sum(if((a.credit_note_date > '" & end_char_week_2 & "' AND a.credit_note_date <= '" & start_char_week_3 & "') ,b.total ,0)) as amount_current_week, " & _
                           "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month " & _
-                          "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & asm_code_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
+                          "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & kondisi_cabang_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                     Else
                         SQLquery = "insert into population_product select 'cn',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code,'" & Split(dt_raw, "|")(2) & " - " & Split(dt_raw, "|")(3) & "','" & start_char_week_5_dt_add1 & " - " & Split(dt_raw, "|")(8) & "','5',@periode_bulan, product_code,product_name, " & _
                          "qty_current_week, '0'," & _
@@ -1054,7 +1054,7 @@ Partial Public Class report_populasi_product_backup
                          "sum(if((a.credit_note_date > '" & end_char_week_2 & "' AND a.credit_note_date <= '" & start_char_week_3 & "') ,b.quantity,0)) as qty_current_week, " & _
                          "sum(if((a.credit_note_date > '" & end_char_week_2 & "' AND a.credit_note_date <= '" & start_char_week_3 & "') ,b.total ,0)) as amount_current_week, " & _
                          "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month " & _
-                         "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & asm_code_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
+                         "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & kondisi_cabang_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                     End If
 
                     Cmd = New MySql.Data.MySqlClient.MySqlCommand(SQLquery, connect.conn)
@@ -1101,7 +1101,7 @@ Partial Public Class report_populasi_product_backup
                             "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
                             "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                             "sum(b.quantity) as qty_current_month, sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
-                            "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & asm_code_qrys & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
+                            "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         Else
                             SQLquery = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code,'" & Split(dt_raw, "|")(2) & " - " & Split(dt_raw, "|")(3) & "','" & Split(dt_raw, "|")(2) & " - " & Split(dt_raw, "|")(3) & "','All',@periode_bulan, product_code,product_name, " & _
                           "qty_current_week, " & _
@@ -1114,7 +1114,7 @@ Partial Public Class report_populasi_product_backup
                           "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') ,b.total ,0)) as amount_current_week, " & _
                           "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') , 0 ,0)) as ppn_current_week," & _
                           "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, (0) as ppn_current_month " & _
-                          "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & asm_code_qrys & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
+                          "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         End If
 
                     Else
@@ -1130,7 +1130,7 @@ Partial Public Class report_populasi_product_backup
                             "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
                             "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                             "sum(b.quantity) as qty_current_month, sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
-                            "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & asm_code_qrys & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
+                            "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                         Else
                             SQLquery = "insert into population_product select 'current',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code,'" & Split(dt_raw, "|")(2) & " - " & Split(dt_raw, "|")(3) & "','" & Split(dt_raw, "|")(2) & " - " & Split(dt_raw, "|")(3) & "','All',@periode_bulan, product_code,product_name, " & _
                            "qty_current_week, " & _
@@ -1143,7 +1143,7 @@ Partial Public Class report_populasi_product_backup
                            "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') ,b.total ,0)) as amount_current_week, " & _
                            "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_date_char & "') , 0 ,0)) as ppn_current_week," & _
                            "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, (0) as ppn_current_month " & _
-                           "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & asm_code_qrys & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
+                           "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                         End If
 
                     End If
@@ -1167,7 +1167,7 @@ Partial Public Class report_populasi_product_backup
                            "sum(if((a.credit_note_date  >= '" & start_date_char & "' AND  a.credit_note_date  <= '" & end_date_char & "') ,b.quantity,0)) as qty_current_week, " & _
                            "sum(if((a.credit_note_date >= '" & start_date_char & "' AND  a.credit_note_date <= '" & end_date_char & "') ,b.total ,0)) as amount_current_week, " & _
                            "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month " & _
-                           "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & asm_code_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
+                           "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & kondisi_cabang_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                     Else
                         SQLquery = "insert into population_product select 'cn',asm_code,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code,'" & Split(dt_raw, "|")(2) & " - " & Split(dt_raw, "|")(3) & "','" & Split(dt_raw, "|")(2) & " - " & Split(dt_raw, "|")(3) & "','All',@periode_bulan, product_code,product_name, " & _
                        "qty_current_week, '0'," & _
@@ -1178,7 +1178,7 @@ Partial Public Class report_populasi_product_backup
                        "sum(if((a.credit_note_date  >= '" & start_date_char & "' AND  a.credit_note_date  <= '" & end_date_char & "') ,b.quantity,0)) as qty_current_week, " & _
                        "sum(if((a.credit_note_date >= '" & start_date_char & "' AND  a.credit_note_date <= '" & end_date_char & "') ,b.total ,0)) as amount_current_week, " & _
                        "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month " & _
-                       "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & asm_code_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
+                       "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & kondisi_cabang_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                     End If
 
                     Cmd = New MySql.Data.MySqlClient.MySqlCommand(SQLquery, connect.conn)
@@ -1240,30 +1240,30 @@ Partial Public Class report_populasi_product_backup
             Select Case ComboBox1.Text
                 Case "Provinsi"
                     If pilihan.value = "1" Then
-                        form_cetak.Tag = "Print Of Product Population" & "|" & App_Path() & "report_populasi_product_provinsi_set.rpt" & "||" & "6" & "|" & population_where & "|" & i_periode & "|" & Menu_Utama.StatusStrip.Tag & " " & asm_code_ind
+                        form_cetak.Tag = "Print Of Product Population" & "|" & App_Path() & "report_populasi_product_provinsi_set.rpt" & "||" & "6" & "|" & population_where & "|" & i_periode & "|" & Menu_Utama.StatusStrip.Tag & " " & nama_branc
                     ElseIf pilihan.value = "2" Then
-                        form_cetak.Tag = "Print Of Product Population" & "|" & App_Path() & "report_populasi_product_provinsi_item.rpt" & "||" & "6" & "|" & population_where & "|" & i_periode & "|" & Menu_Utama.StatusStrip.Tag & " " & asm_code_ind
+                        form_cetak.Tag = "Print Of Product Population" & "|" & App_Path() & "report_populasi_product_provinsi_item.rpt" & "||" & "6" & "|" & population_where & "|" & i_periode & "|" & Menu_Utama.StatusStrip.Tag & " " & nama_branc
                     End If
                     form_cetak.ShowDialog()
                 Case "Kabupaten"
                     If pilihan.value = "1" Then
-                        form_cetak.Tag = "Print Of Product Population" & "|" & App_Path() & "report_populasi_product_kabupaten_set.rpt" & "||" & "6" & "|" & population_where & "|" & i_periode & "|" & Menu_Utama.StatusStrip.Tag & " " & asm_code_ind
+                        form_cetak.Tag = "Print Of Product Population" & "|" & App_Path() & "report_populasi_product_kabupaten_set.rpt" & "||" & "6" & "|" & population_where & "|" & i_periode & "|" & Menu_Utama.StatusStrip.Tag & " " & nama_branc
                     ElseIf pilihan.value = "2" Then
-                        form_cetak.Tag = "Print Of Product Population" & "|" & App_Path() & "report_populasi_product_kabupaten_item.rpt" & "||" & "6" & "|" & population_where & "|" & i_periode & "|" & Menu_Utama.StatusStrip.Tag & " " & asm_code_ind
+                        form_cetak.Tag = "Print Of Product Population" & "|" & App_Path() & "report_populasi_product_kabupaten_item.rpt" & "||" & "6" & "|" & population_where & "|" & i_periode & "|" & Menu_Utama.StatusStrip.Tag & " " & nama_branc
                     End If
                     form_cetak.ShowDialog()
                 Case "Kecamatan"
                     If pilihan.value = "1" Then
-                        form_cetak.Tag = "Print Of Product Population" & "|" & App_Path() & "report_populasi_product_kecamatan_set.rpt" & "||" & "6" & "|" & population_where & "|" & i_periode & "|" & Menu_Utama.StatusStrip.Tag & " " & asm_code_ind
+                        form_cetak.Tag = "Print Of Product Population" & "|" & App_Path() & "report_populasi_product_kecamatan_set.rpt" & "||" & "6" & "|" & population_where & "|" & i_periode & "|" & Menu_Utama.StatusStrip.Tag & " " & nama_branc
                     ElseIf pilihan.value = "2" Then
-                        form_cetak.Tag = "Print Of Product Population" & "|" & App_Path() & "report_populasi_product_kecamatan_item.rpt" & "||" & "6" & "|" & population_where & "|" & i_periode & "|" & Menu_Utama.StatusStrip.Tag & " " & asm_code_ind
+                        form_cetak.Tag = "Print Of Product Population" & "|" & App_Path() & "report_populasi_product_kecamatan_item.rpt" & "||" & "6" & "|" & population_where & "|" & i_periode & "|" & Menu_Utama.StatusStrip.Tag & " " & nama_branc
                     End If
                     form_cetak.ShowDialog()
                 Case "Desa"
                     If pilihan.value = "1" Then
-                        form_cetak.Tag = "Print Of Product Population" & "|" & App_Path() & "report_populasi_product_desa_set.rpt" & "||" & "6" & "|" & population_where & "|" & i_periode & "|" & Menu_Utama.StatusStrip.Tag & " " & asm_code_ind
+                        form_cetak.Tag = "Print Of Product Population" & "|" & App_Path() & "report_populasi_product_desa_set.rpt" & "||" & "6" & "|" & population_where & "|" & i_periode & "|" & Menu_Utama.StatusStrip.Tag & " " & nama_branc
                     ElseIf pilihan.value = "2" Then
-                        form_cetak.Tag = "Print Of Product Population" & "|" & App_Path() & "report_populasi_product_desa_item.rpt" & "||" & "6" & "|" & population_where & "|" & i_periode & "|" & Menu_Utama.StatusStrip.Tag & " " & asm_code_ind
+                        form_cetak.Tag = "Print Of Product Population" & "|" & App_Path() & "report_populasi_product_desa_item.rpt" & "||" & "6" & "|" & population_where & "|" & i_periode & "|" & Menu_Utama.StatusStrip.Tag & " " & nama_branc
                     End If
                     form_cetak.ShowDialog()
             End Select
