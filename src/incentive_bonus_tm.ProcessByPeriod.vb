@@ -1954,8 +1954,8 @@ Partial Public Class incentive_bonus_tm
 
                 Dim pencapaian_bonus_year_bersih_pencapaian As Double = 0
                 Dim s_box1 As Boolean = True
-                Dim is_cn_orintreturn As Boolean = True
-                Dim s_no_target As Boolean = True
+                Dim is_all_target As Boolean = True
+                Dim sesudah_interval As Boolean = True
                 Dim target_bonus_year_12_bulan_bersih_pencapaian As Double = 0
                 Dim bonus_year_12_bulan_bersih_pencapaian As Double = 0
                 Dim bonus_year_6_bulan As Double = 0
@@ -1970,12 +1970,12 @@ Partial Public Class incentive_bonus_tm
                 Dim sum_buttom_six_month As Double
                 Dim bonus_year_6_bulan_bersih_pencapaian As Double
                 Dim bonus_year_6_bulan_kotor_pencapaian As Double
-                Dim terendah As Double
+                Dim target_6_bulan As Double
 
-                Dim m_awal_a1_intervaling As Integer
-                Dim m_akhir_a1_intervaling As Integer
-                Dim m_awal_a2_intervaling As Integer
-                Dim m_akhir_a2_intervaling As Integer
+                Dim tahun_awal_interval As Integer
+                Dim tahun_akhir_interval As Integer
+                Dim bulan_awal_interval As Integer
+                Dim bulan_akhir_interval As Integer
 
                 item = ListView1.Items.Add("Bonus Of Year :")
                 item.SubItems.Add("")
@@ -2055,12 +2055,12 @@ Partial Public Class incentive_bonus_tm
                             bonus_year_12_bulan_bersih_pencapaian = 0
                             target_bonus_year_12_bulan_bersih_pencapaian = 0
 
-                            m_awal_a1_intervaling = dr2.GetInt16("year_awal_interval1")
-                            m_akhir_a1_intervaling = dr2.GetInt16("year_akhir_interval1")
+                            tahun_awal_interval = dr2.GetInt16("year_awal_interval1")
+                            tahun_akhir_interval = dr2.GetInt16("year_akhir_interval1")
                             ' The result of bulan is used as a month number: it is compared with
                             ' 12 and placed in month() in the SQL.
-                            m_awal_a2_intervaling = bulan(dr2.GetString("bulan_awal_interval1"), "huruf")
-                            m_akhir_a2_intervaling = bulan(dr2.GetString("bulan_akhir_interval1"), "huruf")
+                            bulan_awal_interval = bulan(dr2.GetString("bulan_awal_interval1"), "huruf")
+                            bulan_akhir_interval = bulan(dr2.GetString("bulan_akhir_interval1"), "huruf")
 
                             ' conn stays open across both intervals and is closed once per TM.
                             If conn.State = ConnectionState.Open Then
@@ -2070,14 +2070,14 @@ Partial Public Class incentive_bonus_tm
 
                             ' A single-month interval runs one pair of queries. Any other interval
                             ' goes through the month-by-month walk below.
-                            If m_awal_a1_intervaling = m_akhir_a1_intervaling And m_awal_a2_intervaling = m_akhir_a2_intervaling Then
+                            If tahun_awal_interval = tahun_akhir_interval And bulan_awal_interval = bulan_akhir_interval Then
                                 target_bonus_year_per_bulan_kotor_pencapaian = 0
 
                                 Dim cn_counts_a1 As String
                                 ' Month and year are built into the SQL text from integers, and
                                 ' only the TM code is a parameter. This month's credit note total
                                 ' is later subtracted from the month's sales.
-                                cn_counts_a1 = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.tm_code = @tm_code and month(a.credit_note_date) = '" & m_awal_a2_intervaling & "' and year(a.credit_note_date) = '" & m_awal_a1_intervaling & "' group by a.tm_code "
+                                cn_counts_a1 = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.tm_code = @tm_code and month(a.credit_note_date) = '" & bulan_awal_interval & "' and year(a.credit_note_date) = '" & tahun_awal_interval & "' group by a.tm_code "
                                 cmd1 = New MySqlCommand(cn_counts_a1, conn)
                                 cmd1.Parameters.AddWithValue("@tm_code", dr.GetString("kode_tm"))
                                 dr1 = cmd1.ExecuteReader
@@ -2092,7 +2092,7 @@ Partial Public Class incentive_bonus_tm
                                 Dim bonus_year_prestasi As String
                                 ' Grouped by tm_code, so at most one row comes back, and the month
                                 ' gets exactly one row, either here or in the no-sales block.
-                                bonus_year_prestasi = "select tm_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and  month(a.deli_date) = '" & m_awal_a2_intervaling & "' and year(a.deli_date) = '" & m_awal_a1_intervaling & "' and tm_code = @tm_code group by tm_code "
+                                bonus_year_prestasi = "select tm_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and  month(a.deli_date) = '" & bulan_awal_interval & "' and year(a.deli_date) = '" & tahun_awal_interval & "' and tm_code = @tm_code group by tm_code "
                                 cmd1 = New MySqlCommand(bonus_year_prestasi, conn)
                                 cmd1.Parameters.AddWithValue("@tm_code", dr.GetString("kode_tm"))
                                 ' The monthly target is added to the 12-month target before the
@@ -2109,8 +2109,8 @@ Partial Public Class incentive_bonus_tm
                                     item.SubItems.Add("")
 
                                     item.SubItems.Add("Interval I")
-                                    item.SubItems.Add(bulan(m_awal_a2_intervaling, "angka"))
-                                    item.SubItems.Add(m_awal_a1_intervaling)
+                                    item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
+                                    item.SubItems.Add(tahun_awal_interval)
 
                                     ' Net for the month is sales minus credit notes. For example,
                                     ' 7,000,000 sold and 500,000 credited gives 6,500,000.
@@ -2152,8 +2152,8 @@ Partial Public Class incentive_bonus_tm
                                     item.SubItems.Add("")
 
                                     item.SubItems.Add("Interval I")
-                                    item.SubItems.Add(bulan(m_awal_a2_intervaling, "angka"))
-                                    item.SubItems.Add(m_awal_a1_intervaling)
+                                    item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
+                                    item.SubItems.Add(tahun_awal_interval)
 
                                     ' Achievement is shown as minus the month's credit notes,
                                     ' since there were no sales to offset them.
@@ -2166,27 +2166,27 @@ Partial Public Class incentive_bonus_tm
 
                                     s_box1 = False
 
-                                    If m_awal_a2_intervaling = 12 Then
-                                        m_awal_a1_intervaling += 1
-                                        m_awal_a2_intervaling = 1
+                                    If bulan_awal_interval = 12 Then
+                                        tahun_awal_interval += 1
+                                        bulan_awal_interval = 1
                                     Else
-                                        m_awal_a2_intervaling += 1
+                                        bulan_awal_interval += 1
                                     End If
 
                                 End If
 
                             Else
-                                s_no_target = True
+                                sesudah_interval = True
                                 ' Walks month by month from the start month to the end month.
                                 ' December rolls over to January, and the year goes up by one. For
                                 ' example, start 11 and end 2 visits 11, 12, 1 and 2. The stop
                                 ' test compares months only, so the walk ends the first time the
                                 ' end month is reached and never runs more than 12 passes.
-                                Do While s_no_target
+                                Do While sesudah_interval
                                     ' The flag is cleared before the month is processed, so the
                                     ' end month itself is still included.
-                                    If m_awal_a2_intervaling = m_akhir_a2_intervaling Then
-                                        s_no_target = False
+                                    If bulan_awal_interval = bulan_akhir_interval Then
+                                        sesudah_interval = False
                                     End If
 
                                     ' Cleared each month, because the credit note reader assigns
@@ -2194,7 +2194,7 @@ Partial Public Class incentive_bonus_tm
                                     target_bonus_year_per_bulan_kotor_pencapaian = 0
 
                                     Dim cn_counts_a1 As String
-                                    cn_counts_a1 = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.tm_code = @tm_code and month(a.credit_note_date) = '" & m_awal_a2_intervaling & "' and year(a.credit_note_date) = '" & m_awal_a1_intervaling & "' group by a.tm_code "
+                                    cn_counts_a1 = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.tm_code = @tm_code and month(a.credit_note_date) = '" & bulan_awal_interval & "' and year(a.credit_note_date) = '" & tahun_awal_interval & "' group by a.tm_code "
                                     cmd1 = New MySqlCommand(cn_counts_a1, conn)
                                     cmd1.Parameters.AddWithValue("@tm_code", dr.GetString("kode_tm"))
                                     dr1 = cmd1.ExecuteReader
@@ -2207,7 +2207,7 @@ Partial Public Class incentive_bonus_tm
                                     is_available_bonus_year = False
 
                                     Dim bonus_year_prestasi As String
-                                    bonus_year_prestasi = "select tm_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and  month(a.deli_date) = '" & m_awal_a2_intervaling & "' and year(a.deli_date) = '" & m_awal_a1_intervaling & "' and tm_code = @tm_code group by tm_code "
+                                    bonus_year_prestasi = "select tm_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and  month(a.deli_date) = '" & bulan_awal_interval & "' and year(a.deli_date) = '" & tahun_awal_interval & "' and tm_code = @tm_code group by tm_code "
                                     cmd1 = New MySqlCommand(bonus_year_prestasi, conn)
                                     cmd1.Parameters.AddWithValue("@tm_code", dr.GetString("kode_tm"))
                                     target_bonus_year_12_bulan_bersih_pencapaian += dr2.GetDouble("target_per_bulan_interval1")
@@ -2221,8 +2221,8 @@ Partial Public Class incentive_bonus_tm
                                         item.SubItems.Add("")
 
                                         item.SubItems.Add("Interval I")
-                                        item.SubItems.Add(bulan(m_awal_a2_intervaling, "angka"))
-                                        item.SubItems.Add(m_awal_a1_intervaling)
+                                        item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
+                                        item.SubItems.Add(tahun_awal_interval)
 
                                         pencapaian_bonus_year_per_bulan_bersih_pencapaian = dr1.GetDouble("total_penjualan") - target_bonus_year_per_bulan_kotor_pencapaian
                                         item.SubItems.Add(format_currency(pencapaian_bonus_year_per_bulan_bersih_pencapaian))
@@ -2250,8 +2250,8 @@ Partial Public Class incentive_bonus_tm
                                         item.SubItems.Add("")
 
                                         item.SubItems.Add("Interval I")
-                                        item.SubItems.Add(bulan(m_awal_a2_intervaling, "angka"))
-                                        item.SubItems.Add(m_awal_a1_intervaling)
+                                        item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
+                                        item.SubItems.Add(tahun_awal_interval)
 
                                         item.SubItems.Add(format_currency(0 - target_bonus_year_per_bulan_kotor_pencapaian))
                                         item.SubItems.Add(format_currency(dr2.GetString("target_per_bulan_interval1")))
@@ -2264,11 +2264,11 @@ Partial Public Class incentive_bonus_tm
                                     End If
                                     ' Moves to the next month at the end of each pass, rolling
                                     ' over the year after December.
-                                    If m_awal_a2_intervaling = 12 Then
-                                        m_awal_a1_intervaling += 1
-                                        m_awal_a2_intervaling = 1
+                                    If bulan_awal_interval = 12 Then
+                                        tahun_awal_interval += 1
+                                        bulan_awal_interval = 1
                                     Else
-                                        m_awal_a2_intervaling += 1
+                                        bulan_awal_interval += 1
                                     End If
                                 Loop
                             End If
@@ -2276,18 +2276,18 @@ Partial Public Class incentive_bonus_tm
 
                             ' Interval II reuses the same month and year variables. Its rows
                             ' follow interval I's directly, so one index range covers both.
-                            m_awal_a1_intervaling = dr2.GetInt16("year_awal_interval2")
-                            m_akhir_a1_intervaling = dr2.GetInt16("year_akhir_interval2")
-                            m_awal_a2_intervaling = bulan(dr2.GetString("bulan_awal_interval2"), "huruf")
-                            m_akhir_a2_intervaling = bulan(dr2.GetString("bulan_akhir_interval2"), "huruf")
+                            tahun_awal_interval = dr2.GetInt16("year_awal_interval2")
+                            tahun_akhir_interval = dr2.GetInt16("year_akhir_interval2")
+                            bulan_awal_interval = bulan(dr2.GetString("bulan_awal_interval2"), "huruf")
+                            bulan_akhir_interval = bulan(dr2.GetString("bulan_akhir_interval2"), "huruf")
 
                             ' Same single-month and walk split as interval I, using the interval
                             ' II target.
-                            If m_awal_a1_intervaling = m_akhir_a1_intervaling And m_awal_a2_intervaling = m_akhir_a2_intervaling Then
+                            If tahun_awal_interval = tahun_akhir_interval And bulan_awal_interval = bulan_akhir_interval Then
                                 target_bonus_year_per_bulan_kotor_pencapaian = 0
 
                                 Dim cn_counts_a1 As String
-                                cn_counts_a1 = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.tm_code = @tm_code and month(a.credit_note_date) = '" & m_awal_a2_intervaling & "' and year(a.credit_note_date) = '" & m_awal_a1_intervaling & "' group by a.tm_code "
+                                cn_counts_a1 = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.tm_code = @tm_code and month(a.credit_note_date) = '" & bulan_awal_interval & "' and year(a.credit_note_date) = '" & tahun_awal_interval & "' group by a.tm_code "
                                 cmd1 = New MySqlCommand(cn_counts_a1, conn)
                                 cmd1.Parameters.AddWithValue("@tm_code", dr.GetString("kode_tm"))
                                 dr1 = cmd1.ExecuteReader
@@ -2300,7 +2300,7 @@ Partial Public Class incentive_bonus_tm
                                 is_available_bonus_year = False
 
                                 Dim bonus_year_prestasi As String
-                                bonus_year_prestasi = "select tm_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and  month(a.deli_date) = '" & m_awal_a2_intervaling & "' and year(a.deli_date) = '" & m_awal_a1_intervaling & "' and tm_code = @tm_code group by tm_code "
+                                bonus_year_prestasi = "select tm_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and  month(a.deli_date) = '" & bulan_awal_interval & "' and year(a.deli_date) = '" & tahun_awal_interval & "' and tm_code = @tm_code group by tm_code "
                                 cmd1 = New MySqlCommand(bonus_year_prestasi, conn)
                                 cmd1.Parameters.AddWithValue("@tm_code", dr.GetString("kode_tm"))
                                 target_bonus_year_12_bulan_bersih_pencapaian += dr2.GetDouble("target_per_bulan_interval2")
@@ -2314,8 +2314,8 @@ Partial Public Class incentive_bonus_tm
                                     item.SubItems.Add("")
 
                                     item.SubItems.Add("Interval II")
-                                    item.SubItems.Add(bulan(m_awal_a2_intervaling, "angka"))
-                                    item.SubItems.Add(m_awal_a1_intervaling)
+                                    item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
+                                    item.SubItems.Add(tahun_awal_interval)
 
                                     pencapaian_bonus_year_per_bulan_bersih_pencapaian = dr1.GetDouble("total_penjualan") - target_bonus_year_per_bulan_kotor_pencapaian
                                     item.SubItems.Add(format_currency(pencapaian_bonus_year_per_bulan_bersih_pencapaian))
@@ -2343,8 +2343,8 @@ Partial Public Class incentive_bonus_tm
                                     item.SubItems.Add("")
 
                                     item.SubItems.Add("Interval II")
-                                    item.SubItems.Add(bulan(m_awal_a2_intervaling, "angka"))
-                                    item.SubItems.Add(m_awal_a1_intervaling)
+                                    item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
+                                    item.SubItems.Add(tahun_awal_interval)
 
                                     item.SubItems.Add(format_currency(0 - target_bonus_year_per_bulan_kotor_pencapaian))
                                     item.SubItems.Add(format_currency(dr2.GetString("target_per_bulan_interval2")))
@@ -2358,16 +2358,16 @@ Partial Public Class incentive_bonus_tm
                             Else
                                 ' Month-by-month walk for interval II, with the same stop rule as
                                 ' interval I.
-                                s_no_target = True
-                                Do While s_no_target
-                                    If m_awal_a2_intervaling = m_akhir_a2_intervaling Then
-                                        s_no_target = False
+                                sesudah_interval = True
+                                Do While sesudah_interval
+                                    If bulan_awal_interval = bulan_akhir_interval Then
+                                        sesudah_interval = False
                                     End If
 
                                     target_bonus_year_per_bulan_kotor_pencapaian = 0
 
                                     Dim cn_counts_a1 As String
-                                    cn_counts_a1 = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.tm_code = @tm_code and month(a.credit_note_date) = '" & m_awal_a2_intervaling & "' and year(a.credit_note_date) = '" & m_awal_a1_intervaling & "' group by a.tm_code "
+                                    cn_counts_a1 = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.tm_code = @tm_code and month(a.credit_note_date) = '" & bulan_awal_interval & "' and year(a.credit_note_date) = '" & tahun_awal_interval & "' group by a.tm_code "
                                     cmd1 = New MySqlCommand(cn_counts_a1, conn)
                                     cmd1.Parameters.AddWithValue("@tm_code", dr.GetString("kode_tm"))
                                     dr1 = cmd1.ExecuteReader
@@ -2380,7 +2380,7 @@ Partial Public Class incentive_bonus_tm
                                     is_available_bonus_year = False
 
                                     Dim bonus_year_prestasi As String
-                                    bonus_year_prestasi = "select tm_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and  month(a.deli_date) = '" & m_awal_a2_intervaling & "' and year(a.deli_date) = '" & m_awal_a1_intervaling & "' and tm_code = @tm_code group by tm_code "
+                                    bonus_year_prestasi = "select tm_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and  month(a.deli_date) = '" & bulan_awal_interval & "' and year(a.deli_date) = '" & tahun_awal_interval & "' and tm_code = @tm_code group by tm_code "
                                     cmd1 = New MySqlCommand(bonus_year_prestasi, conn)
                                     cmd1.Parameters.AddWithValue("@tm_code", dr.GetString("kode_tm"))
                                     target_bonus_year_12_bulan_bersih_pencapaian += dr2.GetDouble("target_per_bulan_interval2")
@@ -2394,8 +2394,8 @@ Partial Public Class incentive_bonus_tm
                                         item.SubItems.Add("")
 
                                         item.SubItems.Add("Interval II")
-                                        item.SubItems.Add(bulan(m_awal_a2_intervaling, "angka"))
-                                        item.SubItems.Add(m_awal_a1_intervaling)
+                                        item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
+                                        item.SubItems.Add(tahun_awal_interval)
 
                                         pencapaian_bonus_year_per_bulan_bersih_pencapaian = dr1.GetDouble("total_penjualan") - target_bonus_year_per_bulan_kotor_pencapaian
                                         item.SubItems.Add(format_currency(pencapaian_bonus_year_per_bulan_bersih_pencapaian))
@@ -2423,8 +2423,8 @@ Partial Public Class incentive_bonus_tm
                                         item.SubItems.Add("")
 
                                         item.SubItems.Add("Interval II")
-                                        item.SubItems.Add(bulan(m_awal_a2_intervaling, "angka"))
-                                        item.SubItems.Add(m_awal_a1_intervaling)
+                                        item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
+                                        item.SubItems.Add(tahun_awal_interval)
 
                                         item.SubItems.Add(format_currency(0 - target_bonus_year_per_bulan_kotor_pencapaian))
                                         item.SubItems.Add(format_currency(dr2.GetString("target_per_bulan_interval2")))
@@ -2435,11 +2435,11 @@ Partial Public Class incentive_bonus_tm
 
                                         s_box1 = False
                                     End If
-                                    If m_awal_a2_intervaling = 12 Then
-                                        m_awal_a1_intervaling += 1
-                                        m_awal_a2_intervaling = 1
+                                    If bulan_awal_interval = 12 Then
+                                        tahun_awal_interval += 1
+                                        bulan_awal_interval = 1
                                     Else
-                                        m_awal_a2_intervaling += 1
+                                        bulan_awal_interval += 1
                                     End If
                                 Loop
                             End If
@@ -2514,45 +2514,45 @@ Partial Public Class incentive_bonus_tm
                                 ' text. Any other value uses the summed figures only.
                                 If dr2.GetString("masa_6bulan_value_cummulative") = "0" Then
 
-                                    is_cn_orintreturn = True
+                                    is_all_target = True
 
                                     bonus_year_6_bulan_bersih_pencapaian = 0
                                     bonus_year_6_bulan_kotor_pencapaian = 0
                                     sum_buttom_six_month = 0
-                                    terendah = 0
+                                    target_6_bulan = 0
 
                                     For x As Integer = index_awal_year + 1 To CInt(index_awal_year + 1 + Int((index_akhir_year - (index_awal_year + 1)) / 2) + 1)
                                         If x - index_akhir_year - Int(index_awal_year / 2) <> 0 Then
-                                            is_cn_orintreturn = True
+                                            is_all_target = True
                                             For y As Integer = x To CInt(x + Int((index_akhir_year - (index_awal_year + 1)) / 2))
                                                 'untuk pencapaian 6 bulan
                                                 If ListView1.Items(y).SubItems(9).Text = "No Target" Then
-                                                    is_cn_orintreturn = False
+                                                    is_all_target = False
                                                     GoTo NEXT_BONUS_YEAR
                                                 Else
                                                     bonus_year_6_bulan_kotor_pencapaian += Int(Replace(ListView1.Items(y).SubItems(6).Text, ".", ""))
-                                                    terendah += Int(Replace(ListView1.Items(y).SubItems(7).Text, ".", ""))
+                                                    target_6_bulan += Int(Replace(ListView1.Items(y).SubItems(7).Text, ".", ""))
                                                 End If
                                             Next
 NEXT_BONUS_YEAR:
-                                            If is_cn_orintreturn = False Then
+                                            If is_all_target = False Then
                                                 bonus_year_6_bulan_kotor_pencapaian = 0
-                                                terendah = 0
+                                                target_6_bulan = 0
                                             Else
                                                 If sum_buttom_six_month = 0 Then
                                                     If bonus_year_6_bulan_kotor_pencapaian > bonus_year_6_bulan_bersih_pencapaian Then
                                                         bonus_year_6_bulan_bersih_pencapaian = bonus_year_6_bulan_kotor_pencapaian
-                                                        sum_buttom_six_month = terendah
+                                                        sum_buttom_six_month = target_6_bulan
                                                     End If
                                                 Else
-                                                    If (bonus_year_6_bulan_kotor_pencapaian / terendah) > (bonus_year_6_bulan_bersih_pencapaian / sum_buttom_six_month) Then
+                                                    If (bonus_year_6_bulan_kotor_pencapaian / target_6_bulan) > (bonus_year_6_bulan_bersih_pencapaian / sum_buttom_six_month) Then
                                                         bonus_year_6_bulan_bersih_pencapaian = bonus_year_6_bulan_kotor_pencapaian
-                                                        sum_buttom_six_month = terendah
+                                                        sum_buttom_six_month = target_6_bulan
                                                     End If
                                                 End If
 
                                                 bonus_year_6_bulan_kotor_pencapaian = 0
-                                                terendah = 0
+                                                target_6_bulan = 0
                                             End If
 
                                         Else
@@ -2594,28 +2594,28 @@ EXIT_SUM_YEAR_6_BLN:
                                     bonus_year_6_bulan_bersih_pencapaian = 0
                                     bonus_year_6_bulan_kotor_pencapaian = 0
                                     sum_buttom_six_month = 0
-                                    terendah = 0
+                                    target_6_bulan = 0
 
                                     For x As Integer = index_awal_year + 1 To CInt(index_awal_year + 1 + Int((index_akhir_year - (index_awal_year + 1)) / 2) + 1)
                                         For y As Integer = x To CInt(x + Int((index_akhir_year - (index_awal_year + 1)) / 2))
 
                                             bonus_year_6_bulan_kotor_pencapaian += Int(Replace(ListView1.Items(y).SubItems(6).Text, ".", ""))
-                                            terendah += Int(Replace(ListView1.Items(y).SubItems(7).Text, ".", ""))
+                                            target_6_bulan += Int(Replace(ListView1.Items(y).SubItems(7).Text, ".", ""))
 
                                         Next
                                         If sum_buttom_six_month = 0 Then
                                             If bonus_year_6_bulan_kotor_pencapaian > bonus_year_6_bulan_bersih_pencapaian Then
                                                 bonus_year_6_bulan_bersih_pencapaian = bonus_year_6_bulan_kotor_pencapaian
-                                                sum_buttom_six_month = terendah
+                                                sum_buttom_six_month = target_6_bulan
                                             End If
                                         Else
-                                            If (bonus_year_6_bulan_kotor_pencapaian / terendah) > (bonus_year_6_bulan_bersih_pencapaian / sum_buttom_six_month) Then
+                                            If (bonus_year_6_bulan_kotor_pencapaian / target_6_bulan) > (bonus_year_6_bulan_bersih_pencapaian / sum_buttom_six_month) Then
                                                 bonus_year_6_bulan_bersih_pencapaian = bonus_year_6_bulan_kotor_pencapaian
-                                                sum_buttom_six_month = terendah
+                                                sum_buttom_six_month = target_6_bulan
                                             End If
                                         End If
                                         bonus_year_6_bulan_kotor_pencapaian = 0
-                                        terendah = 0
+                                        target_6_bulan = 0
 
                                     Next
 
@@ -2678,10 +2678,10 @@ EXIT_SUM_YEAR_6_BLN:
                                 ' "Target" for any 12-month bonus. The first "No Target" found
                                 ' jumps past the loop, and the payout is "Bonus : 0".
                                 If dr2.GetString("masa_12bulan_value_cummulative") = "0" Then
-                                    is_cn_orintreturn = True
+                                    is_all_target = True
                                     For x As Integer = index_awal_year + 1 To index_akhir_year
                                         If ListView1.Items(x).SubItems(9).Text = "No Target" Then
-                                            is_cn_orintreturn = False
+                                            is_all_target = False
                                             GoTo NEXT_BONUS_YEAR_12_BULAN
                                         End If
                                     Next
@@ -2689,7 +2689,7 @@ NEXT_BONUS_YEAR_12_BULAN:
 
                                     ' Reached with True only when no monthly row in the range
                                     ' reads "No Target".
-                                    If is_cn_orintreturn = True Then
+                                    If is_all_target = True Then
                                         If target_bonus_year_12_bulan_bersih_pencapaian = 0 Then
                                             If bonus_year_12_bulan_bersih_pencapaian * 100 >= 100 And bonus_year_12_bulan_bersih_pencapaian * 100 < 150 Then
                                                 item.SubItems.Add("Bonus : " & format_currency(dr2.GetString("masa_12bulan_100_bonus")))
@@ -2865,10 +2865,10 @@ NEXT_BONUS_YEAR_12_BULAN:
                         bonus_year_12_bulan_bersih_pencapaian = 0
                         target_bonus_year_12_bulan_bersih_pencapaian = 0
 
-                        m_awal_a1_intervaling = dr2.GetInt16("year_awal_interval1")
-                        m_akhir_a1_intervaling = dr2.GetInt16("year_akhir_interval1")
-                        m_awal_a2_intervaling = bulan(dr2.GetString("bulan_awal_interval1"), "huruf")
-                        m_akhir_a2_intervaling = bulan(dr2.GetString("bulan_akhir_interval1"), "huruf")
+                        tahun_awal_interval = dr2.GetInt16("year_awal_interval1")
+                        tahun_akhir_interval = dr2.GetInt16("year_akhir_interval1")
+                        bulan_awal_interval = bulan(dr2.GetString("bulan_awal_interval1"), "huruf")
+                        bulan_akhir_interval = bulan(dr2.GetString("bulan_akhir_interval1"), "huruf")
 
                         If conn.State = ConnectionState.Open Then
                         Else
@@ -2877,11 +2877,11 @@ NEXT_BONUS_YEAR_12_BULAN:
 
                         ' Single-month interval: one credit note query and one sales query, as in
                         ' the all-TM branch.
-                        If m_awal_a1_intervaling = m_akhir_a1_intervaling And m_awal_a2_intervaling = m_akhir_a2_intervaling Then
+                        If tahun_awal_interval = tahun_akhir_interval And bulan_awal_interval = bulan_akhir_interval Then
                             target_bonus_year_per_bulan_kotor_pencapaian = 0
 
                             Dim cn_counts_a1 As String
-                            cn_counts_a1 = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.tm_code = @tm_code and month(a.credit_note_date) = '" & m_awal_a2_intervaling & "' and year(a.credit_note_date) = '" & m_awal_a1_intervaling & "' group by a.tm_code "
+                            cn_counts_a1 = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.tm_code = @tm_code and month(a.credit_note_date) = '" & bulan_awal_interval & "' and year(a.credit_note_date) = '" & tahun_awal_interval & "' group by a.tm_code "
                             cmd1 = New MySqlCommand(cn_counts_a1, conn)
                             cmd1.Parameters.AddWithValue("@tm_code", ComboBox1.Text)
                             dr1 = cmd1.ExecuteReader
@@ -2894,7 +2894,7 @@ NEXT_BONUS_YEAR_12_BULAN:
                             is_available_bonus_year = False
 
                             Dim bonus_year_prestasi As String
-                            bonus_year_prestasi = "select tm_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and  month(a.deli_date) = '" & m_awal_a2_intervaling & "' and year(a.deli_date) = '" & m_awal_a1_intervaling & "' and tm_code = @tm_code group by tm_code "
+                            bonus_year_prestasi = "select tm_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and  month(a.deli_date) = '" & bulan_awal_interval & "' and year(a.deli_date) = '" & tahun_awal_interval & "' and tm_code = @tm_code group by tm_code "
                             cmd1 = New MySqlCommand(bonus_year_prestasi, conn)
                             cmd1.Parameters.AddWithValue("@tm_code", ComboBox1.Text)
                             target_bonus_year_12_bulan_bersih_pencapaian += dr2.GetDouble("target_per_bulan_interval1")
@@ -2908,8 +2908,8 @@ NEXT_BONUS_YEAR_12_BULAN:
                                 item.SubItems.Add("")
 
                                 item.SubItems.Add("Interval I")
-                                item.SubItems.Add(bulan(m_awal_a2_intervaling, "angka"))
-                                item.SubItems.Add(m_awal_a1_intervaling)
+                                item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
+                                item.SubItems.Add(tahun_awal_interval)
 
                                 pencapaian_bonus_year_per_bulan_bersih_pencapaian = dr1.GetDouble("total_penjualan") - target_bonus_year_per_bulan_kotor_pencapaian
                                 item.SubItems.Add(format_currency(pencapaian_bonus_year_per_bulan_bersih_pencapaian))
@@ -2937,8 +2937,8 @@ NEXT_BONUS_YEAR_12_BULAN:
                                 item.SubItems.Add("")
 
                                 item.SubItems.Add("Interval I")
-                                item.SubItems.Add(bulan(m_awal_a2_intervaling, "angka"))
-                                item.SubItems.Add(m_awal_a1_intervaling)
+                                item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
+                                item.SubItems.Add(tahun_awal_interval)
 
                                 item.SubItems.Add(format_currency(0 - target_bonus_year_per_bulan_kotor_pencapaian))
                                 item.SubItems.Add(format_currency(dr2.GetString("target_per_bulan_interval1")))
@@ -2949,11 +2949,11 @@ NEXT_BONUS_YEAR_12_BULAN:
 
                                 s_box1 = False
 
-                                If m_awal_a2_intervaling = 12 Then
-                                    m_awal_a1_intervaling += 1
-                                    m_awal_a2_intervaling = 1
+                                If bulan_awal_interval = 12 Then
+                                    tahun_awal_interval += 1
+                                    bulan_awal_interval = 1
                                 Else
-                                    m_awal_a2_intervaling += 1
+                                    bulan_awal_interval += 1
                                 End If
 
                             End If
@@ -2961,16 +2961,16 @@ NEXT_BONUS_YEAR_12_BULAN:
                         Else
                             ' Month-by-month walk from the start month to the first time the end
                             ' month is reached, rolling over after December.
-                            s_no_target = True
-                            Do While s_no_target
-                                If m_awal_a2_intervaling = m_akhir_a2_intervaling Then
-                                    s_no_target = False
+                            sesudah_interval = True
+                            Do While sesudah_interval
+                                If bulan_awal_interval = bulan_akhir_interval Then
+                                    sesudah_interval = False
                                 End If
 
                                 target_bonus_year_per_bulan_kotor_pencapaian = 0
 
                                 Dim cn_counts_a1 As String
-                                cn_counts_a1 = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.tm_code = @tm_code and month(a.credit_note_date) = '" & m_awal_a2_intervaling & "' and year(a.credit_note_date) = '" & m_awal_a1_intervaling & "' group by a.tm_code "
+                                cn_counts_a1 = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.tm_code = @tm_code and month(a.credit_note_date) = '" & bulan_awal_interval & "' and year(a.credit_note_date) = '" & tahun_awal_interval & "' group by a.tm_code "
                                 cmd1 = New MySqlCommand(cn_counts_a1, conn)
                                 cmd1.Parameters.AddWithValue("@tm_code", ComboBox1.Text)
                                 dr1 = cmd1.ExecuteReader
@@ -2983,7 +2983,7 @@ NEXT_BONUS_YEAR_12_BULAN:
                                 is_available_bonus_year = False
 
                                 Dim bonus_year_prestasi As String
-                                bonus_year_prestasi = "select tm_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and  month(a.deli_date) = '" & m_awal_a2_intervaling & "' and year(a.deli_date) = '" & m_awal_a1_intervaling & "' and tm_code = @tm_code group by tm_code "
+                                bonus_year_prestasi = "select tm_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and  month(a.deli_date) = '" & bulan_awal_interval & "' and year(a.deli_date) = '" & tahun_awal_interval & "' and tm_code = @tm_code group by tm_code "
                                 cmd1 = New MySqlCommand(bonus_year_prestasi, conn)
                                 cmd1.Parameters.AddWithValue("@tm_code", ComboBox1.Text)
                                 target_bonus_year_12_bulan_bersih_pencapaian += dr2.GetDouble("target_per_bulan_interval1")
@@ -2997,8 +2997,8 @@ NEXT_BONUS_YEAR_12_BULAN:
                                     item.SubItems.Add("")
 
                                     item.SubItems.Add("Interval I")
-                                    item.SubItems.Add(bulan(m_awal_a2_intervaling, "angka"))
-                                    item.SubItems.Add(m_awal_a1_intervaling)
+                                    item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
+                                    item.SubItems.Add(tahun_awal_interval)
 
                                     pencapaian_bonus_year_per_bulan_bersih_pencapaian = dr1.GetDouble("total_penjualan") - target_bonus_year_per_bulan_kotor_pencapaian
                                     item.SubItems.Add(format_currency(pencapaian_bonus_year_per_bulan_bersih_pencapaian))
@@ -3026,8 +3026,8 @@ NEXT_BONUS_YEAR_12_BULAN:
                                     item.SubItems.Add("")
 
                                     item.SubItems.Add("Interval I")
-                                    item.SubItems.Add(bulan(m_awal_a2_intervaling, "angka"))
-                                    item.SubItems.Add(m_awal_a1_intervaling)
+                                    item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
+                                    item.SubItems.Add(tahun_awal_interval)
 
                                     item.SubItems.Add(format_currency(0 - target_bonus_year_per_bulan_kotor_pencapaian))
                                     item.SubItems.Add(format_currency(dr2.GetString("target_per_bulan_interval1")))
@@ -3038,11 +3038,11 @@ NEXT_BONUS_YEAR_12_BULAN:
 
                                     s_box1 = False
                                 End If
-                                If m_awal_a2_intervaling = 12 Then
-                                    m_awal_a1_intervaling += 1
-                                    m_awal_a2_intervaling = 1
+                                If bulan_awal_interval = 12 Then
+                                    tahun_awal_interval += 1
+                                    bulan_awal_interval = 1
                                 Else
-                                    m_awal_a2_intervaling += 1
+                                    bulan_awal_interval += 1
                                 End If
                             Loop
                         End If
@@ -3050,16 +3050,16 @@ NEXT_BONUS_YEAR_12_BULAN:
 
                         ' Interval II rows follow interval I's directly, inside the same index
                         ' range.
-                        m_awal_a1_intervaling = dr2.GetInt16("year_awal_interval2")
-                        m_akhir_a1_intervaling = dr2.GetInt16("year_akhir_interval2")
-                        m_awal_a2_intervaling = bulan(dr2.GetString("bulan_awal_interval2"), "huruf")
-                        m_akhir_a2_intervaling = bulan(dr2.GetString("bulan_akhir_interval2"), "huruf")
+                        tahun_awal_interval = dr2.GetInt16("year_awal_interval2")
+                        tahun_akhir_interval = dr2.GetInt16("year_akhir_interval2")
+                        bulan_awal_interval = bulan(dr2.GetString("bulan_awal_interval2"), "huruf")
+                        bulan_akhir_interval = bulan(dr2.GetString("bulan_akhir_interval2"), "huruf")
 
-                        If m_awal_a1_intervaling = m_akhir_a1_intervaling And m_awal_a2_intervaling = m_akhir_a2_intervaling Then
+                        If tahun_awal_interval = tahun_akhir_interval And bulan_awal_interval = bulan_akhir_interval Then
                             target_bonus_year_per_bulan_kotor_pencapaian = 0
 
                             Dim cn_counts_a1 As String
-                            cn_counts_a1 = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.tm_code = @tm_code and month(a.credit_note_date) = '" & m_awal_a2_intervaling & "' and year(a.credit_note_date) = '" & m_awal_a1_intervaling & "' group by a.tm_code "
+                            cn_counts_a1 = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.tm_code = @tm_code and month(a.credit_note_date) = '" & bulan_awal_interval & "' and year(a.credit_note_date) = '" & tahun_awal_interval & "' group by a.tm_code "
                             cmd1 = New MySqlCommand(cn_counts_a1, conn)
                             cmd1.Parameters.AddWithValue("@tm_code", ComboBox1.Text)
                             dr1 = cmd1.ExecuteReader
@@ -3072,7 +3072,7 @@ NEXT_BONUS_YEAR_12_BULAN:
                             is_available_bonus_year = False
 
                             Dim bonus_year_prestasi As String
-                            bonus_year_prestasi = "select tm_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and  month(a.deli_date) = '" & m_awal_a2_intervaling & "' and year(a.deli_date) = '" & m_awal_a1_intervaling & "' and tm_code = @tm_code group by tm_code "
+                            bonus_year_prestasi = "select tm_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and  month(a.deli_date) = '" & bulan_awal_interval & "' and year(a.deli_date) = '" & tahun_awal_interval & "' and tm_code = @tm_code group by tm_code "
                             cmd1 = New MySqlCommand(bonus_year_prestasi, conn)
                             cmd1.Parameters.AddWithValue("@tm_code", ComboBox1.Text)
                             target_bonus_year_12_bulan_bersih_pencapaian += dr2.GetDouble("target_per_bulan_interval2")
@@ -3086,8 +3086,8 @@ NEXT_BONUS_YEAR_12_BULAN:
                                 item.SubItems.Add("")
 
                                 item.SubItems.Add("Interval II")
-                                item.SubItems.Add(bulan(m_awal_a2_intervaling, "angka"))
-                                item.SubItems.Add(m_awal_a1_intervaling)
+                                item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
+                                item.SubItems.Add(tahun_awal_interval)
 
                                 pencapaian_bonus_year_per_bulan_bersih_pencapaian = dr1.GetDouble("total_penjualan") - target_bonus_year_per_bulan_kotor_pencapaian
                                 item.SubItems.Add(format_currency(pencapaian_bonus_year_per_bulan_bersih_pencapaian))
@@ -3115,8 +3115,8 @@ NEXT_BONUS_YEAR_12_BULAN:
                                 item.SubItems.Add("")
 
                                 item.SubItems.Add("Interval II")
-                                item.SubItems.Add(bulan(m_awal_a2_intervaling, "angka"))
-                                item.SubItems.Add(m_awal_a1_intervaling)
+                                item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
+                                item.SubItems.Add(tahun_awal_interval)
 
                                 item.SubItems.Add(format_currency(0 - target_bonus_year_per_bulan_kotor_pencapaian))
                                 item.SubItems.Add(format_currency(dr2.GetString("target_per_bulan_interval2")))
@@ -3128,16 +3128,16 @@ NEXT_BONUS_YEAR_12_BULAN:
                                 s_box1 = False
                             End If
                         Else
-                            s_no_target = True
-                            Do While s_no_target
-                                If m_awal_a2_intervaling = m_akhir_a2_intervaling Then
-                                    s_no_target = False
+                            sesudah_interval = True
+                            Do While sesudah_interval
+                                If bulan_awal_interval = bulan_akhir_interval Then
+                                    sesudah_interval = False
                                 End If
 
                                 target_bonus_year_per_bulan_kotor_pencapaian = 0
 
                                 Dim cn_counts_a1 As String
-                                cn_counts_a1 = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.tm_code = @tm_code and month(a.credit_note_date) = '" & m_awal_a2_intervaling & "' and year(a.credit_note_date) = '" & m_awal_a1_intervaling & "' group by a.tm_code "
+                                cn_counts_a1 = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.tm_code = @tm_code and month(a.credit_note_date) = '" & bulan_awal_interval & "' and year(a.credit_note_date) = '" & tahun_awal_interval & "' group by a.tm_code "
                                 cmd1 = New MySqlCommand(cn_counts_a1, conn)
                                 cmd1.Parameters.AddWithValue("@tm_code", ComboBox1.Text)
                                 dr1 = cmd1.ExecuteReader
@@ -3150,7 +3150,7 @@ NEXT_BONUS_YEAR_12_BULAN:
                                 is_available_bonus_year = False
 
                                 Dim bonus_year_prestasi As String
-                                bonus_year_prestasi = "select tm_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and  month(a.deli_date) = '" & m_awal_a2_intervaling & "' and year(a.deli_date) = '" & m_awal_a1_intervaling & "' and tm_code = @tm_code group by tm_code "
+                                bonus_year_prestasi = "select tm_code, sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and  month(a.deli_date) = '" & bulan_awal_interval & "' and year(a.deli_date) = '" & tahun_awal_interval & "' and tm_code = @tm_code group by tm_code "
                                 cmd1 = New MySqlCommand(bonus_year_prestasi, conn)
                                 cmd1.Parameters.AddWithValue("@tm_code", ComboBox1.Text)
                                 target_bonus_year_12_bulan_bersih_pencapaian += dr2.GetDouble("target_per_bulan_interval2")
@@ -3164,8 +3164,8 @@ NEXT_BONUS_YEAR_12_BULAN:
                                     item.SubItems.Add("")
 
                                     item.SubItems.Add("Interval II")
-                                    item.SubItems.Add(bulan(m_awal_a2_intervaling, "angka"))
-                                    item.SubItems.Add(m_awal_a1_intervaling)
+                                    item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
+                                    item.SubItems.Add(tahun_awal_interval)
 
                                     pencapaian_bonus_year_per_bulan_bersih_pencapaian = dr1.GetDouble("total_penjualan") - target_bonus_year_per_bulan_kotor_pencapaian
                                     item.SubItems.Add(format_currency(pencapaian_bonus_year_per_bulan_bersih_pencapaian))
@@ -3193,8 +3193,8 @@ NEXT_BONUS_YEAR_12_BULAN:
                                     item.SubItems.Add("")
 
                                     item.SubItems.Add("Interval II")
-                                    item.SubItems.Add(bulan(m_awal_a2_intervaling, "angka"))
-                                    item.SubItems.Add(m_awal_a1_intervaling)
+                                    item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
+                                    item.SubItems.Add(tahun_awal_interval)
 
                                     item.SubItems.Add(format_currency(0 - target_bonus_year_per_bulan_kotor_pencapaian))
                                     item.SubItems.Add(format_currency(dr2.GetString("target_per_bulan_interval2")))
@@ -3205,11 +3205,11 @@ NEXT_BONUS_YEAR_12_BULAN:
 
                                     s_box1 = False
                                 End If
-                                If m_awal_a2_intervaling = 12 Then
-                                    m_awal_a1_intervaling += 1
-                                    m_awal_a2_intervaling = 1
+                                If bulan_awal_interval = 12 Then
+                                    tahun_awal_interval += 1
+                                    bulan_awal_interval = 1
                                 Else
-                                    m_awal_a2_intervaling += 1
+                                    bulan_awal_interval += 1
                                 End If
                             Loop
                         End If
@@ -3279,45 +3279,45 @@ NEXT_BONUS_YEAR_12_BULAN:
 
                             If dr2.GetString("masa_6bulan_value_cummulative") = "0" Then
 
-                                is_cn_orintreturn = True
+                                is_all_target = True
 
                                 bonus_year_6_bulan_bersih_pencapaian = 0
                                 bonus_year_6_bulan_kotor_pencapaian = 0
                                 sum_buttom_six_month = 0
-                                terendah = 0
+                                target_6_bulan = 0
 
                                 For x As Integer = index_awal_year + 1 To CInt(index_awal_year + 1 + Int((index_akhir_year - (index_awal_year + 1)) / 2) + 1)
                                     If x - index_akhir_year - Int(index_awal_year / 2) <> 0 Then
-                                        is_cn_orintreturn = True
+                                        is_all_target = True
                                         For y As Integer = x To CInt(x + Int((index_akhir_year - (index_awal_year + 1)) / 2))
                                             'untuk pencapaian 6 bulan
                                             If ListView1.Items(y).SubItems(9).Text = "No Target" Then
-                                                is_cn_orintreturn = False
+                                                is_all_target = False
                                                 GoTo NEXT_BONUS_YEAR_3
                                             Else
                                                 bonus_year_6_bulan_kotor_pencapaian += Int(Replace(ListView1.Items(y).SubItems(6).Text, ".", ""))
-                                                terendah += Int(Replace(ListView1.Items(y).SubItems(7).Text, ".", ""))
+                                                target_6_bulan += Int(Replace(ListView1.Items(y).SubItems(7).Text, ".", ""))
                                             End If
                                         Next
 NEXT_BONUS_YEAR_3:
-                                        If is_cn_orintreturn = False Then
+                                        If is_all_target = False Then
                                             bonus_year_6_bulan_kotor_pencapaian = 0
-                                            terendah = 0
+                                            target_6_bulan = 0
                                         Else
                                             If sum_buttom_six_month = 0 Then
                                                 If bonus_year_6_bulan_kotor_pencapaian > bonus_year_6_bulan_bersih_pencapaian Then
                                                     bonus_year_6_bulan_bersih_pencapaian = bonus_year_6_bulan_kotor_pencapaian
-                                                    sum_buttom_six_month = terendah
+                                                    sum_buttom_six_month = target_6_bulan
                                                 End If
                                             Else
-                                                If (bonus_year_6_bulan_kotor_pencapaian / terendah) > (bonus_year_6_bulan_bersih_pencapaian / sum_buttom_six_month) Then
+                                                If (bonus_year_6_bulan_kotor_pencapaian / target_6_bulan) > (bonus_year_6_bulan_bersih_pencapaian / sum_buttom_six_month) Then
                                                     bonus_year_6_bulan_bersih_pencapaian = bonus_year_6_bulan_kotor_pencapaian
-                                                    sum_buttom_six_month = terendah
+                                                    sum_buttom_six_month = target_6_bulan
                                                 End If
                                             End If
 
                                             bonus_year_6_bulan_kotor_pencapaian = 0
-                                            terendah = 0
+                                            target_6_bulan = 0
                                         End If
 
                                     Else
@@ -3359,28 +3359,28 @@ EXIT_SUM_YEAR_6_BLN_3:
                                 bonus_year_6_bulan_bersih_pencapaian = 0
                                 bonus_year_6_bulan_kotor_pencapaian = 0
                                 sum_buttom_six_month = 0
-                                terendah = 0
+                                target_6_bulan = 0
 
                                 For x As Integer = index_awal_year + 1 To CInt(index_awal_year + 1 + Int((index_akhir_year - (index_awal_year + 1)) / 2) + 1)
                                     For y As Integer = x To CInt(x + Int((index_akhir_year - (index_awal_year + 1)) / 2))
 
                                         bonus_year_6_bulan_kotor_pencapaian += Int(Replace(ListView1.Items(y).SubItems(6).Text, ".", ""))
-                                        terendah += Int(Replace(ListView1.Items(y).SubItems(7).Text, ".", ""))
+                                        target_6_bulan += Int(Replace(ListView1.Items(y).SubItems(7).Text, ".", ""))
 
                                     Next
                                     If sum_buttom_six_month = 0 Then
                                         If bonus_year_6_bulan_kotor_pencapaian > bonus_year_6_bulan_bersih_pencapaian Then
                                             bonus_year_6_bulan_bersih_pencapaian = bonus_year_6_bulan_kotor_pencapaian
-                                            sum_buttom_six_month = terendah
+                                            sum_buttom_six_month = target_6_bulan
                                         End If
                                     Else
-                                        If (bonus_year_6_bulan_kotor_pencapaian / terendah) > (bonus_year_6_bulan_bersih_pencapaian / sum_buttom_six_month) Then
+                                        If (bonus_year_6_bulan_kotor_pencapaian / target_6_bulan) > (bonus_year_6_bulan_bersih_pencapaian / sum_buttom_six_month) Then
                                             bonus_year_6_bulan_bersih_pencapaian = bonus_year_6_bulan_kotor_pencapaian
-                                            sum_buttom_six_month = terendah
+                                            sum_buttom_six_month = target_6_bulan
                                         End If
                                     End If
                                     bonus_year_6_bulan_kotor_pencapaian = 0
-                                    terendah = 0
+                                    target_6_bulan = 0
 
                                 Next
 
@@ -3438,16 +3438,16 @@ EXIT_SUM_YEAR_6_BLN_3:
                             ' With "0", one "No Target" month in the range cancels the 12-month
                             ' payout.
                             If dr2.GetString("masa_12bulan_value_cummulative") = "0" Then
-                                is_cn_orintreturn = True
+                                is_all_target = True
                                 For x As Integer = index_awal_year + 1 To index_akhir_year
                                     If ListView1.Items(x).SubItems(9).Text = "No Target" Then
-                                        is_cn_orintreturn = False
+                                        is_all_target = False
                                         GoTo NEXT_BONUS_YEAR_12_BULAN_2
                                     End If
                                 Next
 NEXT_BONUS_YEAR_12_BULAN_2:
 
-                                If is_cn_orintreturn = True Then
+                                If is_all_target = True Then
                                     If target_bonus_year_12_bulan_bersih_pencapaian = 0 Then
                                         If (bonus_year_12_bulan_bersih_pencapaian * 100) >= 100 And (bonus_year_12_bulan_bersih_pencapaian * 100) < 150 Then
                                             item.SubItems.Add("Bonus : " & format_currency(dr2.GetString("masa_12bulan_100_bonus")))
