@@ -2293,7 +2293,7 @@ Public Class incentive_bonus_verifikator
                 ' Value "1" prints every ListView1 row, including the title, header and blank
                 ' rows, into the nine string columns Field1 to Field9 that the report reads.
                 If pilihan_cetak.value = "1" Then
-                    Dim form As New incentive_bonus_colection_cetak()
+                    Dim report As New incentive_bonus_colection_cetak()
                     row = Nothing
                     Dim dts As New DataSet
                     Dim dtc As DataColumnCollection
@@ -2331,13 +2331,13 @@ Public Class incentive_bonus_verifikator
                         dts.Tables(0).Rows.Add(row)
 
                     Next
-                    form.SetDataSource(dts)
-                    Dim ujung As CrystalDecisions.CrystalReports.Engine.TextObject
+                    report.SetDataSource(dts)
+                    Dim oText As CrystalDecisions.CrystalReports.Engine.TextObject
                     ' The report must contain a text object named "text4", or Item throws before
                     ' anything is shown.
-                    ujung = form.ReportDefinition.ReportObjects.Item("text4")
-                    ujung.Text = "Incentive and Bonus Verifikator"
-                    form_cetak.CrystalReportViewer2.ReportSource = form
+                    oText = report.ReportDefinition.ReportObjects.Item("text4")
+                    oText.Text = "Incentive and Bonus Verifikator"
+                    form_cetak.CrystalReportViewer2.ReportSource = report
                     form_cetak.ShowDialog()
                     dts.Dispose()
                     dts = Nothing
@@ -2345,7 +2345,7 @@ Public Class incentive_bonus_verifikator
 
                 ElseIf pilihan_cetak.value = "2" Then
                     If ListView2.Items.Count <> 0 Then
-                        Dim form As New incentive_bonus_collection_detail_cetak()
+                        Dim report As New incentive_bonus_collection_detail_cetak()
                         row = Nothing
                         Dim dts As New DataSet
                         Dim dtc As DataColumnCollection
@@ -2385,11 +2385,11 @@ Public Class incentive_bonus_verifikator
                             dts.Tables(0).Rows.Add(row)
 
                         Next
-                        form.SetDataSource(dts)
-                        Dim ujung As CrystalDecisions.CrystalReports.Engine.TextObject
-                        ujung = form.ReportDefinition.ReportObjects.Item("text4")
-                        ujung.Text = "Incentive and Bonus Verifikator"
-                        form_cetak.CrystalReportViewer2.ReportSource = form
+                        report.SetDataSource(dts)
+                        Dim oText As CrystalDecisions.CrystalReports.Engine.TextObject
+                        oText = report.ReportDefinition.ReportObjects.Item("text4")
+                        oText.Text = "Incentive and Bonus Verifikator"
+                        form_cetak.CrystalReportViewer2.ReportSource = report
                         form_cetak.ShowDialog()
                         dts.Dispose()
                         dts = Nothing
