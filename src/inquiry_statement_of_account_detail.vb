@@ -502,20 +502,20 @@ Public Class inquiry_statement_of_account_detail
         Dim new_sorting_column As ColumnHeader = ListView1.Columns(e.Column)
 
 
-        Dim sort_Rekening_Nama_order As System.Windows.Forms.SortOrder
+        Dim sort_order As System.Windows.Forms.SortOrder
         If m_SortingColumn Is Nothing Then
-            sort_Rekening_Nama_order = Windows.Forms.SortOrder.Ascending
+            sort_order = Windows.Forms.SortOrder.Ascending
 
         Else
             If new_sorting_column.Equals(m_SortingColumn) Then
 
                 If m_SortingColumn.Text.StartsWith("> ") Then
-                    sort_Rekening_Nama_order = Windows.Forms.SortOrder.Descending
+                    sort_order = Windows.Forms.SortOrder.Descending
                 Else
-                    sort_Rekening_Nama_order = Windows.Forms.SortOrder.Ascending
+                    sort_order = Windows.Forms.SortOrder.Ascending
                 End If
             Else
-                sort_Rekening_Nama_order = Windows.Forms.SortOrder.Ascending
+                sort_order = Windows.Forms.SortOrder.Ascending
             End If
             ' Strips the prefix from the previous column before the new one is marked, so header
             ' texts must keep exactly this two-character prefix.
@@ -526,7 +526,7 @@ Public Class inquiry_statement_of_account_detail
         m_SortingColumn = new_sorting_column
 
 
-        If sort_Rekening_Nama_order = Windows.Forms.SortOrder.Ascending Then
+        If sort_order = Windows.Forms.SortOrder.Ascending Then
             m_SortingColumn.Text = "> " & m_SortingColumn.Text
         Else
             m_SortingColumn.Text = "< " & m_SortingColumn.Text
@@ -534,7 +534,7 @@ Public Class inquiry_statement_of_account_detail
 
 
         ListView1.ListViewItemSorter = New ListViewComparer(e.Column, _
-            sort_Rekening_Nama_order)
+            sort_order)
         ListView1.Sort()
         'Setelah urut lalu di tabelkan 
         ListView1.BackColor = Color.White
@@ -822,9 +822,9 @@ Public Class inquiry_statement_of_account_detail
     ''' </summary>
     Public Function format_nomor_urut(ByVal nomor_urt As Integer)
         Dim format_nomor As String = ""
-        Dim awal As Integer
+        Dim i As Integer
 
-        For awal = Len(Convert.ToString(nomor_urt)) To 5
+        For i = Len(Convert.ToString(nomor_urt)) To 5
             format_nomor = format_nomor & "0"
         Next
 
