@@ -31,9 +31,9 @@ Public Class invoice_number
         End If
     End Function
     Private Sub invoice_number_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim cmd22 As MySqlCommand
-        Dim query32 As String
-        Dim reader22 As MySqlDataReader
+        Dim cmd As MySqlCommand
+        Dim query As String
+        Dim reader As MySqlDataReader
 
         ' Only "ADM" sees the branch list. Everyone else always sends an empty branch code.
         If Menu_Utama.ToolStripStatusLabel5.Tag = "ADM" Then
@@ -42,17 +42,17 @@ Public Class invoice_number
             Dim baris As Integer = 0
             Try
                 conn.Open()
-                query32 = "select *from master_cabang"
-                cmd22 = New MySqlCommand(query32, conn)
+                query = "select *from master_cabang"
+                cmd = New MySqlCommand(query, conn)
                 ComboBox1.Items.Clear()
-                reader22 = cmd22.ExecuteReader
-                While reader22.Read
-                    ComboBox1.Items.Add(reader22.GetString("nama_cabang"))
+                reader = cmd.ExecuteReader
+                While reader.Read
+                    ComboBox1.Items.Add(reader.GetString("nama_cabang"))
                 End While
-                reader22.Close()
-                cmd22.Dispose()
+                reader.Close()
+                cmd.Dispose()
             Finally
-                If reader22 IsNot Nothing Then reader22.Close()
+                If reader IsNot Nothing Then reader.Close()
                 conn.Close()
             End Try
             ' A freshly filled DropDownList has no selection, so the branch code starts empty.
@@ -75,28 +75,28 @@ Public Class invoice_number
     End Sub
 
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
-        Dim cmd22 As MySqlCommand
-        Dim query32 As String
-        Dim reader22 As MySqlDataReader
+        Dim cmd As MySqlCommand
+        Dim query As String
+        Dim reader As MySqlDataReader
 
         If ComboBox1.Text = "" Then
             kode_branc = ""
         Else
             Try
                 conn.Open()
-                query32 = "select *from master_cabang where nama_cabang = @nama_cabang"
-                cmd22 = New MySqlCommand(query32, conn)
-                cmd22.Parameters.AddWithValue("@nama_cabang", ComboBox1.Text)
-                reader22 = cmd22.ExecuteReader
-                While reader22.Read
+                query = "select *from master_cabang where nama_cabang = @nama_cabang"
+                cmd = New MySqlCommand(query, conn)
+                cmd.Parameters.AddWithValue("@nama_cabang", ComboBox1.Text)
+                reader = cmd.ExecuteReader
+                While reader.Read
                     ' If several rows share the name, the last row's code wins. If none match, the
                     ' previous code is kept.
-                    kode_branc = reader22.GetString("kode_cabang")
+                    kode_branc = reader.GetString("kode_cabang")
                 End While
-                reader22.Close()
-                cmd22.Dispose()
+                reader.Close()
+                cmd.Dispose()
             Finally
-                If reader22 IsNot Nothing Then reader22.Close()
+                If reader IsNot Nothing Then reader.Close()
                 conn.Close()
             End Try
         End If
