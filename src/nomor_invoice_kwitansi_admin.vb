@@ -300,14 +300,14 @@ Public Class nomor_invoice_kwitansi_admin
                 If conn.State <> ConnectionState.Open Then
                     conn.Open()
                 End If
-                Dim komen As String
+                Dim commandsql As String
                 Dim x As MySqlCommand
                 Dim reader As MySqlDataReader
                 ' Only checked rows are updated, keyed by the nomor in each row's Tag.
                 For i = 0 To ListView1.Items.Count - 1
                     If ListView1.Items(i).Checked = True Then
-                        komen = "update master_cabang set invoice = 0  where nomor = @nomor"
-                        x = New MySqlCommand(komen, conn)
+                        commandsql = "update master_cabang set invoice = 0  where nomor = @nomor"
+                        x = New MySqlCommand(commandsql, conn)
                         x.Parameters.AddWithValue("@nomor", ListView1.Items(i).Tag)
                         reader = x.ExecuteReader
                         reader.Close()
@@ -360,14 +360,14 @@ Public Class nomor_invoice_kwitansi_admin
                 If conn.State <> ConnectionState.Open Then
                     conn.Open()
                 End If
-                Dim komen As String
+                Dim commandsql As String
                 Dim x As MySqlCommand
                 Dim reader As MySqlDataReader
                 For i = 0 To ListView1.Items.Count - 1
                     If ListView1.Items(i).Checked = True Then
                         ' Same loop as the invoice reset, applied to the kuitansi column.
-                        komen = "update master_cabang set kuitansi = 0 where nomor = @nomor"
-                        x = New MySqlCommand(komen, conn)
+                        commandsql = "update master_cabang set kuitansi = 0 where nomor = @nomor"
+                        x = New MySqlCommand(commandsql, conn)
                         x.Parameters.AddWithValue("@nomor", ListView1.Items(i).Tag)
                         reader = x.ExecuteReader
                         reader.Close()
