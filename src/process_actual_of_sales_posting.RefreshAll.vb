@@ -16,41 +16,41 @@ Partial Public Class process_actual_of_sales_posting
         Return id & CStr(nomor_urt)
     End Function
     Public Function toSQLDate(ByVal dateInput)
-        Dim hh As String = Year(dateInput)
-        Dim nn As String = Month(dateInput)
-        Dim dd As String = Microsoft.VisualBasic.Day(dateInput)
-        Dim aa As String = Hour(dateInput)
-        Dim bb As String = Minute(dateInput)
-        Dim cc As String = Second(dateInput)
-        If Len(aa) = 1 Then
-            aa = "0" & aa
-        ElseIf Len(aa) = 0 Then
-            aa = "00"
+        Dim tahun As String = Year(dateInput)
+        Dim bulan As String = Month(dateInput)
+        Dim hari As String = Microsoft.VisualBasic.Day(dateInput)
+        Dim jam As String = Hour(dateInput)
+        Dim menit As String = Minute(dateInput)
+        Dim detik As String = Second(dateInput)
+        If Len(jam) = 1 Then
+            jam = "0" & jam
+        ElseIf Len(jam) = 0 Then
+            jam = "00"
         End If
 
-        If Len(bb) = 1 Then
-            bb = "0" & bb
-        ElseIf Len(bb) = 0 Then
-            bb = "00"
+        If Len(menit) = 1 Then
+            menit = "0" & menit
+        ElseIf Len(menit) = 0 Then
+            menit = "00"
         End If
 
-        If Len(cc) = 1 Then
-            cc = "0" & cc
-        ElseIf Len(cc) = 0 Then
-            cc = "00"
+        If Len(detik) = 1 Then
+            detik = "0" & detik
+        ElseIf Len(detik) = 0 Then
+            detik = "00"
         End If
-        If Len(dd) = 1 Then
-            dd = "0" & dd
-        ElseIf Len(dd) = 0 Then
-            dd = "00"
+        If Len(hari) = 1 Then
+            hari = "0" & hari
+        ElseIf Len(hari) = 0 Then
+            hari = "00"
         End If
-        If Len(nn) = 1 Then
-            nn = "0" & nn
-        ElseIf Len(nn) = 0 Then
-            nn = "00"
+        If Len(bulan) = 1 Then
+            bulan = "0" & bulan
+        ElseIf Len(bulan) = 0 Then
+            bulan = "00"
         End If
         ' Gives "yyyy-MM-dd HH:mm:ss", for example "2024-03-05 07:09:00".
-        Dim hasil = hh & "-" & nn & "-" & dd & " " & aa & ":" & bb & ":" & cc
+        Dim hasil = tahun & "-" & bulan & "-" & hari & " " & jam & ":" & menit & ":" & detik
         toSQLDate = hasil
     End Function
     Public Function refreshall()
