@@ -22,9 +22,9 @@ Partial Public Class process_actual_of_sales_posting
 
         Dim tgl_due As Date
         Dim tgl_doc As Date
-        Dim dp As String
-        Dim dp_kode As String
-        Dim frmlbl As String
+        Dim kab As String
+        Dim pro As String
+        Dim cabang_old As String
         Dim logs As String = ""
         If ListView1.CheckedItems.Count = 0 Then
             Exit Sub
@@ -34,16 +34,16 @@ Partial Public Class process_actual_of_sales_posting
         cek_warehouse = False
 
         If Menu_Utama.ToolStripStatusLabel5.Tag = "ADM" Then 'jika admin posting
-            frmlbl = ""
+            cabang_old = ""
             Dim FormWait As New Class_splash
             FormWait.ShowWaitScreen("Please Wait ")
             For x As Integer = 0 To ListView1.Items.Count - 1
                 If ListView1.Items(x).Checked = True Then
-                    If Split(ListView1.Items(x).SubItems(ListView1.Columns.Count - 1).Text, "-")(0) <> frmlbl Then
+                    If Split(ListView1.Items(x).SubItems(ListView1.Columns.Count - 1).Text, "-")(0) <> cabang_old Then
                         couter = couter_inv_kui2(Split(ListView1.Items(x).SubItems(ListView1.Columns.Count - 1).Text, "-")(0))
                         couter_inv = Int(Split(couter, "|")(1))
                         couter_kwi = Int(Split(couter, "|")(0))
-                        frmlbl = Split(ListView1.Items(x).SubItems(ListView1.Columns.Count - 1).Text, "-")(0)
+                        cabang_old = Split(ListView1.Items(x).SubItems(ListView1.Columns.Count - 1).Text, "-")(0)
                     End If
                     pengecekan_warehouse(x)
                     If cek_valid = True Then 'jika tidak ada kesalahan kode warehouse
@@ -66,11 +66,11 @@ Partial Public Class process_actual_of_sales_posting
                                 couter_inv = couter_inv + 1
                                 couter_kwi = couter_kwi + 1
 
-                                dp_kode = ListView1.Items(x).SubItems(16).Text
-                                dp = ListView1.Items(x).SubItems(17).Text
+                                pro = ListView1.Items(x).SubItems(16).Text
+                                kab = ListView1.Items(x).SubItems(17).Text
 
-                                nomor_inv_total = frmlbl & dp_kode & dp & Format(tgl_doc, "MM") & Format(tgl_doc, "yy") & format_nomor_urut(couter_inv)
-                                nomor_kwitansi_total = "DP" & dp_kode & dp & Format(tgl_doc, "MM") & Format(tgl_doc, "yy") & "/01/" & format_nomor_urut(couter_kwi)
+                                nomor_inv_total = cabang_old & pro & kab & Format(tgl_doc, "MM") & Format(tgl_doc, "yy") & format_nomor_urut(couter_inv)
+                                nomor_kwitansi_total = "DP" & pro & kab & Format(tgl_doc, "MM") & Format(tgl_doc, "yy") & "/01/" & format_nomor_urut(couter_kwi)
 
                                 If conn.State = ConnectionState.Open Then
                                 Else
@@ -101,11 +101,11 @@ Partial Public Class process_actual_of_sales_posting
                             couter_inv = couter_inv + 1
                             couter_kwi = couter_kwi + 1
 
-                            dp_kode = ListView1.Items(x).SubItems(16).Text
-                            dp = ListView1.Items(x).SubItems(17).Text
+                            pro = ListView1.Items(x).SubItems(16).Text
+                            kab = ListView1.Items(x).SubItems(17).Text
 
-                            nomor_inv_total = frmlbl & dp_kode & dp & Format(tgl_doc, "MM") & Format(tgl_doc, "yy") & format_nomor_urut(couter_inv)
-                            nomor_kwitansi_total = "DP" & dp_kode & dp & Format(tgl_doc, "MM") & Format(tgl_doc, "yy") & "/01/" & format_nomor_urut(couter_kwi)
+                            nomor_inv_total = cabang_old & pro & kab & Format(tgl_doc, "MM") & Format(tgl_doc, "yy") & format_nomor_urut(couter_inv)
+                            nomor_kwitansi_total = "DP" & pro & kab & Format(tgl_doc, "MM") & Format(tgl_doc, "yy") & "/01/" & format_nomor_urut(couter_kwi)
 
                             If conn.State = ConnectionState.Open Then
                             Else
@@ -132,7 +132,7 @@ Partial Public Class process_actual_of_sales_posting
 
                 End If
             Next
-            query = "update master_cabang set kuitansi = '" & couter_kwi & "',invoice  = '" & couter_inv & "' where kode_cabang = '" & frmlbl & "'"
+            query = "update master_cabang set kuitansi = '" & couter_kwi & "',invoice  = '" & couter_inv & "' where kode_cabang = '" & cabang_old & "'"
             execute_commandsql(query, "update", "")
 
             If cek_warehouse = True Or cek_data = True Then
@@ -172,11 +172,11 @@ Partial Public Class process_actual_of_sales_posting
                                 couter_inv = couter_inv + 1
                                 couter_kwi = couter_kwi + 1
 
-                                dp_kode = ListView1.Items(x).SubItems(16).Text
-                                dp = ListView1.Items(x).SubItems(17).Text
+                                pro = ListView1.Items(x).SubItems(16).Text
+                                kab = ListView1.Items(x).SubItems(17).Text
 
-                                nomor_inv_total = kode_branc & dp_kode & dp & Format(tgl_doc, "MM") & Format(tgl_doc, "yy") & format_nomor_urut(couter_inv)
-                                nomor_kwitansi_total = "DP" & dp_kode & dp & Format(tgl_doc, "MM") & Format(tgl_doc, "yy") & "/01/" & format_nomor_urut(couter_kwi)
+                                nomor_inv_total = kode_branc & pro & kab & Format(tgl_doc, "MM") & Format(tgl_doc, "yy") & format_nomor_urut(couter_inv)
+                                nomor_kwitansi_total = "DP" & pro & kab & Format(tgl_doc, "MM") & Format(tgl_doc, "yy") & "/01/" & format_nomor_urut(couter_kwi)
 
                                 If conn.State = ConnectionState.Open Then
                                 Else
@@ -207,11 +207,11 @@ Partial Public Class process_actual_of_sales_posting
                             couter_inv = couter_inv + 1
                             couter_kwi = couter_kwi + 1
 
-                            dp_kode = ListView1.Items(x).SubItems(16).Text
-                            dp = ListView1.Items(x).SubItems(17).Text
+                            pro = ListView1.Items(x).SubItems(16).Text
+                            kab = ListView1.Items(x).SubItems(17).Text
 
-                            nomor_inv_total = kode_branc & dp_kode & dp & Format(tgl_doc, "MM") & Format(tgl_doc, "yy") & format_nomor_urut(couter_inv)
-                            nomor_kwitansi_total = "DP" & dp_kode & dp & Format(tgl_doc, "MM") & Format(tgl_doc, "yy") & "/01/" & format_nomor_urut(couter_kwi)
+                            nomor_inv_total = kode_branc & pro & kab & Format(tgl_doc, "MM") & Format(tgl_doc, "yy") & format_nomor_urut(couter_inv)
+                            nomor_kwitansi_total = "DP" & pro & kab & Format(tgl_doc, "MM") & Format(tgl_doc, "yy") & "/01/" & format_nomor_urut(couter_kwi)
 
                             If conn.State = ConnectionState.Open Then
                             Else
