@@ -10,7 +10,7 @@ Partial Public Class process_actual_of_sales_posting
         tgl_veri = False
         nomor = ""
         Dim cicilan As Integer
-        Dim table As MySqlDataReader
+        Dim rd As MySqlDataReader
         Dim Get_cmd As MySqlCommand
         If ListView1.CheckedItems.Count = 0 Then
             Exit Sub
@@ -18,16 +18,16 @@ Partial Public Class process_actual_of_sales_posting
             cek_warehouse = False
             If Menu_Utama.ToolStripStatusLabel5.Tag = "ADM" Then
                 Dim cabang_old As String = ""
-                Dim controls As New Class_splash
-                controls.ShowWaitScreen("Please Wait ")
+                Dim splash As New Class_splash
+                splash.ShowWaitScreen("Please Wait ")
                 Dim no_inv, no_kui As Integer
-                Dim praform As String
+                Dim couter As String
                 For i As Integer = 0 To ListView1.Items.Count - 1
                     If ListView1.Items(i).Checked = True Then
                         If Split(ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text, "-")(0) <> cabang_old Then
-                            praform = couter_inv_kui2(Split(ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text, "-")(0))
-                            no_inv = Int(Split(praform, "|")(1))
-                            no_kui = Int(Split(praform, "|")(0))
+                            couter = couter_inv_kui2(Split(ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text, "-")(0))
+                            no_inv = Int(Split(couter, "|")(1))
+                            no_kui = Int(Split(couter, "|")(0))
                             cabang_old = Split(ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text, "-")(0)
                             no_inv = no_inv + 1
                             no_kui = no_kui + 1
@@ -62,11 +62,11 @@ Partial Public Class process_actual_of_sales_posting
                                     query = "select *from entry_actual_of_sales_item a, term b where a.nomor = @nomor and a.code_term = b.term_code order by CAST(installment as UNSIGNED) desc limit 1"
                                     Get_cmd = New MySqlCommand(query, conn)
                                     Get_cmd.Parameters.AddWithValue("@nomor", ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text)
-                                    table = Get_cmd.ExecuteReader()
-                                    While table.Read()
-                                        cicilan = table.GetString("installment")
+                                    rd = Get_cmd.ExecuteReader()
+                                    While rd.Read()
+                                        cicilan = rd.GetString("installment")
                                     End While
-                                    table.Close()
+                                    rd.Close()
                                     query = "insert into billing_pra (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,veri_date,sp_date,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,dp) values (" & _
                                     "'" & ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text & _
                                     "','" & ListView1.Items(i).Text & _
@@ -126,11 +126,11 @@ Partial Public Class process_actual_of_sales_posting
                                 query = "select *from entry_actual_of_sales_item a, term b where a.nomor = @nomor and a.code_term = b.term_code order by CAST(installment as UNSIGNED) desc limit 1"
                                 Get_cmd = New MySqlCommand(query, conn)
                                 Get_cmd.Parameters.AddWithValue("@nomor", ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text)
-                                table = Get_cmd.ExecuteReader()
-                                While table.Read()
-                                    cicilan = table.GetString("installment")
+                                rd = Get_cmd.ExecuteReader()
+                                While rd.Read()
+                                    cicilan = rd.GetString("installment")
                                 End While
-                                table.Close()
+                                rd.Close()
                                 query = "insert into billing_pra (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,veri_date,sp_date,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,dp) values (" & _
                                 "'" & ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text & _
                                 "','" & ListView1.Items(i).Text & _
@@ -189,18 +189,18 @@ Partial Public Class process_actual_of_sales_posting
                 End If
                 logging("approve yes for data process actual of sales posting [" + nomor + "]")
                 refreshall()
-                controls.CloseWaitScreen()
-                controls = Nothing
+                splash.CloseWaitScreen()
+                splash = Nothing
             Else
-                Dim praform As String = couter_inv_kui2(Menu_Utama.ToolStripStatusLabel5.Tag)
-                Dim no_inv As Integer = Int(Split(praform, "|")(1))
-                Dim no_kui As Integer = Int(Split(praform, "|")(0))
+                Dim couter As String = couter_inv_kui2(Menu_Utama.ToolStripStatusLabel5.Tag)
+                Dim no_inv As Integer = Int(Split(couter, "|")(1))
+                Dim no_kui As Integer = Int(Split(couter, "|")(0))
                 no_inv = no_inv + 1
                 no_kui = no_kui + 1
                 no_inv = cek_invoice(format_nomor_urut(no_inv), kode_branc)
                 no_kui = cek_kwitansi(format_nomor_urut(no_kui), kode_branc)
-                Dim controls As New Class_splash
-                controls.ShowWaitScreen("Please Wait ")
+                Dim splash As New Class_splash
+                splash.ShowWaitScreen("Please Wait ")
 
                 For i As Integer = 0 To ListView1.Items.Count - 1
                     If ListView1.Items(i).Checked = True Then
@@ -230,11 +230,11 @@ Partial Public Class process_actual_of_sales_posting
                                     query = "select *from entry_actual_of_sales_item a, term b where a.nomor = @nomor and a.code_term = b.term_code"
                                     Get_cmd = New MySqlCommand(query, conn)
                                     Get_cmd.Parameters.AddWithValue("@nomor", ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text)
-                                    table = Get_cmd.ExecuteReader()
-                                    While table.Read()
-                                        cicilan = table.GetString("installment")
+                                    rd = Get_cmd.ExecuteReader()
+                                    While rd.Read()
+                                        cicilan = rd.GetString("installment")
                                     End While
-                                    table.Close()
+                                    rd.Close()
                                     query = "insert into billing_pra (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,veri_date,sp_date,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,dp) values (" & _
                                     "'" & ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text & _
                                     "','" & ListView1.Items(i).Text & _
@@ -294,11 +294,11 @@ Partial Public Class process_actual_of_sales_posting
                                 query = "select *from entry_actual_of_sales_item a, term b where a.nomor = @nomor and a.code_term = b.term_code"
                                 Get_cmd = New MySqlCommand(query, conn)
                                 Get_cmd.Parameters.AddWithValue("@nomor", ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text)
-                                table = Get_cmd.ExecuteReader()
-                                While table.Read()
-                                    cicilan = table.GetString("installment")
+                                rd = Get_cmd.ExecuteReader()
+                                While rd.Read()
+                                    cicilan = rd.GetString("installment")
                                 End While
-                                table.Close()
+                                rd.Close()
                                 query = "insert into billing_pra (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,veri_date,sp_date,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,dp) values (" & _
                                 "'" & ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text & _
                                 "','" & ListView1.Items(i).Text & _
@@ -356,8 +356,8 @@ Partial Public Class process_actual_of_sales_posting
                 End If
                 logging("approve yes for data process actual of sales posting [" + nomor + "]")
                 refreshall()
-                controls.CloseWaitScreen()
-                controls = Nothing
+                splash.CloseWaitScreen()
+                splash = Nothing
             End If
         End If
     End Sub
