@@ -24,35 +24,35 @@ Partial Public Class process_actual_of_sales_posting
         Dim i, a3 As Integer
         Dim cmd As MySqlCommand
         Dim dr As MySqlDataReader
-        Dim sql, fisk, bulanfisk As String
+        Dim sql, kab, pro As String
         Dim d1, due, veri As Date
 
         Dim cicilan As Integer
         Dim invoiceduluakhir As Boolean = False
-        Dim kodebf As String
+        Dim cabang_old As String
         Dim invoice, kuitansi As String
 
         Dim kodeapproveyes As String
         kodeapproveyes = ""
 
         If Menu_Utama.ToolStripStatusLabel5.Tag = "ADM" Then
-            kodebf = ""
+            cabang_old = ""
             splash = New Class_splash
             splash.ShowWaitScreen("Please Wait ")
             ' looping inputan
             For i = 0 To ListView1.Items.Count - 1
-                If Split(ListView1.Items.Item(i).SubItems(ListView1.Columns.Count - 1).Text, "-")(0) <> kodebf Then
+                If Split(ListView1.Items.Item(i).SubItems(ListView1.Columns.Count - 1).Text, "-")(0) <> cabang_old Then
                     couter_inv_kui = global1.couter_inv_kui2(Split(ListView1.Items.Item(i).SubItems(ListView1.Columns.Count - 1).Text, "-")(0))
                     invoice_awal = Int(Split(couter_inv_kui, "|")(1))
                     kuitansi_awal = Int(Split(couter_inv_kui, "|")(0))
 
-                    kodebf = Split(ListView1.Items.Item(i).SubItems(ListView1.Columns.Count - 1).Text, "-")(0)
+                    cabang_old = Split(ListView1.Items.Item(i).SubItems(ListView1.Columns.Count - 1).Text, "-")(0)
                     invoice_awal = invoice_awal + 1
                     kuitansi_awal = kuitansi_awal + 1
 
 
-                    invoice_awal = cek_invoice(format_nomor_urut(invoice_awal), kodebf)
-                    kuitansi_awal = cek_kwitansi(format_nomor_urut(kuitansi_awal), kodebf)
+                    invoice_awal = cek_invoice(format_nomor_urut(invoice_awal), cabang_old)
+                    kuitansi_awal = cek_kwitansi(format_nomor_urut(kuitansi_awal), cabang_old)
 
                 End If
 
@@ -73,10 +73,10 @@ Partial Public Class process_actual_of_sales_posting
                             Else
                                 d1 = DateTime.Parse(ListView1.Items.Item(i).SubItems(6).Text)
                             End If
-                            bulanfisk = ListView1.Items.Item(i).SubItems(16).Text
-                            fisk = ListView1.Items.Item(i).SubItems(17).Text
-                            invoice = kodebf & bulanfisk & fisk & Format(d1, "MM") & Format(d1, "yy") & format_nomor_urut(invoice_awal)
-                            kuitansi = "DP" & bulanfisk & fisk & Format(d1, "MM") & Format(d1, "yy") & "/01/" & format_nomor_urut(kuitansi_awal)
+                            pro = ListView1.Items.Item(i).SubItems(16).Text
+                            kab = ListView1.Items.Item(i).SubItems(17).Text
+                            invoice = cabang_old & pro & kab & Format(d1, "MM") & Format(d1, "yy") & format_nomor_urut(invoice_awal)
+                            kuitansi = "DP" & pro & kab & Format(d1, "MM") & Format(d1, "yy") & "/01/" & format_nomor_urut(kuitansi_awal)
                             If conn.State <> ConnectionState.Open Then
                                 conn.Open()
                             End If
@@ -103,10 +103,10 @@ Partial Public Class process_actual_of_sales_posting
                             d1 = DateTime.Parse(ListView1.Items.Item(i).SubItems(6).Text)
                         End If
                         due = Date.Parse(ListView1.Items.Item(i).SubItems(7).Text)
-                        bulanfisk = ListView1.Items.Item(i).SubItems(16).Text
-                        fisk = ListView1.Items.Item(i).SubItems(17).Text
-                        invoice = kodebf & bulanfisk & fisk & Format(d1, "MM") & Format(d1, "yy") & format_nomor_urut(invoice_awal)
-                        kuitansi = "DP" & bulanfisk & fisk & Format(d1, "MM") & Format(d1, "yy") & "/01/" & format_nomor_urut(kuitansi_awal)
+                        pro = ListView1.Items.Item(i).SubItems(16).Text
+                        kab = ListView1.Items.Item(i).SubItems(17).Text
+                        invoice = cabang_old & pro & kab & Format(d1, "MM") & Format(d1, "yy") & format_nomor_urut(invoice_awal)
+                        kuitansi = "DP" & pro & kab & Format(d1, "MM") & Format(d1, "yy") & "/01/" & format_nomor_urut(kuitansi_awal)
                         If conn.State <> ConnectionState.Open Then
                             conn.Open()
                         End If
@@ -130,7 +130,7 @@ Partial Public Class process_actual_of_sales_posting
                 execute_commandsql(sql, "update", "")
 
                 ' update kuitansi n invoice terbaru
-                sql = "update master_cabang set kuitansi = '" & kuitansi_awal & "',invoice  = '" & invoice_awal & "' where kode_cabang = '" & kodebf & "'"
+                sql = "update master_cabang set kuitansi = '" & kuitansi_awal & "',invoice  = '" & invoice_awal & "' where kode_cabang = '" & cabang_old & "'"
                 execute_commandsql(sql, "update", "")
 
                 invoice_awal = invoice_awal + 1
@@ -176,10 +176,10 @@ Partial Public Class process_actual_of_sales_posting
                             Else
                                 d1 = DateTime.Parse(ListView1.Items.Item(a3).SubItems(6).Text)
                             End If
-                            bulanfisk = ListView1.Items.Item(a3).SubItems(16).Text
-                            fisk = ListView1.Items.Item(a3).SubItems(17).Text
-                            invoice = kode_branc & bulanfisk & fisk & Format(d1, "MM") & Format(d1, "yy") & format_nomor_urut(invoice_awal)
-                            kuitansi = "DP" & bulanfisk & fisk & Format(d1, "MM") & Format(d1, "yy") & "/01/" & format_nomor_urut(kuitansi_awal)
+                            pro = ListView1.Items.Item(a3).SubItems(16).Text
+                            kab = ListView1.Items.Item(a3).SubItems(17).Text
+                            invoice = kode_branc & pro & kab & Format(d1, "MM") & Format(d1, "yy") & format_nomor_urut(invoice_awal)
+                            kuitansi = "DP" & pro & kab & Format(d1, "MM") & Format(d1, "yy") & "/01/" & format_nomor_urut(kuitansi_awal)
                             If conn.State <> ConnectionState.Open Then
                                 conn.Open()
                             End If
@@ -207,10 +207,10 @@ Partial Public Class process_actual_of_sales_posting
                             d1 = DateTime.Parse(ListView1.Items.Item(a3).SubItems(6).Text)
                         End If
                         due = Date.Parse(ListView1.Items.Item(a3).SubItems(7).Text)
-                        bulanfisk = ListView1.Items.Item(a3).SubItems(16).Text
-                        fisk = ListView1.Items.Item(a3).SubItems(17).Text
-                        invoice = kode_branc & bulanfisk & fisk & Format(d1, "MM") & Format(d1, "yy") & format_nomor_urut(invoice_awal)
-                        kuitansi = "DP" & bulanfisk & fisk & Format(d1, "MM") & Format(d1, "yy") & "/01/" & format_nomor_urut(kuitansi_awal)
+                        pro = ListView1.Items.Item(a3).SubItems(16).Text
+                        kab = ListView1.Items.Item(a3).SubItems(17).Text
+                        invoice = kode_branc & pro & kab & Format(d1, "MM") & Format(d1, "yy") & format_nomor_urut(invoice_awal)
+                        kuitansi = "DP" & pro & kab & Format(d1, "MM") & Format(d1, "yy") & "/01/" & format_nomor_urut(kuitansi_awal)
                         If conn.State <> ConnectionState.Open Then
                             conn.Open()
                         End If
