@@ -838,14 +838,14 @@ Public Class process_approve_kwitansi
     End Sub
 
     Private Sub yes1_Click(sender As Object, e As EventArgs) Handles yes1.Click
-        Dim report_billing, pencarian, commandsql_cari, sales_order_penjualan As String
-        Dim jumlah_record_count, global_auto_number_couter As Integer
+        Dim report_billing, pencarian, commandsql_cari, couter As String
+        Dim couter_inv, global_auto_number_couter As Integer
         Dim form_interval As New interval_kwitansi
         Dim cmd, cmd_update As MySqlCommand
         Dim DR, DR_update As MySqlDataReader
         Dim dt, dt2 As DateTime
         Dim jam1, jam2 As DateTime
-        Dim main As Class_splash
+        Dim splash As Class_splash
         Dim print_status As Boolean
 
         Dim terbilang_huruf As New Terbilang1
@@ -881,8 +881,8 @@ Public Class process_approve_kwitansi
         form_interval.ShowDialog()
         ' The wait screen opens before hasil_interval is checked, so every branch below has to
         ' close it.
-        main = New Class_splash
-        main.ShowWaitScreen("Please Wait ")
+        splash = New Class_splash
+        splash.ShowWaitScreen("Please Wait ")
 
         If form_interval.hasil_interval <> "" Then
             'member'
@@ -903,10 +903,10 @@ Public Class process_approve_kwitansi
             End If
             ' couter_inv_kui2 returns "counter|count", and both parts are raised by one. The
             ' counter then passes through cek_kwitansi, whose result seeds @N.
-            sales_order_penjualan = global1.couter_inv_kui2(kode_branc)
-            jumlah_record_count = Int(Split(sales_order_penjualan, "|")(1))
-            global_auto_number_couter = Int(Split(sales_order_penjualan, "|")(0))
-            jumlah_record_count = jumlah_record_count + 1
+            couter = global1.couter_inv_kui2(kode_branc)
+            couter_inv = Int(Split(couter, "|")(1))
+            global_auto_number_couter = Int(Split(couter, "|")(0))
+            couter_inv = couter_inv + 1
             global_auto_number_couter = global_auto_number_couter + 1
             'Jika nommor kuitansi ada yand sama ketika query otomatis di tambhkan'
             global_auto_number_couter = cek_kwitansi(format_nomor_urut(global_auto_number_couter), kode_branc)
@@ -968,8 +968,8 @@ Public Class process_approve_kwitansi
                 'jika print langsung'
                 If print_status = True Then
                     'report'
-                    main.CloseWaitScreen()
-                    main = Nothing
+                    splash.CloseWaitScreen()
+                    splash = Nothing
                     ' The Crystal formula uses * as wildcard and CDate on the same date bounds.
                     ' Installment 1 is left out of printing even though the approval step numbers
                     ' it too.
@@ -983,21 +983,21 @@ Public Class process_approve_kwitansi
                     ' reconnects conn, so @N is gone by this point.
                     execute_commandsql(pencarian, "update", "")
                 Else
-                    main.CloseWaitScreen()
-                    main = Nothing
+                    splash.CloseWaitScreen()
+                    splash = Nothing
                 End If
 
                 MsgBox("Done !", MsgBoxStyle.Information, "Information")
             Else
                 'jika sudah terapprove'
-                main.CloseWaitScreen()
-                main = Nothing
+                splash.CloseWaitScreen()
+                splash = Nothing
                 MsgBox("Done !", MsgBoxStyle.Information, "Information")
             End If
             conn2.Close()
         Else
-            main.CloseWaitScreen()
-            main = Nothing
+            splash.CloseWaitScreen()
+            splash = Nothing
             MsgBox("Done !", MsgBoxStyle.Information, "Information")
         End If
 
