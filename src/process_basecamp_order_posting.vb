@@ -131,15 +131,15 @@ Public Class process_basecamp_order_posting
                     ListView1.Items.Clear()
                     select_nomor_all = ""
                     Reader = command.ExecuteReader
-                    Dim tgl_dept As Date
+                    Dim tgl As Date
 
                     i = 0
 
                     While Reader.Read
 
                         item = ListView1.Items.Add(Reader.GetString("no_order"))
-                        tgl_dept = Reader.GetString("order_date")
-                        item.SubItems.Add(Format(tgl_dept, "dd/MM/yyyy"))
+                        tgl = Reader.GetString("order_date")
+                        item.SubItems.Add(Format(tgl, "dd/MM/yyyy"))
                         item.SubItems.Add(Reader.GetString("asm_code"))
                         item.SubItems.Add(Reader.GetString("tm_code"))
                         item.SubItems.Add(Reader.GetString("db_code"))
