@@ -162,7 +162,7 @@ Public Class process_collection_posting
                     data = command.ExecuteReader
 
                     Dim tanggal As Date
-                    Dim nomor_anggota As String
+                    Dim data_collector As String
 
                     Dim no As Integer = 0
                     While data.Read
@@ -174,8 +174,8 @@ Public Class process_collection_posting
                         item.SubItems.Add(data.GetString("verificator_code"))
                         item.SubItems.Add(data.GetString("collector_code"))
 
-                        nomor_anggota = collector_detail2(data.GetString("collector_code"))
-                        item.SubItems.Add(Split(nomor_anggota, "|")(1))
+                        data_collector = collector_detail2(data.GetString("collector_code"))
+                        item.SubItems.Add(Split(data_collector, "|")(1))
                         item.SubItems.Add(data.GetString("bank_number"))
                         tanggal = data.GetString("bank_date")
                         item.SubItems.Add(Format(tanggal, "dd/MM/yyyy"))
@@ -1245,7 +1245,7 @@ Public Class process_collection_posting
     ''' 1250000 becomes 1.250.000 where that separator is a dot.
     ''' </summary>
     Function format_currency(ByVal nilaitxt As String) As String
-        Dim kelipatan As Long
+        Dim nilai As Long
 
         If Len(nilaitxt) > 0 Then
             If nilaitxt.Substring(0, 1) = "." Then
@@ -1258,8 +1258,8 @@ Public Class process_collection_posting
 
                 If nilaitxt <> "0" Then
 
-                    kelipatan = Int(Replace(nilaitxt, ",", ""))
-                    Dim temp As String = kelipatan.ToString("##,#")
+                    nilai = Int(Replace(nilaitxt, ",", ""))
+                    Dim temp As String = nilai.ToString("##,#")
                     If nilaitxt <> temp Then
                         nilaitxt = temp
                     End If
