@@ -112,10 +112,10 @@ Public Class process_credit_notes_posting
     ''' successful return.
     ''' </summary>
     Function execute_commandsql(ByVal commandsql As String, ByVal jenis_query As String, ByVal nama_tabel As String) As String
-        Dim data As MySqlCommand
+        Dim command As MySqlCommand
         Dim reader As MySqlDataReader
         Dim hasil As String = ""
-        Dim no_bukti As String = ""
+        Dim data_customer As String = ""
         Dim kredit As Double
         Dim branc As String
         Dim tanggal As Date
@@ -124,11 +124,11 @@ Public Class process_credit_notes_posting
         conn.Close()
         If konek_database() = True Then
             conn.Open()
-            data = New MySqlCommand(commandsql, conn)
+            command = New MySqlCommand(commandsql, conn)
             Select Case jenis_query
                 Case "select"
                     ListView1.Items.Clear()
-                    reader = data.ExecuteReader
+                    reader = command.ExecuteReader
 
                     Dim num1 As Integer = 0
                     Do While reader.Read
@@ -141,9 +141,9 @@ Public Class process_credit_notes_posting
                         item.SubItems.Add(reader.GetString("customer_code"))
                         ' customer_detail returns fields separated by "|". Fields 1 and 2 form the
                         ' name column and field 3 the address.
-                        no_bukti = customer_detail(reader.GetString("customer_code"))
-                        item.SubItems.Add(Split(no_bukti, "|")(1) + " / " + Split(no_bukti, "|")(2))
-                        item.SubItems.Add(Split(no_bukti, "|")(3))
+                        data_customer = customer_detail(reader.GetString("customer_code"))
+                        item.SubItems.Add(Split(data_customer, "|")(1) + " / " + Split(data_customer, "|")(2))
+                        item.SubItems.Add(Split(data_customer, "|")(3))
                         item.SubItems.Add(reader.GetString("warehouse_code"))
                         item.SubItems.Add(reader.GetString("deliveryman_code"))
                         item.SubItems.Add(reader.GetString("invoice_number"))
@@ -179,14 +179,14 @@ Public Class process_credit_notes_posting
                         num1 += 1
                     Loop
                     reader.Close()
-                    data.Dispose()
+                    command.Dispose()
                     hasil = "done"
                 Case "count"
-                    jumlah_record = CInt(data.ExecuteScalar())
+                    jumlah_record = CInt(command.ExecuteScalar())
                     hasil = Str(jumlah_record)
-                    data.Dispose()
+                    command.Dispose()
                 Case "navigasi"
-                    jumlah_record = CInt(data.ExecuteScalar())
+                    jumlah_record = CInt(command.ExecuteScalar())
                     ' The pager label reads "first - last dari total". Example: offset 100 of 250
                     ' rows shows "101 - 200 dari 250".
                     If jumlah_record <= limit_awal Then
@@ -238,12 +238,12 @@ Public Class process_credit_notes_posting
                             last1.Enabled = True
                         End If
                     End If
-                    data.Dispose()
+                    command.Dispose()
                     hasil = "done"
                 Case Else
-                    reader = data.ExecuteReader
+                    reader = command.ExecuteReader
                     reader.Close()
-                    data.Dispose()
+                    command.Dispose()
                     hasil = "done"
             End Select
             conn.Close()
