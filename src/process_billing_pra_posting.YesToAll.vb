@@ -18,7 +18,7 @@ Partial Public Class process_billing_pra_posting
         Dim sum_jatuhtempo As Integer = 0
         Dim cetak_dp As Boolean = False
 
-        Dim terbi_call_month As Integer = 1
+        Dim cicilan As Integer = 1
         Dim diskon As Double = 0
         Dim dp_receipt As Double = 0
         Dim spv As String = ""
@@ -34,15 +34,15 @@ Partial Public Class process_billing_pra_posting
         Dim pdcode As String = ""
         Dim canvascode As String = ""
         Dim id_customer As String = ""
-        Dim no_kuitansi As String = ""
+        Dim temp_text As String = ""
 
         Dim qerty As String
         Dim arr(10) As String
         Dim tmp_qty_item_sell_out As String
 
 
-        Dim process As New Class_splash
-        process.ShowWaitScreen("Please Wait ")
+        Dim loading As New Class_splash
+        loading.ShowWaitScreen("Please Wait ")
         ' Per-order totals are reset here so nothing carries over from the previous order.
         For i As Integer = 0 To ListView1.Items.Count - 1
             sum_isi = 0
@@ -57,17 +57,17 @@ Partial Public Class process_billing_pra_posting
 
             ' Column 13 text converts implicitly, so non-numeric text throws here.
             diskon = ListView1.Items(i).SubItems.Item(13).Text
-            terbi_call_month = 1
+            cicilan = 1
 
 
-            Dim ruko As Integer = 0
+            Dim max_category As Integer = 0
             ' The status is set before the stock and billing writes and is not undone here if a
             ' later step throws.
             qerty = "update billing_pra set status_billing = '1' where nomor_sales_order = @p0"
             execute_parameterized(qerty, ListView1.Items(i).SubItems.Item(ListView1.Columns.Count - 1).Text)
             ' Order numbers are collected across the batch for the single log entry written at the
             ' end.
-            no_kuitansi = no_kuitansi & " " & ListView1.Items(i).Text
+            temp_text = temp_text & " " & ListView1.Items(i).Text
             Dim due_date1 As Date
             ' The "00/00/0000" placeholder is stored as 9998-12-31.
             If ListView1.Items(i).SubItems.Item(6).Text = "00/00/0000" Then
@@ -95,8 +95,8 @@ Partial Public Class process_billing_pra_posting
             ' With no item rows, no stock moves and no schedule is written, but the billing row is
             ' still inserted with one installment.
             If cmd3.ExecuteScalar() <> 0 Then
-                ruko = cmd3.ExecuteScalar()
-                arr = New String(ruko - 1) {}
+                max_category = cmd3.ExecuteScalar()
+                arr = New String(max_category - 1) {}
                 Dim incr As Integer = 0
                 qerty = "select *from entry_actual_of_sales_item  where  nomor = @nomor "
                 cmd3 = New MySqlCommand(qerty, conn2)
@@ -133,8 +133,8 @@ Partial Public Class process_billing_pra_posting
                     incr = incr + 1
                     ' The longest installment count across the order's rows sets how many schedule
                     ' rows are written.
-                    If Int(Split(rd3.GetString("category"), "|")(1)) > terbi_call_month Then
-                        terbi_call_month = Int(Split(rd3.GetString("category"), "|")(1))
+                    If Int(Split(rd3.GetString("category"), "|")(1)) > cicilan Then
+                        cicilan = Int(Split(rd3.GetString("category"), "|")(1))
                     End If
 
                     ' Rows with quantity 0 leave stock untouched.
@@ -220,7 +220,7 @@ Partial Public Class process_billing_pra_posting
             qerty = "insert into billing (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,dp,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa) values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10,'0','',@p11,@p12,@p13,@p14,@p15,@p16,@p17,@p18,@p19,@p20,@p21)"
             ' Amounts in columns 14 and 34 are stored with dots removed, so grouped text such as
             ' 1.500.000 becomes 1500000. total_installment is the longest installment count.
-            execute_parameterized(qerty, ListView1.Items.Item(i).SubItems.Item(ListView1.Columns.Count - 1).Text, ListView1.Items(i).Text, ListView1.Items(i).SubItems.Item(2).Text, ListView1.Items(i).SubItems.Item(3).Text, ListView1.Items(i).SubItems.Item(4).Text, toSQLDate(due_date1), toSQLDate(due_date2), ListView1.Items(i).SubItems.Item(5).Text, ListView1.Items(i).SubItems.Item(8).Text, ListView1.Items(i).SubItems.Item(9).Text, ListView1.Items(i).SubItems.Item(10).Text, ListView1.Items(i).SubItems.Item(11).Text, ListView1.Items(i).SubItems.Item(12).Text, ListView1.Items(i).SubItems.Item(13).Text, Replace(ListView1.Items(i).SubItems.Item(14).Text, ".", ""), terbi_call_month, id_customer, Replace(ListView1.Items(i).SubItems.Item(34).Text, ".", ""), ListView1.Items(i).SubItems.Item(17).Text, ListView1.Items(i).SubItems.Item(18).Text, ListView1.Items(i).SubItems.Item(19).Text, ListView1.Items(i).SubItems.Item(20).Text)
+            execute_parameterized(qerty, ListView1.Items.Item(i).SubItems.Item(ListView1.Columns.Count - 1).Text, ListView1.Items(i).Text, ListView1.Items(i).SubItems.Item(2).Text, ListView1.Items(i).SubItems.Item(3).Text, ListView1.Items(i).SubItems.Item(4).Text, toSQLDate(due_date1), toSQLDate(due_date2), ListView1.Items(i).SubItems.Item(5).Text, ListView1.Items(i).SubItems.Item(8).Text, ListView1.Items(i).SubItems.Item(9).Text, ListView1.Items(i).SubItems.Item(10).Text, ListView1.Items(i).SubItems.Item(11).Text, ListView1.Items(i).SubItems.Item(12).Text, ListView1.Items(i).SubItems.Item(13).Text, Replace(ListView1.Items(i).SubItems.Item(14).Text, ".", ""), cicilan, id_customer, Replace(ListView1.Items(i).SubItems.Item(34).Text, ".", ""), ListView1.Items(i).SubItems.Item(17).Text, ListView1.Items(i).SubItems.Item(18).Text, ListView1.Items(i).SubItems.Item(19).Text, ListView1.Items(i).SubItems.Item(20).Text)
             If cetak_dp = True Then
 
                 Dim dp_totalan As Integer = sum_dp_total
@@ -229,7 +229,7 @@ Partial Public Class process_billing_pra_posting
                 due_date2 = Date.Parse("9998-12-31")
                 Dim tmp_due_date As Date
 
-                For j As Integer = 1 To terbi_call_month
+                For j As Integer = 1 To cicilan
                     tmp_dp = 0
                     ' Installment j adds up every row whose count reaches j. Example: "1|900000"
                     ' and "3|300000" give 1200000 for j = 1 and 300000 for j = 2 and 3.
@@ -358,9 +358,9 @@ Partial Public Class process_billing_pra_posting
 
             End If
         Next i
-        logging("approve yes for data process billing posting [" & no_kuitansi & "]")
+        logging("approve yes for data process billing posting [" & temp_text & "]")
         refreshall()
-        process.CloseWaitScreen()
-        process = Nothing
+        loading.CloseWaitScreen()
+        loading = Nothing
     End Sub
 End Class
