@@ -34,7 +34,7 @@ Partial Public Class process_billing_pra_posting
         Dim counter_per_day As Integer = 1
         Dim counter_limit As Integer = 0
         Dim is_item_found_in_actual As Boolean = False
-        Dim counter_for_rate As Integer = 1
+        Dim cicilan As Integer = 1
         Dim total_diskon_prosen As Double = 0
         Dim total_all As Double = 0
         'field in entryactual master
@@ -62,7 +62,7 @@ Partial Public Class process_billing_pra_posting
                 If ListView1.Items(i).Checked = True Then
                     ' Per-order totals and counters are reset so nothing carries over from the
                     ' previous checked row.
-                    counter_for_rate = 1
+                    cicilan = 1
                     total_kredit = 0
                     total_kredit_stock = 0
                     counter_day = 0
@@ -153,8 +153,8 @@ Partial Public Class process_billing_pra_posting
                             ' The largest installment count among the items sets how many
                             ' billing_detail rows are written. It is also stored as
                             ' total_installment.
-                            If Int(Split(data.GetString("category"), "|")(1)) > counter_for_rate Then
-                                counter_for_rate = Int(Split(data.GetString("category"), "|")(1))
+                            If Int(Split(data.GetString("category"), "|")(1)) > cicilan Then
+                                cicilan = Int(Split(data.GetString("category"), "|")(1))
                             End If
                             ' Rows with zero quantity move no stock.
                             If Not data.GetString("quantity") = 0 Then
@@ -233,7 +233,7 @@ Partial Public Class process_billing_pra_posting
                     PDCode = ListView1.Items(i).SubItems(25).Text
                     CanvasCode = ListView1.Items(i).SubItems(26).Text
                     'billing
-                    query = "insert into billing (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,dp,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa) values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10,'0','',@p11,@p12,@p13,@p14," & counter_for_rate & ",@p15,@p16,@p17,@p18,@p19,@p20)"
+                    query = "insert into billing (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,dp,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa) values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10,'0','',@p11,@p12,@p13,@p14," & cicilan & ",@p15,@p16,@p17,@p18,@p19,@p20)"
                     ' Values bind positionally to @p0 through @p20. Thousands separators (".") are
                     ' stripped from the total and down payment columns before they are stored.
                     execute_with_values(query, ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text, ListView1.Items(i).Text, ListView1.Items(i).SubItems(2).Text, ListView1.Items(i).SubItems(3).Text, ListView1.Items(i).SubItems(4).Text, toSQLDate(tgl_jatuh_tempo_lama), toSQLDate(tgl_jatuh_tempo_baru), ListView1.Items(i).SubItems(5).Text, ListView1.Items(i).SubItems(8).Text, ListView1.Items(i).SubItems(9).Text, ListView1.Items(i).SubItems(10).Text, ListView1.Items(i).SubItems(11).Text, ListView1.Items(i).SubItems(12).Text, ListView1.Items(i).SubItems(13).Text, Replace(ListView1.Items(i).SubItems(14).Text, ".", ""), customercode, Replace(ListView1.Items(i).SubItems(34).Text, ".", ""), ListView1.Items(i).SubItems(17).Text, ListView1.Items(i).SubItems(18).Text, ListView1.Items(i).SubItems(19).Text, ListView1.Items(i).SubItems(20).Text)
@@ -245,7 +245,7 @@ Partial Public Class process_billing_pra_posting
                         tgl_nota = Date.Parse("9998-12-31")
                         tgl_jatuh_tempo_baru = Date.Parse("9998-12-31")
 
-                        For counterdays = 1 To counter_for_rate
+                        For counterdays = 1 To cicilan
                             debet_now = 0
                             For item As Integer = 0 To array_with_month.Count - 1
                                 If Not array_with_month(item) = "" Then
