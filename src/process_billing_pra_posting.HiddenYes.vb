@@ -7,10 +7,10 @@ Partial Public Class process_billing_pra_posting
         Dim command, command1, command2 As String
         Dim printed As Boolean
         ' These totals are Integer, so each assignment from a Double rounds to a whole amount.
-        Dim itemListView, total_post, total_psr, total_akhir_formatted, lissue, addDays, totalcount As Integer
+        Dim itemListView, total_post, total_psr, total_akhir_formatted, cicilan, addDays, totalcount As Integer
         Dim discount As Double
         Dim spvcode, coordinatorcode, verifcode, colcode, asmcode, tmcode, dbcode, twoinonecode, pdcode, canvascode As String
-        Dim uid As String
+        Dim temp_text As String
         Dim id_customer As String
         Dim Add_month As Date
         Dim tgl As Date
@@ -23,12 +23,12 @@ Partial Public Class process_billing_pra_posting
         Dim cmd2 As MySqlCommand
         Dim myReader2 As MySqlDataReader
         Dim k As Integer
-        Dim wt As Class_splash
+        Dim loading As Class_splash
         If ListView1.Items.Count = 0 Then Exit Sub
         total_post = 0
         total_psr = 0
         total_akhir_formatted = 0
-        lissue = 1
+        cicilan = 1
         addDays = 0
         printed = False
         discount = 0
@@ -43,13 +43,13 @@ Partial Public Class process_billing_pra_posting
         pdcode = ""
         canvascode = ""
         id_customer = ""
-        uid = ""
+        temp_text = ""
 
         ' This returns before the wait screen is shown, so nothing is posted and no log is written
         ' when no row is checked.
         If ListView1.CheckedItems.Count = 0 Then Exit Sub
-        wt = New Class_splash
-        wt.ShowWaitScreen("Please Wait ")
+        loading = New Class_splash
+        loading.ShowWaitScreen("Please Wait ")
         For itemListView = 0 To ListView1.Items.Count - 1
             If ListView1.Items(itemListView).Checked = True Then
                 ' These are reset for each checked order so that totals, instalment count and
@@ -57,7 +57,7 @@ Partial Public Class process_billing_pra_posting
                 total_post = 0
                 total_psr = 0
                 total_akhir_formatted = 0
-                lissue = 1
+                cicilan = 1
                 addDays = 0
                 printed = False
                 discount = 0
@@ -66,7 +66,7 @@ Partial Public Class process_billing_pra_posting
                 ' The last column holds nomor_sales_order, the key for every statement on this
                 ' order.
                 Call execute_parameterized(command, ListView1.Items(itemListView).SubItems(ListView1.Columns.Count - 1).Text)
-                uid = uid & " " & ListView1.Items(itemListView).Text
+                temp_text = temp_text & " " & ListView1.Items(itemListView).Text
 
                 ' 00/00/0000 marks no date and is stored as 9998-12-31.
                 If ListView1.Items(itemListView).SubItems(6).Text = "00/00/0000" Then
@@ -102,11 +102,11 @@ Partial Public Class process_billing_pra_posting
                         If myReader.GetString("installment") = "1" And (myReader.GetString("install_interval") = "1" Or myReader.GetString("install_interval") = "0") Then
                             total_post = total_post + CDbl(myReader.GetString("total"))
                         Else
-                            ' Since lissue starts at 1 for each order, the first instalment row
+                            ' Since cicilan starts at 1 for each order, the first instalment row
                             ' fixes the instalment count and interval. Later rows only add to
                             ' total_psr.
-                            If lissue = 1 Then
-                                lissue = Int(myReader.GetString("installment"))
+                            If cicilan = 1 Then
+                                cicilan = Int(myReader.GetString("installment"))
                                 If myReader.GetString("interval_unit") = "Days" Then
                                     addDays = myReader.GetString("install_interval")
                                 ElseIf myReader.GetString("interval_unit") = "Weeks" Then
@@ -190,7 +190,7 @@ Partial Public Class process_billing_pra_posting
                         ' This runs after total_akhir_formatted takes the full sum, so total_psr
                         ' now holds one instalment. For example, 1,200,000 over 4 instalments is
                         ' 300,000 each.
-                        total_psr = total_psr / lissue
+                        total_psr = total_psr / cicilan
                     End If
                     spvcode = ListView1.Items(itemListView).SubItems(27).Text
                     coordinatorcode = ListView1.Items(itemListView).SubItems(28).Text
@@ -210,7 +210,7 @@ Partial Public Class process_billing_pra_posting
                 ' The billing header is written even when the order has no item rows. In that case
                 ' total_installment is 1 and no billing_detail rows follow, since printed stays
                 ' False.
-                command = "insert into billing (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,dp,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa) values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10,'0','',@p11,@p12,@p13,@p14," & lissue & ",@p15,@p16,@p17,@p18,@p19,@p20)"
+                command = "insert into billing (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,dp,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa) values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10,'0','',@p11,@p12,@p13,@p14," & cicilan & ",@p15,@p16,@p17,@p18,@p19,@p20)"
                 ' Arguments map to @p0..@p20 in order, and @p15 (customer_code) gets id_customer.
                 ' Dots are removed from columns 14 and 34 before storing.
                 Call execute_parameterized(command, ListView1.Items(itemListView).SubItems(ListView1.Columns.Count - 1).Text, ListView1.Items(itemListView).Text, ListView1.Items(itemListView).SubItems(2).Text, ListView1.Items(itemListView).SubItems(3).Text, ListView1.Items(itemListView).SubItems(4).Text, toSQLDate(due_date), toSQLDate(addDues), ListView1.Items(itemListView).SubItems(5).Text, ListView1.Items(itemListView).SubItems(8).Text, ListView1.Items(itemListView).SubItems(9).Text, ListView1.Items(itemListView).SubItems(10).Text, ListView1.Items(itemListView).SubItems(11).Text, ListView1.Items(itemListView).SubItems(12).Text, ListView1.Items(itemListView).SubItems(13).Text, Replace(ListView1.Items(itemListView).SubItems(14).Text, ".", ""), id_customer, Replace(ListView1.Items(itemListView).SubItems(34).Text, ".", ""), ListView1.Items(itemListView).SubItems(17).Text, ListView1.Items(itemListView).SubItems(18).Text, ListView1.Items(itemListView).SubItems(19).Text, ListView1.Items(itemListView).SubItems(20).Text)
@@ -221,7 +221,7 @@ Partial Public Class process_billing_pra_posting
                     ' One billing_detail row is written per instalment. Row 1 bills total_post
                     ' plus the first instalment and carries the receipt number from column 12.
                     ' Later rows bill only total_psr with an empty receipt number.
-                    For k = 1 To CInt(lissue)
+                    For k = 1 To CInt(cicilan)
                         If k = 1 Then
                             ' The due date for row 1 comes from column 6, else column 32, else
                             ' column 31, else today. Columns 31 and 32 count as empty when they
@@ -328,11 +328,11 @@ Partial Public Class process_billing_pra_posting
                 End If
             End If
         Next
-        ' uid lists the first column of each posted row, separated by spaces.
-        Call logging("approve yes for data process billing posting [" & uid & "]")
+        ' temp_text lists the first column of each posted row, separated by spaces.
+        Call logging("approve yes for data process billing posting [" & temp_text & "]")
         refreshall()
-        wt.CloseWaitScreen()
-        wt = Nothing
+        loading.CloseWaitScreen()
+        loading = Nothing
     End Sub
 
     Private Sub execute_parameterized(ByVal sql As String, ByVal ParamArray values() As Object)
