@@ -14,7 +14,7 @@ Partial Public Class process_billing_pra_posting
             Dim nominal As Integer = 0
             Dim total As Integer = 0
             Dim dp As Integer = 0
-            Dim qty As Integer = 1
+            Dim cicilan As Integer = 1
             Dim install_interval As Integer = 0
             Dim var_status As Boolean = False
             Dim disk_nominal1 As Double = 0
@@ -32,8 +32,8 @@ Partial Public Class process_billing_pra_posting
             Dim sqlku As String
             Dim sqlmik As String
             Dim msg As String = ""
-            Dim session As New Class_splash
-            session.ShowWaitScreen("Please Wait ")
+            Dim loading As New Class_splash
+            loading.ShowWaitScreen("Please Wait ")
 
             For item As Integer = 0 To ListView1.Items.Count - 1
                 ' The per-order accumulators are reset here so amounts and instalment counts from
@@ -41,7 +41,7 @@ Partial Public Class process_billing_pra_posting
                 nominal = 0
                 total = 0
                 dp = 0
-                qty = 1
+                cicilan = 1
                 install_interval = 0
                 var_status = False
                 disk_nominal1 = 0
@@ -93,9 +93,9 @@ Partial Public Class process_billing_pra_posting
                             nominal += CDbl(reader.GetString("total"))
                         Else
                             ' The instalment count and interval are taken from the first
-                            ' instalment row only, while qty still holds its starting value of 1.
-                            If qty = 1 Then
-                                qty = Int(reader.GetString("installment"))
+                            ' instalment row only, while cicilan still holds its starting value of 1.
+                            If cicilan = 1 Then
+                                cicilan = Int(reader.GetString("installment"))
                                 ' The interval is normalised to days: weeks are multiplied by 7
                                 ' and months by 30, so 2 Months gives 60. Any other unit leaves it
                                 ' at 0.
@@ -179,7 +179,7 @@ Partial Public Class process_billing_pra_posting
                         dp = nominal + total
                         ' total becomes the amount per instalment, rounded to an Integer. For
                         ' example, 1080000 over 12 instalments gives 90000.
-                        total = total / qty
+                        total = total / cicilan
                     End If
                     'spv
                     spv = ListView1.Items(item).SubItems(27).Text
@@ -220,10 +220,10 @@ Partial Public Class process_billing_pra_posting
 
                 End If
                 conn2.Close()
-                ' The header is stored with status_billing '0' and total_installment = qty. Dots
+                ' The header is stored with status_billing '0' and total_installment = cicilan. Dots
                 ' are stripped from columns 14 and 34 because they are thousand separators in the
                 ' list text.
-                sqlku = ("insert into billing (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,dp,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa) values ('" & sqlEscape(ListView1.Items(item).SubItems(ListView1.Columns.Count - 1).Text) & "','" & sqlEscape(ListView1.Items.Item(item).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(2).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(3).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(4).Text) & "','" & toSQLDate(faktur_billdate) & "','" & toSQLDate(faktur_billdate2) & "','" & sqlEscape(ListView1.Items(item).SubItems(5).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(8).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(9).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(10).Text) & "','0','','" & sqlEscape(ListView1.Items(item).SubItems(11).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(12).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(13).Text) & "','" & sqlEscape(Replace(ListView1.Items(item).SubItems(14).Text, ".", "")) & "'," & qty & ",'" & sqlEscape(id_customer) & "','" & sqlEscape(Replace(ListView1.Items(item).SubItems(34).Text, ".", "")) & "','" & sqlEscape(ListView1.Items(item).SubItems(17).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(18).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(19).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(20).Text) & "')")
+                sqlku = ("insert into billing (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,dp,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa) values ('" & sqlEscape(ListView1.Items(item).SubItems(ListView1.Columns.Count - 1).Text) & "','" & sqlEscape(ListView1.Items.Item(item).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(2).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(3).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(4).Text) & "','" & toSQLDate(faktur_billdate) & "','" & toSQLDate(faktur_billdate2) & "','" & sqlEscape(ListView1.Items(item).SubItems(5).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(8).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(9).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(10).Text) & "','0','','" & sqlEscape(ListView1.Items(item).SubItems(11).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(12).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(13).Text) & "','" & sqlEscape(Replace(ListView1.Items(item).SubItems(14).Text, ".", "")) & "'," & cicilan & ",'" & sqlEscape(id_customer) & "','" & sqlEscape(Replace(ListView1.Items(item).SubItems(34).Text, ".", "")) & "','" & sqlEscape(ListView1.Items(item).SubItems(17).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(18).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(19).Text) & "','" & sqlEscape(ListView1.Items(item).SubItems(20).Text) & "')")
                 execute_commandsql(sqlku, "insert", "")
                 'billing detail
 
@@ -236,7 +236,7 @@ Partial Public Class process_billing_pra_posting
                     ' lhi_date.
                     Tgl_TO = Date.Parse("9998-12-31")
                     Tgl_DUE = Date.Parse("9998-12-31")
-                    For h1 As Integer = 1 To qty
+                    For h1 As Integer = 1 To cicilan
                         If h1 = 1 Then
                             ' The first due date comes from column 6, then column 32, then column
                             ' 31, and falls back to today.
@@ -337,8 +337,8 @@ Partial Public Class process_billing_pra_posting
             ' The list is refreshed before the wait screen closes, so posted orders have left the
             ' list by the time it is visible again.
             Call refreshall()
-            session.CloseWaitScreen()
-            session = Nothing
+            loading.CloseWaitScreen()
+            loading = Nothing
         End If
     End Sub
 
