@@ -1960,7 +1960,7 @@ Partial Public Class incentive_bonus_tm
                 Dim bonus_year_12_bulan_bersih_pencapaian As Double = 0
                 Dim bonus_year_6_bulan As Double = 0
                 Dim bonus_year_12_bulan As Double = 0
-                Dim target_bonus_year_per_bulan_kotor_pencapaian As Double = 0
+                Dim total_cn_bulan As Double = 0
                 Dim pencapaian_bonus_year_per_bulan_bersih_pencapaian As Double = 0
                 Dim is_available_bonus_year As Boolean = False
 
@@ -2071,7 +2071,7 @@ Partial Public Class incentive_bonus_tm
                             ' A single-month interval runs one pair of queries. Any other interval
                             ' goes through the month-by-month walk below.
                             If tahun_awal_interval = tahun_akhir_interval And bulan_awal_interval = bulan_akhir_interval Then
-                                target_bonus_year_per_bulan_kotor_pencapaian = 0
+                                total_cn_bulan = 0
 
                                 Dim cn_counts_a1 As String
                                 ' Month and year are built into the SQL text from integers, and
@@ -2082,7 +2082,7 @@ Partial Public Class incentive_bonus_tm
                                 cmd1.Parameters.AddWithValue("@tm_code", dr.GetString("kode_tm"))
                                 dr1 = cmd1.ExecuteReader
                                 Do While dr1.Read
-                                    target_bonus_year_per_bulan_kotor_pencapaian = dr1.GetDouble("total_cn")
+                                    total_cn_bulan = dr1.GetDouble("total_cn")
                                 Loop
                                 dr1.Close()
                                 cmd1.Dispose()
@@ -2114,7 +2114,7 @@ Partial Public Class incentive_bonus_tm
 
                                     ' Net for the month is sales minus credit notes. For example,
                                     ' 7,000,000 sold and 500,000 credited gives 6,500,000.
-                                    pencapaian_bonus_year_per_bulan_bersih_pencapaian = dr1.GetDouble("total_penjualan") - target_bonus_year_per_bulan_kotor_pencapaian
+                                    pencapaian_bonus_year_per_bulan_bersih_pencapaian = dr1.GetDouble("total_penjualan") - total_cn_bulan
                                     item.SubItems.Add(format_currency(pencapaian_bonus_year_per_bulan_bersih_pencapaian))
 
                                     item.SubItems.Add(format_currency(dr2.GetString("target_per_bulan_interval1")))
@@ -2157,7 +2157,7 @@ Partial Public Class incentive_bonus_tm
 
                                     ' Achievement is shown as minus the month's credit notes,
                                     ' since there were no sales to offset them.
-                                    item.SubItems.Add(format_currency(0 - target_bonus_year_per_bulan_kotor_pencapaian))
+                                    item.SubItems.Add(format_currency(0 - total_cn_bulan))
                                     item.SubItems.Add(format_currency(dr2.GetString("target_per_bulan_interval1")))
 
                                     item.SubItems.Add("0")
@@ -2191,7 +2191,7 @@ Partial Public Class incentive_bonus_tm
 
                                     ' Cleared each month, because the credit note reader assigns
                                     ' only when a row comes back.
-                                    target_bonus_year_per_bulan_kotor_pencapaian = 0
+                                    total_cn_bulan = 0
 
                                     Dim cn_counts_a1 As String
                                     cn_counts_a1 = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.tm_code = @tm_code and month(a.credit_note_date) = '" & bulan_awal_interval & "' and year(a.credit_note_date) = '" & tahun_awal_interval & "' group by a.tm_code "
@@ -2199,7 +2199,7 @@ Partial Public Class incentive_bonus_tm
                                     cmd1.Parameters.AddWithValue("@tm_code", dr.GetString("kode_tm"))
                                     dr1 = cmd1.ExecuteReader
                                     Do While dr1.Read
-                                        target_bonus_year_per_bulan_kotor_pencapaian = dr1.GetDouble("total_cn")
+                                        total_cn_bulan = dr1.GetDouble("total_cn")
                                     Loop
                                     dr1.Close()
                                     cmd1.Dispose()
@@ -2224,7 +2224,7 @@ Partial Public Class incentive_bonus_tm
                                         item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
                                         item.SubItems.Add(tahun_awal_interval)
 
-                                        pencapaian_bonus_year_per_bulan_bersih_pencapaian = dr1.GetDouble("total_penjualan") - target_bonus_year_per_bulan_kotor_pencapaian
+                                        pencapaian_bonus_year_per_bulan_bersih_pencapaian = dr1.GetDouble("total_penjualan") - total_cn_bulan
                                         item.SubItems.Add(format_currency(pencapaian_bonus_year_per_bulan_bersih_pencapaian))
 
                                         item.SubItems.Add(format_currency(dr2.GetString("target_per_bulan_interval1")))
@@ -2253,7 +2253,7 @@ Partial Public Class incentive_bonus_tm
                                         item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
                                         item.SubItems.Add(tahun_awal_interval)
 
-                                        item.SubItems.Add(format_currency(0 - target_bonus_year_per_bulan_kotor_pencapaian))
+                                        item.SubItems.Add(format_currency(0 - total_cn_bulan))
                                         item.SubItems.Add(format_currency(dr2.GetString("target_per_bulan_interval1")))
 
                                         item.SubItems.Add("0")
@@ -2284,7 +2284,7 @@ Partial Public Class incentive_bonus_tm
                             ' Same single-month and walk split as interval I, using the interval
                             ' II target.
                             If tahun_awal_interval = tahun_akhir_interval And bulan_awal_interval = bulan_akhir_interval Then
-                                target_bonus_year_per_bulan_kotor_pencapaian = 0
+                                total_cn_bulan = 0
 
                                 Dim cn_counts_a1 As String
                                 cn_counts_a1 = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.tm_code = @tm_code and month(a.credit_note_date) = '" & bulan_awal_interval & "' and year(a.credit_note_date) = '" & tahun_awal_interval & "' group by a.tm_code "
@@ -2292,7 +2292,7 @@ Partial Public Class incentive_bonus_tm
                                 cmd1.Parameters.AddWithValue("@tm_code", dr.GetString("kode_tm"))
                                 dr1 = cmd1.ExecuteReader
                                 Do While dr1.Read
-                                    target_bonus_year_per_bulan_kotor_pencapaian = dr1.GetDouble("total_cn")
+                                    total_cn_bulan = dr1.GetDouble("total_cn")
                                 Loop
                                 dr1.Close()
                                 cmd1.Dispose()
@@ -2317,7 +2317,7 @@ Partial Public Class incentive_bonus_tm
                                     item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
                                     item.SubItems.Add(tahun_awal_interval)
 
-                                    pencapaian_bonus_year_per_bulan_bersih_pencapaian = dr1.GetDouble("total_penjualan") - target_bonus_year_per_bulan_kotor_pencapaian
+                                    pencapaian_bonus_year_per_bulan_bersih_pencapaian = dr1.GetDouble("total_penjualan") - total_cn_bulan
                                     item.SubItems.Add(format_currency(pencapaian_bonus_year_per_bulan_bersih_pencapaian))
 
                                     item.SubItems.Add(format_currency(dr2.GetString("target_per_bulan_interval2")))
@@ -2346,7 +2346,7 @@ Partial Public Class incentive_bonus_tm
                                     item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
                                     item.SubItems.Add(tahun_awal_interval)
 
-                                    item.SubItems.Add(format_currency(0 - target_bonus_year_per_bulan_kotor_pencapaian))
+                                    item.SubItems.Add(format_currency(0 - total_cn_bulan))
                                     item.SubItems.Add(format_currency(dr2.GetString("target_per_bulan_interval2")))
 
                                     item.SubItems.Add("0")
@@ -2364,7 +2364,7 @@ Partial Public Class incentive_bonus_tm
                                         sesudah_interval = False
                                     End If
 
-                                    target_bonus_year_per_bulan_kotor_pencapaian = 0
+                                    total_cn_bulan = 0
 
                                     Dim cn_counts_a1 As String
                                     cn_counts_a1 = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.tm_code = @tm_code and month(a.credit_note_date) = '" & bulan_awal_interval & "' and year(a.credit_note_date) = '" & tahun_awal_interval & "' group by a.tm_code "
@@ -2372,7 +2372,7 @@ Partial Public Class incentive_bonus_tm
                                     cmd1.Parameters.AddWithValue("@tm_code", dr.GetString("kode_tm"))
                                     dr1 = cmd1.ExecuteReader
                                     Do While dr1.Read
-                                        target_bonus_year_per_bulan_kotor_pencapaian = dr1.GetDouble("total_cn")
+                                        total_cn_bulan = dr1.GetDouble("total_cn")
                                     Loop
                                     dr1.Close()
                                     cmd1.Dispose()
@@ -2397,7 +2397,7 @@ Partial Public Class incentive_bonus_tm
                                         item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
                                         item.SubItems.Add(tahun_awal_interval)
 
-                                        pencapaian_bonus_year_per_bulan_bersih_pencapaian = dr1.GetDouble("total_penjualan") - target_bonus_year_per_bulan_kotor_pencapaian
+                                        pencapaian_bonus_year_per_bulan_bersih_pencapaian = dr1.GetDouble("total_penjualan") - total_cn_bulan
                                         item.SubItems.Add(format_currency(pencapaian_bonus_year_per_bulan_bersih_pencapaian))
 
                                         item.SubItems.Add(format_currency(dr2.GetString("target_per_bulan_interval2")))
@@ -2426,7 +2426,7 @@ Partial Public Class incentive_bonus_tm
                                         item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
                                         item.SubItems.Add(tahun_awal_interval)
 
-                                        item.SubItems.Add(format_currency(0 - target_bonus_year_per_bulan_kotor_pencapaian))
+                                        item.SubItems.Add(format_currency(0 - total_cn_bulan))
                                         item.SubItems.Add(format_currency(dr2.GetString("target_per_bulan_interval2")))
 
                                         item.SubItems.Add("0")
@@ -2878,7 +2878,7 @@ NEXT_BONUS_YEAR_12_BULAN:
                         ' Single-month interval: one credit note query and one sales query, as in
                         ' the all-TM branch.
                         If tahun_awal_interval = tahun_akhir_interval And bulan_awal_interval = bulan_akhir_interval Then
-                            target_bonus_year_per_bulan_kotor_pencapaian = 0
+                            total_cn_bulan = 0
 
                             Dim cn_counts_a1 As String
                             cn_counts_a1 = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.tm_code = @tm_code and month(a.credit_note_date) = '" & bulan_awal_interval & "' and year(a.credit_note_date) = '" & tahun_awal_interval & "' group by a.tm_code "
@@ -2886,7 +2886,7 @@ NEXT_BONUS_YEAR_12_BULAN:
                             cmd1.Parameters.AddWithValue("@tm_code", ComboBox1.Text)
                             dr1 = cmd1.ExecuteReader
                             Do While dr1.Read
-                                target_bonus_year_per_bulan_kotor_pencapaian = dr1.GetDouble("total_cn")
+                                total_cn_bulan = dr1.GetDouble("total_cn")
                             Loop
                             dr1.Close()
                             cmd1.Dispose()
@@ -2911,7 +2911,7 @@ NEXT_BONUS_YEAR_12_BULAN:
                                 item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
                                 item.SubItems.Add(tahun_awal_interval)
 
-                                pencapaian_bonus_year_per_bulan_bersih_pencapaian = dr1.GetDouble("total_penjualan") - target_bonus_year_per_bulan_kotor_pencapaian
+                                pencapaian_bonus_year_per_bulan_bersih_pencapaian = dr1.GetDouble("total_penjualan") - total_cn_bulan
                                 item.SubItems.Add(format_currency(pencapaian_bonus_year_per_bulan_bersih_pencapaian))
 
                                 item.SubItems.Add(format_currency(dr2.GetString("target_per_bulan_interval1")))
@@ -2940,7 +2940,7 @@ NEXT_BONUS_YEAR_12_BULAN:
                                 item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
                                 item.SubItems.Add(tahun_awal_interval)
 
-                                item.SubItems.Add(format_currency(0 - target_bonus_year_per_bulan_kotor_pencapaian))
+                                item.SubItems.Add(format_currency(0 - total_cn_bulan))
                                 item.SubItems.Add(format_currency(dr2.GetString("target_per_bulan_interval1")))
 
                                 item.SubItems.Add("0")
@@ -2967,7 +2967,7 @@ NEXT_BONUS_YEAR_12_BULAN:
                                     sesudah_interval = False
                                 End If
 
-                                target_bonus_year_per_bulan_kotor_pencapaian = 0
+                                total_cn_bulan = 0
 
                                 Dim cn_counts_a1 As String
                                 cn_counts_a1 = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.tm_code = @tm_code and month(a.credit_note_date) = '" & bulan_awal_interval & "' and year(a.credit_note_date) = '" & tahun_awal_interval & "' group by a.tm_code "
@@ -2975,7 +2975,7 @@ NEXT_BONUS_YEAR_12_BULAN:
                                 cmd1.Parameters.AddWithValue("@tm_code", ComboBox1.Text)
                                 dr1 = cmd1.ExecuteReader
                                 Do While dr1.Read
-                                    target_bonus_year_per_bulan_kotor_pencapaian = dr1.GetDouble("total_cn")
+                                    total_cn_bulan = dr1.GetDouble("total_cn")
                                 Loop
                                 dr1.Close()
                                 cmd1.Dispose()
@@ -3000,7 +3000,7 @@ NEXT_BONUS_YEAR_12_BULAN:
                                     item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
                                     item.SubItems.Add(tahun_awal_interval)
 
-                                    pencapaian_bonus_year_per_bulan_bersih_pencapaian = dr1.GetDouble("total_penjualan") - target_bonus_year_per_bulan_kotor_pencapaian
+                                    pencapaian_bonus_year_per_bulan_bersih_pencapaian = dr1.GetDouble("total_penjualan") - total_cn_bulan
                                     item.SubItems.Add(format_currency(pencapaian_bonus_year_per_bulan_bersih_pencapaian))
 
                                     item.SubItems.Add(format_currency(dr2.GetString("target_per_bulan_interval1")))
@@ -3029,7 +3029,7 @@ NEXT_BONUS_YEAR_12_BULAN:
                                     item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
                                     item.SubItems.Add(tahun_awal_interval)
 
-                                    item.SubItems.Add(format_currency(0 - target_bonus_year_per_bulan_kotor_pencapaian))
+                                    item.SubItems.Add(format_currency(0 - total_cn_bulan))
                                     item.SubItems.Add(format_currency(dr2.GetString("target_per_bulan_interval1")))
 
                                     item.SubItems.Add("0")
@@ -3056,7 +3056,7 @@ NEXT_BONUS_YEAR_12_BULAN:
                         bulan_akhir_interval = bulan(dr2.GetString("bulan_akhir_interval2"), "huruf")
 
                         If tahun_awal_interval = tahun_akhir_interval And bulan_awal_interval = bulan_akhir_interval Then
-                            target_bonus_year_per_bulan_kotor_pencapaian = 0
+                            total_cn_bulan = 0
 
                             Dim cn_counts_a1 As String
                             cn_counts_a1 = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.tm_code = @tm_code and month(a.credit_note_date) = '" & bulan_awal_interval & "' and year(a.credit_note_date) = '" & tahun_awal_interval & "' group by a.tm_code "
@@ -3064,7 +3064,7 @@ NEXT_BONUS_YEAR_12_BULAN:
                             cmd1.Parameters.AddWithValue("@tm_code", ComboBox1.Text)
                             dr1 = cmd1.ExecuteReader
                             Do While dr1.Read
-                                target_bonus_year_per_bulan_kotor_pencapaian = dr1.GetDouble("total_cn")
+                                total_cn_bulan = dr1.GetDouble("total_cn")
                             Loop
                             dr1.Close()
                             cmd1.Dispose()
@@ -3089,7 +3089,7 @@ NEXT_BONUS_YEAR_12_BULAN:
                                 item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
                                 item.SubItems.Add(tahun_awal_interval)
 
-                                pencapaian_bonus_year_per_bulan_bersih_pencapaian = dr1.GetDouble("total_penjualan") - target_bonus_year_per_bulan_kotor_pencapaian
+                                pencapaian_bonus_year_per_bulan_bersih_pencapaian = dr1.GetDouble("total_penjualan") - total_cn_bulan
                                 item.SubItems.Add(format_currency(pencapaian_bonus_year_per_bulan_bersih_pencapaian))
 
                                 item.SubItems.Add(format_currency(dr2.GetString("target_per_bulan_interval2")))
@@ -3118,7 +3118,7 @@ NEXT_BONUS_YEAR_12_BULAN:
                                 item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
                                 item.SubItems.Add(tahun_awal_interval)
 
-                                item.SubItems.Add(format_currency(0 - target_bonus_year_per_bulan_kotor_pencapaian))
+                                item.SubItems.Add(format_currency(0 - total_cn_bulan))
                                 item.SubItems.Add(format_currency(dr2.GetString("target_per_bulan_interval2")))
 
                                 item.SubItems.Add("0")
@@ -3134,7 +3134,7 @@ NEXT_BONUS_YEAR_12_BULAN:
                                     sesudah_interval = False
                                 End If
 
-                                target_bonus_year_per_bulan_kotor_pencapaian = 0
+                                total_cn_bulan = 0
 
                                 Dim cn_counts_a1 As String
                                 cn_counts_a1 = "select sum(b.total) as total_cn from entry_credit_notes a, entry_credit_notes_item b where a.nomor = b.nomor and a.tm_code = @tm_code and month(a.credit_note_date) = '" & bulan_awal_interval & "' and year(a.credit_note_date) = '" & tahun_awal_interval & "' group by a.tm_code "
@@ -3142,7 +3142,7 @@ NEXT_BONUS_YEAR_12_BULAN:
                                 cmd1.Parameters.AddWithValue("@tm_code", ComboBox1.Text)
                                 dr1 = cmd1.ExecuteReader
                                 Do While dr1.Read
-                                    target_bonus_year_per_bulan_kotor_pencapaian = dr1.GetDouble("total_cn")
+                                    total_cn_bulan = dr1.GetDouble("total_cn")
                                 Loop
                                 dr1.Close()
                                 cmd1.Dispose()
@@ -3167,7 +3167,7 @@ NEXT_BONUS_YEAR_12_BULAN:
                                     item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
                                     item.SubItems.Add(tahun_awal_interval)
 
-                                    pencapaian_bonus_year_per_bulan_bersih_pencapaian = dr1.GetDouble("total_penjualan") - target_bonus_year_per_bulan_kotor_pencapaian
+                                    pencapaian_bonus_year_per_bulan_bersih_pencapaian = dr1.GetDouble("total_penjualan") - total_cn_bulan
                                     item.SubItems.Add(format_currency(pencapaian_bonus_year_per_bulan_bersih_pencapaian))
 
                                     item.SubItems.Add(format_currency(dr2.GetString("target_per_bulan_interval2")))
@@ -3196,7 +3196,7 @@ NEXT_BONUS_YEAR_12_BULAN:
                                     item.SubItems.Add(bulan(bulan_awal_interval, "angka"))
                                     item.SubItems.Add(tahun_awal_interval)
 
-                                    item.SubItems.Add(format_currency(0 - target_bonus_year_per_bulan_kotor_pencapaian))
+                                    item.SubItems.Add(format_currency(0 - total_cn_bulan))
                                     item.SubItems.Add(format_currency(dr2.GetString("target_per_bulan_interval2")))
 
                                     item.SubItems.Add("0")
