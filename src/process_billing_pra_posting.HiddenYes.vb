@@ -12,7 +12,7 @@ Partial Public Class process_billing_pra_posting
         Dim spvcode, coordinatorcode, verifcode, colcode, asmcode, tmcode, dbcode, twoinonecode, pdcode, canvascode As String
         Dim temp_text As String
         Dim id_customer As String
-        Dim Add_month As Date
+        Dim tgl_nota As Date
         Dim tgl As Date
         Dim due_date As Date
         Dim addDues As Date
@@ -216,7 +216,7 @@ Partial Public Class process_billing_pra_posting
                 Call execute_parameterized(command, ListView1.Items(itemListView).SubItems(ListView1.Columns.Count - 1).Text, ListView1.Items(itemListView).Text, ListView1.Items(itemListView).SubItems(2).Text, ListView1.Items(itemListView).SubItems(3).Text, ListView1.Items(itemListView).SubItems(4).Text, toSQLDate(due_date), toSQLDate(addDues), ListView1.Items(itemListView).SubItems(5).Text, ListView1.Items(itemListView).SubItems(8).Text, ListView1.Items(itemListView).SubItems(9).Text, ListView1.Items(itemListView).SubItems(10).Text, ListView1.Items(itemListView).SubItems(11).Text, ListView1.Items(itemListView).SubItems(12).Text, ListView1.Items(itemListView).SubItems(13).Text, Replace(ListView1.Items(itemListView).SubItems(14).Text, ".", ""), id_customer, Replace(ListView1.Items(itemListView).SubItems(34).Text, ".", ""), ListView1.Items(itemListView).SubItems(17).Text, ListView1.Items(itemListView).SubItems(18).Text, ListView1.Items(itemListView).SubItems(19).Text, ListView1.Items(itemListView).SubItems(20).Text)
                 If printed = True Then
                     totalcount = total_psr
-                    Add_month = Date.Parse("9998-12-31")
+                    tgl_nota = Date.Parse("9998-12-31")
                     addDues = Date.Parse("9998-12-31")
                     ' One billing_detail row is written per instalment. Row 1 bills total_post
                     ' plus the first instalment and carries the receipt number from column 12.
@@ -242,10 +242,10 @@ Partial Public Class process_billing_pra_posting
                             ' Amounts and k are joined into the SQL text. Debet and balance are
                             ' equal, and kredit and pay are 0 because nothing is paid yet.
                             command = "insert into billing_detail (nomor_sales_order,no_order,invoice_number,kuitansi_number,due_date,installment,debet,kredit,balance,pay,note,lhi_no,lhi_date,cetak_kwitansi,terbilang,installment_text,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code) values (@p0,@p1,@p2,@p3,@p4," & k & "," & total_psr + total_post & ",0," & total_psr + total_post & "," & 0 & ",'','',@p5,'false',@p6,@p7,@p8,@p9,@p10,@p11,@p12,@p13,@p14,@p15,@p16,@p17,@p18)"
-                            ' The @p values bind by position. lhi_date gets Add_month as text,
+                            ' The @p values bind by position. lhi_date gets tgl_nota as text,
                             ' which is 9998-12-31 for row 1, while later rows get their own due
                             ' date.
-                            Call execute_parameterized(command, ListView1.Items(itemListView).SubItems(ListView1.Columns.Count - 1).Text, ListView1.Items(itemListView).Text, ListView1.Items(itemListView).SubItems(11).Text, ListView1.Items(itemListView).SubItems(12).Text, toSQLDate(addDues), CStr(Add_month), TerBilang1.Terbilang(total_psr + total_post), TerBilang1.Terbilang(k), spvcode, coordinatorcode, verifcode, colcode, asmcode, tmcode, dbcode, twoinonecode, pdcode, canvascode, id_customer)
+                            Call execute_parameterized(command, ListView1.Items(itemListView).SubItems(ListView1.Columns.Count - 1).Text, ListView1.Items(itemListView).Text, ListView1.Items(itemListView).SubItems(11).Text, ListView1.Items(itemListView).SubItems(12).Text, toSQLDate(addDues), CStr(tgl_nota), TerBilang1.Terbilang(total_psr + total_post), TerBilang1.Terbilang(k), spvcode, coordinatorcode, verifcode, colcode, asmcode, tmcode, dbcode, twoinonecode, pdcode, canvascode, id_customer)
                         ElseIf k = 2 Then
                             If ListView1.Items(itemListView).SubItems(7).Text = "00/00/0000" Then
                                 If ListView1.Items(itemListView).SubItems(32).Text = "00/00/0000" Or ListView1.Items(itemListView).SubItems(32).Text = "9998-12-31" Then
