@@ -91,7 +91,7 @@ Partial Public Class report_sales_analysis
     ''' culture and must parse in it.
     ''' </summary>
     Function toSQLDate(ByVal dateInput)
-        Dim TahunReturn As String
+        Dim hasil As String
         Dim tahun As String
         Dim bulan As String
         Dim hari As String
@@ -136,16 +136,16 @@ Partial Public Class report_sales_analysis
             bulan = "00"
         End If
 
-        TahunReturn = tahun & "-" & bulan & "-" & hari & " " & jam & ":" & menit & ":" & detik
+        hasil = tahun & "-" & bulan & "-" & hari & " " & jam & ":" & menit & ":" & detik
 
-        toSQLDate = TahunReturn
+        toSQLDate = hasil
     End Function
 
     ''' <summary>
     ''' Same as toSQLDate, but returns only "yyyy-MM-dd"; the time parts are dropped.
     ''' </summary>
     Function toSQLDate2(ByVal dateInput)
-        Dim TahunReturn As String
+        Dim hasil As String
         Dim tahun As String
         Dim bulan As String
         Dim hari As String
@@ -190,9 +190,9 @@ Partial Public Class report_sales_analysis
             bulan = "00"
         End If
 
-        TahunReturn = tahun & "-" & bulan & "-" & hari
+        hasil = tahun & "-" & bulan & "-" & hari
 
-        toSQLDate2 = TahunReturn
+        toSQLDate2 = hasil
     End Function
     Private Sub report_actual_of_sales_SizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
 
