@@ -59,7 +59,7 @@ Partial Public Class report_sales_analysis
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim action As String
+        Dim commandsql As String
         Dim command_search As String = ""
         Dim jumlah As Integer = 0
         Dim nilai_tangkap As String
@@ -245,8 +245,8 @@ Partial Public Class report_sales_analysis
 
         commandsql_umum = "select * from entry_actual_of_sales " & command_search & " order by no_order,deli_date asc "
 
-        action = commandsql_umum & " limit " & limit_awal & "," & interval
-        If execute_commandsql(action, "select", "") = "done" Then
+        commandsql = commandsql_umum & " limit " & limit_awal & "," & interval
+        If execute_commandsql(commandsql, "select", "") = "done" Then
 
         End If
 
