@@ -21,9 +21,9 @@ Partial Public Class report_sales_analysis_back
         Dim dr As MySqlDataReader
         Dim formvalue As pilihan_cetak
         Dim ket_limit, file, periode, sub_periode As String
-        Dim where_clause_asm, which_condition As String
+        Dim sql_group, which_condition As String
         file = ""
-        where_clause_asm = ""
+        sql_group = ""
         which_condition = "1"
         periode = ""
         ket_limit = ""
@@ -115,7 +115,7 @@ Partial Public Class report_sales_analysis_back
                 ' header.
                 Dim filter_periode As String = MySqlHelper.EscapeString(ComboBox2.Text)
                 ' The grouping choice produces two filters. where_clause is for the grid query on
-                ' entry_actual_of_sales near the end. where_clause_asm is appended straight after
+                ' entry_actual_of_sales near the end. sql_group is appended straight after
                 ' the date and status condition inside each staging subquery, so it must begin
                 ' with " and" or " group by". Every branch that sets it ends with a group by on
                 ' b.product_code, which gives one staging row per product within each group.
@@ -125,7 +125,7 @@ Partial Public Class report_sales_analysis_back
                 If sales_channel = "Product" Then
                     ' Product grouping takes no code filter: TextBox1 is ignored and where_clause
                     ' stays empty.
-                    where_clause_asm = " group by b.product_code"
+                    sql_group = " group by b.product_code"
                 ElseIf sales_channel = "Salesperson" Then
                     ' ComboBox4 holds the salesperson level here. Each level groups on its own
                     ' code column and, when TextBox1 holds a code, keeps only that code. A level
@@ -133,45 +133,45 @@ Partial Public Class report_sales_analysis_back
                     sales_person = ComboBox4.Text
                     If sales_person = "ASM" Then
                         If TextBox1.Text = "" Then
-                            where_clause_asm = " group by a.asm_code,b.product_code"
+                            sql_group = " group by a.asm_code,b.product_code"
                         Else
                             where_clause = " asm_code = '" & kode_filter & "'"
-                            where_clause_asm = " and a.asm_code = '" & kode_filter & "' group by a.asm_code,b.product_code"
+                            sql_group = " and a.asm_code = '" & kode_filter & "' group by a.asm_code,b.product_code"
                         End If
                     ElseIf sales_person = "TM" Then
                         If TextBox1.Text = "" Then
-                            where_clause_asm = " group by a.tm_code,b.product_code"
+                            sql_group = " group by a.tm_code,b.product_code"
                         Else
                             where_clause = " tm_code = '" & kode_filter & "'"
-                            where_clause_asm = " and a.tm_code = '" & kode_filter & "' group by a.tm_code,b.product_code"
+                            sql_group = " and a.tm_code = '" & kode_filter & "' group by a.tm_code,b.product_code"
                         End If
                     ElseIf sales_person = "DB" Then
                         If TextBox1.Text = "" Then
-                            where_clause_asm = " group by a.db_code,b.product_code"
+                            sql_group = " group by a.db_code,b.product_code"
                         Else
                             where_clause = " db_code = '" & kode_filter & "'"
-                            where_clause_asm = " and a.db_code = '" & kode_filter & "' group by a.db_code,b.product_code"
+                            sql_group = " and a.db_code = '" & kode_filter & "' group by a.db_code,b.product_code"
                         End If
                     ElseIf sales_person = "TwoinOne" Then
                         If TextBox1.Text = "" Then
-                            where_clause_asm = " group by a.twoinone_code,b.product_code"
+                            sql_group = " group by a.twoinone_code,b.product_code"
                         Else
                             where_clause = " twoinone_code = '" & kode_filter & "'"
-                            where_clause_asm = " and a.twoinone_code = '" & kode_filter & "' group by a.twoinone_code,b.product_code"
+                            sql_group = " and a.twoinone_code = '" & kode_filter & "' group by a.twoinone_code,b.product_code"
                         End If
                     ElseIf sales_person = "PD" Then
                         If TextBox1.Text = "" Then
-                            where_clause_asm = " group by a.pd_code,b.product_code"
+                            sql_group = " group by a.pd_code,b.product_code"
                         Else
                             where_clause = " pd_code = '" & kode_filter & "'"
-                            where_clause_asm = " and a.pd_code = '" & kode_filter & "' group by a.pd_code,b.product_code"
+                            sql_group = " and a.pd_code = '" & kode_filter & "' group by a.pd_code,b.product_code"
                         End If
                     ElseIf sales_person = "Canvas" Then
                         If TextBox1.Text = "" Then
-                            where_clause_asm = " group by a.canvas_code,b.product_code"
+                            sql_group = " group by a.canvas_code,b.product_code"
                         Else
                             where_clause = " canvas_code = '" & kode_filter & "'"
-                            where_clause_asm = " and a.canvas_code = '" & kode_filter & "' group by a.canvas_code,b.product_code"
+                            sql_group = " and a.canvas_code = '" & kode_filter & "' group by a.canvas_code,b.product_code"
                         End If
                     End If
                     '============================================================================================================================================================================================
@@ -184,28 +184,28 @@ Partial Public Class report_sales_analysis_back
                             ' Provinsi and Kabupaten give the same row shape and share one report
                             ' file below. The level only decides which column the typed code is
                             ' matched against.
-                            where_clause_asm = " group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
+                            sql_group = " group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
                         Else
                             where_clause = " kode_provinsi = '" & kode_filter & "'"
-                            where_clause_asm = " and a.kode_provinsi = '" & kode_filter & "' group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
+                            sql_group = " and a.kode_provinsi = '" & kode_filter & "' group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
                         End If
                     ElseIf area = "Kabupaten" Then
                         If TextBox1.Text = "" Then
-                            where_clause_asm = " group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
+                            sql_group = " group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
                         Else
                             ' A kode_kabupaten filter still groups by kode_provinsi first, so each
                             ' row keeps its province code.
                             where_clause = " kode_kabupaten = '" & kode_filter & "'"
-                            where_clause_asm = " and a.kode_kabupaten = '" & kode_filter & "' group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
+                            sql_group = " and a.kode_kabupaten = '" & kode_filter & "' group by a.kode_provinsi,a.kode_kabupaten,b.product_code"
                         End If
                     End If
                     '============================================================================================================================================================================================
                 ElseIf sales_channel = "Customer" Then
                     If TextBox1.Text = "" Then
-                        where_clause_asm = " group by a.customer_code,b.product_code"
+                        sql_group = " group by a.customer_code,b.product_code"
                     Else
                         where_clause = " a.customer_code = '" & kode_filter & "'"
-                        where_clause_asm = " and a.customer_code = '" & kode_filter & "' group by a.customer_code,b.product_code"
+                        sql_group = " and a.customer_code = '" & kode_filter & "' group by a.customer_code,b.product_code"
                     End If
                 End If
 
@@ -265,7 +265,7 @@ Partial Public Class report_sales_analysis_back
                                     "(select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name,sum(if((day(a.deli_date) >= '" & Microsoft.VisualBasic.Day(CDate(start_date_week1)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week1)) & "') ,b.quantity,0)) as qty_current_week, " & _
                                     "sum(if((day(a.deli_date) >= '" & Microsoft.VisualBasic.Day(CDate(start_date_week1)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week1)) & "') ,b.total ,0)) as amount_current_week, " & _
                                     "sum(if((day(a.deli_date) >= '" & Microsoft.VisualBasic.Day(CDate(start_date_week1)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week1)) & "') ,(b.taxable * b.total) div 100 ,0)) as ppn_current_week,sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, sum((b.taxable * b.total) div 100) as ppn_current_month from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order " & _
-                                    "and (a.deli_date >= '" & start_date_week1 & "' and a.deli_date <= '" & end_date_periode & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & where_clause_asm & " ) as tbl2"
+                                    "and (a.deli_date >= '" & start_date_week1 & "' and a.deli_date <= '" & end_date_periode & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & sql_group & " ) as tbl2"
                         Else
                             ' This differs from the statement above only in having no status
                             ' condition. Edit both together.
@@ -276,7 +276,7 @@ Partial Public Class report_sales_analysis_back
                                     "(select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name,sum(if((day(a.deli_date) >= '" & Microsoft.VisualBasic.Day(CDate(start_date_week1)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week1)) & "') ,b.quantity,0)) as qty_current_week, " & _
                                     "sum(if((day(a.deli_date) >= '" & Microsoft.VisualBasic.Day(CDate(start_date_week1)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week1)) & "') ,b.total ,0)) as amount_current_week, " & _
                                     "sum(if((day(a.deli_date) >= '" & Microsoft.VisualBasic.Day(CDate(start_date_week1)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week1)) & "') ,(b.taxable * b.total) div 100 ,0)) as ppn_current_week,sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, sum((b.taxable * b.total) div 100) as ppn_current_month from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order " & _
-                                    "and (a.deli_date >= '" & start_date_week1 & "' and a.deli_date <= '" & end_date_periode & "') " & where_clause_asm & " ) as tbl2"
+                                    "and (a.deli_date >= '" & start_date_week1 & "' and a.deli_date <= '" & end_date_periode & "') " & sql_group & " ) as tbl2"
                         End If
 
                         ' INSERT ... SELECT returns no rows; the reader is only the means of
@@ -302,7 +302,7 @@ Partial Public Class report_sales_analysis_back
                                             "(select a.asm_code, a.kode_provinsi, a.kode_kabupaten, a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name,sum(if((day(a.credit_note_date) >= '" & Microsoft.VisualBasic.Day(CDate(start_date_week1)) & "' AND day(a.credit_note_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week1)) & "') ,b.quantity,0)) as qty_current_week, " & _
                                             "sum(if((day(a.credit_note_date) >= '" & Microsoft.VisualBasic.Day(CDate(start_date_week1)) & "' AND day(a.credit_note_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week1)) & "') ,b.total ,0)) as amount_current_week, " & _
                                             "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor " & _
-                                            "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & where_clause_asm & " ) as tbl2"
+                                            "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & sql_group & " ) as tbl2"
                         Else
                             commandsql = "insert into sales_analysis_product_interval" & _
                                             " select 'cn',asm_code,kode_provinsi,kode_kabupaten,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
@@ -311,7 +311,7 @@ Partial Public Class report_sales_analysis_back
                                             "(select a.asm_code, a.kode_provinsi, a.kode_kabupaten, a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name,sum(if((day(a.credit_note_date) >= '" & Microsoft.VisualBasic.Day(CDate(start_date_week1)) & "' AND day(a.credit_note_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week1)) & "') ,b.quantity,0)) as qty_current_week, " & _
                                             "sum(if((day(a.credit_note_date) >= '" & Microsoft.VisualBasic.Day(CDate(start_date_week1)) & "' AND day(a.credit_note_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week1)) & "') ,b.total ,0)) as amount_current_week, " & _
                                             "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor " & _
-                                            "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') " & where_clause_asm & " ) as tbl2"
+                                            "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') " & sql_group & " ) as tbl2"
                         End If
 
                         cmd = New MySqlCommand(commandsql, conn)
@@ -376,7 +376,7 @@ Partial Public Class report_sales_analysis_back
                                     "(select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name,sum(if((day(a.deli_date) > '" & Microsoft.VisualBasic.Day(CDate(end_date_week1)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week2)) & "') ,b.quantity,0)) as qty_current_week, " & _
                                     "sum(if((day(a.deli_date) > '" & Microsoft.VisualBasic.Day(CDate(end_date_week1)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week2)) & "') ,b.total ,0)) as amount_current_week, " & _
                                     "sum(if((day(a.deli_date) > '" & Microsoft.VisualBasic.Day(CDate(end_date_week1)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week2)) & "') ,(b.taxable * b.total) div 100 ,0)) as ppn_current_week,sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, sum((b.taxable * b.total) div 100) as ppn_current_month from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order " & _
-                                    "and (a.deli_date >= '" & start_date_week1 & "' and a.deli_date <= '" & end_date_periode & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & where_clause_asm & " ) as tbl2"
+                                    "and (a.deli_date >= '" & start_date_week1 & "' and a.deli_date <= '" & end_date_periode & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & sql_group & " ) as tbl2"
                         Else
                             ' The week label joins a Date with text.
                             ' next_day_start_date_week2_validation becomes text in the current
@@ -389,7 +389,7 @@ Partial Public Class report_sales_analysis_back
                                     "(select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name,sum(if((day(a.deli_date) > '" & Microsoft.VisualBasic.Day(CDate(end_date_week1)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week2)) & "') ,b.quantity,0)) as qty_current_week, " & _
                                     "sum(if((day(a.deli_date) > '" & Microsoft.VisualBasic.Day(CDate(end_date_week1)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week2)) & "') ,b.total ,0)) as amount_current_week, " & _
                                     "sum(if((day(a.deli_date) > '" & Microsoft.VisualBasic.Day(CDate(end_date_week1)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week2)) & "') ,(b.taxable * b.total) div 100 ,0)) as ppn_current_week,sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, sum((b.taxable * b.total) div 100) as ppn_current_month from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order " & _
-                                    "and (a.deli_date >= '" & start_date_week1 & "' and a.deli_date <= '" & end_date_periode & "') " & where_clause_asm & " ) as tbl2"
+                                    "and (a.deli_date >= '" & start_date_week1 & "' and a.deli_date <= '" & end_date_periode & "') " & sql_group & " ) as tbl2"
                         End If
                         cmd = New MySqlCommand(commandsql, conn)
                         dr = cmd.ExecuteReader
@@ -408,7 +408,7 @@ Partial Public Class report_sales_analysis_back
                                         "(select a.asm_code,a.kode_provinsi, a.kode_kabupaten,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name,sum(if((day(a.credit_note_date) >= '" & Microsoft.VisualBasic.Day(CDate(end_date_week1)) & "' AND day(a.credit_note_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week2)) & "') ,b.quantity,0)) as qty_current_week, " & _
                                         "sum(if((day(a.credit_note_date) >= '" & Microsoft.VisualBasic.Day(CDate(end_date_week1)) & "' AND day(a.credit_note_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week2)) & "') ,b.total ,0)) as amount_current_week, " & _
                                         "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor " & _
-                                        "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & where_clause_asm & " ) as tbl2"
+                                        "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & sql_group & " ) as tbl2"
                         Else
                             commandsql = "insert into sales_analysis_product_interval" & _
                                         " select 'cn',asm_code,kode_provinsi,kode_kabupaten,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
@@ -417,7 +417,7 @@ Partial Public Class report_sales_analysis_back
                                         "(select a.asm_code,a.kode_provinsi, a.kode_kabupaten,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name,sum(if((day(a.credit_note_date) >= '" & Microsoft.VisualBasic.Day(CDate(end_date_week1)) & "' AND day(a.credit_note_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week2)) & "') ,b.quantity,0)) as qty_current_week, " & _
                                         "sum(if((day(a.credit_note_date) >= '" & Microsoft.VisualBasic.Day(CDate(end_date_week1)) & "' AND day(a.credit_note_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week2)) & "') ,b.total ,0)) as amount_current_week, " & _
                                         "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor " & _
-                                        "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') " & where_clause_asm & " ) as tbl2"
+                                        "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') " & sql_group & " ) as tbl2"
                         End If
                         cmd = New MySqlCommand(commandsql, conn)
                         dr = cmd.ExecuteReader
@@ -469,7 +469,7 @@ Partial Public Class report_sales_analysis_back
                                         "(select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name,sum(if((day(a.deli_date) > '" & Microsoft.VisualBasic.Day(CDate(end_date_week2)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week3)) & "') ,b.quantity,0)) as qty_current_week, " & _
                                         "sum(if((day(a.deli_date) > '" & Microsoft.VisualBasic.Day(CDate(end_date_week2)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week3)) & "') ,b.total ,0)) as amount_current_week, " & _
                                         "sum(if((day(a.deli_date) > '" & Microsoft.VisualBasic.Day(CDate(end_date_week2)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week3)) & "') ,(b.taxable * b.total) div 100 ,0)) as ppn_current_week,sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, sum((b.taxable * b.total) div 100) as ppn_current_month from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order " & _
-                                        "and (a.deli_date >= '" & start_date_week1 & "' and a.deli_date <= '" & end_date_periode & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & where_clause_asm & " ) as tbl2"
+                                        "and (a.deli_date >= '" & start_date_week1 & "' and a.deli_date <= '" & end_date_periode & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & sql_group & " ) as tbl2"
                         Else
                             commandsql = "insert into sales_analysis_product_interval" & _
                                         " select 'current',asm_code,kode_provinsi,kode_kabupaten,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
@@ -478,7 +478,7 @@ Partial Public Class report_sales_analysis_back
                                         "(select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name,sum(if((day(a.deli_date) > '" & Microsoft.VisualBasic.Day(CDate(end_date_week2)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week3)) & "') ,b.quantity,0)) as qty_current_week, " & _
                                         "sum(if((day(a.deli_date) > '" & Microsoft.VisualBasic.Day(CDate(end_date_week2)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week3)) & "') ,b.total ,0)) as amount_current_week, " & _
                                         "sum(if((day(a.deli_date) > '" & Microsoft.VisualBasic.Day(CDate(end_date_week2)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week3)) & "') ,(b.taxable * b.total) div 100 ,0)) as ppn_current_week,sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, sum((b.taxable * b.total) div 100) as ppn_current_month from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order " & _
-                                        "and (a.deli_date >= '" & start_date_week1 & "' and a.deli_date <= '" & end_date_periode & "') " & where_clause_asm & " ) as tbl2"
+                                        "and (a.deli_date >= '" & start_date_week1 & "' and a.deli_date <= '" & end_date_periode & "') " & sql_group & " ) as tbl2"
                         End If
                         cmd = New MySqlCommand(commandsql, conn)
                         dr = cmd.ExecuteReader
@@ -496,7 +496,7 @@ Partial Public Class report_sales_analysis_back
                                         "(select a.asm_code,a.kode_provinsi, a.kode_kabupaten,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name,sum(if((day(a.credit_note_date) >= '" & Microsoft.VisualBasic.Day(CDate(end_date_week2)) & "' AND day(a.credit_note_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week3)) & "') ,b.quantity,0)) as qty_current_week, " & _
                                         "sum(if((day(a.credit_note_date) >= '" & Microsoft.VisualBasic.Day(CDate(end_date_week2)) & "' AND day(a.credit_note_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week3)) & "') ,b.total ,0)) as amount_current_week, " & _
                                         "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor " & _
-                                        "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & where_clause_asm & " ) as tbl2"
+                                        "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & sql_group & " ) as tbl2"
                         Else
                             commandsql = "insert into sales_analysis_product_interval" & _
                                         " select 'cn',asm_code,kode_provinsi,kode_kabupaten,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
@@ -505,7 +505,7 @@ Partial Public Class report_sales_analysis_back
                                         "(select a.asm_code,a.kode_provinsi, a.kode_kabupaten,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name,sum(if((day(a.credit_note_date) >= '" & Microsoft.VisualBasic.Day(CDate(end_date_week2)) & "' AND day(a.credit_note_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week3)) & "') ,b.quantity,0)) as qty_current_week, " & _
                                         "sum(if((day(a.credit_note_date) >= '" & Microsoft.VisualBasic.Day(CDate(end_date_week2)) & "' AND day(a.credit_note_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week3)) & "') ,b.total ,0)) as amount_current_week, " & _
                                         "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor " & _
-                                        "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') " & where_clause_asm & " ) as tbl2"
+                                        "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') " & sql_group & " ) as tbl2"
                         End If
                         cmd = New MySqlCommand(commandsql, conn)
                         dr = cmd.ExecuteReader
@@ -559,7 +559,7 @@ Partial Public Class report_sales_analysis_back
                                                 "(select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name,sum(if((day(a.deli_date) > '" & Microsoft.VisualBasic.Day(CDate(end_date_week3)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week4)) & "') ,b.quantity,0)) as qty_current_week, " & _
                                                 "sum(if((day(a.deli_date) > '" & Microsoft.VisualBasic.Day(CDate(end_date_week3)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week4)) & "') ,b.total ,0)) as amount_current_week, " & _
                                                 "sum(if((day(a.deli_date) > '" & Microsoft.VisualBasic.Day(CDate(end_date_week3)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week4)) & "') ,(b.taxable * b.total) div 100 ,0)) as ppn_current_week,sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, sum((b.taxable * b.total) div 100) as ppn_current_month from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order " & _
-                                                "and (a.deli_date >= '" & start_date_week1 & "' and a.deli_date <= '" & end_date_periode & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & where_clause_asm & " ) as tbl2"
+                                                "and (a.deli_date >= '" & start_date_week1 & "' and a.deli_date <= '" & end_date_periode & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & sql_group & " ) as tbl2"
                             Else
                                 commandsql = "insert into sales_analysis_product_interval" & _
                                                 " select 'current',asm_code,kode_provinsi,kode_kabupaten,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
@@ -568,7 +568,7 @@ Partial Public Class report_sales_analysis_back
                                                 "(select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name,sum(if((day(a.deli_date) > '" & Microsoft.VisualBasic.Day(CDate(end_date_week3)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week4)) & "') ,b.quantity,0)) as qty_current_week, " & _
                                                 "sum(if((day(a.deli_date) > '" & Microsoft.VisualBasic.Day(CDate(end_date_week3)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week4)) & "') ,b.total ,0)) as amount_current_week, " & _
                                                 "sum(if((day(a.deli_date) > '" & Microsoft.VisualBasic.Day(CDate(end_date_week3)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week4)) & "') ,(b.taxable * b.total) div 100 ,0)) as ppn_current_week,sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, sum((b.taxable * b.total) div 100) as ppn_current_month from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order " & _
-                                                "and (a.deli_date >= '" & start_date_week1 & "' and a.deli_date <= '" & end_date_periode & "') " & where_clause_asm & " ) as tbl2"
+                                                "and (a.deli_date >= '" & start_date_week1 & "' and a.deli_date <= '" & end_date_periode & "') " & sql_group & " ) as tbl2"
                             End If
                             cmd = New MySqlCommand(commandsql, conn)
                             dr = cmd.ExecuteReader
@@ -583,7 +583,7 @@ Partial Public Class report_sales_analysis_back
                                                 "(select a.asm_code,a.kode_provinsi, a.kode_kabupaten,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name,sum(if((day(a.credit_note_date) >= '" & Microsoft.VisualBasic.Day(CDate(end_date_week3)) & "' AND day(a.credit_note_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week4)) & "') ,b.quantity,0)) as qty_current_week, " & _
                                                 "sum(if((day(a.credit_note_date) >= '" & Microsoft.VisualBasic.Day(CDate(end_date_week3)) & "' AND day(a.credit_note_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week4)) & "') ,b.total ,0)) as amount_current_week, " & _
                                                 "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor " & _
-                                                "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & where_clause_asm & " ) as tbl2"
+                                                "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & sql_group & " ) as tbl2"
                             Else
                                 commandsql = "insert into sales_analysis_product_interval" & _
                                                 " select 'cn',asm_code,kode_provinsi,kode_kabupaten,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
@@ -592,7 +592,7 @@ Partial Public Class report_sales_analysis_back
                                                 "(select a.asm_code,a.kode_provinsi, a.kode_kabupaten,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name,sum(if((day(a.credit_note_date) >= '" & Microsoft.VisualBasic.Day(CDate(end_date_week3)) & "' AND day(a.credit_note_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week4)) & "') ,b.quantity,0)) as qty_current_week, " & _
                                                 "sum(if((day(a.credit_note_date) >= '" & Microsoft.VisualBasic.Day(CDate(end_date_week3)) & "' AND day(a.credit_note_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week4)) & "') ,b.total ,0)) as amount_current_week, " & _
                                                 "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor " & _
-                                                "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') " & where_clause_asm & " ) as tbl2"
+                                                "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') " & sql_group & " ) as tbl2"
                             End If
                             cmd = New MySqlCommand(commandsql, conn)
                             dr = cmd.ExecuteReader
@@ -641,7 +641,7 @@ Partial Public Class report_sales_analysis_back
                                                 "(select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name,sum(if((day(a.deli_date) > '" & Microsoft.VisualBasic.Day(CDate(end_date_week4)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week5)) & "') ,b.quantity,0)) as qty_current_week, " & _
                                                 "sum(if((day(a.deli_date) > '" & Microsoft.VisualBasic.Day(CDate(end_date_week4)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week5)) & "') ,b.total ,0)) as amount_current_week, " & _
                                                 "sum(if((day(a.deli_date) > '" & Microsoft.VisualBasic.Day(CDate(end_date_week4)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week5)) & "') ,(b.taxable * b.total) div 100 ,0)) as ppn_current_week,sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, sum((b.taxable * b.total) div 100) as ppn_current_month from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order " & _
-                                                "and (a.deli_date >= '" & start_date_week1 & "' and a.deli_date <= '" & end_date_periode & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & where_clause_asm & " ) as tbl2"
+                                                "and (a.deli_date >= '" & start_date_week1 & "' and a.deli_date <= '" & end_date_periode & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & sql_group & " ) as tbl2"
                                 Else
                                     commandsql = "insert into sales_analysis_product_interval" & _
                                                 " select 'current',asm_code,kode_provinsi,kode_kabupaten,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
@@ -650,7 +650,7 @@ Partial Public Class report_sales_analysis_back
                                                 "(select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name,sum(if((day(a.deli_date) > '" & Microsoft.VisualBasic.Day(CDate(end_date_week4)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week5)) & "') ,b.quantity,0)) as qty_current_week, " & _
                                                 "sum(if((day(a.deli_date) > '" & Microsoft.VisualBasic.Day(CDate(end_date_week4)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week5)) & "') ,b.total ,0)) as amount_current_week, " & _
                                                 "sum(if((day(a.deli_date) > '" & Microsoft.VisualBasic.Day(CDate(end_date_week4)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week5)) & "') ,(b.taxable * b.total) div 100 ,0)) as ppn_current_week,sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, sum((b.taxable * b.total) div 100) as ppn_current_month from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order " & _
-                                                "and (a.deli_date >= '" & start_date_week1 & "' and a.deli_date <= '" & end_date_periode & "') " & where_clause_asm & " ) as tbl2"
+                                                "and (a.deli_date >= '" & start_date_week1 & "' and a.deli_date <= '" & end_date_periode & "') " & sql_group & " ) as tbl2"
                                 End If
                                 cmd = New MySqlCommand(commandsql, conn)
                                 dr = cmd.ExecuteReader
@@ -665,7 +665,7 @@ Partial Public Class report_sales_analysis_back
                                                 "(select a.asm_code,a.kode_provinsi, a.kode_kabupaten,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name,sum(if((day(a.credit_note_date) >= '" & Microsoft.VisualBasic.Day(CDate(end_date_week4)) & "' AND day(a.credit_note_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week5)) & "') ,b.quantity,0)) as qty_current_week, " & _
                                                 "sum(if((day(a.credit_note_date) >= '" & Microsoft.VisualBasic.Day(CDate(end_date_week4)) & "' AND day(a.credit_note_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week5)) & "') ,b.total ,0)) as amount_current_week, " & _
                                                 "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor " & _
-                                                "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & where_clause_asm & " ) as tbl2"
+                                                "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & sql_group & " ) as tbl2"
                                 Else
                                     commandsql = "insert into sales_analysis_product_interval" & _
                                                 " select 'cn',asm_code,kode_provinsi,kode_kabupaten,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
@@ -674,7 +674,7 @@ Partial Public Class report_sales_analysis_back
                                                 "(select a.asm_code,a.kode_provinsi, a.kode_kabupaten,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name,sum(if((day(a.credit_note_date) >= '" & Microsoft.VisualBasic.Day(CDate(end_date_week4)) & "' AND day(a.credit_note_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week5)) & "') ,b.quantity,0)) as qty_current_week, " & _
                                                 "sum(if((day(a.credit_note_date) >= '" & Microsoft.VisualBasic.Day(CDate(end_date_week4)) & "' AND day(a.credit_note_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_week5)) & "') ,b.total ,0)) as amount_current_week, " & _
                                                 "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor " & _
-                                                "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') " & where_clause_asm & " ) as tbl2"
+                                                "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') " & sql_group & " ) as tbl2"
                                 End If
                                 cmd = New MySqlCommand(commandsql, conn)
                                 dr = cmd.ExecuteReader
@@ -719,7 +719,7 @@ Partial Public Class report_sales_analysis_back
                                                 "(select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name,sum(if((day(a.deli_date) >= '" & Microsoft.VisualBasic.Day(CDate(start_date_week1)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_periode)) & "') ,b.quantity,0)) as qty_current_week, " & _
                                                 "sum(if((day(a.deli_date) >= '" & Microsoft.VisualBasic.Day(CDate(start_date_week1)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_periode)) & "') ,b.total ,0)) as amount_current_week, " & _
                                                 "sum(if((day(a.deli_date) >= '" & Microsoft.VisualBasic.Day(CDate(start_date_week1)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_periode)) & "') ,(b.taxable * b.total) div 100 ,0)) as ppn_current_week,sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, sum((b.taxable * b.total) div 100) as ppn_current_month from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order " & _
-                                                "and (a.deli_date >= '" & start_date_week1 & "' and a.deli_date <= '" & end_date_periode & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & where_clause_asm & " ) as tbl2"
+                                                "and (a.deli_date >= '" & start_date_week1 & "' and a.deli_date <= '" & end_date_periode & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & sql_group & " ) as tbl2"
                                     Else
                                         commandsql = "insert into sales_analysis_product_interval" & _
                                                 " select 'current',asm_code,kode_provinsi,kode_kabupaten,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
@@ -728,7 +728,7 @@ Partial Public Class report_sales_analysis_back
                                                 "(select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name,sum(if((day(a.deli_date) >= '" & Microsoft.VisualBasic.Day(CDate(start_date_week1)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_periode)) & "') ,b.quantity,0)) as qty_current_week, " & _
                                                 "sum(if((day(a.deli_date) >= '" & Microsoft.VisualBasic.Day(CDate(start_date_week1)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_periode)) & "') ,b.total ,0)) as amount_current_week, " & _
                                                 "sum(if((day(a.deli_date) >= '" & Microsoft.VisualBasic.Day(CDate(start_date_week1)) & "' AND day(a.deli_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_periode)) & "') ,(b.taxable * b.total) div 100 ,0)) as ppn_current_week,sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, sum((b.taxable * b.total) div 100) as ppn_current_month from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order " & _
-                                                "and (a.deli_date >= '" & start_date_week1 & "' and a.deli_date <= '" & end_date_periode & "') " & where_clause_asm & " ) as tbl2"
+                                                "and (a.deli_date >= '" & start_date_week1 & "' and a.deli_date <= '" & end_date_periode & "') " & sql_group & " ) as tbl2"
                                     End If
 
                                     cmd = New MySqlCommand(commandsql, conn)
@@ -749,7 +749,7 @@ Partial Public Class report_sales_analysis_back
                                                 "(select a.asm_code,a.kode_provinsi, a.kode_kabupaten,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name,sum(if((day(a.credit_note_date) >= '" & Microsoft.VisualBasic.Day(CDate(start_date_week1)) & "' AND day(a.credit_note_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_periode)) & "') ,b.quantity,0)) as qty_current_week, " & _
                                                 "sum(if((day(a.credit_note_date) >= '" & Microsoft.VisualBasic.Day(CDate(start_date_week1)) & "' AND day(a.credit_note_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_periode)) & "') ,b.total ,0)) as amount_current_week, " & _
                                                 "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor " & _
-                                                "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & where_clause_asm & " ) as tbl2"
+                                                "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & sql_group & " ) as tbl2"
                                     Else
                                         commandsql = "insert into sales_analysis_product_interval" & _
                                                 " select 'cn',asm_code,kode_provinsi,kode_kabupaten,tm_code,db_code,twoinone_code,pd_code,canvas_code,customer_code," & _
@@ -758,7 +758,7 @@ Partial Public Class report_sales_analysis_back
                                                 "(select a.asm_code,a.kode_provinsi, a.kode_kabupaten,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name,sum(if((day(a.credit_note_date) >= '" & Microsoft.VisualBasic.Day(CDate(start_date_week1)) & "' AND day(a.credit_note_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_periode)) & "') ,b.quantity,0)) as qty_current_week, " & _
                                                 "sum(if((day(a.credit_note_date) >= '" & Microsoft.VisualBasic.Day(CDate(start_date_week1)) & "' AND day(a.credit_note_date) <= '" & Microsoft.VisualBasic.Day(CDate(end_date_periode)) & "') ,b.total ,0)) as amount_current_week, " & _
                                                 "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor " & _
-                                                "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') " & where_clause_asm & " ) as tbl2"
+                                                "and (a.credit_note_date >= '" & start_date_week1 & "' and a.credit_note_date <= '" & end_date_periode & "') " & sql_group & " ) as tbl2"
                                     End If
                                     cmd = New MySqlCommand(commandsql, conn)
                                     dr = cmd.ExecuteReader
