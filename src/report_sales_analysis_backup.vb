@@ -748,7 +748,7 @@ Public Class report_sales_analysis_backup
         record = 0
         Dim pesan As String = ""
         Dim sql_group As String = ""
-        Dim visible As String = "1"
+        Dim jenis_cetak As String = "1"
         limit_awal = 0
         limit_akhir = interval
 
@@ -1314,7 +1314,7 @@ Public Class report_sales_analysis_backup
 
         Dim cetak As pilihan_cetak
 
-        visible = "1"
+        jenis_cetak = "1"
 
         cetak = New pilihan_cetak
         cetak.RadioButton1.Text = "Not Show Detail"
@@ -1327,13 +1327,13 @@ Public Class report_sales_analysis_backup
             Select Case ComboBox1.Text
                 Case "Product"
                     If cetak.value = "1" Then
-                        ' form_cetak.Tag is "title|report path||visible". The third field is left
-                        ' empty and visible is always "1" here. Value "1" (Not Show Detail) picks
+                        ' form_cetak.Tag is "title|report path||jenis_cetak". The third field is left
+                        ' empty and jenis_cetak is always "1" here. Value "1" (Not Show Detail) picks
                         ' a _set report and value "2" (Show Detail) picks an _item report, both
                         ' looked up under App_Path().
-                        form_cetak.Tag = "Print Of Sales Analysis by Product" & "|" & App_Path() & "report_sales_analysis_product_set.rpt" & "||" & visible
+                        form_cetak.Tag = "Print Of Sales Analysis by Product" & "|" & App_Path() & "report_sales_analysis_product_set.rpt" & "||" & jenis_cetak
                     ElseIf cetak.value = "2" Then
-                        form_cetak.Tag = "Print Of Sales Analysis by Product" & "|" & App_Path() & "report_sales_analysis_product_item.rpt" & "||" & visible
+                        form_cetak.Tag = "Print Of Sales Analysis by Product" & "|" & App_Path() & "report_sales_analysis_product_item.rpt" & "||" & jenis_cetak
                     End If
                     form_cetak.ShowDialog()
 
@@ -1341,38 +1341,38 @@ Public Class report_sales_analysis_backup
                     Select Case ComboBox4.Text
                         Case "ASM"
                             If cetak.value = "1" Then
-                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson" & "|" & App_Path() & "report_sales_analysis_salesperson_set_asm.rpt" & "||" & visible
+                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson" & "|" & App_Path() & "report_sales_analysis_salesperson_set_asm.rpt" & "||" & jenis_cetak
                             ElseIf cetak.value = "2" Then
-                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson" & "|" & App_Path() & "report_sales_analysis_salesperson_item_asm.rpt" & "||" & visible
+                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson" & "|" & App_Path() & "report_sales_analysis_salesperson_item_asm.rpt" & "||" & jenis_cetak
                             End If
                             form_cetak.ShowDialog()
                         Case "TM"
                             If cetak.value = "1" Then
-                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson" & "|" & App_Path() & "report_sales_analysis_salesperson_set_tm.rpt" & "||" & visible
+                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson" & "|" & App_Path() & "report_sales_analysis_salesperson_set_tm.rpt" & "||" & jenis_cetak
                             ElseIf cetak.value = "2" Then
-                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson" & "|" & App_Path() & "report_sales_analysis_salesperson_item_tm.rpt" & "||" & visible
+                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson" & "|" & App_Path() & "report_sales_analysis_salesperson_item_tm.rpt" & "||" & jenis_cetak
                             End If
                             form_cetak.ShowDialog()
                         Case "DB"
                             If cetak.value = "1" Then
-                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson" & "|" & App_Path() & "report_sales_analysis_salesperson_set_db.rpt" & "||" & visible
+                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson" & "|" & App_Path() & "report_sales_analysis_salesperson_set_db.rpt" & "||" & jenis_cetak
                             ElseIf cetak.value = "2" Then
-                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson" & "|" & App_Path() & "report_sales_analysis_salesperson_item_db.rpt" & "||" & visible
+                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson" & "|" & App_Path() & "report_sales_analysis_salesperson_item_db.rpt" & "||" & jenis_cetak
                             End If
                             form_cetak.ShowDialog()
                         Case "TwoinOne"
                             If cetak.value = "1" Then
-                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson" & "|" & App_Path() & "report_sales_analysis_salesperson_set_twoinone.rpt" & "||" & visible
+                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson" & "|" & App_Path() & "report_sales_analysis_salesperson_set_twoinone.rpt" & "||" & jenis_cetak
                             ElseIf cetak.value = "2" Then
-                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson" & "|" & App_Path() & "report_sales_analysis_salesperson_item_twoinone.rpt" & "||" & visible
+                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson" & "|" & App_Path() & "report_sales_analysis_salesperson_item_twoinone.rpt" & "||" & jenis_cetak
 
                             End If
                             form_cetak.ShowDialog()
                         Case "PD"
                             If cetak.value = "1" Then
-                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson" & "|" & App_Path() & "report_sales_analysis_salesperson_set_pd.rpt" & "||" & visible
+                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson" & "|" & App_Path() & "report_sales_analysis_salesperson_set_pd.rpt" & "||" & jenis_cetak
                             ElseIf cetak.value = "2" Then
-                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson" & "|" & App_Path() & "report_sales_analysis_salesperson_item_pd.rpt" & "||" & visible
+                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson" & "|" & App_Path() & "report_sales_analysis_salesperson_item_pd.rpt" & "||" & jenis_cetak
 
                             End If
                             form_cetak.ShowDialog()
@@ -1382,17 +1382,17 @@ Public Class report_sales_analysis_backup
                 Case "Area"
 
                     If cetak.value = "1" Then
-                        form_cetak.Tag = "Print Of Sales Analysis by Area" & "|" & App_Path() & "report_sales_analysis_area_set.rpt" & "||" & visible
+                        form_cetak.Tag = "Print Of Sales Analysis by Area" & "|" & App_Path() & "report_sales_analysis_area_set.rpt" & "||" & jenis_cetak
                     ElseIf cetak.value = "2" Then
-                        form_cetak.Tag = "Print Of Sales Analysis by Area" & "|" & App_Path() & "report_sales_analysis_area_item.rpt" & "||" & visible
+                        form_cetak.Tag = "Print Of Sales Analysis by Area" & "|" & App_Path() & "report_sales_analysis_area_item.rpt" & "||" & jenis_cetak
 
                     End If
                     form_cetak.ShowDialog()
                 Case "Customer"
                     If cetak.value = "1" Then
-                        form_cetak.Tag = "Print Of Sales Analysis by Customer" & "|" & App_Path() & "report_sales_analysis_customer_set.rpt" & "||" & visible
+                        form_cetak.Tag = "Print Of Sales Analysis by Customer" & "|" & App_Path() & "report_sales_analysis_customer_set.rpt" & "||" & jenis_cetak
                     ElseIf cetak.value = "2" Then
-                        form_cetak.Tag = "Print Of Sales Analysis by Customer" & "|" & App_Path() & "report_sales_analysis_customer_item.rpt" & "||" & visible
+                        form_cetak.Tag = "Print Of Sales Analysis by Customer" & "|" & App_Path() & "report_sales_analysis_customer_item.rpt" & "||" & jenis_cetak
 
                     End If
                     form_cetak.ShowDialog()
