@@ -174,7 +174,7 @@ Public Class report_sales_closing
         Dim nomor As Integer
         Dim customer_detail As String = ""
         Dim reader As MySqlDataReader
-        Dim load_data As String = ""
+        Dim status As String = ""
         Dim tanggal_db As Date
         ' conn is closed first because opening a connection that is already open throws.
         conn.Close()
@@ -243,10 +243,10 @@ Public Class report_sales_closing
                     Loop
                     reader.Close()
                     moncmd.Dispose()
-                    load_data = "done"
+                    status = "done"
                 Case "count"
                     jumlah_record = moncmd.ExecuteScalar
-                    load_data = Str(jumlah_record)
+                    status = Str(jumlah_record)
                     moncmd.Dispose()
                 Case "navigasi"
                     jumlah_record = moncmd.ExecuteScalar
@@ -308,21 +308,21 @@ Public Class report_sales_closing
                         End If
                     End If
                     moncmd.Dispose()
-                    load_data = "done"
+                    status = "done"
                 Case Else
                     reader = moncmd.ExecuteReader
                     reader.Close()
                     moncmd.Dispose()
-                    load_data = "done"
+                    status = "done"
 
             End Select
 
             conn.Close()
             conn2.Close()
         Else
-            load_data = "fail"
+            status = "fail"
         End If
-        Return load_data
+        Return status
     End Function
 
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
