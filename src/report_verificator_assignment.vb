@@ -147,59 +147,59 @@ Public Class report_verificator_assignment
     ''' "fail" if the connection cannot be made.
     ''' </summary>
     Public Function execute_commandsql(ByVal commandsql As String, ByVal jenis_query As String, ByVal nama_tabel As String) As String
-        Dim da As MySqlCommand
+        Dim coms As MySqlCommand
         Dim i As Integer = 0
-        Dim WebReader As MySqlDataReader
-        Dim back As String = ""
+        Dim readers As MySqlDataReader
+        Dim status As String = ""
         ' The shared connection is closed first because opening an already-open connection throws.
         ' konek_database then reconnects from the connection file.
         conn.Close()
         If konek_database() = True Then
             conn.Open()
 
-            da = New MySqlCommand(commandsql, conn)
+            coms = New MySqlCommand(commandsql, conn)
 
             Select Case jenis_query
                 Case "select"
                     ' The list is cleared first so each call replaces the page rather than
                     ' appending to it.
                     ListView1.Items.Clear()
-                    WebReader = da.ExecuteReader
+                    readers = coms.ExecuteReader
                     i = 0
-                    While WebReader.Read
-                        item = ListView1.Items.Add(WebReader.GetString("no_order"))
-                        item.SubItems.Add(WebReader.GetString("spv_code"))
+                    While readers.Read
+                        item = ListView1.Items.Add(readers.GetString("no_order"))
+                        item.SubItems.Add(readers.GetString("spv_code"))
                         ' The display name is field 1 of the pipe-separated detail string. One
                         ' lookup runs for each row and each such column.
-                        item.SubItems.Add(Split(spv_detail(WebReader.GetString("spv_code")), "|")(1))
-                        item.SubItems.Add(WebReader.GetString("coordinator_code"))
-                        item.SubItems.Add(Split(coordinator_detail2(WebReader.GetString("coordinator_code")), "|")(1))
+                        item.SubItems.Add(Split(spv_detail(readers.GetString("spv_code")), "|")(1))
+                        item.SubItems.Add(readers.GetString("coordinator_code"))
+                        item.SubItems.Add(Split(coordinator_detail2(readers.GetString("coordinator_code")), "|")(1))
 
 
-                        item.SubItems.Add(WebReader.GetString("verificator_code"))
-                        item.SubItems.Add(Split(verificator_detail2(WebReader.GetString("verificator_code")), "|")(1))
+                        item.SubItems.Add(readers.GetString("verificator_code"))
+                        item.SubItems.Add(Split(verificator_detail2(readers.GetString("verificator_code")), "|")(1))
                         ' veri_date is read as text and parsed with CDate under the current
                         ' culture, then shown as dd/MM/yyyy.
-                        Dim tglku As Date = CDate(WebReader.GetString("veri_date"))
+                        Dim tglku As Date = CDate(readers.GetString("veri_date"))
                         item.SubItems.Add(Format(tglku, "dd/MM/yyyy"))
                         ' Status codes 0 to 4 map to Process, Accept, Reject, Cancel and Posting.
                         ' Any other code adds no cell, so the later cells move one column left.
-                        If WebReader.GetString("status_verificator") = "0" Then
+                        If readers.GetString("status_verificator") = "0" Then
                             item.SubItems.Add("Process")
-                        ElseIf WebReader.GetString("status_verificator") = "1" Then
+                        ElseIf readers.GetString("status_verificator") = "1" Then
                             item.SubItems.Add("Accept")
-                        ElseIf WebReader.GetString("status_verificator") = "2" Then
+                        ElseIf readers.GetString("status_verificator") = "2" Then
                             item.SubItems.Add("Reject")
-                        ElseIf WebReader.GetString("status_verificator") = "3" Then
+                        ElseIf readers.GetString("status_verificator") = "3" Then
                             item.SubItems.Add("Cancel")
-                        ElseIf WebReader.GetString("status_verificator") = "4" Then
+                        ElseIf readers.GetString("status_verificator") = "4" Then
                             item.SubItems.Add("Posting")
                         End If
-                        item.SubItems.Add(WebReader.GetString("note"))
-                        item.Tag = WebReader.GetString(0)
+                        item.SubItems.Add(readers.GetString("note"))
+                        item.Tag = readers.GetString(0)
                         ' i equals the index of the item just added, because the list was cleared
                         ' before the loop. Even rows get Lavender and odd rows White.
-                        ListView1.Items(i).Tag = WebReader.GetString(0)
+                        ListView1.Items(i).Tag = readers.GetString(0)
                         If i Mod 2 = 0 Then
                             ListView1.Items(i).BackColor = Color.Lavender
                         Else
@@ -209,20 +209,20 @@ Public Class report_verificator_assignment
                     End While
 
 
-                    WebReader.Close()
-                    da.Dispose()
-                    back = "done"
+                    readers.Close()
+                    coms.Dispose()
+                    status = "done"
                 Case "count"
                     ' count(*) comes back as a 64-bit value and is narrowed to Integer here.
-                    jumlah_record = da.ExecuteScalar
-                    back = Str(jumlah_record)
-                    da.Dispose()
+                    jumlah_record = coms.ExecuteScalar
+                    status = Str(jumlah_record)
+                    coms.Dispose()
                 ' Sets the record label as "first - last dari total" and enables the paging
                 ' buttons from the count and the current window. With 250 rows and 100 per page,
                 ' the first page shows "1 - 100 dari 250" with first and previous disabled. The
                 ' third page shows "201 - 250 dari 250" with next and last disabled.
                 Case "navigasi"
-                    jumlah_record = da.ExecuteScalar
+                    jumlah_record = coms.ExecuteScalar
                     ' An offset at or past the count, including a count of zero, shows the count
                     ' three times and disables every button. Zero rows gives "0 - 0 dari 0".
                     If jumlah_record <= limit_awal Then
@@ -281,13 +281,13 @@ Public Class report_verificator_assignment
                             last1.Enabled = True
                         End If
                     End If
-                    da.Dispose()
-                    back = "done"
+                    coms.Dispose()
+                    status = "done"
                 Case Else
-                    WebReader = da.ExecuteReader
-                    WebReader.Close()
-                    da.Dispose()
-                    back = "done"
+                    readers = coms.ExecuteReader
+                    readers.Close()
+                    coms.Dispose()
+                    status = "done"
 
             End Select
 
@@ -295,9 +295,9 @@ Public Class report_verificator_assignment
             conn2.Close()
 
         Else
-            back = "fail"
+            status = "fail"
         End If
-        Return back
+        Return status
     End Function
 
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
@@ -424,13 +424,13 @@ Public Class report_verificator_assignment
 
         commandsql_tanpalimit = ""
 
-        Dim peserta_ As String = ""
+        Dim user_branc As String = ""
         If Menu_Utama.ToolStripStatusLabel5.Tag = "ADM" Then
-            peserta_ = ComboBox3.Text
+            user_branc = ComboBox3.Text
         Else
             ' Non-admin users get the header text from the part after " : " in the status label,
             ' so that text must contain " : ".
-            peserta_ = Split(Menu_Utama.ToolStripStatusLabel5.Text, " : ")(1)
+            user_branc = Split(Menu_Utama.ToolStripStatusLabel5.Text, " : ")(1)
 
         End If
         filter_data = filter_data & Split(cek_combobox("1"), vbNullChar)(0)
@@ -505,7 +505,7 @@ Public Class report_verificator_assignment
             execute_commandsql(commandsql_umumqount, "navigasi", "")
 
             commandsql_tanpalimit = filter_mc
-            Dim startpoint1 As String = "4"
+            Dim jeniscetak As String = "4"
             Dim pilihan_cetak_detailnya As New pilihan_cetak
             pilihan_cetak_detailnya.RadioButton1.Text = "Not Show Detail"
             pilihan_cetak_detailnya.RadioButton2.Text = "Show Detail"
@@ -515,10 +515,10 @@ Public Class report_verificator_assignment
             If pilihan_cetak_detailnya.value <> "" Then
                 If pilihan_cetak_detailnya.value = "1" Then
                     ' The Tag handed to form_cetak joins these fields with "|": title, report
-                    ' file, the Crystal selection formula, the start value and the header text.
-                    form_cetak.Tag = "Print Of Verificator Assignment|" & App_Path() & "entry_verificator_assignment_cetak.rpt" & "|" & commandsql_tanpalimit & "|" & startpoint1 & "|" & Menu_Utama.StatusStrip.Tag & " " & peserta_
+                    ' file, the Crystal selection formula, the print type and the header text.
+                    form_cetak.Tag = "Print Of Verificator Assignment|" & App_Path() & "entry_verificator_assignment_cetak.rpt" & "|" & commandsql_tanpalimit & "|" & jeniscetak & "|" & Menu_Utama.StatusStrip.Tag & " " & user_branc
                 ElseIf pilihan_cetak_detailnya.value = "2" Then
-                    form_cetak.Tag = "Print Of Verificator Assignment|" & App_Path() & "entry_verificator_assignment_cetak_detail.rpt" & "|" & commandsql_tanpalimit & "|" & startpoint1 & "|" & Menu_Utama.StatusStrip.Tag & " " & peserta_
+                    form_cetak.Tag = "Print Of Verificator Assignment|" & App_Path() & "entry_verificator_assignment_cetak_detail.rpt" & "|" & commandsql_tanpalimit & "|" & jeniscetak & "|" & Menu_Utama.StatusStrip.Tag & " " & user_branc
                 End If
                 form_cetak.ShowDialog()
             End If
@@ -532,16 +532,16 @@ Public Class report_verificator_assignment
             execute_commandsql(commandsql_umumqount, "navigasi", "")
 
             commandsql_tanpalimit = filter_mc
-            Dim startpoint1 As String = "4"
+            Dim jeniscetak As String = "4"
             Dim pilihan_cetak_detailnya1 As New pilihan_cetak
             pilihan_cetak_detailnya1.RadioButton1.Text = "Not Show Detail"
             pilihan_cetak_detailnya1.RadioButton2.Text = "Show Detail"
             pilihan_cetak_detailnya1.ShowDialog()
             If pilihan_cetak_detailnya1.value <> "" Then
                 If pilihan_cetak_detailnya1.value = "1" Then
-                    form_cetak.Tag = "Print Of Verificator Assignment|" & App_Path() & "entry_verificator_assignment_cetak.rpt" & "|" & commandsql_tanpalimit & "|" & startpoint1 & "|" & Menu_Utama.StatusStrip.Tag & " " & peserta_
+                    form_cetak.Tag = "Print Of Verificator Assignment|" & App_Path() & "entry_verificator_assignment_cetak.rpt" & "|" & commandsql_tanpalimit & "|" & jeniscetak & "|" & Menu_Utama.StatusStrip.Tag & " " & user_branc
                 ElseIf pilihan_cetak_detailnya1.value = "2" Then
-                    form_cetak.Tag = "Print Of Verificator Assignment|" & App_Path() & "entry_verificator_assignment_cetak_detail.rpt" & "|" & commandsql_tanpalimit & "|" & startpoint1 & "|" & Menu_Utama.StatusStrip.Tag & " " & peserta_
+                    form_cetak.Tag = "Print Of Verificator Assignment|" & App_Path() & "entry_verificator_assignment_cetak_detail.rpt" & "|" & commandsql_tanpalimit & "|" & jeniscetak & "|" & Menu_Utama.StatusStrip.Tag & " " & user_branc
                 End If
                 form_cetak.ShowDialog()
             End If
@@ -917,32 +917,32 @@ Public Class report_verificator_assignment
     Public Function cek_branc() As Object
 
 
-        Dim da As MySqlCommand
-        Dim cm As String
-        Dim WebReader As MySqlDataReader
+        Dim coms As MySqlCommand
+        Dim commandsql As String
+        Dim readers As MySqlDataReader
         Dim i As Integer = 0
         conn.Open()
 
 
-        cm = "select *from master_cabang"
-        da = New MySqlCommand(cm, conn)
+        commandsql = "select *from master_cabang"
+        coms = New MySqlCommand(commandsql, conn)
         ComboBox3.Items.Clear()
-        WebReader = da.ExecuteReader
+        readers = coms.ExecuteReader
         ComboBox3.Items.Add("")
-        While WebReader.Read
-            ComboBox3.Items.Add(WebReader.GetString("nama_cabang"))
+        While readers.Read
+            ComboBox3.Items.Add(readers.GetString("nama_cabang"))
         End While
-        WebReader.Close()
-        da.Dispose()
+        readers.Close()
+        coms.Dispose()
 
         conn.Close()
         Return True
     End Function
 
     Private Sub ComboBox3_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox3.SelectedIndexChanged
-        Dim da As MySqlCommand
-        Dim cm As String
-        Dim WebReader As MySqlDataReader
+        Dim coms As MySqlCommand
+        Dim commandsql As String
+        Dim readers As MySqlDataReader
         ' A blank branch means no branch filter.
         If ComboBox3.Text = "" Then
             kode_branc = ""
@@ -952,18 +952,18 @@ Public Class report_verificator_assignment
             conn.Open()
 
 
-            cm = "select *from master_cabang where nama_cabang = @nama_cabang"
-            da = New MySqlCommand(cm, conn)
-            da.Parameters.AddWithValue("@nama_cabang", ComboBox3.Text)
+            commandsql = "select *from master_cabang where nama_cabang = @nama_cabang"
+            coms = New MySqlCommand(commandsql, conn)
+            coms.Parameters.AddWithValue("@nama_cabang", ComboBox3.Text)
 
-            WebReader = da.ExecuteReader
+            readers = coms.ExecuteReader
             ' If several rows share the name, the last one wins. If none match, kode_branc keeps
             ' its previous value.
-            While WebReader.Read
-                kode_branc = WebReader.GetString("kode_cabang")
+            While readers.Read
+                kode_branc = readers.GetString("kode_cabang")
             End While
-            WebReader.Close()
-            da.Dispose()
+            readers.Close()
+            coms.Dispose()
 
             conn.Close()
         End If
