@@ -273,18 +273,18 @@ label_error:
                 Dim da As New MySqlDataAdapter("Select * From flora_kecamatan_foto where nomor = " & nomor_id, conn)
                 Dim mcb As New MySqlCommandBuilder(da)
 
-                Dim cn As New DataSet
+                Dim ds As New DataSet
                 da.MissingSchemaAction = MissingSchemaAction.AddWithKey
-                da.Fill(cn, "MyImages")
+                da.Fill(ds, "MyImages")
                 Dim rw As DataRow = Nothing
 
-                rw = cn.Tables("MyImages").Rows(0)
+                rw = ds.Tables("MyImages").Rows(0)
                 'Modify the record if it has been pulled from the DB.
-                cn.Tables("MyImages").Rows(0).EndEdit()
+                ds.Tables("MyImages").Rows(0).EndEdit()
                 'Save the record.
-                da.Update(cn, "MyImages")
+                da.Update(ds, "MyImages")
                 mcb = Nothing
-                cn = Nothing
+                ds = Nothing
                 da = Nothing
 
             ElseIf button = 1 Then
@@ -292,7 +292,7 @@ label_error:
                 Dim da As New MySqlDataAdapter("Select * From flora_kecamatan_foto where nomor = " & nomor_id, conn)
                 Dim mcb As New MySqlCommandBuilder(da)
 
-                Dim cn As New DataSet
+                Dim ds As New DataSet
                 da.MissingSchemaAction = MissingSchemaAction.AddWithKey
 
 
@@ -302,27 +302,27 @@ label_error:
                 fs.Read(imgbyte, 0, fs.Length)
                 fs.Close()
 
-                da.Fill(cn, "MyImages")
+                da.Fill(ds, "MyImages")
                 Dim rw As DataRow = Nothing
                 'Create a new row.
-                rw = cn.Tables("MyImages").NewRow()
+                rw = ds.Tables("MyImages").NewRow()
                 ' nomor is not set here. The new row is linked to the record through
                 ' nomor_identitas alone.
                 rw.Item("nomor_identitas") = nomor_pengikat1
 
                 rw.Item("file_foto") = imgbyte
-                cn.Tables("MyImages").Rows.Add(rw)
+                ds.Tables("MyImages").Rows.Add(rw)
                 'Save the record.
-                da.Update(cn, "MyImages")
+                da.Update(ds, "MyImages")
                 fs = Nothing
                 mcb = Nothing
-                cn = Nothing
+                ds = Nothing
                 da = Nothing
             ElseIf button = 2 Then
                 Dim da As New MySqlDataAdapter("Select * From flora_kecamatan_foto where nomor = " & nomor_id, conn)
                 Dim mcb As New MySqlCommandBuilder(da)
 
-                Dim cn As New DataSet
+                Dim ds As New DataSet
                 da.MissingSchemaAction = MissingSchemaAction.AddWithKey
 
                 Dim fs As New FileStream(curFileName, FileMode.OpenOrCreate, FileAccess.Read)
@@ -330,22 +330,22 @@ label_error:
                 fs.Read(imgbyte, 0, fs.Length)
                 fs.Close()
 
-                da.Fill(cn, "MyImages")
+                da.Fill(ds, "MyImages")
                 Dim rw As DataRow = Nothing
 
                 'Pul the current record from the DB.
 
-                rw = cn.Tables("MyImages").Rows(0)
+                rw = ds.Tables("MyImages").Rows(0)
 
 
                 rw.Item("file_foto") = imgbyte
                 'Modify the record if it has been pulled from the DB.
-                cn.Tables("MyImages").Rows(0).EndEdit()
+                ds.Tables("MyImages").Rows(0).EndEdit()
                 'Save the record.
-                da.Update(cn, "MyImages")
+                da.Update(ds, "MyImages")
                 fs = Nothing
                 mcb = Nothing
-                cn = Nothing
+                ds = Nothing
                 da = Nothing
 
             End If
@@ -396,10 +396,10 @@ label_error:
                 Dim da As New MySqlDataAdapter("Select * From flora_kecamatan_foto where nomor_identitas = '" & MySqlHelper.EscapeString(nomor_pengikat1) & "'  order by nomor asc", conn)
                 Dim mcb As New MySqlCommandBuilder(da)
 
-                Dim cn As New DataSet
-                da.Fill(cn, "MyImages")
+                Dim ds As New DataSet
+                da.Fill(ds, "MyImages")
 
-                Dim rw As DataRow = cn.Tables("MyImages").Rows(PictureBox1.Tag)
+                Dim rw As DataRow = ds.Tables("MyImages").Rows(PictureBox1.Tag)
                 Dim b() As Byte = CType(rw.Item("file_foto"), Byte())
                 ' Remembered so delete and replace act on the photo being displayed.
                 nomor_id = CType(rw.Item("nomor"), Integer)
@@ -412,7 +412,7 @@ label_error:
                 fs.Close()
                 fs = Nothing
                 mcb = Nothing
-                cn = Nothing
+                ds = Nothing
                 da = Nothing
                 conn.Close()
                 PictureBox1.Load(path_temp & "\gambar.BMP")
@@ -463,9 +463,9 @@ label_error:
         buttonToolTip.ReshowDelay = 500
         buttonToolTip.IsBalloon = True
         commandsql = "select count(*) from flora_kecamatan_foto where nomor_identitas = '" & MySqlHelper.EscapeString(nomor_pengikat1) & "'  order by nomor asc"
-        Dim aa As Integer
-        aa = execute_commandsql(commandsql, "count", "")
-        If aa <> 0 Then
+        Dim jumlah_foto As Integer
+        jumlah_foto = execute_commandsql(commandsql, "count", "")
+        If jumlah_foto <> 0 Then
             ' Index 0 selects the first photo by nomor.
             PictureBox1.Tag = 0
             tampil_foto()
