@@ -17,20 +17,20 @@ Public Class scheme_bonus_semester_demo_booker
     ''' </summary>
     Function konek_database() As Boolean
         If cek_file_koneksi("vndlnx.dll") Then
-            Dim nilai3 As String
-            Dim nilai1 As String
-            Dim nilai2 As String
-            Dim nilai4 As String
+            Dim password As String
+            Dim server As String
+            Dim username As String
+            Dim port As String
             If baca_file_koneksi("vndlnx.dll") = "rusak" Then
                 Return False
             Else
                 ' Fields 1 to 4 are used and field 0 is skipped. A file with fewer than five
                 ' fields throws here.
-                nilai1 = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
-                nilai2 = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
-                nilai3 = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
-                nilai4 = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
-                If connect_database1(nilai1, nilai2, nilai3, nilai4) Then
+                server = Split(baca_file_koneksi("vndlnx.dll"), "|")(1)
+                username = Split(baca_file_koneksi("vndlnx.dll"), "|")(2)
+                password = Split(baca_file_koneksi("vndlnx.dll"), "|")(3)
+                port = Split(baca_file_koneksi("vndlnx.dll"), "|")(4)
+                If connect_database1(server, username, password, port) Then
                     Return True
                 Else
                     Return False
