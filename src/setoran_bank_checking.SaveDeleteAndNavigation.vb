@@ -10,7 +10,7 @@ Partial Public Class setoran_bank_checking
 #Region "KLIK"
 
     Private Sub hapus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles hapus.Click
-        Dim hasil As String
+        Dim sqlcmd As String
         Dim status As Boolean = True
 
         Dim ms As Integer
@@ -42,14 +42,14 @@ Partial Public Class setoran_bank_checking
 
                     ' A deposit already used by a bank number must stay, so cancellation needs a
                     ' count of zero.
-                    hasil = "select count(*) from nomor_bank where no_deposit = '" & MySqlHelper.EscapeString(ListView1.SelectedItems(0).Text) & "'"
-                    If Val(execute_commandsql(hasil, "count", "")) = 0 Then
+                    sqlcmd = "select count(*) from nomor_bank where no_deposit = '" & MySqlHelper.EscapeString(ListView1.SelectedItems(0).Text) & "'"
+                    If Val(execute_commandsql(sqlcmd, "count", "")) = 0 Then
 
                         ' Status '2' marks the row canceled. The row is found by sequence number,
                         ' branch and amount. The amount has its dots stripped, so "1.500.000" is
                         ' matched as 1500000.
-                        hasil = "update setoran_bank_checking set status = '2' where nomor_urut_setoran = '" & MySqlHelper.EscapeString(ListView1.SelectedItems(0).Text) & "' and cabang = '" & MySqlHelper.EscapeString(ListView1.SelectedItems(0).SubItems(9).Text) & "' and jumlah_setoran_bank = '" & MySqlHelper.EscapeString(Replace(ListView1.SelectedItems(0).SubItems(2).Text, ".", "")) & "'"
-                        If execute_commandsql(hasil, "update", "") = "done" Then
+                        sqlcmd = "update setoran_bank_checking set status = '2' where nomor_urut_setoran = '" & MySqlHelper.EscapeString(ListView1.SelectedItems(0).Text) & "' and cabang = '" & MySqlHelper.EscapeString(ListView1.SelectedItems(0).SubItems(9).Text) & "' and jumlah_setoran_bank = '" & MySqlHelper.EscapeString(Replace(ListView1.SelectedItems(0).SubItems(2).Text, ".", "")) & "'"
+                        If execute_commandsql(sqlcmd, "update", "") = "done" Then
                             Call logging("update data deposit bank checking [" & ListView1.SelectedItems(0).Text & "," & ListView1.SelectedItems(0).SubItems(1).Text & "]")
                             MsgBox("Done", vbInformation, "Information")
                             refreshall()
@@ -116,11 +116,11 @@ Partial Public Class setoran_bank_checking
             End If
 
         End If
-        Dim hasil As String
+        Dim sqlcmd As String
         ' MySQL reads LIMIT as offset then row count, so only the first page of interval rows is
         ' loaded.
-        hasil = commandsql_umum + " limit " & limit_awal & "," & interval
-        If execute_commandsql(hasil, "select", "") = "done" Then
+        sqlcmd = commandsql_umum + " limit " & limit_awal & "," & interval
+        If execute_commandsql(sqlcmd, "select", "") = "done" Then
 
         Else
             ' If the page query fails, the count query and user authorisation are left as they
@@ -163,7 +163,7 @@ Partial Public Class setoran_bank_checking
 
     Private Sub simpan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles simpan.Click
 
-        Dim hasil As String
+        Dim sqlcmd As String
         Dim no_deposit As String = ""
         Dim no_nomor As String = ""
         Dim no_nomor_urut_setoran As String = ""
@@ -184,8 +184,8 @@ restart1:
                     ' part after the year is "9721500000".
                     no_nomor = Split(ComboBox2.Text, " - ")(0) & "-" & Str(a) & Microsoft.VisualBasic.Day(Microsoft.VisualBasic.Now) & Microsoft.VisualBasic.Month(Microsoft.VisualBasic.Now) & Microsoft.VisualBasic.Year(Microsoft.VisualBasic.Now) & Microsoft.VisualBasic.Hour(Microsoft.VisualBasic.Now) & Microsoft.VisualBasic.Minute(Microsoft.VisualBasic.Now) & Microsoft.VisualBasic.Second(Microsoft.VisualBasic.Now) & Replace(TextBox2.Text, ".", "")
 
-                    hasil = "select *from setoran_bank_checking where nomor = '" & MySqlHelper.EscapeString(no_nomor) & "' limit 1"
-                    If Val(execute_commandsql(hasil, "count", "")) = 0 Then
+                    sqlcmd = "select *from setoran_bank_checking where nomor = '" & MySqlHelper.EscapeString(no_nomor) & "' limit 1"
+                    If Val(execute_commandsql(sqlcmd, "count", "")) = 0 Then
 
                     Else
                         ' Draws again from the same Random until no existing row has this nomor,
@@ -203,13 +203,13 @@ restart1:
                     ' A new deposit starts with nothing settled and status '0', and the margin
                     ' equals the full amount. The bank field must hold "code - account", or the
                     ' second Split part does not exist.
-                    hasil = "insert into setoran_bank_checking (nomor, nomor_urut_setoran, tanggal_bank,jumlah_setoran_bank,kode_bank,nomor_rekening, cabang,keterangan_setoran,jumlah_pelunasan,margin,status) values ('" & MySqlHelper.EscapeString(no_nomor) & "','" & MySqlHelper.EscapeString(no_nomor_urut_setoran) & "','" & toSQLDate(DateTimePicker1.Value.Date()) & "','" & MySqlHelper.EscapeString(Replace(TextBox2.Text, ".", "")) & "','" & MySqlHelper.EscapeString(Split(ComboBox1.Text, " - ")(0)) & "','" & MySqlHelper.EscapeString(Split(ComboBox1.Text, " - ")(1)) & "','" & MySqlHelper.EscapeString(Split(ComboBox2.Text, " - ")(0)) & "','" & MySqlHelper.EscapeString(TextBox1.Text) & "','0','" & MySqlHelper.EscapeString(Replace(TextBox2.Text, ".", "")) & "','0')"
-                    If execute_commandsql(hasil, "insert", "") <> "done" Then
+                    sqlcmd = "insert into setoran_bank_checking (nomor, nomor_urut_setoran, tanggal_bank,jumlah_setoran_bank,kode_bank,nomor_rekening, cabang,keterangan_setoran,jumlah_pelunasan,margin,status) values ('" & MySqlHelper.EscapeString(no_nomor) & "','" & MySqlHelper.EscapeString(no_nomor_urut_setoran) & "','" & toSQLDate(DateTimePicker1.Value.Date()) & "','" & MySqlHelper.EscapeString(Replace(TextBox2.Text, ".", "")) & "','" & MySqlHelper.EscapeString(Split(ComboBox1.Text, " - ")(0)) & "','" & MySqlHelper.EscapeString(Split(ComboBox1.Text, " - ")(1)) & "','" & MySqlHelper.EscapeString(Split(ComboBox2.Text, " - ")(0)) & "','" & MySqlHelper.EscapeString(TextBox1.Text) & "','0','" & MySqlHelper.EscapeString(Replace(TextBox2.Text, ".", "")) & "','0')"
+                    If execute_commandsql(sqlcmd, "insert", "") <> "done" Then
                         MsgBox("Record can not be saved", vbInformation, "Information")
                         Exit Sub
                     End If
-                    hasil = "update master_cabang set deposit_bank = '" & Label3.Tag & "' where kode_cabang = '" & MySqlHelper.EscapeString(Split(ComboBox2.Text, " - ")(0)) & "'"
-                    execute_commandsql(hasil, "update", "")
+                    sqlcmd = "update master_cabang set deposit_bank = '" & Label3.Tag & "' where kode_cabang = '" & MySqlHelper.EscapeString(Split(ComboBox2.Text, " - ")(0)) & "'"
+                    execute_commandsql(sqlcmd, "update", "")
                     Call logging("add data fo Deposit Bank Checking [" & toSQLDate(DateTimePicker1.Value.Date()) & " , " & ComboBox2.Text & " , " & no_nomor_urut_setoran & " , " & TextBox2.Text & "]")
                 Else
                     Exit Sub
@@ -227,8 +227,8 @@ restart2:
                         Dim a = rd.Next
                         no_nomor = Split(ComboBox2.Text, " - ")(0) & "-" & Str(a) & Microsoft.VisualBasic.Day(Microsoft.VisualBasic.Now) & Microsoft.VisualBasic.Month(Microsoft.VisualBasic.Now) & Microsoft.VisualBasic.Year(Microsoft.VisualBasic.Now) & Microsoft.VisualBasic.Hour(Microsoft.VisualBasic.Now) & Microsoft.VisualBasic.Minute(Microsoft.VisualBasic.Now) & Microsoft.VisualBasic.Second(Microsoft.VisualBasic.Now) & Replace(TextBox2.Text, ".", "")
 
-                        hasil = "select *from setoran_bank_checking where nomor = '" & MySqlHelper.EscapeString(no_nomor) & "' limit 1"
-                        If Val(execute_commandsql(hasil, "count", "")) = 0 Then
+                        sqlcmd = "select *from setoran_bank_checking where nomor = '" & MySqlHelper.EscapeString(no_nomor) & "' limit 1"
+                        If Val(execute_commandsql(sqlcmd, "count", "")) = 0 Then
 
                         Else
                             GoTo restart2
@@ -241,19 +241,19 @@ restart2:
                         ' The margin is the new amount minus the value in column 6. For example,
                         ' 1.500.000 against 1.200.000 gives 300000. The row is matched on the old
                         ' values still shown in the list.
-                        hasil = "update setoran_bank_checking set nomor = '" & MySqlHelper.EscapeString(no_nomor) & "', nomor_urut_setoran = '" & MySqlHelper.EscapeString(no_nomor_urut_setoran) & "', tanggal_bank = '" & toSQLDate(DateTimePicker1.Value.Date()) & "',jumlah_setoran_bank = '" & MySqlHelper.EscapeString(Replace(TextBox2.Text, ".", "")) & "',kode_bank = '" & MySqlHelper.EscapeString(Split(ComboBox1.Text, " - ")(0)) & "',nomor_rekening = '" & MySqlHelper.EscapeString(Split(ComboBox1.Text, " - ")(1)) & "',cabang = '" & MySqlHelper.EscapeString(Split(ComboBox2.Text, " - ")(0)) & "',keterangan_setoran = '" & MySqlHelper.EscapeString(TextBox1.Text) & _
+                        sqlcmd = "update setoran_bank_checking set nomor = '" & MySqlHelper.EscapeString(no_nomor) & "', nomor_urut_setoran = '" & MySqlHelper.EscapeString(no_nomor_urut_setoran) & "', tanggal_bank = '" & toSQLDate(DateTimePicker1.Value.Date()) & "',jumlah_setoran_bank = '" & MySqlHelper.EscapeString(Replace(TextBox2.Text, ".", "")) & "',kode_bank = '" & MySqlHelper.EscapeString(Split(ComboBox1.Text, " - ")(0)) & "',nomor_rekening = '" & MySqlHelper.EscapeString(Split(ComboBox1.Text, " - ")(1)) & "',cabang = '" & MySqlHelper.EscapeString(Split(ComboBox2.Text, " - ")(0)) & "',keterangan_setoran = '" & MySqlHelper.EscapeString(TextBox1.Text) & _
                         "', margin = '" & Int(Replace(TextBox2.Text, ".", "")) - Int(Replace(ListView1.SelectedItems(0).SubItems(6).Text, ".", "")) & "' where nomor_urut_setoran = '" & MySqlHelper.EscapeString(ListView1.SelectedItems(0).Text) & "' and cabang = '" & MySqlHelper.EscapeString(ListView1.SelectedItems(0).SubItems(9).Text) & "' and jumlah_setoran_bank = '" & MySqlHelper.EscapeString(Replace(ListView1.SelectedItems(0).SubItems(2).Text, ".", "")) & "'"
-                        If execute_commandsql(hasil, "update", "") <> "done" Then
+                        If execute_commandsql(sqlcmd, "update", "") <> "done" Then
                             MsgBox("Record can not be updated", vbInformation, "Information")
                             Exit Sub
                         End If
-                        hasil = "update master_cabang set deposit_bank = '" & Label3.Tag & "' where kode_cabang = '" & MySqlHelper.EscapeString(Split(ComboBox2.Text, " - ")(0)) & "'"
-                        execute_commandsql(hasil, "update", "")
+                        sqlcmd = "update master_cabang set deposit_bank = '" & Label3.Tag & "' where kode_cabang = '" & MySqlHelper.EscapeString(Split(ComboBox2.Text, " - ")(0)) & "'"
+                        execute_commandsql(sqlcmd, "update", "")
 
                     Else
-                        hasil = "update setoran_bank_checking set tanggal_bank = '" & toSQLDate(DateTimePicker1.Value.Date()) & "',jumlah_setoran_bank = '" & MySqlHelper.EscapeString(Replace(TextBox2.Text, ".", "")) & "',kode_bank = '" & MySqlHelper.EscapeString(Split(ComboBox1.Text, " - ")(0)) & "',nomor_rekening = '" & MySqlHelper.EscapeString(Split(ComboBox1.Text, " - ")(1)) & "',keterangan_setoran = '" & MySqlHelper.EscapeString(TextBox1.Text) & _
+                        sqlcmd = "update setoran_bank_checking set tanggal_bank = '" & toSQLDate(DateTimePicker1.Value.Date()) & "',jumlah_setoran_bank = '" & MySqlHelper.EscapeString(Replace(TextBox2.Text, ".", "")) & "',kode_bank = '" & MySqlHelper.EscapeString(Split(ComboBox1.Text, " - ")(0)) & "',nomor_rekening = '" & MySqlHelper.EscapeString(Split(ComboBox1.Text, " - ")(1)) & "',keterangan_setoran = '" & MySqlHelper.EscapeString(TextBox1.Text) & _
                         "', margin = '" & Int(Replace(TextBox2.Text, ".", "")) - Int(Replace(ListView1.SelectedItems(0).SubItems(6).Text, ".", "")) & "' where nomor_urut_setoran = '" & MySqlHelper.EscapeString(ListView1.SelectedItems(0).Text) & "' and cabang = '" & MySqlHelper.EscapeString(ListView1.SelectedItems(0).SubItems(9).Text) & "' and jumlah_setoran_bank = '" & MySqlHelper.EscapeString(Replace(ListView1.SelectedItems(0).SubItems(2).Text, ".", "")) & "'"
-                        execute_commandsql(hasil, "update", "")
+                        execute_commandsql(sqlcmd, "update", "")
 
                     End If
 
@@ -274,7 +274,7 @@ restart2:
     End Sub
 
     Private Sub last1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles last1.Click
-        Dim hasil As String
+        Dim sqlcmd As String
         If jumlah_record - interval > 0 Then
             ' Jumps to the start of the last partial page. With 47 records and 10 per page, the
             ' offset is 40.
@@ -285,13 +285,13 @@ restart2:
         limit_akhir = jumlah_record
         ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
         'memanggil limit perbaris dan cek navigasi record
-        hasil = commandsql_umum + " limit " & limit_awal & "," & limit_akhir
-        execute_commandsql(hasil, "select", "")
+        sqlcmd = commandsql_umum + " limit " & limit_awal & "," & limit_akhir
+        execute_commandsql(sqlcmd, "select", "")
         execute_commandsql(commandsql_umumqount, "navigasi", "")
     End Sub
 
     Private Sub previous1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles previous1.Click
-        Dim hasil As String
+        Dim sqlcmd As String
         ' Going back is clamped at the first page, so the offset never goes below zero.
         If limit_awal - interval >= 0 Then
             limit_awal = limit_awal - interval
@@ -302,13 +302,13 @@ restart2:
         End If
         ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
         'memanggil limit perbaris dan cek navigasi record
-        hasil = commandsql_umum + " limit " & limit_awal & "," & interval
-        execute_commandsql(hasil, "select", "")
+        sqlcmd = commandsql_umum + " limit " & limit_awal & "," & interval
+        execute_commandsql(sqlcmd, "select", "")
         execute_commandsql(commandsql_umumqount, "navigasi", "")
     End Sub
 
     Private Sub next1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles next1.Click
-        Dim hasil As String
+        Dim sqlcmd As String
         ' Near the end, the upper bound is clamped to the record count while the offset still
         ' moves a full page. With 25 records and the 10–20 page shown, the next offset is 20 and
         ' the bound is 25.
@@ -321,8 +321,8 @@ restart2:
         End If
         ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
         'memanggil limit perbaris dan cek navigasi record
-        hasil = commandsql_umum + " limit " & limit_awal & "," & interval
-        execute_commandsql(hasil, "select", "")
+        sqlcmd = commandsql_umum + " limit " & limit_awal & "," & interval
+        execute_commandsql(sqlcmd, "select", "")
         execute_commandsql(commandsql_umumqount, "navigasi", "")
     End Sub
 #End Region
