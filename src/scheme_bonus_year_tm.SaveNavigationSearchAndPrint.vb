@@ -18,8 +18,8 @@ Partial Public Class scheme_bonus_year_tm
     Private Sub simpan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles simpan.Click
         Dim commandsql As String
         Dim cumulativevalue As String = ""
-        Dim df As String = "0"
-        Dim tm As String = "0"
+        Dim target_cumulative_interval1 As String = "0"
+        Dim target_cumulative_interval2 As String = "0"
         Select Case button
             Case 1 'saat button tambah di klik
                 ' The insert runs only when cek_valid is True after pengecekan; otherwise the sub
@@ -30,15 +30,15 @@ Partial Public Class scheme_bonus_year_tm
                     ' The two check boxes are stored as the text "1" or "0" in
                     ' masa_6bulan_value_cummulative and masa_12bulan_value_cummulative.
                     If CheckBox1.Checked Then
-                        df = "1"
+                        target_cumulative_interval1 = "1"
                     Else
-                        df = "0"
+                        target_cumulative_interval1 = "0"
                     End If
 
                     If CheckBox2.Checked Then
-                        tm = "1"
+                        target_cumulative_interval2 = "1"
                     Else
-                        tm = "0"
+                        target_cumulative_interval2 = "0"
                     End If
                     ' The value list must stay in the same order as the column list. Dots are
                     ' stripped from the amounts, so "1.500.000" is stored as "1500000", and "2.5"
@@ -54,8 +54,8 @@ Partial Public Class scheme_bonus_year_tm
                            MySqlHelper.EscapeString(TextBox5.Text) + "','" + MySqlHelper.EscapeString(ComboBox3.Text) + "','" + MySqlHelper.EscapeString(TextBox6.Text) + "','" + MySqlHelper.EscapeString(ComboBox4.Text) + "','" + _
                            MySqlHelper.EscapeString(Replace(TextBox7.Text, ".", "")) + "','" + MySqlHelper.EscapeString(Replace(TextBox3.Text, ".", "")) + "','" + _
                            MySqlHelper.EscapeString(Replace(TextBox8.Text, ".", "")) + "','" + MySqlHelper.EscapeString(Replace(TextBox9.Text, ".", "")) + "','" + _
-                           df + "','" + MySqlHelper.EscapeString(Replace(TextBox13.Text, ".", "")) + "','" + MySqlHelper.EscapeString(Replace(TextBox15.Text, ".", "")) + "','" + _
-                           MySqlHelper.EscapeString(Replace(TextBox17.Text, ".", "")) + "','" + tm + "')"
+                           target_cumulative_interval1 + "','" + MySqlHelper.EscapeString(Replace(TextBox13.Text, ".", "")) + "','" + MySqlHelper.EscapeString(Replace(TextBox15.Text, ".", "")) + "','" + _
+                           MySqlHelper.EscapeString(Replace(TextBox17.Text, ".", "")) + "','" + target_cumulative_interval2 + "')"
                     execute_commandsql(commandsql, "insert", "")
                     logging("add data scheme bonus year team manager [" + TextBox19.Text + TextBox1.Text + "," + ComboBox1.Text _
                                                             + "," + TextBox4.Text + "," + ComboBox2.Text + "]")
@@ -68,15 +68,15 @@ Partial Public Class scheme_bonus_year_tm
                 pengecekan()
                 If cek_valid = True Then
                     If CheckBox1.Checked Then
-                        df = "1"
+                        target_cumulative_interval1 = "1"
                     Else
-                        df = "0"
+                        target_cumulative_interval1 = "0"
                     End If
 
                     If CheckBox2.Checked Then
-                        tm = "1"
+                        target_cumulative_interval2 = "1"
                     Else
-                        tm = "0"
+                        target_cumulative_interval2 = "0"
                     End If
                     ' The update targets only the row whose nomor is held in id.
                     commandsql = "update scheme_bonus_year_tm set " + _
@@ -94,11 +94,11 @@ Partial Public Class scheme_bonus_year_tm
                             "masa_6bulan_100_bonus = '" + MySqlHelper.EscapeString(Replace(TextBox3.Text, ".", "")) + "', " + _
                             "masa_6bulan_150_bonus = '" + MySqlHelper.EscapeString(Replace(TextBox8.Text, ".", "")) + "', " + _
                             "masa_6bulan_200_bonus = '" + MySqlHelper.EscapeString(Replace(TextBox9.Text, ".", "")) + "', " + _
-                            "masa_6bulan_value_cummulative = '" + df + "', " + _
+                            "masa_6bulan_value_cummulative = '" + target_cumulative_interval1 + "', " + _
                             "masa_12bulan_100_bonus = '" + MySqlHelper.EscapeString(Replace(TextBox13.Text, ".", "")) + "', " + _
                             "masa_12bulan_150_bonus = '" + MySqlHelper.EscapeString(Replace(TextBox15.Text, ".", "")) + "', " + _
                             "masa_12bulan_200_bonus = '" + MySqlHelper.EscapeString(Replace(TextBox17.Text, ".", "")) + "'," + _
-                            "masa_12bulan_value_cummulative = '" + tm + "' " + _
+                            "masa_12bulan_value_cummulative = '" + target_cumulative_interval2 + "' " + _
                             "where nomor = " & Int(id)
 
                     execute_commandsql(commandsql, "update", "")
