@@ -814,13 +814,13 @@ Dim z As Integer
         ListView1.BackColor = Color.White
 
         ' Row colours move with the items during Sort, so the stripes are reapplied by position.
-        For col = 0 To ListView1.Items.Count - 1
+        For i = 0 To ListView1.Items.Count - 1
 
 
-            If col Mod 2 = 0 Then
-                ListView1.Items.Item(col).BackColor = Color.FromArgb(223, 237, 254)
+            If i Mod 2 = 0 Then
+                ListView1.Items.Item(i).BackColor = Color.FromArgb(223, 237, 254)
             Else
-                ListView1.Items.Item(col).BackColor = Color.White
+                ListView1.Items.Item(i).BackColor = Color.White
             End If
 
         Next
