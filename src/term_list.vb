@@ -246,17 +246,17 @@ Public Class term_list
                 entry_sales_order_item.ListView1.SelectedItems(0).SubItems(6).Text = ListView1.SelectedItems(0).Text
                 entry_sales_order_item.ListView1.SelectedItems(0).SubItems(7).Text = ListView1.SelectedItems(0).SubItems(2).Text
                 Dim lRect As Rectangle
-                Dim i As ListViewHitTestInfo
+                Dim info As ListViewHitTestInfo
                 ' HitTest at the corner of the column 6 rectangle finds the subitem whose bounds
                 ' position the textbox.
                 lRect = Locate(entry_sales_order_item.ListView1.SelectedItems(0).Index, 6)
-                i = entry_sales_order_item.ListView1.HitTest(lRect.X, lRect.Y)
+                info = entry_sales_order_item.ListView1.HitTest(lRect.X, lRect.Y)
                 ' set textbox position
-                entry_sales_order_item.TextBox42.Left = entry_sales_order_item.ListView1.Left + i.SubItem.Bounds.Left
-                entry_sales_order_item.TextBox42.Top = entry_sales_order_item.ListView1.Top + i.SubItem.Bounds.Top
-                entry_sales_order_item.TextBox42.Width = i.SubItem.Bounds.Width
+                entry_sales_order_item.TextBox42.Left = entry_sales_order_item.ListView1.Left + info.SubItem.Bounds.Left
+                entry_sales_order_item.TextBox42.Top = entry_sales_order_item.ListView1.Top + info.SubItem.Bounds.Top
+                entry_sales_order_item.TextBox42.Width = info.SubItem.Bounds.Width
                 ' set selected row text to  TextBox
-                entry_sales_order_item.TextBox42.Text = i.SubItem.Text
+                entry_sales_order_item.TextBox42.Text = info.SubItem.Text
                 entry_sales_order_item.TextBox42.Visible = True
                 entry_sales_order_item.TextBox42.Focus()
                 entry_sales_order_item.TextBox42.SelectAll()
@@ -456,15 +456,15 @@ Public Class term_list
                     entry_sales_order_item.ListView1.SelectedItems(0).SubItems(6).Text = ListView1.SelectedItems(0).Text
                     entry_sales_order_item.ListView1.SelectedItems(0).SubItems(7).Text = ListView1.SelectedItems(0).SubItems(2).Text
                     Dim lRect As Rectangle
-                    Dim i As ListViewHitTestInfo
+                    Dim info As ListViewHitTestInfo
                     lRect = Locate(entry_sales_order_item.ListView1.SelectedItems(0).Index, 6)
-                    i = entry_sales_order_item.ListView1.HitTest(lRect.X, lRect.Y)
+                    info = entry_sales_order_item.ListView1.HitTest(lRect.X, lRect.Y)
                     ' set textbox position
-                    entry_sales_order_item.TextBox42.Left = entry_sales_order_item.ListView1.Left + i.SubItem.Bounds.Left
-                    entry_sales_order_item.TextBox42.Top = entry_sales_order_item.ListView1.Top + i.SubItem.Bounds.Top
-                    entry_sales_order_item.TextBox42.Width = i.SubItem.Bounds.Width
+                    entry_sales_order_item.TextBox42.Left = entry_sales_order_item.ListView1.Left + info.SubItem.Bounds.Left
+                    entry_sales_order_item.TextBox42.Top = entry_sales_order_item.ListView1.Top + info.SubItem.Bounds.Top
+                    entry_sales_order_item.TextBox42.Width = info.SubItem.Bounds.Width
                     ' set selected row text to  TextBox
-                    entry_sales_order_item.TextBox42.Text = i.SubItem.Text
+                    entry_sales_order_item.TextBox42.Text = info.SubItem.Text
                     entry_sales_order_item.TextBox42.Visible = True
                     entry_sales_order_item.TextBox42.Focus()
                     entry_sales_order_item.TextBox42.SelectAll()
