@@ -132,7 +132,7 @@ Public Class tool_cek_dp
     ''' connection can be made.
     ''' </summary>
     Function execute_commandsql(ByVal commandsql As String, ByVal jenis_query As String, ByVal nama_tabel As String) As String
-        Dim fail As String = ""
+        Dim hasil As String = ""
         Dim status As String = ""
         Dim commandd As MySqlCommand
         Dim reader As MySqlDataReader
@@ -200,12 +200,12 @@ Public Class tool_cek_dp
                     End While
                     reader.Close()
                     commandd.Dispose()
-                    fail = "done"
+                    hasil = "done"
                 Case "count"
                     ' Both "count" and "navigasi" store the total in jumlah_record, which next1
                     ' and last1 rely on.
                     jumlah_record = commandd.ExecuteScalar
-                    fail = Str(jumlah_record)
+                    hasil = Str(jumlah_record)
                     commandd.Dispose()
                 Case "navigasi"
                     jumlah_record = commandd.ExecuteScalar
@@ -262,21 +262,21 @@ Public Class tool_cek_dp
                         End If
                     End If
                     commandd.Dispose()
-                    fail = "done"
+                    hasil = "done"
                 Case Else
                     reader = commandd.ExecuteReader
                     reader.Close()
                     commandd.Dispose()
-                    fail = "done"
+                    hasil = "done"
             End Select
 
             conn.Close()
             conn2.Close()
         Else
-            fail = "fail"
+            hasil = "fail"
         End If
 
-        execute_commandsql = fail
+        execute_commandsql = hasil
     End Function
 
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
