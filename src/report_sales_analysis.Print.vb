@@ -13,7 +13,7 @@ Partial Public Class report_sales_analysis
         Dim sql As String
         Dim dr As MySqlDataReader
         Dim jenis_cetak As pilihan_cetak
-        Dim sql_group, tanggal, row_on_grid, header_1 As String
+        Dim sql_group, tanggal, periode, header_1 As String
         Dim jml_hari As Integer
         Dim flag_cetak As String
         Dim form_wait As Class_splash
@@ -36,7 +36,7 @@ Partial Public Class report_sales_analysis
         end_date = ""
         sql_group = ""
         flag_cetak = "1"
-        row_on_grid = ""
+        periode = ""
         header_1 = ""
         ' Paging restarts at the first page: the grid query further down reads rows from
         ' limit_awal, interval rows at a time.
@@ -343,9 +343,9 @@ Partial Public Class report_sales_analysis
                 dr.Close()
                 cmd.Dispose()
 
-                ' row_on_grid and header_1 go into the print tag below, which is split on "|".
+                ' periode and header_1 go into the print tag below, which is split on "|".
                 ' They and the ComboBox2 text must not contain a pipe.
-                row_on_grid = "1 , " & Split(tempdata_cut_of_date, "|")(2) & " - " & Split(tempdata_cut_of_date, "|")(4)
+                periode = "1 , " & Split(tempdata_cut_of_date, "|")(2) & " - " & Split(tempdata_cut_of_date, "|")(4)
                 header_1 = ComboBox2.Text & " , " & Split(tempdata_cut_of_date, "|")(2) & " - " & Split(tempdata_cut_of_date, "|")(3)
 
                 ''###############################-----BULAN 2-----###############################
@@ -417,7 +417,7 @@ Partial Public Class report_sales_analysis
 
                 ' The grid label starts with the week number so the report can tell which week the
                 ' figures describe.
-                row_on_grid = "2 , " & sd_week2_2 & " - " & Split(tempdata_cut_of_date, "|")(5)
+                periode = "2 , " & sd_week2_2 & " - " & Split(tempdata_cut_of_date, "|")(5)
 
                 header_1 = ComboBox2.Text & " , " & Split(tempdata_cut_of_date, "|")(2) & " - " & Split(tempdata_cut_of_date, "|")(3)
 
@@ -480,7 +480,7 @@ Partial Public Class report_sales_analysis
                 dr.Close()
                 cmd.Dispose()
 
-                row_on_grid = "3 , " & sd_week3_2 & " - " & Split(tempdata_cut_of_date, "|")(6)
+                periode = "3 , " & sd_week3_2 & " - " & Split(tempdata_cut_of_date, "|")(6)
 
                 header_1 = ComboBox2.Text & " , " & Split(tempdata_cut_of_date, "|")(2) & " - " & Split(tempdata_cut_of_date, "|")(3)
 
@@ -542,7 +542,7 @@ Partial Public Class report_sales_analysis
                 dr.Close()
                 cmd.Dispose()
 
-                row_on_grid = "4 , " & sd_week4_2 & " - " & Split(tempdata_cut_of_date, "|")(7)
+                periode = "4 , " & sd_week4_2 & " - " & Split(tempdata_cut_of_date, "|")(7)
 
                 header_1 = ComboBox2.Text & " , " & Split(tempdata_cut_of_date, "|")(2) & " - " & Split(tempdata_cut_of_date, "|")(3)
 
@@ -605,7 +605,7 @@ Partial Public Class report_sales_analysis
                 dr.Close()
                 cmd.Dispose()
 
-                row_on_grid = "5 , " & edweek5_2 & " - " & Split(tempdata_cut_of_date, "|")(8)
+                periode = "5 , " & edweek5_2 & " - " & Split(tempdata_cut_of_date, "|")(8)
 
                 header_1 = ComboBox2.Text & " , " & Split(tempdata_cut_of_date, "|")(2) & " - " & Split(tempdata_cut_of_date, "|")(3)
 
@@ -671,7 +671,7 @@ Partial Public Class report_sales_analysis
                 cmd.Dispose()
 
                 ' The label is the whole period, tagged All.
-                row_on_grid = "All , " & Split(tempdata_cut_of_date, "|")(2) & " - " & Split(tempdata_cut_of_date, "|")(3)
+                periode = "All , " & Split(tempdata_cut_of_date, "|")(2) & " - " & Split(tempdata_cut_of_date, "|")(3)
 
                 header_1 = ComboBox2.Text & " , " & Split(tempdata_cut_of_date, "|")(2) & " - " & Split(tempdata_cut_of_date, "|")(3)
 
@@ -749,9 +749,9 @@ Partial Public Class report_sales_analysis
                         ' file, an empty field, 6, the week label, the period header, and the
                         ' status-strip tag with the branch code. The field count and order must
                         ' stay fixed.
-                        form_cetak.Tag = "Print Of Sales Analysis by Product|" & App_Path() & "report_sales_analysis_product_set.rpt|" & "|6|" & row_on_grid & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
+                        form_cetak.Tag = "Print Of Sales Analysis by Product|" & App_Path() & "report_sales_analysis_product_set.rpt|" & "|6|" & periode & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
                     ElseIf jenis_cetak.value = "2" Then
-                        form_cetak.Tag = "Print Of Sales Analysis by Product|" & App_Path() & "report_sales_analysis_product_item.rpt|" & "|6|" & row_on_grid & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
+                        form_cetak.Tag = "Print Of Sales Analysis by Product|" & App_Path() & "report_sales_analysis_product_item.rpt|" & "|6|" & periode & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
                     End If
                     ' The report reads sales_analysis_product_interval as the inserts above left
                     ' it, so the print has to follow the inserts in the same run.
@@ -761,46 +761,46 @@ Partial Public Class report_sales_analysis
                         Case "ASM"
 
                             If jenis_cetak.value = "1" Then
-                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson|" & App_Path() & "report_sales_analysis_salesperson_set_asm.rpt|" & "|6|" & row_on_grid & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
+                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson|" & App_Path() & "report_sales_analysis_salesperson_set_asm.rpt|" & "|6|" & periode & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
                             ElseIf jenis_cetak.value = "2" Then
-                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson|" & App_Path() & "report_sales_analysis_salesperson_item_asm.rpt|" & "|6|" & row_on_grid & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
+                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson|" & App_Path() & "report_sales_analysis_salesperson_item_asm.rpt|" & "|6|" & periode & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
                             End If
                             form_cetak.ShowDialog()
 
                         Case "TM"
                             If jenis_cetak.value = "1" Then
-                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson|" & App_Path() & "report_sales_analysis_salesperson_set_tm.rpt|" & "|6|" & row_on_grid & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
+                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson|" & App_Path() & "report_sales_analysis_salesperson_set_tm.rpt|" & "|6|" & periode & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
                             ElseIf jenis_cetak.value = "2" Then
-                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson|" & App_Path() & "report_sales_analysis_salesperson_item_tm.rpt|" & "|6|" & row_on_grid & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
+                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson|" & App_Path() & "report_sales_analysis_salesperson_item_tm.rpt|" & "|6|" & periode & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
                             End If
                             form_cetak.ShowDialog()
                         Case "DB"
                             If jenis_cetak.value = "1" Then
-                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson|" & App_Path() & "report_sales_analysis_salesperson_set_db.rpt|" & "|6|" & row_on_grid & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
+                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson|" & App_Path() & "report_sales_analysis_salesperson_set_db.rpt|" & "|6|" & periode & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
                             ElseIf jenis_cetak.value = "2" Then
-                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson|" & App_Path() & "report_sales_analysis_salesperson_item_db.rpt|" & "|6|" & row_on_grid & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
+                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson|" & App_Path() & "report_sales_analysis_salesperson_item_db.rpt|" & "|6|" & periode & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
                             End If
                             form_cetak.ShowDialog()
                         Case "TwoinOne"
 
                             If jenis_cetak.value = "1" Then
-                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson|" & App_Path() & "report_sales_analysis_salesperson_set_twoinone.rpt|" & "|6|" & row_on_grid & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
+                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson|" & App_Path() & "report_sales_analysis_salesperson_set_twoinone.rpt|" & "|6|" & periode & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
                             ElseIf jenis_cetak.value = "2" Then
-                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson|" & App_Path() & "report_sales_analysis_salesperson_item_twoinone.rpt|" & "|6|" & row_on_grid & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
+                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson|" & App_Path() & "report_sales_analysis_salesperson_item_twoinone.rpt|" & "|6|" & periode & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
                             End If
                             form_cetak.ShowDialog()
                         Case "PD"
                             If jenis_cetak.value = "1" Then
-                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson|" & App_Path() & "report_sales_analysis_salesperson_set_pd.rpt|" & "|6|" & row_on_grid & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
+                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson|" & App_Path() & "report_sales_analysis_salesperson_set_pd.rpt|" & "|6|" & periode & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
                             ElseIf jenis_cetak.value = "2" Then
-                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson|" & App_Path() & "report_sales_analysis_salesperson_item_pd.rpt|" & "|6|" & row_on_grid & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
+                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson|" & App_Path() & "report_sales_analysis_salesperson_item_pd.rpt|" & "|6|" & periode & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
                             End If
                             form_cetak.ShowDialog()
                         Case "Canvas"
                             If jenis_cetak.value = "1" Then
-                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson|" & App_Path() & "report_sales_analysis_salesperson_set_canvas.rpt|" & "|6|" & row_on_grid & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
+                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson|" & App_Path() & "report_sales_analysis_salesperson_set_canvas.rpt|" & "|6|" & periode & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
                             ElseIf jenis_cetak.value = "2" Then
-                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson|" & App_Path() & "report_sales_analysis_salesperson_item_canvas.rpt|" & "|6|" & row_on_grid & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
+                                form_cetak.Tag = "Print Of Sales Analysis by Salesperson|" & App_Path() & "report_sales_analysis_salesperson_item_canvas.rpt|" & "|6|" & periode & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
                             End If
                             form_cetak.ShowDialog()
                     End Select
@@ -808,16 +808,16 @@ Partial Public Class report_sales_analysis
                     ' Provinsi and Kabupaten print the same area report. They differ only in the
                     ' rows the staging query kept.
                     If jenis_cetak.value = "1" Then
-                        form_cetak.Tag = "Print Of Sales Analysis by Area|" & App_Path() & "report_sales_analysis_area_set.rpt|" & "|6|" & row_on_grid & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
+                        form_cetak.Tag = "Print Of Sales Analysis by Area|" & App_Path() & "report_sales_analysis_area_set.rpt|" & "|6|" & periode & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
                     ElseIf jenis_cetak.value = "2" Then
-                        form_cetak.Tag = "Print Of Sales Analysis by Area|" & App_Path() & "report_sales_analysis_area_item.rpt|" & "|6|" & row_on_grid & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
+                        form_cetak.Tag = "Print Of Sales Analysis by Area|" & App_Path() & "report_sales_analysis_area_item.rpt|" & "|6|" & periode & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
                     End If
                     form_cetak.ShowDialog()
                 Case "Customer"
                     If jenis_cetak.value = "1" Then
-                        form_cetak.Tag = "Print Of Sales Analysis by Customer|" & App_Path() & "report_sales_analysis_customer_set.rpt|" & "|6|" & row_on_grid & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
+                        form_cetak.Tag = "Print Of Sales Analysis by Customer|" & App_Path() & "report_sales_analysis_customer_set.rpt|" & "|6|" & periode & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
                     ElseIf jenis_cetak.value = "2" Then
-                        form_cetak.Tag = "Print Of Sales Analysis by Customer|" & App_Path() & "report_sales_analysis_customer_item.rpt|" & "|6|" & row_on_grid & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
+                        form_cetak.Tag = "Print Of Sales Analysis by Customer|" & App_Path() & "report_sales_analysis_customer_item.rpt|" & "|6|" & periode & "|" & header_1 & "|" & Menu_Utama.StatusStrip.Tag & " " & kode_branch
                     End If
                     form_cetak.ShowDialog()
             End Select
