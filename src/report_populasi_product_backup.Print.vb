@@ -14,7 +14,7 @@ Partial Public Class report_populasi_product_backup
         Dim periode_cut_off As String = ""
         Dim nama_branc As String
         Dim dt_raw As String
-        Dim start_date_char, end_date_char, start_char_week_1, end_char_week_1, start_char_week_2, end_char_week_2, start_char_week_3 As String
+        Dim start_date_char, end_date_char, end_of_week1, end_of_week2, end_of_week3, end_of_week4, end_of_week5 As String
 
         limit_awal = 0
         limit_akhir = interval
@@ -76,33 +76,33 @@ Partial Public Class report_populasi_product_backup
             End If
 
             If Split(dt_raw, "|")(4) = "" Then
-                start_char_week_1 = "0000-00-00"
+                end_of_week1 = "0000-00-00"
             Else
-                start_char_week_1 = toSQLDate2(Split(dt_raw, "|")(4))
+                end_of_week1 = toSQLDate2(Split(dt_raw, "|")(4))
             End If
 
             If Split(dt_raw, "|")(5) = "" Then
-                end_char_week_1 = "0000-00-00"
+                end_of_week2 = "0000-00-00"
             Else
-                end_char_week_1 = toSQLDate2(Split(dt_raw, "|")(5))
+                end_of_week2 = toSQLDate2(Split(dt_raw, "|")(5))
             End If
 
             If Split(dt_raw, "|")(6) = "" Then
-                start_char_week_2 = "0000-00-00"
+                end_of_week3 = "0000-00-00"
             Else
-                start_char_week_2 = toSQLDate2(Split(dt_raw, "|")(6))
+                end_of_week3 = toSQLDate2(Split(dt_raw, "|")(6))
             End If
 
             If Split(dt_raw, "|")(7) = "" Then
-                end_char_week_2 = "0000-00-00"
+                end_of_week4 = "0000-00-00"
             Else
-                end_char_week_2 = toSQLDate2(Split(dt_raw, "|")(7))
+                end_of_week4 = toSQLDate2(Split(dt_raw, "|")(7))
             End If
 
             If Split(dt_raw, "|")(8) = "" Then
-                start_char_week_3 = "0000-00-00"
+                end_of_week5 = "0000-00-00"
             Else
-                start_char_week_3 = toSQLDate2(Split(dt_raw, "|")(8))
+                end_of_week5 = toSQLDate2(Split(dt_raw, "|")(8))
             End If
 
         End If
@@ -463,9 +463,9 @@ Partial Public Class report_populasi_product_backup
                             "(amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                             "from (" & _
                             "select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                            "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & start_char_week_1 & "') ,b.quantity,0)) as qty_current_week, " & _
-                            "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & start_char_week_1 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
-                            "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & start_char_week_1 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
+                            "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_of_week1 & "') ,b.quantity,0)) as qty_current_week, " & _
+                            "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_of_week1 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
+                            "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_of_week1 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                             "sum(b.quantity) as qty_current_month, sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, sum(b.total) - (sum(round(((100/(100 + b.taxable)) * b.total)))) as ppn_current_month " & _
                             "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         Else
@@ -476,9 +476,9 @@ Partial Public Class report_populasi_product_backup
                            "(amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                            "from (" & _
                            "select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                           "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & start_char_week_1 & "') ,b.quantity,0)) as qty_current_week, " & _
-                           "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & start_char_week_1 & "') ,b.total ,0)) as amount_current_week, " & _
-                           "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & start_char_week_1 & "') , 0,0)) as ppn_current_week," & _
+                           "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_of_week1 & "') ,b.quantity,0)) as qty_current_week, " & _
+                           "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_of_week1 & "') ,b.total ,0)) as amount_current_week, " & _
+                           "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_of_week1 & "') , 0,0)) as ppn_current_week," & _
                            "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, (0) as ppn_current_month " & _
                            "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         End If
@@ -492,9 +492,9 @@ Partial Public Class report_populasi_product_backup
                             "(amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                             "from (" & _
                             "select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                            "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & start_char_week_1 & "') ,b.quantity,0)) as qty_current_week, " & _
-                            "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & start_char_week_1 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
-                            "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & start_char_week_1 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
+                            "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_of_week1 & "') ,b.quantity,0)) as qty_current_week, " & _
+                            "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_of_week1 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
+                            "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_of_week1 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                             "sum(b.quantity) as qty_current_month, sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
                             "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                         Else
@@ -505,9 +505,9 @@ Partial Public Class report_populasi_product_backup
                           "(amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                           "from (" & _
                           "select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                          "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & start_char_week_1 & "') ,b.quantity,0)) as qty_current_week, " & _
-                          "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & start_char_week_1 & "') ,b.total ,0)) as amount_current_week, " & _
-                          "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & start_char_week_1 & "') , 0,0)) as ppn_current_week," & _
+                          "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_of_week1 & "') ,b.quantity,0)) as qty_current_week, " & _
+                          "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_of_week1 & "') ,b.total ,0)) as amount_current_week, " & _
+                          "sum(if((a.deli_date >= '" & start_date_char & "' AND a.deli_date <= '" & end_of_week1 & "') , 0,0)) as ppn_current_week," & _
                           "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, (0) as ppn_current_month " & _
                           "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                         End If
@@ -530,8 +530,8 @@ Partial Public Class report_populasi_product_backup
                             "amount_current_month,'0' " & _
                             "from (" & _
                             "select a.asm_code, a.kode_provinsi, a.kode_kabupaten,a.kode_kecamatan,a.kode_desa, a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                            "sum(if((credit_note_date >= '" & start_date_char & "' AND a.credit_note_date <= '" & start_char_week_1 & "') ,b.quantity,0)) as qty_current_week, " & _
-                            "sum(if((a.credit_note_date >= '" & start_date_char & "' AND a.credit_note_date <= '" & start_char_week_1 & "') ,b.total ,0)) as amount_current_week, " & _
+                            "sum(if((credit_note_date >= '" & start_date_char & "' AND a.credit_note_date <= '" & end_of_week1 & "') ,b.quantity,0)) as qty_current_week, " & _
+                            "sum(if((a.credit_note_date >= '" & start_date_char & "' AND a.credit_note_date <= '" & end_of_week1 & "') ,b.total ,0)) as amount_current_week, " & _
                             "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month " & _
                             "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & kondisi_cabang_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                     Else
@@ -541,8 +541,8 @@ Partial Public Class report_populasi_product_backup
                           "amount_current_month,'0' " & _
                           "from (" & _
                           "select a.asm_code, a.kode_provinsi, a.kode_kabupaten,a.kode_kecamatan,a.kode_desa, a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                          "sum(if((credit_note_date >= '" & start_date_char & "' AND a.credit_note_date <= '" & start_char_week_1 & "') ,b.quantity,0)) as qty_current_week, " & _
-                          "sum(if((a.credit_note_date >= '" & start_date_char & "' AND a.credit_note_date <= '" & start_char_week_1 & "') ,b.total ,0)) as amount_current_week, " & _
+                          "sum(if((credit_note_date >= '" & start_date_char & "' AND a.credit_note_date <= '" & end_of_week1 & "') ,b.quantity,0)) as qty_current_week, " & _
+                          "sum(if((a.credit_note_date >= '" & start_date_char & "' AND a.credit_note_date <= '" & end_of_week1 & "') ,b.total ,0)) as amount_current_week, " & _
                           "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month " & _
                           "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & kondisi_cabang_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                     End If
@@ -591,9 +591,9 @@ Partial Public Class report_populasi_product_backup
                             "(amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                             "from (" & _
                             "select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                            "sum(if((a.deli_date > '" & start_char_week_1 & "' AND a.deli_date <= '" & end_char_week_1 & "') ,b.quantity,0)) as qty_current_week, " & _
-                            "sum(if((a.deli_date > '" & start_char_week_1 & "' AND a.deli_date <= '" & end_char_week_1 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
-                            "sum(if((a.deli_date > '" & start_char_week_1 & "' AND a.deli_date <= '" & end_char_week_1 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
+                            "sum(if((a.deli_date > '" & end_of_week1 & "' AND a.deli_date <= '" & end_of_week2 & "') ,b.quantity,0)) as qty_current_week, " & _
+                            "sum(if((a.deli_date > '" & end_of_week1 & "' AND a.deli_date <= '" & end_of_week2 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
+                            "sum(if((a.deli_date > '" & end_of_week1 & "' AND a.deli_date <= '" & end_of_week2 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                             "sum(b.quantity) as qty_current_month, sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
                             "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         Else
@@ -604,9 +604,9 @@ Partial Public Class report_populasi_product_backup
                            "(amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                            "from (" & _
                            "select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                           "sum(if((a.deli_date > '" & start_char_week_1 & "' AND a.deli_date <= '" & end_char_week_1 & "') ,b.quantity,0)) as qty_current_week, " & _
-                           "sum(if((a.deli_date > '" & start_char_week_1 & "' AND a.deli_date <= '" & end_char_week_1 & "') ,b.total ,0)) as amount_current_week, " & _
-                           "sum(if((a.deli_date > '" & start_char_week_1 & "' AND a.deli_date <= '" & end_char_week_1 & "') ,0 ,0)) as ppn_current_week," & _
+                           "sum(if((a.deli_date > '" & end_of_week1 & "' AND a.deli_date <= '" & end_of_week2 & "') ,b.quantity,0)) as qty_current_week, " & _
+                           "sum(if((a.deli_date > '" & end_of_week1 & "' AND a.deli_date <= '" & end_of_week2 & "') ,b.total ,0)) as amount_current_week, " & _
+                           "sum(if((a.deli_date > '" & end_of_week1 & "' AND a.deli_date <= '" & end_of_week2 & "') ,0 ,0)) as ppn_current_week," & _
                            "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, (0) as ppn_current_month " & _
                            "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         End If
@@ -621,9 +621,9 @@ Partial Public Class report_populasi_product_backup
                             "(amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                             "from (" & _
                             "select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                            "sum(if((a.deli_date > '" & start_char_week_1 & "' AND a.deli_date <= '" & end_char_week_1 & "') ,b.quantity,0)) as qty_current_week, " & _
-                            "sum(if((a.deli_date > '" & start_char_week_1 & "' AND a.deli_date <= '" & end_char_week_1 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
-                            "sum(if((a.deli_date > '" & start_char_week_1 & "' AND a.deli_date <= '" & end_char_week_1 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
+                            "sum(if((a.deli_date > '" & end_of_week1 & "' AND a.deli_date <= '" & end_of_week2 & "') ,b.quantity,0)) as qty_current_week, " & _
+                            "sum(if((a.deli_date > '" & end_of_week1 & "' AND a.deli_date <= '" & end_of_week2 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
+                            "sum(if((a.deli_date > '" & end_of_week1 & "' AND a.deli_date <= '" & end_of_week2 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                             "sum(b.quantity) as qty_current_month, sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
                             "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
 
@@ -635,9 +635,9 @@ Partial Public Class report_populasi_product_backup
                             "(amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                             "from (" & _
                             "select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                            "sum(if((a.deli_date > '" & start_char_week_1 & "' AND a.deli_date <= '" & end_char_week_1 & "') ,b.quantity,0)) as qty_current_week, " & _
-                            "sum(if((a.deli_date > '" & start_char_week_1 & "' AND a.deli_date <= '" & end_char_week_1 & "') ,b.total ,0)) as amount_current_week, " & _
-                            "sum(if((a.deli_date > '" & start_char_week_1 & "' AND a.deli_date <= '" & end_char_week_1 & "') ,0 ,0)) as ppn_current_week," & _
+                            "sum(if((a.deli_date > '" & end_of_week1 & "' AND a.deli_date <= '" & end_of_week2 & "') ,b.quantity,0)) as qty_current_week, " & _
+                            "sum(if((a.deli_date > '" & end_of_week1 & "' AND a.deli_date <= '" & end_of_week2 & "') ,b.total ,0)) as amount_current_week, " & _
+                            "sum(if((a.deli_date > '" & end_of_week1 & "' AND a.deli_date <= '" & end_of_week2 & "') ,0 ,0)) as ppn_current_week," & _
                             "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, (0) as ppn_current_month " & _
                             "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                         End If
@@ -659,8 +659,8 @@ Partial Public Class report_populasi_product_backup
                             "amount_current_month,'0' " & _
                             "from (" & _
                             "select a.asm_code,a.kode_provinsi, a.kode_kabupaten,a.kode_kecamatan,a.kode_desa, a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                            "sum(if((a.credit_note_date > '" & start_char_week_1 & "' AND a.credit_note_date <= '" & end_char_week_1 & "') ,b.quantity,0)) as qty_current_week, " & _
-                            "sum(if((a.credit_note_date > '" & start_char_week_1 & "' AND a.credit_note_date <= '" & end_char_week_1 & "') ,b.total ,0)) as amount_current_week, " & _
+                            "sum(if((a.credit_note_date > '" & end_of_week1 & "' AND a.credit_note_date <= '" & end_of_week2 & "') ,b.quantity,0)) as qty_current_week, " & _
+                            "sum(if((a.credit_note_date > '" & end_of_week1 & "' AND a.credit_note_date <= '" & end_of_week2 & "') ,b.total ,0)) as amount_current_week, " & _
                             "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month " & _
                             "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & kondisi_cabang_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                     Else
@@ -670,8 +670,8 @@ Partial Public Class report_populasi_product_backup
                          "amount_current_month,'0' " & _
                          "from (" & _
                          "select a.asm_code,a.kode_provinsi, a.kode_kabupaten,a.kode_kecamatan,a.kode_desa, a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                         "sum(if((a.credit_note_date > '" & start_char_week_1 & "' AND a.credit_note_date <= '" & end_char_week_1 & "') ,b.quantity,0)) as qty_current_week, " & _
-                         "sum(if((a.credit_note_date > '" & start_char_week_1 & "' AND a.credit_note_date <= '" & end_char_week_1 & "') ,b.total ,0)) as amount_current_week, " & _
+                         "sum(if((a.credit_note_date > '" & end_of_week1 & "' AND a.credit_note_date <= '" & end_of_week2 & "') ,b.quantity,0)) as qty_current_week, " & _
+                         "sum(if((a.credit_note_date > '" & end_of_week1 & "' AND a.credit_note_date <= '" & end_of_week2 & "') ,b.total ,0)) as amount_current_week, " & _
                          "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month " & _
                          "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & kondisi_cabang_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                     End If
@@ -720,9 +720,9 @@ Partial Public Class report_populasi_product_backup
                              "(amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                              "from (" & _
                              "select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                             "sum(if((a.deli_date > '" & end_char_week_1 & "' AND a.deli_date <= '" & start_char_week_2 & "') ,b.quantity,0)) as qty_current_week, " & _
-                             "sum(if((a.deli_date > '" & end_char_week_1 & "' AND a.deli_date <= '" & start_char_week_2 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
-                             "sum(if((a.deli_date > '" & end_char_week_1 & "' AND a.deli_date <= '" & start_char_week_2 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
+                             "sum(if((a.deli_date > '" & end_of_week2 & "' AND a.deli_date <= '" & end_of_week3 & "') ,b.quantity,0)) as qty_current_week, " & _
+                             "sum(if((a.deli_date > '" & end_of_week2 & "' AND a.deli_date <= '" & end_of_week3 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
+                             "sum(if((a.deli_date > '" & end_of_week2 & "' AND a.deli_date <= '" & end_of_week3 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                              "sum(b.quantity) as qty_current_month, sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
                              "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         Else
@@ -733,9 +733,9 @@ Partial Public Class report_populasi_product_backup
                              "(amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                              "from (" & _
                              "select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                             "sum(if((a.deli_date > '" & end_char_week_1 & "' AND a.deli_date <= '" & start_char_week_2 & "') ,b.quantity,0)) as qty_current_week, " & _
-                             "sum(if((a.deli_date > '" & end_char_week_1 & "' AND a.deli_date <= '" & start_char_week_2 & "') ,b.total ,0)) as amount_current_week, " & _
-                             "sum(if((a.deli_date > '" & end_char_week_1 & "' AND a.deli_date <= '" & start_char_week_2 & "') , 0,0)) as ppn_current_week," & _
+                             "sum(if((a.deli_date > '" & end_of_week2 & "' AND a.deli_date <= '" & end_of_week3 & "') ,b.quantity,0)) as qty_current_week, " & _
+                             "sum(if((a.deli_date > '" & end_of_week2 & "' AND a.deli_date <= '" & end_of_week3 & "') ,b.total ,0)) as amount_current_week, " & _
+                             "sum(if((a.deli_date > '" & end_of_week2 & "' AND a.deli_date <= '" & end_of_week3 & "') , 0,0)) as ppn_current_week," & _
                              "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, (0) as ppn_current_month " & _
                              "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         End If
@@ -749,9 +749,9 @@ Partial Public Class report_populasi_product_backup
                             "(amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                             "from (" & _
                             "select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                            "sum(if((a.deli_date > '" & end_char_week_1 & "' AND a.deli_date <= '" & start_char_week_2 & "') ,b.quantity,0)) as qty_current_week, " & _
-                            "sum(if((a.deli_date > '" & end_char_week_1 & "' AND a.deli_date <= '" & start_char_week_2 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
-                            "sum(if((a.deli_date > '" & end_char_week_1 & "' AND a.deli_date <= '" & start_char_week_2 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
+                            "sum(if((a.deli_date > '" & end_of_week2 & "' AND a.deli_date <= '" & end_of_week3 & "') ,b.quantity,0)) as qty_current_week, " & _
+                            "sum(if((a.deli_date > '" & end_of_week2 & "' AND a.deli_date <= '" & end_of_week3 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
+                            "sum(if((a.deli_date > '" & end_of_week2 & "' AND a.deli_date <= '" & end_of_week3 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                             "sum(b.quantity) as qty_current_month, sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
                             "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                         Else
@@ -762,9 +762,9 @@ Partial Public Class report_populasi_product_backup
                            "(amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                            "from (" & _
                            "select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                           "sum(if((a.deli_date > '" & end_char_week_1 & "' AND a.deli_date <= '" & start_char_week_2 & "') ,b.quantity,0)) as qty_current_week, " & _
-                           "sum(if((a.deli_date > '" & end_char_week_1 & "' AND a.deli_date <= '" & start_char_week_2 & "') ,b.total ,0)) as amount_current_week, " & _
-                           "sum(if((a.deli_date > '" & end_char_week_1 & "' AND a.deli_date <= '" & start_char_week_2 & "') , 0,0)) as ppn_current_week," & _
+                           "sum(if((a.deli_date > '" & end_of_week2 & "' AND a.deli_date <= '" & end_of_week3 & "') ,b.quantity,0)) as qty_current_week, " & _
+                           "sum(if((a.deli_date > '" & end_of_week2 & "' AND a.deli_date <= '" & end_of_week3 & "') ,b.total ,0)) as amount_current_week, " & _
+                           "sum(if((a.deli_date > '" & end_of_week2 & "' AND a.deli_date <= '" & end_of_week3 & "') , 0,0)) as ppn_current_week," & _
                            "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, (0) as ppn_current_month " & _
                            "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                         End If
@@ -785,8 +785,8 @@ Partial Public Class report_populasi_product_backup
                         "amount_current_month,'0' " & _
                         "from (" & _
                         "select a.asm_code,a.kode_provinsi, a.kode_kabupaten,a.kode_kecamatan,a.kode_desa, a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                        "sum(if((a.credit_note_date > '" & end_char_week_1 & "' AND a.credit_note_date <= '" & start_char_week_2 & "') ,b.quantity,0)) as qty_current_week, " & _
-                        "sum(if((a.credit_note_date > '" & end_char_week_1 & "' AND a.credit_note_date <= '" & start_char_week_2 & "') ,b.total ,0)) as amount_current_week, " & _
+                        "sum(if((a.credit_note_date > '" & end_of_week2 & "' AND a.credit_note_date <= '" & end_of_week3 & "') ,b.quantity,0)) as qty_current_week, " & _
+                        "sum(if((a.credit_note_date > '" & end_of_week2 & "' AND a.credit_note_date <= '" & end_of_week3 & "') ,b.total ,0)) as amount_current_week, " & _
                         "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month " & _
                         "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & kondisi_cabang_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                     Else
@@ -796,8 +796,8 @@ Partial Public Class report_populasi_product_backup
                          "amount_current_month,'0' " & _
                          "from (" & _
                          "select a.asm_code,a.kode_provinsi, a.kode_kabupaten,a.kode_kecamatan,a.kode_desa, a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                         "sum(if((a.credit_note_date > '" & end_char_week_1 & "' AND a.credit_note_date <= '" & start_char_week_2 & "') ,b.quantity,0)) as qty_current_week, " & _
-                         "sum(if((a.credit_note_date > '" & end_char_week_1 & "' AND a.credit_note_date <= '" & start_char_week_2 & "') ,b.total ,0)) as amount_current_week, " & _
+                         "sum(if((a.credit_note_date > '" & end_of_week2 & "' AND a.credit_note_date <= '" & end_of_week3 & "') ,b.quantity,0)) as qty_current_week, " & _
+                         "sum(if((a.credit_note_date > '" & end_of_week2 & "' AND a.credit_note_date <= '" & end_of_week3 & "') ,b.total ,0)) as amount_current_week, " & _
                          "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month " & _
                          "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & kondisi_cabang_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                     End If
@@ -845,9 +845,9 @@ Partial Public Class report_populasi_product_backup
                              "(amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                              "from (" & _
                              "select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                             "sum(if((a.deli_date > '" & start_char_week_2 & "' AND a.deli_date <= '" & end_char_week_2 & "') ,b.quantity,0)) as qty_current_week, " & _
-                             "sum(if((a.deli_date > '" & start_char_week_2 & "' AND a.deli_date <= '" & end_char_week_2 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
-                             "sum(if((a.deli_date > '" & start_char_week_2 & "' AND a.deli_date <= '" & end_char_week_2 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
+                             "sum(if((a.deli_date > '" & end_of_week3 & "' AND a.deli_date <= '" & end_of_week4 & "') ,b.quantity,0)) as qty_current_week, " & _
+                             "sum(if((a.deli_date > '" & end_of_week3 & "' AND a.deli_date <= '" & end_of_week4 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
+                             "sum(if((a.deli_date > '" & end_of_week3 & "' AND a.deli_date <= '" & end_of_week4 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                              "sum(b.quantity) as qty_current_month, sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
                              "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         Else
@@ -858,9 +858,9 @@ Partial Public Class report_populasi_product_backup
                          "(amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                          "from (" & _
                          "select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                         "sum(if((a.deli_date > '" & start_char_week_2 & "' AND a.deli_date <= '" & end_char_week_2 & "') ,b.quantity,0)) as qty_current_week, " & _
-                         "sum(if((a.deli_date > '" & start_char_week_2 & "' AND a.deli_date <= '" & end_char_week_2 & "') ,b.total ,0)) as amount_current_week, " & _
-                         "sum(if((a.deli_date > '" & start_char_week_2 & "' AND a.deli_date <= '" & end_char_week_2 & "') ,0 ,0)) as ppn_current_week," & _
+                         "sum(if((a.deli_date > '" & end_of_week3 & "' AND a.deli_date <= '" & end_of_week4 & "') ,b.quantity,0)) as qty_current_week, " & _
+                         "sum(if((a.deli_date > '" & end_of_week3 & "' AND a.deli_date <= '" & end_of_week4 & "') ,b.total ,0)) as amount_current_week, " & _
+                         "sum(if((a.deli_date > '" & end_of_week3 & "' AND a.deli_date <= '" & end_of_week4 & "') ,0 ,0)) as ppn_current_week," & _
                          "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, (0) as ppn_current_month " & _
                          "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         End If
@@ -874,9 +874,9 @@ Partial Public Class report_populasi_product_backup
                             "(amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                             "from (" & _
                             "select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                            "sum(if((a.deli_date > '" & start_char_week_2 & "' AND a.deli_date <= '" & end_char_week_2 & "') ,b.quantity,0)) as qty_current_week, " & _
-                            "sum(if((a.deli_date > '" & start_char_week_2 & "' AND a.deli_date <= '" & end_char_week_2 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
-                            "sum(if((a.deli_date > '" & start_char_week_2 & "' AND a.deli_date <= '" & end_char_week_2 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
+                            "sum(if((a.deli_date > '" & end_of_week3 & "' AND a.deli_date <= '" & end_of_week4 & "') ,b.quantity,0)) as qty_current_week, " & _
+                            "sum(if((a.deli_date > '" & end_of_week3 & "' AND a.deli_date <= '" & end_of_week4 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
+                            "sum(if((a.deli_date > '" & end_of_week3 & "' AND a.deli_date <= '" & end_of_week4 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                             "sum(b.quantity) as qty_current_month, sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
                             "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                         Else
@@ -887,9 +887,9 @@ Partial Public Class report_populasi_product_backup
                              "(amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                              "from (" & _
                              "select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                             "sum(if((a.deli_date > '" & start_char_week_2 & "' AND a.deli_date <= '" & end_char_week_2 & "') ,b.quantity,0)) as qty_current_week, " & _
-                             "sum(if((a.deli_date > '" & start_char_week_2 & "' AND a.deli_date <= '" & end_char_week_2 & "') ,b.total ,0)) as amount_current_week, " & _
-                             "sum(if((a.deli_date > '" & start_char_week_2 & "' AND a.deli_date <= '" & end_char_week_2 & "') ,0 ,0)) as ppn_current_week," & _
+                             "sum(if((a.deli_date > '" & end_of_week3 & "' AND a.deli_date <= '" & end_of_week4 & "') ,b.quantity,0)) as qty_current_week, " & _
+                             "sum(if((a.deli_date > '" & end_of_week3 & "' AND a.deli_date <= '" & end_of_week4 & "') ,b.total ,0)) as amount_current_week, " & _
+                             "sum(if((a.deli_date > '" & end_of_week3 & "' AND a.deli_date <= '" & end_of_week4 & "') ,0 ,0)) as ppn_current_week," & _
                              "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, (0) as ppn_current_month " & _
                              "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                         End If
@@ -912,8 +912,8 @@ Partial Public Class report_populasi_product_backup
                             "amount_current_month,'0' " & _
                             "from (" & _
                             "select a.asm_code,a.kode_provinsi, a.kode_kabupaten,a.kode_kecamatan,a.kode_desa, a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                            "sum(if((a.credit_note_date > '" & start_char_week_2 & "' AND a.credit_note_date <= '" & end_char_week_2 & "') ,b.quantity,0)) as qty_current_week, " & _
-                            "sum(if((a.credit_note_date > '" & start_char_week_2 & "' AND a.credit_note_date <= '" & end_char_week_2 & "') ,b.total ,0)) as amount_current_week, " & _
+                            "sum(if((a.credit_note_date > '" & end_of_week3 & "' AND a.credit_note_date <= '" & end_of_week4 & "') ,b.quantity,0)) as qty_current_week, " & _
+                            "sum(if((a.credit_note_date > '" & end_of_week3 & "' AND a.credit_note_date <= '" & end_of_week4 & "') ,b.total ,0)) as amount_current_week, " & _
                             "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month " & _
                             "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & kondisi_cabang_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                     Else
@@ -923,8 +923,8 @@ Partial Public Class report_populasi_product_backup
                                "amount_current_month,'0' " & _
                                "from (" & _
                                "select a.asm_code,a.kode_provinsi, a.kode_kabupaten,a.kode_kecamatan,a.kode_desa, a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                               "sum(if((a.credit_note_date > '" & start_char_week_2 & "' AND a.credit_note_date <= '" & end_char_week_2 & "') ,b.quantity,0)) as qty_current_week, " & _
-                               "sum(if((a.credit_note_date > '" & start_char_week_2 & "' AND a.credit_note_date <= '" & end_char_week_2 & "') ,b.total ,0)) as amount_current_week, " & _
+                               "sum(if((a.credit_note_date > '" & end_of_week3 & "' AND a.credit_note_date <= '" & end_of_week4 & "') ,b.quantity,0)) as qty_current_week, " & _
+                               "sum(if((a.credit_note_date > '" & end_of_week3 & "' AND a.credit_note_date <= '" & end_of_week4 & "') ,b.total ,0)) as amount_current_week, " & _
                                "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month " & _
                                "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & kondisi_cabang_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                     End If
@@ -974,9 +974,9 @@ Partial Public Class report_populasi_product_backup
                              "(amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                              "from (" & _
                              "select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                             "sum(if((a.deli_date > '" & end_char_week_2 & "' AND a.deli_date <= '" & start_char_week_3 & "') ,b.quantity,0)) as qty_current_week, " & _
-                             "sum(if((a.deli_date > '" & end_char_week_2 & "' AND a.deli_date <= '" & start_char_week_3 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
-                             "sum(if((a.deli_date > '" & end_char_week_2 & "' AND a.deli_date <= '" & start_char_week_3 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
+                             "sum(if((a.deli_date > '" & end_of_week4 & "' AND a.deli_date <= '" & end_of_week5 & "') ,b.quantity,0)) as qty_current_week, " & _
+                             "sum(if((a.deli_date > '" & end_of_week4 & "' AND a.deli_date <= '" & end_of_week5 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
+                             "sum(if((a.deli_date > '" & end_of_week4 & "' AND a.deli_date <= '" & end_of_week5 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                              "sum(b.quantity) as qty_current_month, sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
                              "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         Else
@@ -987,9 +987,9 @@ Partial Public Class report_populasi_product_backup
                              "(amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                              "from (" & _
                              "select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                             "sum(if((a.deli_date > '" & end_char_week_2 & "' AND a.deli_date <= '" & start_char_week_3 & "') ,b.quantity,0)) as qty_current_week, " & _
-                             "sum(if((a.deli_date > '" & end_char_week_2 & "' AND a.deli_date <= '" & start_char_week_3 & "') ,b.total ,0)) as amount_current_week, " & _
-                             "sum(if((a.deli_date > '" & end_char_week_2 & "' AND a.deli_date <= '" & start_char_week_3 & "') , 0,0)) as ppn_current_week," & _
+                             "sum(if((a.deli_date > '" & end_of_week4 & "' AND a.deli_date <= '" & end_of_week5 & "') ,b.quantity,0)) as qty_current_week, " & _
+                             "sum(if((a.deli_date > '" & end_of_week4 & "' AND a.deli_date <= '" & end_of_week5 & "') ,b.total ,0)) as amount_current_week, " & _
+                             "sum(if((a.deli_date > '" & end_of_week4 & "' AND a.deli_date <= '" & end_of_week5 & "') , 0,0)) as ppn_current_week," & _
                              "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, (0) as ppn_current_month " & _
                              "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') and a.status_actual_of_sales = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                         End If
@@ -1003,9 +1003,9 @@ Partial Public Class report_populasi_product_backup
                             "(amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                             "from (" & _
                             "select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                            "sum(if((a.deli_date > '" & end_char_week_2 & "' AND a.deli_date <= '" & start_char_week_3 & "') ,b.quantity,0)) as qty_current_week, " & _
-                            "sum(if((a.deli_date > '" & end_char_week_2 & "' AND a.deli_date <= '" & start_char_week_3 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
-                            "sum(if((a.deli_date > '" & end_char_week_2 & "' AND a.deli_date <= '" & start_char_week_3 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
+                            "sum(if((a.deli_date > '" & end_of_week4 & "' AND a.deli_date <= '" & end_of_week5 & "') ,b.quantity,0)) as qty_current_week, " & _
+                            "sum(if((a.deli_date > '" & end_of_week4 & "' AND a.deli_date <= '" & end_of_week5 & "') ,round((100/(100 + b.taxable)) * b.total) ,0)) as amount_current_week, " & _
+                            "sum(if((a.deli_date > '" & end_of_week4 & "' AND a.deli_date <= '" & end_of_week5 & "') ,b.total - round((100/(100 + b.taxable)) * b.total),0)) as ppn_current_week," & _
                             "sum(b.quantity) as qty_current_month, sum(round((100/(100 + b.taxable)) * b.total)) as amount_current_month, sum(b.total) - (sum(round((100/(100 + b.taxable)) * b.total))) as ppn_current_month " & _
                             "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                         Else
@@ -1016,9 +1016,9 @@ Partial Public Class report_populasi_product_backup
                            "(amount_current_month div qty_current_month) as price_current_month, amount_current_month, ppn_current_month " & _
                            "from (" & _
                            "select a.asm_code,a.kode_provinsi,a.kode_kabupaten,a.kode_kecamatan,a.kode_desa,a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                           "sum(if((a.deli_date > '" & end_char_week_2 & "' AND a.deli_date <= '" & start_char_week_3 & "') ,b.quantity,0)) as qty_current_week, " & _
-                           "sum(if((a.deli_date > '" & end_char_week_2 & "' AND a.deli_date <= '" & start_char_week_3 & "') ,b.total ,0)) as amount_current_week, " & _
-                           "sum(if((a.deli_date > '" & end_char_week_2 & "' AND a.deli_date <= '" & start_char_week_3 & "') , 0,0)) as ppn_current_week," & _
+                           "sum(if((a.deli_date > '" & end_of_week4 & "' AND a.deli_date <= '" & end_of_week5 & "') ,b.quantity,0)) as qty_current_week, " & _
+                           "sum(if((a.deli_date > '" & end_of_week4 & "' AND a.deli_date <= '" & end_of_week5 & "') ,b.total ,0)) as amount_current_week, " & _
+                           "sum(if((a.deli_date > '" & end_of_week4 & "' AND a.deli_date <= '" & end_of_week5 & "') , 0,0)) as ppn_current_week," & _
                            "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month, (0) as ppn_current_month " & _
                            "from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order  " & kondisi_cabang & " and (a.deli_date >= '" & start_date_char & "' and a.deli_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                         End If
@@ -1040,8 +1040,8 @@ Partial Public Class report_populasi_product_backup
                           "amount_current_month,'0' " & _
                           "from (" & _
                           "select a.asm_code,a.kode_provinsi, a.kode_kabupaten,a.kode_kecamatan,a.kode_desa, a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                          "sum(if((a.credit_note_date > '" & end_char_week_2 & "' AND a.credit_note_date <= '" & start_char_week_3 & "') ,b.quantity,0)) as qty_current_week, " & _
-                          "sum(if((a.credit_note_date > '" & end_char_week_2 & "' AND a.credit_note_date <= '" & start_char_week_3 & "') ,b.total ,0)) as amount_current_week, " & _
+                          "sum(if((a.credit_note_date > '" & end_of_week4 & "' AND a.credit_note_date <= '" & end_of_week5 & "') ,b.quantity,0)) as qty_current_week, " & _
+                          "sum(if((a.credit_note_date > '" & end_of_week4 & "' AND a.credit_note_date <= '" & end_of_week5 & "') ,b.total ,0)) as amount_current_week, " & _
                           "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month " & _
                           "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & kondisi_cabang_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') and a.status = '" & ToolStripComboBox1.Tag & "' " & population_column_group & " ) as tbl2"
                     Else
@@ -1051,8 +1051,8 @@ Partial Public Class report_populasi_product_backup
                          "amount_current_month,'0' " & _
                          "from (" & _
                          "select a.asm_code,a.kode_provinsi, a.kode_kabupaten,a.kode_kecamatan,a.kode_desa, a.tm_code,a.db_code,a.twoinone_code,a.pd_code,canvas_code,a.customer_code, product_code,product_name," & _
-                         "sum(if((a.credit_note_date > '" & end_char_week_2 & "' AND a.credit_note_date <= '" & start_char_week_3 & "') ,b.quantity,0)) as qty_current_week, " & _
-                         "sum(if((a.credit_note_date > '" & end_char_week_2 & "' AND a.credit_note_date <= '" & start_char_week_3 & "') ,b.total ,0)) as amount_current_week, " & _
+                         "sum(if((a.credit_note_date > '" & end_of_week4 & "' AND a.credit_note_date <= '" & end_of_week5 & "') ,b.quantity,0)) as qty_current_week, " & _
+                         "sum(if((a.credit_note_date > '" & end_of_week4 & "' AND a.credit_note_date <= '" & end_of_week5 & "') ,b.total ,0)) as amount_current_week, " & _
                          "sum(b.quantity) as qty_current_month, sum(b.total) as amount_current_month " & _
                          "from entry_credit_notes a,entry_credit_notes_item b where b.nomor = a.nomor  " & kondisi_cabang_cn & " and (a.credit_note_date >= '" & start_date_char & "' and a.credit_note_date <= '" & end_date_char & "') " & population_column_group & " ) as tbl2"
                     End If
