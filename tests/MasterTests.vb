@@ -172,6 +172,33 @@ Public Class MasterTests
         End Using
     End Sub
 
+    ' the branch picker closed without a choice, on an add and on an edit: nothing is saved
+    <Fact> Public Sub Customer_BranchPickerClosedWithoutAChoice_SavesNothing()
+        Wilayah()
+        AddArea(AREA, "001")
+        Dim code = AREA & "001002-000001"
+        Exec("delete from customer where location_code like 'T11%'")
+        Exec("insert into customer (customer_code, customer_name_mr, location_code, cabang, registration_date) values (@p0, 'T11 LAMA', @p1, 'JKT', curdate())", code, AREA & "001002")
+        Using mb As New MsgBoxCatcher(), d As New DialogAnswer(Of ZalneLia.pilihan_cabang)(Sub(x) x.Close())
+            Dim f = OpenFromMenu(Of ZalneLia.customer)(AdminMenu().ButtonItem2)
+            f.tambah.PerformClick()
+            f.TextBox15.Text = AREA
+            f.TextBox5.Text = "1"
+            f.TextBox6.Text = "2"
+            f.TextBox2.Text = "T11 BATAL"
+            f.simpan.PerformClick()
+        End Using
+        Using mb As New MsgBoxCatcher(), d As New DialogAnswer(Of ZalneLia.pilihan_cabang)(Sub(x) x.Close())
+            Dim f = OpenFromMenu(Of ZalneLia.customer)(AdminMenu().ButtonItem2)
+            Search(f, code)
+            Row(f.ListView1, code).Selected = True
+            f.ubah.PerformClick()
+            f.TextBox2.Text = "T11 BATAL"
+            f.simpan.PerformClick()
+        End Using
+        Assert.Equal("T11 LAMA|JKT", Scalar("select group_concat(concat(customer_name_mr, '|', cabang)) from customer where location_code like 'T11%'"))
+    End Sub
+
     <Fact> Public Sub Customer_RefusesAnEmptyAreaCode()
         TestDb.Connect()
         Exec("delete from customer where customer_name_mr = 'T11 KOSONG'")
