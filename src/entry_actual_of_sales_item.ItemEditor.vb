@@ -482,7 +482,7 @@ Partial Public Class entry_actual_of_sales_item
                 ' VB adds the string as a number here, so "2" becomes "3". A non-numeric quantity
                 ' throws.
                 ListView1.Items(i).SubItems(3).Text = ListView1.Items(i).SubItems(3).Text + 1
-                jumlah(i, 3, i, 6, i, ListView1.SelectedItems(0).SubItems.Count - 1, "quantity")
+                jumlah(i, 3, i, 7, i, ListView1.SelectedItems(0).SubItems.Count - 1, "quantity")
                 jumlah_subtotal()
                 Return True
             Else

@@ -145,6 +145,32 @@ Public Class SalesTests
         End Using
     End Sub
 
+    ' a product code typed on a new line that an earlier line holds adds one to that line, at its price
+    <Fact> Public Sub ActualOfSalesItem_ACodeAlreadyOnALine_AddsOneAtThatLinesPrice()
+        SeedDeliveryAssignment("JKT-T12-AOI")
+        Exec("insert into entry_actual_of_sales (nomor_sales_order, no_order, customer_code, status_actual_of_sales) values ('JKT-T12-AOI', 'T12-AOI', 'T12-C1', '0')")
+        Exec("insert into entry_actual_of_sales_item select * from entry_sales_order_item where nomor = 'JKT-T12-AOI'")
+        Using mb As New MsgBoxCatcher()
+            Dim list = OpenFromMenu(Of entry_actual_of_sales)(AdminMenu().ButtonItem41)
+            Row(list.ListView1, "JKT-T12-AOI").Selected = True
+            Dim line As String = Nothing, found As Object = Nothing
+            WhenShown("entry_actual_of_sales_item", Sub(x)
+                Dim f = CType(x, entry_actual_of_sales_item)
+                Assert.Equal("T12-P1", f.ListView1.Items(0).Text)
+                f.ListView1.SelectedItems.Clear()
+                f.ListView1.Items(2).Selected = True
+                f.TextBox42.Text = "T12-P1"
+                found = f.pencarian_item("T12-P1")
+                line = String.Join(" ", f.ListView1.Items(0).SubItems(3).Text, f.ListView1.Items(0).SubItems(7).Text, f.ListView1.Items(0).SubItems(8).Text)
+                f.Close()
+            End Sub)
+            list.ToolStripButton1.PerformClick()
+            Rethrow()
+            Assert.True(CBool(found))
+            Assert.Equal("3 1.800.000 5.400.000", line)
+        End Using
+    End Sub
+
     <Fact> Public Sub SalesOrder_EditUnderAMonthFirstCulture_KeepsTheDates()
         SeedOrder("JKT-T12-ED2", "0")
         Exec("update entry_sales_order set deli_date = '2026-03-25', order_date = '2026-03-24' where nomor = 'JKT-T12-ED2'")
