@@ -191,7 +191,7 @@ Partial Public Class entry_sales_order_item
                     execute_commandsql(sql, "update", "")
                     ' Returns the form to add mode once the edit is saved.
                     button = 1
-                    logging("edit data entry sales order [" & TextBox1.Text & "," & TextBox2.Text & "] and Old data [" & ListView1.SelectedItems(0).Text & "]")
+                    logging("edit data entry sales order [" & TextBox1.Text & "," & TextBox2.Text & "] and Old data [" & If(ListView1.SelectedItems.Count > 0, ListView1.SelectedItems(0).Text, "") & "]")
                     If Split(Menu_Utama.ButtonItem13.Tag, "|")(0) = "0" Then Me.Close()
                     form_baru_lagi()
                 Else

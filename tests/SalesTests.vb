@@ -145,6 +145,28 @@ Public Class SalesTests
         End Using
     End Sub
 
+    <Fact> Public Sub SalesOrder_EditSavedWithNoLineSelected_IsSavedAndTheFormCleared()
+        SeedOrder("JKT-T12-ED3", "0")
+        Using mb As New MsgBoxCatcher()
+            Dim list = OpenFromMenu(Of entry_sales_order)(AdminMenu().ButtonItem13)
+            Row(list.ListView1, "JKT-T12-ED3").Selected = True
+            Dim left As String = Nothing
+            WhenShown("entry_sales_order_item", Sub(x)
+                Dim f = CType(x, entry_sales_order_item)
+                f.ListView1.SelectedItems.Clear()
+                f.TextBox1.Text = "T12-ED3B"
+                f.Button3.PerformClick()
+                left = f.TextBox1.Text
+                f.Button5.PerformClick()
+            End Sub)
+            list.ubah.PerformClick()
+            Rethrow()
+            Assert.Empty(mb.Seen)
+            Assert.Equal("", left)
+            Assert.Equal("T12-ED3B", Scalar("select no_order from entry_sales_order where nomor = 'JKT-T12-ED3'"))
+        End Using
+    End Sub
+
     ' a product code typed on a new line that an earlier line holds adds one to that line, at its price
     <Fact> Public Sub ActualOfSalesItem_ACodeAlreadyOnALine_AddsOneAtThatLinesPrice()
         SeedDeliveryAssignment("JKT-T12-AOI")
