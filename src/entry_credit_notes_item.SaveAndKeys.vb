@@ -223,9 +223,8 @@ Val(Replace(TextBox3.Text, ".", "")) & ",nomor_sales_order = '" & MySqlHelper.Es
 
                     ' Resetting button to 1 makes the next save insert a new credit note.
                     button = 1
-                    ' ListView1.SelectedItems(0) needs at least one selected row, otherwise the
-                    ' index throws.
-                    logging("edit data entry credit note [" & TextBox1.Text & "," & Label3.Text & "] and Old data [" & ListView1.SelectedItems(0).Text & "]")
+                    ' With no selected row the old data is logged empty.
+                    logging("edit data entry credit note [" & TextBox1.Text & "," & Label3.Text & "] and Old data [" & If(ListView1.SelectedItems.Count > 0, ListView1.SelectedItems(0).Text, "") & "]")
                     If Split(Menu_Utama.ButtonItem13.Tag, "|")(0) = "0" Then
                         Me.Close()
                     End If

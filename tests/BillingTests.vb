@@ -281,6 +281,34 @@ Public Class BillingTests
         Assert.Contains("T13-CN-401|1|T13-P1|Kompor|", detail)
     End Sub
 
+    ' Edit of a credit note saved while no line of its grid is selected
+    <Fact>
+    Public Sub CreditNote_EditSavedWithNoLineSelected_IsSavedAndTheFormCleared()
+        Dim nomor = "JKT-T13-CNE1"
+        Exec("delete from entry_credit_notes where nomor = @p0", nomor)
+        Exec("delete from entry_credit_notes_item where nomor = @p0", nomor)
+        Exec("insert into entry_credit_notes (nomor, credit_note_number, type_transaction, credit_note_date, received_no, customer_code, invoice_number, total, status, nomor_sales_order, no_order) values (@p0, 'T13-CN-E1', 'Retur', curdate(), 'T13-R1', 'T13-C1', 'T13-INV-E1', 300000, '0', 'JKT-T13-E1', 'T13-E1')", nomor)
+        Exec("insert into entry_credit_notes_item (nomor, no_urut, product_code, product_name, quantity, unit, unit_price, total, category) values (@p0, 1, 'T13-P1', 'Kompor', 1, 'Pcs', 300000, 300000, '1|1|1|Months')", nomor)
+        Dim left As String = Nothing
+        Using mb As New MsgBoxCatcher(), d As New DialogAnswerer()
+            Dim daftar = OpenFromMenu(Of entry_credit_notes)(AdminMenu().ButtonItem92)
+            daftar.ListView1.Items.Cast(Of ListViewItem).First(Function(x) x.Text = nomor).Selected = True
+            d.Add("entry_credit_notes_item", Sub(x)
+                                                 Dim f = DirectCast(x, entry_credit_notes_item)
+                                                 Assert.Equal("T13-CN-E1", f.TextBox1.Text)
+                                                 f.ListView1.SelectedItems.Clear()
+                                                 f.TextBox2.Text = "T13-R2"
+                                                 f.Button3.PerformClick()
+                                                 left = f.TextBox1.Text
+                                                 f.Button5.PerformClick()
+                                             End Sub)
+            daftar.ubah.PerformClick()
+        End Using
+        Assert.Equal("", left)
+        Assert.Equal("T13-R2", Scalar("select received_no from entry_credit_notes where nomor = @p0", nomor))
+        Assert.Equal("T13-P1|1|300000", Scalar("select concat_ws('|', product_code, quantity, total) from entry_credit_notes_item where nomor = @p0", nomor))
+    End Sub
+
     <Fact>
     Public Sub BillingPosting_RejectAndCancel_OnlyMarkTheOrders()
         Dim a = Penjualan("102"), b = Penjualan("103")
