@@ -88,29 +88,31 @@ generate_nomor:
                     Return
                 End If
                 Dim sql As String = "update entry_sales_order set no_order = '" & MySqlHelper.EscapeString(TextBox1.Text) & "',deli_date = '" & toSQLDate(DateTimePicker1.Value.Date) & "',order_date = '" & toSQLDate(DateTimePicker2.Value.Date) & "',customer_code = '" & MySqlHelper.EscapeString(ComboBox1.Text) & "',asm_code = '" & MySqlHelper.EscapeString(ComboBox2.Text) & "',province_code = '" & MySqlHelper.EscapeString(Convert.ToString(ComboBox3.Tag)) & "',kabupaten_code = '" & MySqlHelper.EscapeString(Convert.ToString(ComboBox5.Tag)) & "',tm_code = '" & MySqlHelper.EscapeString(ComboBox6.Text) & "',db_code = '" & MySqlHelper.EscapeString(ComboBox7.Text) & "',twoinone_code = '" & MySqlHelper.EscapeString(ComboBox9.Text) & "',pd_code = '" & MySqlHelper.EscapeString(ComboBox8.Text) & "',diskon = " & Val(TextBox4.Text) & ",total= " & Val(Replace(TextBox8.Text, ".", "")) & " where nomor = '" & MySqlHelper.EscapeString(Split(Tag, "|")(1)) & "'"
-                execute_commandsql(sql, "update", "")
+                ' The header update, the delete and the re-inserts are one transaction: a line that
+                ' cannot be stored rolls them all back, and the order keeps its old header and items.
+                If conn.State <> ConnectionState.Open Then
+                    conn.Open()
+                End If
+                Dim trans As MySqlTransaction = conn.BeginTransaction()
+                Try
+                Using sqlCmd As New MySqlCommand(sql, conn, trans)
+                    sqlCmd.ExecuteNonQuery()
+                End Using
 
 
                 ' Items are replaced, not merged: all rows for the order are deleted, then the
-                ' list is inserted again. If the delete does not report "done", nothing is
-                ' re-inserted, but the header update above has already run.
+                ' list is inserted again.
                 sql = "delete from entry_sales_order_item where nomor = '" & MySqlHelper.EscapeString(Split(Tag, "|")(1)) & "'"
-                If execute_commandsql(sql, "delete", "") = "done" Then
-
-                Else
-                    Return
-                End If
+                Using sqlCmd As New MySqlCommand(sql, conn, trans)
+                    sqlCmd.ExecuteNonQuery()
+                End Using
 
                 For i As Integer = 0 To ListView1.Items.Count - 1
                     If ListView1.Items(i).Tag = "" Then
                         Continue For
                     End If
                     If Len(ListView1.Items(i).SubItems.Item(ListView1.Items(i).SubItems.Count - 1).Text) <> 0 Then
-                        If conn.State <> ConnectionState.Open Then
-                            conn.Open()
-                        End If
-                        Try
-                        Using sqlCmd1 As New MySqlCommand("INSERT INTO entry_sales_order_item (nomor,no_urut,product_code,product_name,vat,quantity,unit,taxable,code_term,unit_price,total,category) VALUES (@nomor,@no_urut,@product_code,@product_name,@vat,@quantity,@unit,@taxable,@code_term,@unit_price,@total,@category)", conn)
+                        Using sqlCmd1 As New MySqlCommand("INSERT INTO entry_sales_order_item (nomor,no_urut,product_code,product_name,vat,quantity,unit,taxable,code_term,unit_price,total,category) VALUES (@nomor,@no_urut,@product_code,@product_name,@vat,@quantity,@unit,@taxable,@code_term,@unit_price,@total,@category)", conn, trans)
                         sqlCmd1.Parameters.Add("@nomor", MySqlDbType.VarChar, 50).Value = Split(Tag, "|")(1)
                         sqlCmd1.Parameters.Add("@no_urut", MySqlDbType.Int16, 11).Value = i + 1
                         sqlCmd1.Parameters.Add("@product_code", MySqlDbType.VarChar, 30).Value = ListView1.Items(i).Text
@@ -125,11 +127,15 @@ generate_nomor:
                         sqlCmd1.Parameters.Add("@category", MySqlDbType.VarChar, 30).Value = ListView1.Items(i).Tag
                         sqlCmd1.ExecuteNonQuery()
                         End Using
-                        Finally
-                        conn.Close()
-                        End Try
                     End If
                 Next
+                trans.Commit()
+                Catch
+                    trans.Rollback()
+                    Throw
+                Finally
+                    conn.Close()
+                End Try
                 ' After an edit, the next save inserts a new order.
                 Me.button = 1
                 logging("edit data entry sales order [" & TextBox1.Text & "," & ComboBox1.Text & "] and Old data [" & If(ListView1.SelectedItems.Count > 0, ListView1.SelectedItems(0).Text, "") & "]")

@@ -167,6 +167,30 @@ Public Class SalesTests
         End Using
     End Sub
 
+    ' the old sales order screen (with VAT) on the same order: the same failing line leaves the order as it was
+    <Fact> Public Sub SalesOrderLamaVat_EditWithALineThatCannotBeStored_KeepsTheOrder()
+        SeedOrder("JKT-T12-LV1", "0")
+        Using mb As New MsgBoxCatcher()
+            AdminMenu()
+            Dim f As New entry_sales_order_item_lama_vat With {.Tag = "edit|JKT-T12-LV1"}
+            f.Show()
+            Try
+                Assert.Equal("T12-P2", f.ListView1.Items(1).Text)
+                f.ListView1.SelectedItems.Clear()
+                f.ListView1.Items(1).Selected = True
+                Dim cell = f.ListView1.Items(1).SubItems(3).Bounds
+                Raise(f.ListView1, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, cell.X + 5, cell.Y + 3, 0))
+                f.TextBox42.Text = "3 pcs"
+                f.TextBox1.Text = "T12-LV1B"
+                Assert.ThrowsAny(Of Exception)(Sub() f.Button3.PerformClick())
+            Finally
+                f.Close()
+            End Try
+        End Using
+        Assert.Equal("T12-P1 2 3600000|T12-P2 3 2250000", Scalar("select group_concat(concat_ws(' ', product_code, quantity, total) order by no_urut separator '|') from entry_sales_order_item where nomor = 'JKT-T12-LV1'"))
+        Assert.Equal("T12-LV1 5850000", Scalar("select concat_ws(' ', no_order, total) from entry_sales_order where nomor = 'JKT-T12-LV1'"))
+    End Sub
+
     ' a product code typed on a new line that an earlier line holds adds one to that line, at its price
     <Fact> Public Sub ActualOfSalesItem_ACodeAlreadyOnALine_AddsOneAtThatLinesPrice()
         SeedDeliveryAssignment("JKT-T12-AOI")
