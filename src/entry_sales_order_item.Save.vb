@@ -129,12 +129,17 @@ Partial Public Class entry_sales_order_item
                 If cek_valid = False Then Exit Sub
 
                 ' Edit mode removes every existing item row first and then reinserts the rows from
-                ' the list. If that delete does not return "done", nothing else is saved.
+                ' the list, in one transaction: a row that cannot be stored rolls both back, and the
+                ' order keeps its old items.
                 sql = "delete from entry_sales_order_item where nomor = '" & MySqlHelper.EscapeString(Split(Me.Tag, "|")(1)) & "'"
-                If execute_commandsql(sql, "delete", "") = "done" Then
+                If conn.State = ConnectionState.Open Then
                 Else
-                    Exit Select
+                    conn.Open()
                 End If
+                Dim trans As MySqlTransaction = conn.BeginTransaction()
+                Try
+                Dim penghapusan_item As New MySqlCommand(sql, conn, trans)
+                penghapusan_item.ExecuteNonQuery()
 
                 diskon = Val(Replace(TextBox4.Text, ".", ""))
                 For a As Integer = 0 To ListView1.Items.Count - 1
@@ -144,7 +149,7 @@ Partial Public Class entry_sales_order_item
                         Else
                             conn.Open()
                         End If
-                        Dim penyimpanan_item As New MySqlCommand("INSERT INTO entry_sales_order_item (nomor,no_urut,product_code,product_name,vat,quantity,unit,taxable,code_term,unit_price,total,category) VALUES (@nomor,@no_urut,@product_code,@product_name,@vat,@quantity,@unit,@taxable,@code_term,@unit_price,@total,@category)", conn)
+                        Dim penyimpanan_item As New MySqlCommand("INSERT INTO entry_sales_order_item (nomor,no_urut,product_code,product_name,vat,quantity,unit,taxable,code_term,unit_price,total,category) VALUES (@nomor,@no_urut,@product_code,@product_name,@vat,@quantity,@unit,@taxable,@code_term,@unit_price,@total,@category)", conn, trans)
                         penyimpanan_item.Parameters.Add("@nomor", MySqlDbType.VarChar, 50)
                         ' In edit mode the order number is field 1 of Me.Tag, not a newly
                         ' generated one.
@@ -172,7 +177,6 @@ Partial Public Class entry_sales_order_item
                         penyimpanan_item.Parameters.Add("@category", MySqlDbType.VarChar, 30)
                         penyimpanan_item.Parameters("@category").Value = ListView1.Items(a).Tag
                         penyimpanan_item.ExecuteNonQuery()
-                        conn.Close()
                         price = Val(Replace(ListView1.Items(a).SubItems(8).Text, ".", ""))
                         If Split(ListView1.Items(a).Tag, "|")(1) = "1" And Split(ListView1.Items(a).Tag, "|")(2) = "1" Then
                             un_taxable = un_taxable + Math.Round(price - (diskon / 100 * price))
@@ -183,6 +187,13 @@ Partial Public Class entry_sales_order_item
                         End If
                     End If
                 Next
+                trans.Commit()
+                Catch
+                    trans.Rollback()
+                    Throw
+                Finally
+                    conn.Close()
+                End Try
 
                 sql = "select count(*) from entry_sales_order_item where nomor = '" & MySqlHelper.EscapeString(Split(Me.Tag, "|")(1)) & "'"
                 If Int(execute_commandsql(sql, "count", "")) <> 0 Then

@@ -167,6 +167,34 @@ Public Class SalesTests
         End Using
     End Sub
 
+    ' a cleared quantity cannot be stored: the save fails, and the order keeps the lines it had
+    <Fact> Public Sub SalesOrder_EditWithALineThatCannotBeStored_KeepsTheOrdersLines()
+        SeedOrder("JKT-T12-ED4", "0")
+        Dim thrown As Exception = Nothing
+        Using mb As New MsgBoxCatcher()
+            Dim list = OpenFromMenu(Of entry_sales_order)(AdminMenu().ButtonItem13)
+            Row(list.ListView1, "JKT-T12-ED4").Selected = True
+            WhenShown("entry_sales_order_item", Sub(x)
+                Dim f = CType(x, entry_sales_order_item)
+                f.ListView1.Items(1).Selected = True
+                Dim cell = f.ListView1.Items(1).SubItems(3).Bounds
+                Raise(f.ListView1, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, cell.X + 5, cell.Y + 3, 0))
+                f.TextBox42.Text = ""
+                Try
+                    f.Button3.PerformClick()
+                Catch ex As Exception
+                    thrown = ex
+                End Try
+                f.Button5.PerformClick()
+            End Sub)
+            list.ubah.PerformClick()
+            Rethrow()
+        End Using
+        Assert.NotNull(thrown)
+        Assert.Equal("T12-P1 2 3600000|T12-P2 3 2250000", Scalar("select group_concat(concat_ws(' ', product_code, quantity, total) order by no_urut separator '|') from entry_sales_order_item where nomor = 'JKT-T12-ED4'"))
+        Assert.Equal(5850000.0, Scalar("select total from entry_sales_order where nomor = 'JKT-T12-ED4'"))
+    End Sub
+
     ' the old sales order screen (with VAT) on the same order: the same failing line leaves the order as it was
     <Fact> Public Sub SalesOrderLamaVat_EditWithALineThatCannotBeStored_KeepsTheOrder()
         SeedOrder("JKT-T12-LV1", "0")
