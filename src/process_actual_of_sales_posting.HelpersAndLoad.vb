@@ -137,7 +137,7 @@ Partial Public Class process_actual_of_sales_posting
         End If
     End Function
 
-    Public Function execute_commandsql(ByVal commandsql As String, ByVal jenis_query As String, ByVal nama_tabel As String) As String
+    Public Function execute_commandsql(ByVal commandsql As String, ByVal jenis_query As String, ByVal nama_tabel As String, ByVal ParamArray nilai() As Object) As String
         Dim createCommand As MySqlCommand
         Dim cnt As Integer
         Dim FieldHelper As String = ""
@@ -150,6 +150,10 @@ Partial Public Class process_actual_of_sales_posting
         If konek_database() Then
             conn.Open()
             createCommand = New MySqlCommand(commandsql, conn)
+            ' @p0, @p1 ... are the values given.
+            For i As Integer = 0 To UBound(nilai)
+                createCommand.Parameters.AddWithValue("@p" & i, nilai(i))
+            Next
             Select Case jenis_query
                 Case "select"
                     ListView1.Items.Clear()
