@@ -42,8 +42,8 @@ Partial Public Class process_actual_of_sales_posting
                                 Else
                                     Dim date2 As DateTime = DateTime.Parse(ListView1.Items(i).SubItems(8).Text)
                                     Dim sp_date As Date = date2.AddMonths(1)
-                                    query = "update entry_actual_of_sales set status_actual_of_sales = '1' where nomor_sales_order = '" & ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text & "'"
-                                    execute_commandsql(query, "update", "")
+                                    query = "update entry_actual_of_sales set status_actual_of_sales = '1' where nomor_sales_order = @p0"
+                                    execute_commandsql(query, "update", "", ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text)
                                     If ListView1.Items(i).SubItems(6).Text = "00/00/0000" Then
                                         tgl_pra = DateTime.Parse("9998-12-31")
                                     Else
@@ -67,49 +67,47 @@ Partial Public Class process_actual_of_sales_posting
                                         cicilan = rd.GetString("installment")
                                     End While
                                     rd.Close()
-                                    query = "insert into billing_pra (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,veri_date,sp_date,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,dp) values (" & _
-                                    "'" & ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text & _
-                                    "','" & ListView1.Items(i).Text & _
-                                    "','" & ListView1.Items(i).SubItems(2).Text & _
-                                    "','" & ListView1.Items(i).SubItems(3).Text & _
-                                    "','" & ListView1.Items(i).SubItems(4).Text & _
-                                    "','" & toSQLDate(tgl_pra) & _
-                                    "','" & toSQLDate(sp_date) & _
-                                    "','" & ListView1.Items(i).SubItems(5).Text & _
-                                    "','" & ListView1.Items(i).SubItems(9).Text & _
-                                    "','" & ListView1.Items(i).SubItems(10).Text & _
-                                    "','" & ListView1.Items(i).SubItems(11).Text & _
-                                    "','" & "0" & _
-                                    "','" & "" & _
-                                    "','" & nomor_inv & _
-                                    "','" & nomor_kui & _
-                                    "'," & ListView1.Items(i).SubItems(13).Text & _
-                                    "," & Replace(ListView1.Items(i).SubItems(14).Text, ".", "") & _
-                                    "," & cicilan & _
-                                    ",'" & ListView1.Items(i).SubItems(1).Text & _
-                                    "','" & toSQLDate(DateTime.Parse(ListView1.Items(i).SubItems(8).Text)) & _
-                                    "','" & toSQLDate(DateTime.Parse(ListView1.Items(i).SubItems(30).Text)) & _
-                                    "','" & ListView1.Items(i).SubItems(16).Text & _
-                                    "','" & ListView1.Items(i).SubItems(17).Text & _
-                                    "','" & ListView1.Items(i).SubItems(18).Text & _
-                                    "','" & ListView1.Items(i).SubItems(19).Text & _
-                                    "','" & ListView1.Items(i).SubItems(26).Text & _
-                                    "','" & ListView1.Items(i).SubItems(27).Text & _
-                                    "','" & ListView1.Items(i).SubItems(28).Text & _
-                                    "','" & ListView1.Items(i).SubItems(29).Text & _
-                                    "','" & ListView1.Items(i).SubItems(20).Text & _
-                                    "','" & ListView1.Items(i).SubItems(21).Text & _
-                                    "','" & ListView1.Items(i).SubItems(22).Text & _
-                                    "','" & ListView1.Items(i).SubItems(23).Text & _
-                                    "','" & ListView1.Items(i).SubItems(24).Text & _
-                                    "','" & ListView1.Items(i).SubItems(25).Text & _
-                                    "'," & ListView1.Items(i).SubItems(31).Text & ")"
-                                    execute_commandsql(query, "insert", "")
+                                    query = "insert into billing_pra (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,veri_date,sp_date,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,dp) values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10,'0','',@p11,@p12,@p13,@p14,@p15,@p16,@p17,@p18,@p19,@p20,@p21,@p22,@p23,@p24,@p25,@p26,@p27,@p28,@p29,@p30,@p31,@p32,@p33)"
+                                    execute_commandsql(query, "insert", "", _
+                                    ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text, _
+                                    ListView1.Items(i).Text, _
+                                    ListView1.Items(i).SubItems(2).Text, _
+                                    ListView1.Items(i).SubItems(3).Text, _
+                                    ListView1.Items(i).SubItems(4).Text, _
+                                    toSQLDate(tgl_pra), _
+                                    toSQLDate(sp_date), _
+                                    ListView1.Items(i).SubItems(5).Text, _
+                                    ListView1.Items(i).SubItems(9).Text, _
+                                    ListView1.Items(i).SubItems(10).Text, _
+                                    ListView1.Items(i).SubItems(11).Text, _
+                                    nomor_inv, _
+                                    nomor_kui, _
+                                    CDbl(ListView1.Items(i).SubItems(13).Text), _
+                                    CDbl(Replace(ListView1.Items(i).SubItems(14).Text, ".", "")), _
+                                    cicilan, _
+                                    ListView1.Items(i).SubItems(1).Text, _
+                                    toSQLDate(DateTime.Parse(ListView1.Items(i).SubItems(8).Text)), _
+                                    toSQLDate(DateTime.Parse(ListView1.Items(i).SubItems(30).Text)), _
+                                    ListView1.Items(i).SubItems(16).Text, _
+                                    ListView1.Items(i).SubItems(17).Text, _
+                                    ListView1.Items(i).SubItems(18).Text, _
+                                    ListView1.Items(i).SubItems(19).Text, _
+                                    ListView1.Items(i).SubItems(26).Text, _
+                                    ListView1.Items(i).SubItems(27).Text, _
+                                    ListView1.Items(i).SubItems(28).Text, _
+                                    ListView1.Items(i).SubItems(29).Text, _
+                                    ListView1.Items(i).SubItems(20).Text, _
+                                    ListView1.Items(i).SubItems(21).Text, _
+                                    ListView1.Items(i).SubItems(22).Text, _
+                                    ListView1.Items(i).SubItems(23).Text, _
+                                    ListView1.Items(i).SubItems(24).Text, _
+                                    ListView1.Items(i).SubItems(25).Text, _
+                                    CDbl(ListView1.Items(i).SubItems(31).Text))
                                     nomor = nomor + " " + ListView1.Items(i).Text
                                 End If
                             Else
-                                query = "update entry_actual_of_sales set status_actual_of_sales = '1' where nomor_sales_order = '" & ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text & "'"
-                                execute_commandsql(query, "update", "")
+                                query = "update entry_actual_of_sales set status_actual_of_sales = '1' where nomor_sales_order = @p0"
+                                execute_commandsql(query, "update", "", ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text)
                                 If ListView1.Items(i).SubItems(6).Text = "00/00/0000" Then
                                     tgl_pra = DateTime.Parse("9998-12-31")
                                 Else
@@ -131,55 +129,53 @@ Partial Public Class process_actual_of_sales_posting
                                     cicilan = rd.GetString("installment")
                                 End While
                                 rd.Close()
-                                query = "insert into billing_pra (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,veri_date,sp_date,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,dp) values (" & _
-                                "'" & ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text & _
-                                "','" & ListView1.Items(i).Text & _
-                                "','" & ListView1.Items(i).SubItems(2).Text & _
-                                "','" & ListView1.Items(i).SubItems(3).Text & _
-                                "','" & ListView1.Items(i).SubItems(4).Text & _
-                                "','" & toSQLDate(tgl_pra) & _
-                                "','" & toSQLDate(sp_date) & _
-                                "','" & ListView1.Items(i).SubItems(5).Text & _
-                                "','" & ListView1.Items(i).SubItems(9).Text & _
-                                "','" & ListView1.Items(i).SubItems(10).Text & _
-                                "','" & ListView1.Items(i).SubItems(11).Text & _
-                                "','" & "0" & _
-                                "','" & "" & _
-                                "','" & nomor_inv & _
-                                "','" & nomor_kui & _
-                                "'," & ListView1.Items(i).SubItems(13).Text & _
-                                "," & Replace(ListView1.Items(i).SubItems(14).Text, ".", "") & _
-                                "," & cicilan & _
-                                ",'" & ListView1.Items(i).SubItems(1).Text & _
-                                "','" & toSQLDate(DateTime.Parse(ListView1.Items(i).SubItems(8).Text)) & _
-                                "','" & toSQLDate(DateTime.Parse(ListView1.Items(i).SubItems(30).Text)) & _
-                                "','" & ListView1.Items(i).SubItems(16).Text & _
-                                "','" & ListView1.Items(i).SubItems(17).Text & _
-                                "','" & ListView1.Items(i).SubItems(18).Text & _
-                                "','" & ListView1.Items(i).SubItems(19).Text & _
-                                "','" & ListView1.Items(i).SubItems(26).Text & _
-                                "','" & ListView1.Items(i).SubItems(27).Text & _
-                                "','" & ListView1.Items(i).SubItems(28).Text & _
-                                "','" & ListView1.Items(i).SubItems(29).Text & _
-                                "','" & ListView1.Items(i).SubItems(20).Text & _
-                                "','" & ListView1.Items(i).SubItems(21).Text & _
-                                "','" & ListView1.Items(i).SubItems(22).Text & _
-                                "','" & ListView1.Items(i).SubItems(23).Text & _
-                                "','" & ListView1.Items(i).SubItems(24).Text & _
-                                "','" & ListView1.Items(i).SubItems(25).Text & _
-                                "'," & ListView1.Items(i).SubItems(31).Text & ")"
-                                execute_commandsql(query, "insert", "")
+                                query = "insert into billing_pra (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,veri_date,sp_date,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,dp) values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10,'0','',@p11,@p12,@p13,@p14,@p15,@p16,@p17,@p18,@p19,@p20,@p21,@p22,@p23,@p24,@p25,@p26,@p27,@p28,@p29,@p30,@p31,@p32,@p33)"
+                                execute_commandsql(query, "insert", "", _
+                                ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text, _
+                                ListView1.Items(i).Text, _
+                                ListView1.Items(i).SubItems(2).Text, _
+                                ListView1.Items(i).SubItems(3).Text, _
+                                ListView1.Items(i).SubItems(4).Text, _
+                                toSQLDate(tgl_pra), _
+                                toSQLDate(sp_date), _
+                                ListView1.Items(i).SubItems(5).Text, _
+                                ListView1.Items(i).SubItems(9).Text, _
+                                ListView1.Items(i).SubItems(10).Text, _
+                                ListView1.Items(i).SubItems(11).Text, _
+                                nomor_inv, _
+                                nomor_kui, _
+                                CDbl(ListView1.Items(i).SubItems(13).Text), _
+                                CDbl(Replace(ListView1.Items(i).SubItems(14).Text, ".", "")), _
+                                cicilan, _
+                                ListView1.Items(i).SubItems(1).Text, _
+                                toSQLDate(DateTime.Parse(ListView1.Items(i).SubItems(8).Text)), _
+                                toSQLDate(DateTime.Parse(ListView1.Items(i).SubItems(30).Text)), _
+                                ListView1.Items(i).SubItems(16).Text, _
+                                ListView1.Items(i).SubItems(17).Text, _
+                                ListView1.Items(i).SubItems(18).Text, _
+                                ListView1.Items(i).SubItems(19).Text, _
+                                ListView1.Items(i).SubItems(26).Text, _
+                                ListView1.Items(i).SubItems(27).Text, _
+                                ListView1.Items(i).SubItems(28).Text, _
+                                ListView1.Items(i).SubItems(29).Text, _
+                                ListView1.Items(i).SubItems(20).Text, _
+                                ListView1.Items(i).SubItems(21).Text, _
+                                ListView1.Items(i).SubItems(22).Text, _
+                                ListView1.Items(i).SubItems(23).Text, _
+                                ListView1.Items(i).SubItems(24).Text, _
+                                ListView1.Items(i).SubItems(25).Text, _
+                                CDbl(ListView1.Items(i).SubItems(31).Text))
                                 nomor = nomor + " " + ListView1.Items(i).Text
                             End If
                         Else
                             cek_warehouse = True
                         End If
 
-                        query = "update customer set last_sales_date = '" & toSQLDate(tgl_pra) & "' where customer_code = '" & ListView1.Items(i).SubItems(1).Text & "'"
-                        execute_commandsql(query, "update", "")
+                        query = "update customer set last_sales_date = '" & toSQLDate(tgl_pra) & "' where customer_code = @p0"
+                        execute_commandsql(query, "update", "", ListView1.Items(i).SubItems(1).Text)
 
-                        query = "update master_cabang set kuitansi = '" & no_kui & "',invoice  = '" & no_inv & "' where kode_cabang = '" & cabang_old & "'"
-                        execute_commandsql(query, "update", "")
+                        query = "update master_cabang set kuitansi = '" & no_kui & "',invoice  = '" & no_inv & "' where kode_cabang = @p0"
+                        execute_commandsql(query, "update", "", cabang_old)
                         no_inv = no_inv + 1
                         no_kui = no_kui + 1
                     End If
@@ -213,8 +209,8 @@ Partial Public Class process_actual_of_sales_posting
 
                                     Dim date2 As DateTime = DateTime.Parse(ListView1.Items(i).SubItems(8).Text)
                                     Dim sp_date As Date = date2.AddMonths(1)
-                                    query = "update entry_actual_of_sales set status_actual_of_sales = '1' where nomor_sales_order = '" & ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text & "'"
-                                    execute_commandsql(query, "update", "")
+                                    query = "update entry_actual_of_sales set status_actual_of_sales = '1' where nomor_sales_order = @p0"
+                                    execute_commandsql(query, "update", "", ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text)
                                     If ListView1.Items(i).SubItems(6).Text = "00/00/0000" Then
                                         tgl_pra = DateTime.Parse("9998-12-31")
                                     Else
@@ -235,49 +231,47 @@ Partial Public Class process_actual_of_sales_posting
                                         cicilan = rd.GetString("installment")
                                     End While
                                     rd.Close()
-                                    query = "insert into billing_pra (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,veri_date,sp_date,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,dp) values (" & _
-                                    "'" & ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text & _
-                                    "','" & ListView1.Items(i).Text & _
-                                    "','" & ListView1.Items(i).SubItems(2).Text & _
-                                    "','" & ListView1.Items(i).SubItems(3).Text & _
-                                    "','" & ListView1.Items(i).SubItems(4).Text & _
-                                    "','" & toSQLDate(tgl_pra) & _
-                                    "','" & toSQLDate(sp_date) & _
-                                    "','" & ListView1.Items(i).SubItems(5).Text & _
-                                    "','" & ListView1.Items(i).SubItems(9).Text & _
-                                    "','" & ListView1.Items(i).SubItems(10).Text & _
-                                    "','" & ListView1.Items(i).SubItems(11).Text & _
-                                    "','" & "0" & _
-                                    "','" & "" & _
-                                    "','" & nomor_inv & _
-                                    "','" & nomor_kui & _
-                                    "'," & ListView1.Items(i).SubItems(13).Text & _
-                                    "," & Replace(ListView1.Items(i).SubItems(14).Text, ".", "") & _
-                                    "," & cicilan & _
-                                    ",'" & ListView1.Items(i).SubItems(1).Text & _
-                                    "','" & toSQLDate(DateTime.Parse(ListView1.Items(i).SubItems(8).Text)) & _
-                                    "','" & toSQLDate(DateTime.Parse(ListView1.Items(i).SubItems(30).Text)) & _
-                                    "','" & ListView1.Items(i).SubItems(16).Text & _
-                                    "','" & ListView1.Items(i).SubItems(17).Text & _
-                                    "','" & ListView1.Items(i).SubItems(18).Text & _
-                                    "','" & ListView1.Items(i).SubItems(19).Text & _
-                                    "','" & ListView1.Items(i).SubItems(26).Text & _
-                                    "','" & ListView1.Items(i).SubItems(27).Text & _
-                                    "','" & ListView1.Items(i).SubItems(28).Text & _
-                                    "','" & ListView1.Items(i).SubItems(29).Text & _
-                                    "','" & ListView1.Items(i).SubItems(20).Text & _
-                                    "','" & ListView1.Items(i).SubItems(21).Text & _
-                                    "','" & ListView1.Items(i).SubItems(22).Text & _
-                                    "','" & ListView1.Items(i).SubItems(23).Text & _
-                                    "','" & ListView1.Items(i).SubItems(24).Text & _
-                                    "','" & ListView1.Items(i).SubItems(25).Text & _
-                                    "'," & ListView1.Items(i).SubItems(31).Text & ")"
-                                    execute_commandsql(query, "insert", "")
+                                    query = "insert into billing_pra (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,veri_date,sp_date,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,dp) values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10,'0','',@p11,@p12,@p13,@p14,@p15,@p16,@p17,@p18,@p19,@p20,@p21,@p22,@p23,@p24,@p25,@p26,@p27,@p28,@p29,@p30,@p31,@p32,@p33)"
+                                    execute_commandsql(query, "insert", "", _
+                                    ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text, _
+                                    ListView1.Items(i).Text, _
+                                    ListView1.Items(i).SubItems(2).Text, _
+                                    ListView1.Items(i).SubItems(3).Text, _
+                                    ListView1.Items(i).SubItems(4).Text, _
+                                    toSQLDate(tgl_pra), _
+                                    toSQLDate(sp_date), _
+                                    ListView1.Items(i).SubItems(5).Text, _
+                                    ListView1.Items(i).SubItems(9).Text, _
+                                    ListView1.Items(i).SubItems(10).Text, _
+                                    ListView1.Items(i).SubItems(11).Text, _
+                                    nomor_inv, _
+                                    nomor_kui, _
+                                    CDbl(ListView1.Items(i).SubItems(13).Text), _
+                                    CDbl(Replace(ListView1.Items(i).SubItems(14).Text, ".", "")), _
+                                    cicilan, _
+                                    ListView1.Items(i).SubItems(1).Text, _
+                                    toSQLDate(DateTime.Parse(ListView1.Items(i).SubItems(8).Text)), _
+                                    toSQLDate(DateTime.Parse(ListView1.Items(i).SubItems(30).Text)), _
+                                    ListView1.Items(i).SubItems(16).Text, _
+                                    ListView1.Items(i).SubItems(17).Text, _
+                                    ListView1.Items(i).SubItems(18).Text, _
+                                    ListView1.Items(i).SubItems(19).Text, _
+                                    ListView1.Items(i).SubItems(26).Text, _
+                                    ListView1.Items(i).SubItems(27).Text, _
+                                    ListView1.Items(i).SubItems(28).Text, _
+                                    ListView1.Items(i).SubItems(29).Text, _
+                                    ListView1.Items(i).SubItems(20).Text, _
+                                    ListView1.Items(i).SubItems(21).Text, _
+                                    ListView1.Items(i).SubItems(22).Text, _
+                                    ListView1.Items(i).SubItems(23).Text, _
+                                    ListView1.Items(i).SubItems(24).Text, _
+                                    ListView1.Items(i).SubItems(25).Text, _
+                                    CDbl(ListView1.Items(i).SubItems(31).Text))
                                     nomor = nomor + " " + ListView1.Items(i).Text
                                 End If
                             Else
-                                query = "update entry_actual_of_sales set status_actual_of_sales = '1' where nomor_sales_order = '" & ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text & "'"
-                                execute_commandsql(query, "update", "")
+                                query = "update entry_actual_of_sales set status_actual_of_sales = '1' where nomor_sales_order = @p0"
+                                execute_commandsql(query, "update", "", ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text)
                                 If ListView1.Items(i).SubItems(6).Text = "00/00/0000" Then
                                     tgl_pra = DateTime.Parse("9998-12-31")
                                 Else
@@ -299,54 +293,52 @@ Partial Public Class process_actual_of_sales_posting
                                     cicilan = rd.GetString("installment")
                                 End While
                                 rd.Close()
-                                query = "insert into billing_pra (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,veri_date,sp_date,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,dp) values (" & _
-                                "'" & ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text & _
-                                "','" & ListView1.Items(i).Text & _
-                                "','" & ListView1.Items(i).SubItems(2).Text & _
-                                "','" & ListView1.Items(i).SubItems(3).Text & _
-                                "','" & ListView1.Items(i).SubItems(4).Text & _
-                                "','" & toSQLDate(tgl_pra) & _
-                                "','" & toSQLDate(sp_date) & _
-                                "','" & ListView1.Items(i).SubItems(5).Text & _
-                                "','" & ListView1.Items(i).SubItems(9).Text & _
-                                "','" & ListView1.Items(i).SubItems(10).Text & _
-                                "','" & ListView1.Items(i).SubItems(11).Text & _
-                                "','" & "0" & _
-                                "','" & "" & _
-                                "','" & nomor_inv & _
-                                "','" & nomor_kui & _
-                                "'," & ListView1.Items(i).SubItems(13).Text & _
-                                "," & Replace(ListView1.Items(i).SubItems(14).Text, ".", "") & _
-                                "," & cicilan & _
-                                ",'" & ListView1.Items(i).SubItems(1).Text & _
-                                "','" & toSQLDate(DateTime.Parse(ListView1.Items(i).SubItems(8).Text)) & _
-                                "','" & toSQLDate(DateTime.Parse(ListView1.Items(i).SubItems(30).Text)) & _
-                                "','" & ListView1.Items(i).SubItems(16).Text & _
-                                "','" & ListView1.Items(i).SubItems(17).Text & _
-                                "','" & ListView1.Items(i).SubItems(18).Text & _
-                                "','" & ListView1.Items(i).SubItems(19).Text & _
-                                "','" & ListView1.Items(i).SubItems(26).Text & _
-                                "','" & ListView1.Items(i).SubItems(27).Text & _
-                                "','" & ListView1.Items(i).SubItems(28).Text & _
-                                "','" & ListView1.Items(i).SubItems(29).Text & _
-                                "','" & ListView1.Items(i).SubItems(20).Text & _
-                                "','" & ListView1.Items(i).SubItems(21).Text & _
-                                "','" & ListView1.Items(i).SubItems(22).Text & _
-                                "','" & ListView1.Items(i).SubItems(23).Text & _
-                                "','" & ListView1.Items(i).SubItems(24).Text & _
-                                "','" & ListView1.Items(i).SubItems(25).Text & _
-                                "'," & ListView1.Items(i).SubItems(31).Text & ")"
-                                execute_commandsql(query, "insert", "")
+                                query = "insert into billing_pra (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,veri_date,sp_date,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,dp) values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10,'0','',@p11,@p12,@p13,@p14,@p15,@p16,@p17,@p18,@p19,@p20,@p21,@p22,@p23,@p24,@p25,@p26,@p27,@p28,@p29,@p30,@p31,@p32,@p33)"
+                                execute_commandsql(query, "insert", "", _
+                                ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text, _
+                                ListView1.Items(i).Text, _
+                                ListView1.Items(i).SubItems(2).Text, _
+                                ListView1.Items(i).SubItems(3).Text, _
+                                ListView1.Items(i).SubItems(4).Text, _
+                                toSQLDate(tgl_pra), _
+                                toSQLDate(sp_date), _
+                                ListView1.Items(i).SubItems(5).Text, _
+                                ListView1.Items(i).SubItems(9).Text, _
+                                ListView1.Items(i).SubItems(10).Text, _
+                                ListView1.Items(i).SubItems(11).Text, _
+                                nomor_inv, _
+                                nomor_kui, _
+                                CDbl(ListView1.Items(i).SubItems(13).Text), _
+                                CDbl(Replace(ListView1.Items(i).SubItems(14).Text, ".", "")), _
+                                cicilan, _
+                                ListView1.Items(i).SubItems(1).Text, _
+                                toSQLDate(DateTime.Parse(ListView1.Items(i).SubItems(8).Text)), _
+                                toSQLDate(DateTime.Parse(ListView1.Items(i).SubItems(30).Text)), _
+                                ListView1.Items(i).SubItems(16).Text, _
+                                ListView1.Items(i).SubItems(17).Text, _
+                                ListView1.Items(i).SubItems(18).Text, _
+                                ListView1.Items(i).SubItems(19).Text, _
+                                ListView1.Items(i).SubItems(26).Text, _
+                                ListView1.Items(i).SubItems(27).Text, _
+                                ListView1.Items(i).SubItems(28).Text, _
+                                ListView1.Items(i).SubItems(29).Text, _
+                                ListView1.Items(i).SubItems(20).Text, _
+                                ListView1.Items(i).SubItems(21).Text, _
+                                ListView1.Items(i).SubItems(22).Text, _
+                                ListView1.Items(i).SubItems(23).Text, _
+                                ListView1.Items(i).SubItems(24).Text, _
+                                ListView1.Items(i).SubItems(25).Text, _
+                                CDbl(ListView1.Items(i).SubItems(31).Text))
                                 nomor = nomor + " " + ListView1.Items(i).Text
                             End If
                         Else
                             cek_warehouse = True
                         End If
 
-                        query = "update customer set last_sales_date = '" & toSQLDate(tgl_pra) & "' where customer_code = '" & ListView1.Items(i).SubItems(1).Text & "'"
-                        execute_commandsql(query, "update", "")
-                        query = "update master_cabang set kuitansi = '" & no_kui & "',invoice  = '" & no_inv & "' where kode_cabang = '" & kode_branc & "'"
-                        execute_commandsql(query, "update", "")
+                        query = "update customer set last_sales_date = '" & toSQLDate(tgl_pra) & "' where customer_code = @p0"
+                        execute_commandsql(query, "update", "", ListView1.Items(i).SubItems(1).Text)
+                        query = "update master_cabang set kuitansi = '" & no_kui & "',invoice  = '" & no_inv & "' where kode_cabang = @p0"
+                        execute_commandsql(query, "update", "", kode_branc)
                         no_inv = no_inv + 1
                         no_kui = no_kui + 1
                     End If

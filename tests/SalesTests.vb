@@ -398,6 +398,31 @@ Public Class SalesTests
         End Using
     End Sub
 
+    ' Yes with two rows checked, Yes To All and the unwired yes2_Click each post two orders whose stored truck number
+    ' and customer code hold a quote (B 1'2, T12-C'1): both billing_pra rows are written with the values as stored
+    <Fact> Public Sub ActualOfSalesPosting_TwoRowsWithAQuoteInStoredFields_AreBothPosted()
+        Dim nomor = {"JKT-T12-Q1", "JKT-T12-Q2"}
+        For Each posting In {"yes1", "yestoall1", "yes2_Click"}
+            For Each n In nomor
+                SeedDeliveryAssignment(n)
+                Exec("insert into entry_actual_of_sales (nomor_sales_order, no_order, deliveryman_code, helper_code, truck_number, warehouse_code, no_spb, no_ro, deli_date, due_date, veri_date, sp_date, status_actual_of_sales, customer_code, kode_provinsi, kode_kabupaten, kode_kecamatan, kode_desa, spv_code, coordinator_code, verificator_code, collector_code, total, dp) " &
+                     "select nomor_sales_order, no_order, deliveryman_code, helper_code, 'B 1''2', 'T12-W1', no_spb, no_ro, deli_date, due_date, veri_date, veri_date, '0', 'T12-C''1', kode_provinsi, kode_kabupaten, kode_kecamatan, kode_desa, spv_code, coordinator_code, verificator_code, collector_code, 5850000, dp from entry_deliveryman_assignment where nomor_sales_order = @p0", n)
+                Exec("insert into entry_actual_of_sales_item select * from entry_sales_order_item where nomor = @p0", n)
+            Next
+            Using mb As New MsgBoxCatcher()
+                Dim p = OpenFromMenu(Of process_actual_of_sales_posting)(AdminMenu().ButtonItem49)
+                For Each n In nomor
+                    Row(p.ListView1, n).Checked = True
+                Next
+                If posting = "yes1" Then p.yes1.PerformClick()
+                If posting = "yestoall1" Then p.yestoall1.PerformClick()
+                If posting = "yes2_Click" Then GetType(process_actual_of_sales_posting).GetMethod(posting, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(p, {Nothing, EventArgs.Empty})
+            End Using
+            Assert.Equal(posting & ": 1 1", posting & ": " & CStr(Scalar("select group_concat(status_actual_of_sales order by nomor_sales_order separator ' ') from entry_actual_of_sales where nomor_sales_order in ('JKT-T12-Q1', 'JKT-T12-Q2')")))
+            Assert.Equal(posting & ": B 1'2 T12-C'1 5850000 3450000|B 1'2 T12-C'1 5850000 3450000", posting & ": " & CStr(Scalar("select group_concat(concat_ws(' ', truck_number, customer_code, total, dp) order by nomor_sales_order separator '|') from billing_pra where nomor_sales_order in ('JKT-T12-Q1', 'JKT-T12-Q2')")))
+        Next
+    End Sub
+
     <Fact> Public Sub ActualOfSalesPosting_RejectAndCancel_SetTheStatusOnly()
         For Each n In {"JKT-T12-REJ", "JKT-T12-CAN"}
             SeedOrder(n, "1")
