@@ -182,7 +182,7 @@ Partial Public Class process_actual_of_sales_posting
                                 Else
                                     conn.Open()
                                 End If
-                                query = "select *from entry_actual_of_sales_item a, term b where a.nomor = @nomor and a.code_term = b.term_code"
+                                query = "select *from entry_actual_of_sales_item a, term b where a.nomor = @nomor and a.code_term = b.term_code order by CAST(installment as UNSIGNED) desc limit 1"
                                 cmd = New MySqlCommand(query, conn)
                                 cmd.Parameters.AddWithValue("@nomor", ListView1.Items(x).SubItems(ListView1.Columns.Count - 1).Text)
                                 rd = cmd.ExecuteReader
@@ -217,7 +217,7 @@ Partial Public Class process_actual_of_sales_posting
                             Else
                                 conn.Open()
                             End If
-                            query = "select *from entry_actual_of_sales_item a, term b where a.nomor = @nomor and a.code_term = b.term_code"
+                            query = "select *from entry_actual_of_sales_item a, term b where a.nomor = @nomor and a.code_term = b.term_code order by CAST(installment as UNSIGNED) desc limit 1"
                             cmd = New MySqlCommand(query, conn)
                             cmd.Parameters.AddWithValue("@nomor", ListView1.Items(x).SubItems(ListView1.Columns.Count - 1).Text)
                             rd = cmd.ExecuteReader

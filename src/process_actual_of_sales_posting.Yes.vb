@@ -223,7 +223,7 @@ Partial Public Class process_actual_of_sales_posting
                                     If conn.State <> ConnectionState.Open Then
                                         conn.Open()
                                     End If
-                                    query = "select *from entry_actual_of_sales_item a, term b where a.nomor = @nomor and a.code_term = b.term_code"
+                                    query = "select *from entry_actual_of_sales_item a, term b where a.nomor = @nomor and a.code_term = b.term_code order by CAST(installment as UNSIGNED) desc limit 1"
                                     Get_cmd = New MySqlCommand(query, conn)
                                     Get_cmd.Parameters.AddWithValue("@nomor", ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text)
                                     rd = Get_cmd.ExecuteReader()
@@ -285,7 +285,7 @@ Partial Public Class process_actual_of_sales_posting
                                 If conn.State <> ConnectionState.Open Then
                                     conn.Open()
                                 End If
-                                query = "select *from entry_actual_of_sales_item a, term b where a.nomor = @nomor and a.code_term = b.term_code"
+                                query = "select *from entry_actual_of_sales_item a, term b where a.nomor = @nomor and a.code_term = b.term_code order by CAST(installment as UNSIGNED) desc limit 1"
                                 Get_cmd = New MySqlCommand(query, conn)
                                 Get_cmd.Parameters.AddWithValue("@nomor", ListView1.Items(i).SubItems(ListView1.Columns.Count - 1).Text)
                                 rd = Get_cmd.ExecuteReader()

@@ -80,7 +80,7 @@ Partial Public Class process_actual_of_sales_posting
                             If conn.State <> ConnectionState.Open Then
                                 conn.Open()
                             End If
-                            sql = "select *from entry_actual_of_sales_item a, term b where a.nomor = @nomor and a.code_term = b.term_code"
+                            sql = "select *from entry_actual_of_sales_item a, term b where a.nomor = @nomor and a.code_term = b.term_code order by CAST(installment as UNSIGNED) desc limit 1"
                             cmd = New MySqlCommand(sql, conn)
                             cmd.Parameters.AddWithValue("@nomor", ListView1.Items.Item(i).SubItems(ListView1.Columns.Count - 1).Text)
                             dr = cmd.ExecuteReader
@@ -110,7 +110,7 @@ Partial Public Class process_actual_of_sales_posting
                         If conn.State <> ConnectionState.Open Then
                             conn.Open()
                         End If
-                        sql = "select *from entry_actual_of_sales_item a, term b where a.nomor = @nomor and a.code_term = b.term_code"
+                        sql = "select *from entry_actual_of_sales_item a, term b where a.nomor = @nomor and a.code_term = b.term_code order by CAST(installment as UNSIGNED) desc limit 1"
                         cmd = New MySqlCommand(sql, conn)
                         cmd.Parameters.AddWithValue("@nomor", ListView1.Items.Item(i).SubItems(ListView1.Columns.Count - 1).Text)
                         dr = cmd.ExecuteReader
@@ -183,7 +183,7 @@ Partial Public Class process_actual_of_sales_posting
                             If conn.State <> ConnectionState.Open Then
                                 conn.Open()
                             End If
-                            sql = "select *from entry_actual_of_sales_item a, term b where a.nomor = @nomor and a.code_term = b.term_code"
+                            sql = "select *from entry_actual_of_sales_item a, term b where a.nomor = @nomor and a.code_term = b.term_code order by CAST(installment as UNSIGNED) desc limit 1"
                             cmd = New MySqlCommand(sql, conn)
                             cmd.Parameters.AddWithValue("@nomor", ListView1.Items.Item(a3).SubItems(ListView1.Columns.Count - 1).Text)
                             dr = cmd.ExecuteReader
@@ -214,7 +214,7 @@ Partial Public Class process_actual_of_sales_posting
                         If conn.State <> ConnectionState.Open Then
                             conn.Open()
                         End If
-                        sql = "select *from entry_actual_of_sales_item a, term b where a.nomor = @nomor and a.code_term = b.term_code"
+                        sql = "select *from entry_actual_of_sales_item a, term b where a.nomor = @nomor and a.code_term = b.term_code order by CAST(installment as UNSIGNED) desc limit 1"
                         cmd = New MySqlCommand(sql, conn)
                         cmd.Parameters.AddWithValue("@nomor", ListView1.Items.Item(a3).SubItems(ListView1.Columns.Count - 1).Text)
                         dr = cmd.ExecuteReader

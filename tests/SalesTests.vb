@@ -399,7 +399,8 @@ Public Class SalesTests
     End Sub
 
     ' Yes with two rows checked, Yes To All and the unwired yes2_Click each post two orders whose stored truck number
-    ' and customer code hold a quote (B 1'2, T12-C'1): both billing_pra rows are written with the values as stored
+    ' and customer code hold a quote (B 1'2, T12-C'1): both billing_pra rows are written with the values as stored, and
+    ' with the most installments of the order's lines (its 3x line, not the cash line read last)
     <Fact> Public Sub ActualOfSalesPosting_TwoRowsWithAQuoteInStoredFields_AreBothPosted()
         Dim nomor = {"JKT-T12-Q1", "JKT-T12-Q2"}
         For Each posting In {"yes1", "yestoall1", "yes2_Click"}
@@ -419,7 +420,7 @@ Public Class SalesTests
                 If posting = "yes2_Click" Then GetType(process_actual_of_sales_posting).GetMethod(posting, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(p, {Nothing, EventArgs.Empty})
             End Using
             Assert.Equal(posting & ": 1 1", posting & ": " & CStr(Scalar("select group_concat(status_actual_of_sales order by nomor_sales_order separator ' ') from entry_actual_of_sales where nomor_sales_order in ('JKT-T12-Q1', 'JKT-T12-Q2')")))
-            Assert.Equal(posting & ": B 1'2 T12-C'1 5850000 3450000|B 1'2 T12-C'1 5850000 3450000", posting & ": " & CStr(Scalar("select group_concat(concat_ws(' ', truck_number, customer_code, total, dp) order by nomor_sales_order separator '|') from billing_pra where nomor_sales_order in ('JKT-T12-Q1', 'JKT-T12-Q2')")))
+            Assert.Equal(posting & ": B 1'2 T12-C'1 5850000 3 3450000|B 1'2 T12-C'1 5850000 3 3450000", posting & ": " & CStr(Scalar("select group_concat(concat_ws(' ', truck_number, customer_code, total, total_installment, dp) order by nomor_sales_order separator '|') from billing_pra where nomor_sales_order in ('JKT-T12-Q1', 'JKT-T12-Q2')")))
         Next
     End Sub
 
