@@ -129,6 +129,8 @@ Partial Public Class process_actual_of_sales_posting
 
                     query = "update customer set last_sales_date = '" & toSQLDate(tgl_doc) & "' where customer_code = @p0"
                     execute_commandsql(query, "update", "", ListView1.Items(x).SubItems(1).Text)
+                    query = "update master_cabang set kuitansi = '" & couter_kwi & "',invoice  = '" & couter_inv & "' where kode_cabang = @p0"
+                    execute_commandsql(query, "update", "", cabang_old)
 
                 End If
             Next

@@ -424,6 +424,23 @@ Public Class SalesTests
         Next
     End Sub
 
+    ' the head office posts (yes2_Click) an order of JKT and then one of PST: JKT's invoice counter keeps the number it gave
+    <Fact> Public Sub ActualOfSalesPosting_Yes2OverTwoBranches_KeepsEachBranchCounter()
+        For Each n In {"JKT-T12-B1", "PST-T12-B2"}
+            SeedDeliveryAssignment(n)
+            Exec("insert into entry_actual_of_sales (nomor_sales_order, no_order, truck_number, warehouse_code, deli_date, due_date, veri_date, sp_date, status_actual_of_sales, customer_code, kode_provinsi, kode_kabupaten, total, dp) " &
+                 "select nomor_sales_order, no_order, truck_number, 'T12-W1', deli_date, due_date, veri_date, veri_date, '0', customer_code, kode_provinsi, kode_kabupaten, 5850000, dp from entry_deliveryman_assignment where nomor_sales_order = @p0", n)
+        Next
+        Using mb As New MsgBoxCatcher()
+            Dim p = OpenFromMenu(Of process_actual_of_sales_posting)(AdminMenu().ButtonItem49)
+            Row(p.ListView1, "JKT-T12-B1").Checked = True
+            Row(p.ListView1, "PST-T12-B2").Checked = True
+            GetType(process_actual_of_sales_posting).GetMethod("yes2_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(p, {Nothing, EventArgs.Empty})
+        End Using
+        Dim invoice = CStr(Scalar("select invoice_number from billing_pra where nomor_sales_order = 'JKT-T12-B1'"))
+        Assert.Equal(CInt(invoice.Substring(11)), Scalar("select invoice from master_cabang where kode_cabang = 'JKT'"))
+    End Sub
+
     <Fact> Public Sub ActualOfSalesPosting_RejectAndCancel_SetTheStatusOnly()
         For Each n In {"JKT-T12-REJ", "JKT-T12-CAN"}
             SeedOrder(n, "1")
