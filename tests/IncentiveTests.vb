@@ -70,6 +70,31 @@ Public Class IncentiveTests
         Assert.Contains(f.ListView1.Items.Cast(Of ListViewItem)(), Function(i) i.Text = "T16-Y2")
     End Sub
 
+    ' A bonus number with a quote, edited (Interval I from 2026) and added: stored as typed.
+    <Fact> Public Sub SchemeBonusYear2in1_QuoteInBonusNumber_SavedAsTyped()
+        Exec("delete from scheme_bonus_year_2in1 where bonus_number like 'T16-O''Neil-%'")
+        Exec("insert into scheme_bonus_year_2in1 (bonus_number, year_awal_interval1, bulan_awal_interval1, year_akhir_interval1, bulan_akhir_interval1, target_per_bulan_interval1, year_awal_interval2, bulan_awal_interval2, year_akhir_interval2, bulan_akhir_interval2, target_per_bulan_interval2, masa_6bulan_100_bonus, masa_12bulan_100_bonus) values " &
+             "(@p0, 2025, 'January', 2025, 'June', 1000000, 2025, 'July', 2025, 'December', 1000000, 100000, 300000)", "T16-O'Neil-1")
+        Dim f = OpenFromMenu(Of ZalneLia.scheme_bonus_year_2in1)(AdminMenu().ButtonItem104)
+        Using mb As New MsgBoxCatcher()
+            Klik(f, "ButtonX1")
+            f.ComboBox14.Text = "Bonus Number"
+            f.TextBox33.Text = "O'Neil"
+            f.Cari.PerformClick()
+            f.ListView1.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "T16-O'Neil-1").Selected = True
+            Klik(f, "ubah")
+            Isi(f, "TextBox1=2026")
+            Klik(f, "simpan")
+            Klik(f, "tambah")
+            Isi(f, "TextBox19=T16-O'Neil-2", "TextBox1=2025", "ComboBox1=January", "TextBox4=2025", "ComboBox2=June", "TextBox2=1.000.000",
+                "TextBox5=2025", "ComboBox3=July", "TextBox6=2025", "ComboBox4=December", "TextBox7=1.000.000", "TextBox3=100.000", "TextBox13=300.000")
+            Klik(f, "simpan")
+            Assert.Empty(mb.Seen)
+        End Using
+        Assert.Equal("2026", Scalar("select year_awal_interval1 from scheme_bonus_year_2in1 where bonus_number = @p0", "T16-O'Neil-1").ToString())
+        Assert.Equal(1L, Scalar("select count(*) from scheme_bonus_year_2in1 where bonus_number = @p0 and masa_12bulan_100_bonus = 300000", "T16-O'Neil-2"))
+    End Sub
+
     <Fact> Public Sub SchemeBonusSemesterDemoBooker_SaveListsTheScheme()
         Dim f = SimpanSkema(Of ZalneLia.scheme_bonus_semester_demo_booker)(AdminMenu().ButtonItem118, "scheme_bonus_semester_demo_booker", "T16-SDB",
             "TextBox7=T16-SDB", "TextBox1=2025", "ComboBox1=January", "TextBox4=2025", "ComboBox2=June", "TextBox5=2025",
