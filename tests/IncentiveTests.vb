@@ -95,6 +95,28 @@ Public Class IncentiveTests
         Assert.Equal(1L, Scalar("select count(*) from scheme_bonus_year_2in1 where bonus_number = @p0 and masa_12bulan_100_bonus = 300000", "T16-O'Neil-2"))
     End Sub
 
+    ' A search text with a backslash before a quote, under each search choice and for Print: the
+    ' list is shown (nothing matches), no error.
+    <Fact> Public Sub SchemeBonusYear2in1_SearchWithBackslash_Lists()
+        Dim f = OpenFromMenu(Of ZalneLia.scheme_bonus_year_2in1)(AdminMenu().ButtonItem104)
+        Using mb As New MsgBoxCatcher()
+            Klik(f, "ButtonX1")
+            For Each pilihan In {"Bonus Number", "Year", "Month"}
+                f.ComboBox14.Text = pilihan
+                f.TextBox33.Text = "x\'"
+                f.Cari.PerformClick()
+                Assert.Empty(f.ListView1.Items)
+                Assert.Equal("0 - 0 dari 0", f.ToolStripLabel4.Text)
+                Using c As New Cetak(1)
+                    f.cetak.PerformClick()
+                    Assert.Contains("like '*x\''*'", c.Viewer)
+                End Using
+                Assert.Empty(f.ListView1.Items)
+            Next
+            Assert.Empty(mb.Seen)
+        End Using
+    End Sub
+
     <Fact> Public Sub SchemeBonusSemesterDemoBooker_SaveListsTheScheme()
         Dim f = SimpanSkema(Of ZalneLia.scheme_bonus_semester_demo_booker)(AdminMenu().ButtonItem118, "scheme_bonus_semester_demo_booker", "T16-SDB",
             "TextBox7=T16-SDB", "TextBox1=2025", "ComboBox1=January", "TextBox4=2025", "ComboBox2=June", "TextBox5=2025",
