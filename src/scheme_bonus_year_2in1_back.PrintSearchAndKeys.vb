@@ -11,27 +11,27 @@ Partial Public Class scheme_bonus_year_2in1_back
 
 
         If ComboBox14.Text = "Bonus Number" Then
-            commandsql_umum = "select * from scheme_bonus_year_2in1 where bonus_number like '%" & Replace(TextBox33.Text, "'", "''") & "%' order by bonus_number,nomor asc "
+            commandsql_umum = "select * from scheme_bonus_year_2in1 where bonus_number like '%" & MySqlHelper.EscapeString(TextBox33.Text) & "%' order by bonus_number,nomor asc "
             If execute_commandsql(commandsql_umum & " limit " & limit_awal & "," & interval, "select", "") = "done" Then
                 where_clause = "{scheme_bonus_year_2in1.bonus_number} like '*" & Replace(TextBox33.Text, "'", "''") & "*' "
             End If
-            commandsql_umumqount = "select count(*) from scheme_bonus_year_2in1 where bonus_number like '%" & Replace(TextBox33.Text, "'", "''") & "%' order by bonus_number,nomor asc "
+            commandsql_umumqount = "select count(*) from scheme_bonus_year_2in1 where bonus_number like '%" & MySqlHelper.EscapeString(TextBox33.Text) & "%' order by bonus_number,nomor asc "
             execute_commandsql(commandsql_umumqount, "navigasi", "")
 
         ElseIf ComboBox14.Text = "Year" Then
-            commandsql_umum = "select * from scheme_bonus_year_2in1 where year_awal_interval1 like '%" & Replace(TextBox33.Text, "'", "''") & "%' or year_akhir_interval1 like '%" & Replace(TextBox33.Text, "'", "''") & "%' or year_awal_interval2 like '%" & Replace(TextBox33.Text, "'", "''") & "%' or year_akhir_interval2 like '%" & Replace(TextBox33.Text, "'", "''") & "%' order by bonus_number,nomor asc "
+            commandsql_umum = "select * from scheme_bonus_year_2in1 where year_awal_interval1 like '%" & MySqlHelper.EscapeString(TextBox33.Text) & "%' or year_akhir_interval1 like '%" & MySqlHelper.EscapeString(TextBox33.Text) & "%' or year_awal_interval2 like '%" & MySqlHelper.EscapeString(TextBox33.Text) & "%' or year_akhir_interval2 like '%" & MySqlHelper.EscapeString(TextBox33.Text) & "%' order by bonus_number,nomor asc "
             If execute_commandsql(commandsql_umum & " limit " & limit_awal & "," & interval, "select", "") = "done" Then
                 where_clause = "{scheme_bonus_year_2in1.year_awal_interval1} like '*" & Replace(TextBox33.Text, "'", "''") & "*' or {scheme_bonus_year_2in1.year_akhir_interval1} like '*" & Replace(TextBox33.Text, "'", "''") & "*' or {scheme_bonus_year_2in1.year_awal_interval2} like '*" & Replace(TextBox33.Text, "'", "''") & "*' or {scheme_bonus_year_2in1.year_akhir_interval2} like '*" & Replace(TextBox33.Text, "'", "''") & "*'"
             End If
-            commandsql_umumqount = "select count(*) from scheme_bonus_year_2in1 where year_awal_interval1 like '%" & Replace(TextBox33.Text, "'", "''") & "%' or year_akhir_interval1 like '%" & Replace(TextBox33.Text, "'", "''") & "%' or year_awal_interval2 like '%" & Replace(TextBox33.Text, "'", "''") & "%' or year_akhir_interval2 like '%" & Replace(TextBox33.Text, "'", "''") & "%' order by bonus_number,nomor asc "
+            commandsql_umumqount = "select count(*) from scheme_bonus_year_2in1 where year_awal_interval1 like '%" & MySqlHelper.EscapeString(TextBox33.Text) & "%' or year_akhir_interval1 like '%" & MySqlHelper.EscapeString(TextBox33.Text) & "%' or year_awal_interval2 like '%" & MySqlHelper.EscapeString(TextBox33.Text) & "%' or year_akhir_interval2 like '%" & MySqlHelper.EscapeString(TextBox33.Text) & "%' order by bonus_number,nomor asc "
             execute_commandsql(commandsql_umumqount, "navigasi", "")
 
         ElseIf ComboBox14.Text = "Month" Then
-            commandsql_umum = "select * from scheme_bonus_year_2in1 where bulan_awal_interval1 like '%" & Replace(TextBox33.Text, "'", "''") & "%' or bulan_akhir_interval1 like '%" & Replace(TextBox33.Text, "'", "''") & "%' or bulan_awal_interval2 like '%" & Replace(TextBox33.Text, "'", "''") & "%' or bulan_akhir_interval2 like '%" & Replace(TextBox33.Text, "'", "''") & "%' order by bonus_number,nomor asc "
+            commandsql_umum = "select * from scheme_bonus_year_2in1 where bulan_awal_interval1 like '%" & MySqlHelper.EscapeString(TextBox33.Text) & "%' or bulan_akhir_interval1 like '%" & MySqlHelper.EscapeString(TextBox33.Text) & "%' or bulan_awal_interval2 like '%" & MySqlHelper.EscapeString(TextBox33.Text) & "%' or bulan_akhir_interval2 like '%" & MySqlHelper.EscapeString(TextBox33.Text) & "%' order by bonus_number,nomor asc "
             If execute_commandsql(commandsql_umum & " limit " & limit_awal & "," & interval, "select", "") = "done" Then
                 where_clause = "{scheme_bonus_year_2in1.bulan_awal_interval1} like '*" & Replace(TextBox33.Text, "'", "''") & "*' or {scheme_bonus_year_2in1.bulan_akhir_interval1} like '*" & Replace(TextBox33.Text, "'", "''") & "*' or {scheme_bonus_year_2in1.bulan_awal_interval2} like '*" & Replace(TextBox33.Text, "'", "''") & "*' or {scheme_bonus_year_2in1.bulan_akhir_interval2} like '*" & Replace(TextBox33.Text, "'", "''") & "*'"
             End If
-            commandsql_umumqount = "select count(*) from scheme_bonus_year_2in1 where bulan_awal_interval1 like '%" & Replace(TextBox33.Text, "'", "''") & "%' or bulan_akhir_interval1 like '%" & Replace(TextBox33.Text, "'", "''") & "%' or bulan_awal_interval2 like '%" & Replace(TextBox33.Text, "'", "''") & "%' or bulan_akhir_interval2 like '%" & Replace(TextBox33.Text, "'", "''") & "%' order by bonus_number,nomor asc "
+            commandsql_umumqount = "select count(*) from scheme_bonus_year_2in1 where bulan_awal_interval1 like '%" & MySqlHelper.EscapeString(TextBox33.Text) & "%' or bulan_akhir_interval1 like '%" & MySqlHelper.EscapeString(TextBox33.Text) & "%' or bulan_awal_interval2 like '%" & MySqlHelper.EscapeString(TextBox33.Text) & "%' or bulan_akhir_interval2 like '%" & MySqlHelper.EscapeString(TextBox33.Text) & "%' order by bonus_number,nomor asc "
             execute_commandsql(commandsql_umumqount, "navigasi", "")
         Else
         End If
