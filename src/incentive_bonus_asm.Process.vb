@@ -984,7 +984,7 @@ Partial Public Class incentive_bonus_asm
                                 cmd = New MySqlCommand(SQLstring, connect.conn)
                                 cmd.Parameters.AddWithValue("@asm_code", rowData3.GetString("asm_code"))
 
-                                Dim row As Integer = cmd.ExecuteScalar
+                                Dim row As Integer = If(cmd.ExecuteScalar Is Nothing, 0, 1)
 
                                 ' The monthly target is added whether or not the month had sales,
                                 ' so months with no sales still count towards total_target.
@@ -998,7 +998,6 @@ Partial Public Class incentive_bonus_asm
                                         j = j + 1
                                         item = ListView1.Items.Add(rowData3.GetString("asm_code"))
                                         item.SubItems.Add(rowData3.GetString("asm_name"))
-                                        item.SubItems.Add("")
                                         item.SubItems.Add("Interval I")
                                         item.SubItems.Add(bulan(ambil_month, "angka")) 'kode
                                         item.SubItems.Add(ambil_year)
@@ -1072,7 +1071,7 @@ Partial Public Class incentive_bonus_asm
                                     cmd = New MySqlCommand(SQLstring, connect.conn)
                                     cmd.Parameters.AddWithValue("@asm_code", rowData3.GetString("asm_code"))
 
-                                    Dim row As Integer = cmd.ExecuteScalar
+                                    Dim row As Integer = If(cmd.ExecuteScalar Is Nothing, 0, 1)
 
                                     ' As in the one-month case, the target is accumulated before
                                     ' the sales check.
@@ -1158,7 +1157,7 @@ Partial Public Class incentive_bonus_asm
                                 cmd = New MySqlCommand(SQLstring, connect.conn)
                                 cmd.Parameters.AddWithValue("@asm_code", rowData3.GetString("asm_code"))
 
-                                Dim row As Integer = cmd.ExecuteScalar
+                                Dim row As Integer = If(cmd.ExecuteScalar Is Nothing, 0, 1)
 
                                 ' Interval II contributes its own monthly target,
                                 ' target_per_bulan_interval2.
@@ -1226,7 +1225,7 @@ Partial Public Class incentive_bonus_asm
                                     cmd = New MySqlCommand(SQLstring, connect.conn)
                                     cmd.Parameters.AddWithValue("@asm_code", rowData3.GetString("asm_code"))
 
-                                    Dim row As Integer = cmd.ExecuteScalar
+                                    Dim row As Integer = If(cmd.ExecuteScalar Is Nothing, 0, 1)
 
                                     total_target = total_target + rowData2.GetDouble("target_per_bulan_interval2") 'total target per bulan
 
@@ -1856,7 +1855,7 @@ Partial Public Class incentive_bonus_asm
                             ' The ASM code comes from ComboBox1 as a parameter.
                             cmd.Parameters.AddWithValue("@asm_code", ComboBox1.Text)
 
-                            Dim row As Integer = cmd.ExecuteScalar
+                            Dim row As Integer = If(cmd.ExecuteScalar Is Nothing, 0, 1)
 
                             ' The monthly target is added even when the month has no sales.
                             total_target = total_target + rowData2.GetDouble("target_per_bulan_interval1") 'total target per bulan
@@ -1932,7 +1931,7 @@ Partial Public Class incentive_bonus_asm
                                 cmd = New MySqlCommand(SQLstring, connect.conn)
                                 cmd.Parameters.AddWithValue("@asm_code", ComboBox1.Text)
 
-                                Dim row As Integer = cmd.ExecuteScalar
+                                Dim row As Integer = If(cmd.ExecuteScalar Is Nothing, 0, 1)
 
                                 total_target = total_target + rowData2.GetDouble("target_per_bulan_interval1") 'total target per bulan
 
@@ -2013,7 +2012,7 @@ Partial Public Class incentive_bonus_asm
                             cmd = New MySqlCommand(SQLstring, connect.conn)
                             cmd.Parameters.AddWithValue("@asm_code", ComboBox1.Text)
 
-                            Dim row As Integer = cmd.ExecuteScalar
+                            Dim row As Integer = If(cmd.ExecuteScalar Is Nothing, 0, 1)
 
                             total_target = total_target + rowData2.GetDouble("target_per_bulan_interval2") 'total target per bulan
 
@@ -2077,7 +2076,7 @@ Partial Public Class incentive_bonus_asm
                                 cmd = New MySqlCommand(SQLstring, connect.conn)
                                 cmd.Parameters.AddWithValue("@asm_code", ComboBox1.Text)
 
-                                Dim row As Integer = cmd.ExecuteScalar
+                                Dim row As Integer = If(cmd.ExecuteScalar Is Nothing, 0, 1)
 
                                 total_target = total_target + rowData2.GetDouble("target_per_bulan_interval2") 'total target per bulan
 
