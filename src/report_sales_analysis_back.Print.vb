@@ -204,7 +204,7 @@ Partial Public Class report_sales_analysis_back
                     If TextBox1.Text = "" Then
                         sql_group = " group by a.customer_code,b.product_code"
                     Else
-                        where_clause = " a.customer_code = '" & kode_filter & "'"
+                        where_clause = " customer_code = '" & kode_filter & "'"
                         sql_group = " and a.customer_code = '" & kode_filter & "' group by a.customer_code,b.product_code"
                     End If
                 End If

@@ -381,6 +381,25 @@ Public Class ReportTests
         End Using
     End Sub
 
+    ' Its copy report_sales_analysis_back, printed for one customer typed in: the week's orders of that
+    ' customer are listed and the customer report is printed.
+    <Fact> Public Sub SalesAnalysisBack_PrintForACustomerCode_ListsItsOrders()
+        ReportData.SalesFlow()
+        Exec("update entry_actual_of_sales set status_actual_of_sales = '1' where nomor_sales_order like '%-T15-%'")
+        Using mb As New MsgBoxCatcher(), dl As New ReportDialogs()
+            AdminMenu()
+            Dim f As New ZalneLia.report_sales_analysis_back
+            f.Show()
+            f.ToolStripComboBox1.Text = "Accept" : f.TextBox3.Text = "2031" : f.ComboBox2.Text = "March"
+            f.ComboBox1.Text = "Customer" : f.TextBox1.Text = "T15-C1" : f.ComboBox3.Text = "Week 2"
+            dl.Choice = 2
+            f.Button2.PerformClick()
+            Assert.Equal({"T15-SO1"}, Rows(f.ListView1).Where(Function(r) r.StartsWith("T15-SO")).Select(Function(r) Split(r, "|")(0)))
+            Assert.Contains("Report file: report_sales_analysis_customer_item.rpt", dl.Printed)
+            f.Close()
+        End Using
+    End Sub
+
     ' Report > Population Product: stages the delivered products by region for the print (from the existing or
     ' the backup data) and lists the orders of the same data and period, its first day included; a province
     ' picked lists its regencies, and typed in limits it.
