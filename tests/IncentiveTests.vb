@@ -342,7 +342,7 @@ Public Class IncentiveTests
         Next
         ' T21-B2: CL1 (1.100.000, 55%) gets 50.000 as before; CL2's 300.000 is in the second row's
         ' range but its 30% is not in the 90-100% band: no bonus, and the detail print goes on.
-        BonusDiLuarPita(f, "T21-B2", "T21-CL1|50.000|56.500", "T21-CL2|0|2.000")
+        BonusDiLuarPita(f, "ComboBox7=T21-B2", "T21-CL1|50.000|56.500", "T21-CL2|0|2.000")
     End Sub
 
     ' Verificator, March 2024 (percent of achievement = pay of first installments / 1.000.000).
@@ -364,13 +364,13 @@ Public Class IncentiveTests
         Assert.Equal({"T21-VR2", "Vino", "5.000", "0", "40.000", "0", "0", "0", "0", "45.000"}, Ringkas(f, "T21-VR2"))
         ' T21-VB2 (up to 1.000.000, 90-100%): VR1 at 100% gets 33.000; VR2's 800.000 is in the range but
         ' its 80% is not in the band: no bonus, and Process and the detail print go on.
-        BonusDiLuarPita(f, "T21-VB2", "T21-VR1|33.000|41.000", "T21-VR2|0|5.000")
+        BonusDiLuarPita(f, "ComboBox7=T21-VB2", "T21-VR1|33.000|41.000", "T21-VR2|0|5.000")
     End Sub
 
-    ' Processes again with the bonus scheme given, checks "code|bonus|total" of each summary row, and
+    ' Processes again with the bonus scheme given ("ComboBox7=T21-B2"), checks "code|bonus|total" of each summary row, and
     ' prints Show Detail.
     Private Shared Sub BonusDiLuarPita(f As Form, skema As String, ParamArray hasil() As String)
-        Isi(f, "ComboBox7=" & skema)
+        Isi(f, skema)
         Using mb As New MsgBoxCatcher()
             Klik(f, "Button1")
             Assert.Empty(mb.Seen)
@@ -389,16 +389,18 @@ Public Class IncentiveTests
     ' Coordinator, March 2024, bonus on fully paid installments after the first (percent = pay /
     ' 1.000.000): CO1 700.000 + 800.000 = 1.500.000 = 150% (its first installment of 500.000 and a
     ' part payment of 300.000 of 500.000 do not count); CO2 600.000 = 60%. T21-CB: 1.000.000 and more,
-    ' 100% and more 150.000; under 1.000.000, 0-100% 60.000.
+    ' 100% and more 150.000; under 1.000.000, 0-100% 60.000. T21-CB2: CO1 as in T21-CB; CO2's 600.000 is
+    ' in the second row's range (up to 1.000.000) but its 60% is not in the 90-100% band: no bonus.
     <Fact> Public Sub IncentiveBonusCoordinator_Process_BonusOfEachCoordinator()
         DataMaret2024("coordinator|T21-CO1|T21-O1|2|700000|700000", "coordinator|T21-CO1|T21-O2|3|800000|800000", "coordinator|T21-CO1|T21-O3|1|500000|500000",
                "coordinator|T21-CO1|T21-O4|4|500000|300000", "coordinator|T21-CO2|T21-O5|2|600000|600000")
         Exec("insert into operation_coordinator (kode_coordinator, nama_coordinator) values ('T21-CO1', 'Cora'), ('T21-CO2', 'Coki')")
         Exec("insert into scheme_bonus_coordinator (bonus_number, operator_range, mulai_range_achievement, sampai_range_achievement, operator, mulai_achievement, sampai_achievement, bonus) values " &
-             "('T21-CB', '>=', 0, 1000000, '>=', 0, 100, 150000), ('T21-CB', '<', 0, 1000000, '<', 0, 100, 60000)")
+             "('T21-CB', '>=', 0, 1000000, '>=', 0, 100, 150000), ('T21-CB', '<', 0, 1000000, '<', 0, 100, 60000), ('T21-CB2', '>=', 0, 1000000, '>=', 0, 100, 150000), ('T21-CB2', '<=', 0, 1000000, '<=', 90, 100, 33000)")
         Dim f = ProsesMaret2024(Of ZalneLia.incentive_bonus_coordinator)(AdminMenu().ButtonItem162, "ComboBox5=T21-CB")
         Assert.Equal({"T21-CO1", "Cora", "0", "0", "150.000", "0", "0", "0", "0", "150.000"}, Ringkas(f, "T21-CO1"))
         Assert.Equal({"T21-CO2", "Coki", "0", "0", "60.000", "0", "0", "0", "0", "60.000"}, Ringkas(f, "T21-CO2"))
+        BonusDiLuarPita(f, "ComboBox5=T21-CB2", "T21-CO1|150.000|150.000", "T21-CO2|0|0")
     End Sub
 
     ' Answers the print choice (pilihan_cetak, the radio button given) and closes the viewer,
