@@ -116,6 +116,25 @@ Public Class BillingTests
         Assert.Contains("{billing_detail.cetak_kwitansi} = 'false' and {billing_detail.kuitansi_number} <> '' and {billing_detail.nomor_sales_order} like 'JKT-*' and {billing_detail.installment} <> 1", cetak)
     End Sub
 
+    ' Approve Kwitansi with its orders in Process made a whole number of pages (at least two): Last shows the
+    ' last full page, not an empty one past the end
+    <Fact>
+    Public Sub ApproveKwitansi_LastOfWholePages_ShowsTheLastPage()
+        Try
+            Dim n = 200 - CInt(Scalar("select count(*) from billing where status_billing = '0'")) Mod 100
+            Exec("insert into billing (nomor_sales_order, no_order, status_billing) select concat('JKT-T33PG-', seq), concat('ZZT33PG', lpad(seq, 3, '0')), '0' from seq_1_to_" & n)
+            Exec("insert into entry_sales_order (nomor, no_order, customer_code) select concat('JKT-T33PG-', seq), concat('ZZT33PG', lpad(seq, 3, '0')), 'T33-C' from seq_1_to_" & n)
+            Dim total = CInt(Scalar("select count(*) from billing where status_billing = '0'"))
+            Dim f = OpenFromMenu(Of process_approve_kwitansi)(AdminMenu().ButtonItem254)
+            f.last1.PerformClick()
+            Assert.Contains("ZZT33PG" & Format(n, "000"), f.ListView1.Items.Cast(Of ListViewItem).Select(Function(x) x.Text))
+            Assert.Equal(total - 99 & " - " & total & " dari " & total, f.ToolStripLabel4.Text)
+        Finally
+            Exec("delete from billing where nomor_sales_order like 'JKT-T33PG-%'")
+            Exec("delete from entry_sales_order where nomor like 'JKT-T33PG-%'")
+        End Try
+    End Sub
+
     ' the statement of account (inquiry_statement_of_account_detail) of the order, opened with Detail on the
     ' Approve Kwitansi screen (status Process); the action runs on it while it is open
     Friend Shared Sub Statement(nomor As String, d As DialogAnswerer, lihat As Action(Of inquiry_statement_of_account_detail))
