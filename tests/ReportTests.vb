@@ -243,6 +243,10 @@ Public Class ReportTests
             Assert.Contains("Report file: entry_sales_order_cetak_2_detail.rpt", dl.Printed)
             Assert.Contains("text100 = ZalneLia ", dl.Printed)
             Assert.Contains("T15-SO1", Rows(f.ListView1).Select(Function(r) Split(r, "|")(0)))
+            ' printed from the backup data: the list is the backup table's
+            f.ToolStripComboBox2.Text = "Backup"
+            f.Button2.PerformClick()
+            Assert.Equal({"T15-SO3"}, Rows(f.ListView1).Where(Function(r) r.StartsWith("T15-SO")).Select(Function(r) Split(r, "|")(0)))
         End Using
     End Sub
 
