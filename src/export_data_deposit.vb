@@ -132,18 +132,25 @@ Public Class export_data_deposit
                     startInfo.Arguments = "--user=" & username_lokal & " --password=" & password_lokal & " --host=" & server_lokal & " --port=" & port_lokal & " --databases direct_selling --tables master_bank_tampung master_rekening_bank_tampung setoran_bank_checking_tampung -r " & Chr(34) & "" & Me.FolderBrowserDialog1.SelectedPath & "/ExportDataBaseDeposit_" & Label3.Text & ".sql" & Chr(34)
                     startInfo.WindowStyle = ProcessWindowStyle.Normal
 
-                    System.Diagnostics.Process.Start(startInfo)
+                    Dim dump As Process = System.Diagnostics.Process.Start(startInfo)
                     ' Process.Start does not wait for mysqldump, so this polls every five seconds
                     ' until no running process has a name starting with "mysqldump"; any such
-                    ' process keeps the wait screen open.
+                    ' process keeps the wait screen open. A non-zero exit code of the dump is
+                    ' reported as a failed export.
                     Do While True
                         If IsProcessRunning("mysqldump") = False Then
                             Exit Do
                         End If
                         Threading.Thread.Sleep(5000)
                     Loop
+                    dump.WaitForExit()
                     wait.CloseWaitScreen()
                     wait = Nothing
+                    If dump.ExitCode <> 0 Then
+                        MsgBox("Export Database Failed", MsgBoxStyle.Information, "Konfirmasi Data")
+                        logging("Export Database deposit [Failed]")
+                        Exit Sub
+                    End If
                     MsgBox("Export Database Success", MsgBoxStyle.Information, "Konfirmasi Data")
                     logging("Export database deposit [Success]")
                     Me.Dispose()

@@ -208,4 +208,24 @@ Public Class BackupTests
             Assert.Equal("", i.Label3.Text)
         End Using
     End Sub
+    ' a dump that cannot write its file (a folder stands where the file goes) is a failed export
+    Private Shared Function DumpTanpaTempat(nama As String) As String
+        Dim dir = NewFolder()
+        IO.Directory.CreateDirectory(IO.Path.Combine(dir, nama))
+        Return dir
+    End Function
+
+    <Fact> Public Sub ExportDeposit_AFailedDumpIsReportedAsFailed()
+        MakeBranchRows("T17D")
+        Dim dir = DumpTanpaTempat("ExportDataBaseDeposit_T17D.sql")
+        Using mb As New MsgBoxCatcher()
+            Dim f As ZalneLia.export_data_deposit
+            Using PilihCabang("Cabang T17D")
+                f = OpenFromMenu(Of ZalneLia.export_data_deposit)(AdminMenu().ButtonItem247)
+            End Using
+            f.FolderBrowserDialog1.SelectedPath = dir : f.TextBox1.Text = dir
+            f.Button3.PerformClick()
+            Assert.Equal({"Export Database Failed"}, mb.Seen)
+        End Using
+    End Sub
 End Class
