@@ -162,7 +162,7 @@ Public Class export_data_kwitansi
                     ' file.
                     psi.Arguments = "--user=" & arg_quote(username_lokal) & " --password=" & arg_quote(password_lokal) & " --host=" & arg_quote(server_lokal) & " --port=" & arg_quote(port_lokal) & " --databases direct_selling --tables billing_detail_tampung master_cabang_tampung -r " & arg_quote(FolderBrowserDialog1.SelectedPath & "/ExportDataBasekwitansi" & Label3.Text & ".sql")
                     psi.WindowStyle = ProcessWindowStyle.Hidden
-                    System.Diagnostics.Process.Start(psi)
+                    Dim dump As Process = System.Diagnostics.Process.Start(psi)
                     ' The staging copy of billing_detail was taken before billing_detail is
                     ' deleted further down, so the file still contains receipts about to be
                     ' archived.
@@ -175,6 +175,16 @@ Public Class export_data_kwitansi
                         End If
                         Threading.Thread.Sleep(5000)
                     End While
+                    ' A dump that failed wrote no usable file, so nothing is archived or deleted.
+                    dump.WaitForExit()
+                    If dump.ExitCode <> 0 Then
+                        conn.Close()
+                        objWait.CloseWaitScreen()
+                        objWait = Nothing
+                        MsgBox("Export Database Failed", vbInformation + vbOKOnly, "Konfirmasi Data")
+                        logging("Export Database [Failed]")
+                        Exit Sub
+                    End If
 
                     ' Items are copied first because they are selected through their sales-order
                     ' header.

@@ -228,4 +228,20 @@ Public Class BackupTests
             Assert.Equal({"Export Database Failed"}, mb.Seen)
         End Using
     End Sub
+
+    <Fact> Public Sub ExportKwitansi_AFailedDumpArchivesAndDeletesNothing()
+        MakeBranchRows("T17K")
+        Dim dir = DumpTanpaTempat("ExportDataBasekwitansiT17K.sql")
+        Using mb As New MsgBoxCatcher()
+            Dim f As ZalneLia.export_data_kwitansi
+            Using PilihCabang("Cabang T17K")
+                f = OpenFromMenu(Of ZalneLia.export_data_kwitansi)(AdminMenu().ButtonItem198)
+            End Using
+            f.FolderBrowserDialog1.SelectedPath = dir : f.TextBox1.Text = dir
+            f.Button3.PerformClick()
+            Assert.Equal({"Export Database Failed"}, mb.Seen)
+        End Using
+        Assert.Equal("live", Tempat("T17K-0001"))
+        Assert.Equal("live", Tempat("T17K-0002"))
+    End Sub
 End Class
