@@ -244,4 +244,29 @@ Public Class BackupTests
         Assert.Equal("live", Tempat("T17K-0001"))
         Assert.Equal("live", Tempat("T17K-0002"))
     End Sub
+
+    ' a sales order of the branch left in staging by an earlier import
+    Private Shared Sub SisaTampung(kode As String, nomor As String)
+        Exec("delete from entry_sales_order_tampung where nomor like @p0", kode & "-%")
+        Exec("insert into entry_sales_order_tampung (nomor, status_sales_order, customer_code, total) values (@p0, '1', @p1, 9)", nomor, kode & "-C1")
+    End Sub
+
+    <Fact> Public Sub Import_ABadFileIsReportedAsFailedAndKeepsTheLiveRows()
+        MakeBranchRows("T17I")
+        SisaTampung("T17I", "T17I-0009")
+        Dim sebelum = IsiCabang("T17I")
+        Dim rusak = IO.Path.Combine(NewFolder(), "rusak.sql")
+        IO.File.WriteAllText(rusak, "bukan sql;")
+        Using mb As New MsgBoxCatcher()
+            Dim f As ZalneLia.import_data
+            Using PilihCabang("Cabang T17I")
+                f = OpenFromMenu(Of ZalneLia.import_data)(AdminMenu().ButtonItem191)
+            End Using
+            f.OpenFileDialog1.FileName = rusak : f.TextBox1.Text = rusak
+            f.Button3.PerformClick()
+            Assert.Equal({"import Failed, Please check the file again"}, mb.Seen)
+        End Using
+        Assert.Equal(sebelum, IsiCabang("T17I"))
+        Exec("delete from entry_sales_order_tampung where nomor like 'T17I-%'")
+    End Sub
 End Class
