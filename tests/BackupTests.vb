@@ -269,4 +269,37 @@ Public Class BackupTests
         Assert.Equal(sebelum, IsiCabang("T17I"))
         Exec("delete from entry_sales_order_tampung where nomor like 'T17I-%'")
     End Sub
+
+    ' cancels the file dialog the code opens
+    Private Shared Function BatalDialog() As Timer
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                Dim d = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.GetType().FullName = "System.Windows.Forms.CommonDialog+DialogForm")
+                                If d IsNot Nothing Then tm.Stop() : d.Close()
+                            End Sub
+        tm.Start()
+        Return tm
+    End Function
+
+    <Fact> Public Sub Import_AfterACancelledBrowseReadsTheFileInTheBox()
+        MakeBranchRows("T17R")
+        Dim berkas = IO.Path.Combine(NewFolder(), "T17R.sql")
+        IO.File.WriteAllText(berkas, "delete from entry_sales_order_tampung where nomor like 'T17R-%';" & vbLf &
+                                     "insert into entry_sales_order_tampung (nomor, status_sales_order, customer_code, total) values ('T17R-0005', '1', 'T17R-C1', 5);" & vbLf)
+        Using mb As New MsgBoxCatcher()
+            Dim f As ZalneLia.import_data
+            Using PilihCabang("Cabang T17R")
+                f = OpenFromMenu(Of ZalneLia.import_data)(AdminMenu().ButtonItem191)
+            End Using
+            f.OpenFileDialog1.FileName = berkas : f.TextBox1.Text = berkas   ' chosen earlier
+            Using BatalDialog()
+                f.Button1.PerformClick()                                 ' browsed again and cancelled
+            End Using
+            Assert.Equal(berkas, f.TextBox1.Text)
+            f.Button3.PerformClick()
+            Assert.Contains("Import Database Success", mb.Seen)
+        End Using
+        Assert.Equal("T17R-0005", CStr(Scalar("select group_concat(nomor) from entry_sales_order where nomor like 'T17R-%'")))
+        Exec("delete from entry_sales_order_tampung where nomor like 'T17R-%'")
+    End Sub
 End Class
