@@ -136,6 +136,9 @@ Public Class import_data
                             proc.StandardInput.Close()
                         Catch ex As IO.IOException
                             gagal = True
+                            ' mysql then never gets end of file, so it is ended here and
+                            ' WaitForExit below returns.
+                            If Not proc.HasExited Then proc.Kill()
                         End Try
                         ' Blocks the UI thread until mysql exits. The wait screen shown above is
                         ' the only feedback while this runs.

@@ -302,4 +302,22 @@ Public Class BackupTests
         Assert.Equal("T17R-0005", CStr(Scalar("select group_concat(nomor) from entry_sales_order where nomor like 'T17R-%'")))
         Exec("delete from entry_sales_order_tampung where nomor like 'T17R-%'")
     End Sub
+    <Fact> Public Sub Import_AFileAnotherProgramHoldsOpenIsReportedAsFailed()
+        MakeBranchRows("T17H")
+        Dim sebelum = IsiCabang("T17H")
+        Dim berkas = IO.Path.Combine(NewFolder(), "T17H.sql")
+        IO.File.WriteAllText(berkas, "select 1;" & vbLf)
+        Using mb As New MsgBoxCatcher()
+            Dim f As ZalneLia.import_data
+            Using PilihCabang("Cabang T17H")
+                f = OpenFromMenu(Of ZalneLia.import_data)(AdminMenu().ButtonItem191)
+            End Using
+            f.OpenFileDialog1.FileName = berkas : f.TextBox1.Text = berkas
+            Using IO.File.Open(berkas, IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.None)   ' still being written by another program
+                f.Button3.PerformClick()
+            End Using
+            Assert.Equal({"import Failed, Please check the file again"}, mb.Seen)
+        End Using
+        Assert.Equal(sebelum, IsiCabang("T17H"))
+    End Sub
 End Class
