@@ -159,6 +159,9 @@ Public Class import_data_master
                             proses.StandardInput.Close()
                         Catch ex As System.IO.IOException
                             gagal = True
+                            ' mysql then never gets end of file, so it is ended here and
+                            ' WaitForExit below returns.
+                            If Not proses.HasExited Then proses.Kill()
                         End Try
                         proses.WaitForExit()
                         If proses.ExitCode <> 0 Then

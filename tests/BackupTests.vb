@@ -320,4 +320,17 @@ Public Class BackupTests
         End Using
         Assert.Equal(sebelum, IsiCabang("T17H"))
     End Sub
+
+    <Fact> Public Sub ImportMaster_AFileAnotherProgramHoldsOpenIsReportedAsFailed()
+        Dim berkas = IO.Path.Combine(NewFolder(), "T17M.sql")
+        IO.File.WriteAllText(berkas, "select 1;" & vbLf)
+        Using mb As New MsgBoxCatcher()
+            Dim f = OpenFromMenu(Of ZalneLia.import_data_master)(AdminMenu().ButtonItem201)
+            f.TextBox1.Text = berkas
+            Using IO.File.Open(berkas, IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.None)
+                f.Button3.PerformClick()
+            End Using
+            Assert.Equal({"Import Database Master Failed"}, mb.Seen)
+        End Using
+    End Sub
 End Class
