@@ -78,18 +78,18 @@ Public Class repair_database
             prosesKu.FileName = App_Path() & "mysqlcheck.exe"
             prosesKu.Arguments = "--user=" & quote_arg(username_lokal) & " --password=" & quote_arg(password_lokal) & " --host=" & quote_arg(server_lokal) & " --port=" & quote_arg(port_lokal) & " --databases direct_selling -r "
             prosesKu.WindowStyle = ProcessWindowStyle.Normal
-            System.Diagnostics.Process.Start(prosesKu)
+            Dim repair As Process = System.Diagnostics.Process.Start(prosesKu)
 
-            ' Checks every 5 seconds. Any process whose name starts with mysqlcheck keeps the wait
-            ' going, including one not started here.
-            Do While True
-                If IsProcessRunning("mysqlcheck") = False Then
-                    Exit Do
-                End If
-                System.Threading.Thread.Sleep(5000)
-            Loop
+            ' Waits for the mysqlcheck started here only; a non-zero exit code of it is reported
+            ' as a failed repair.
+            repair.WaitForExit()
             wait_screen.CloseWaitScreen()
             wait_screen = Nothing
+            If repair.ExitCode <> 0 Then
+                MsgBox("Repair Database Failed", MsgBoxStyle.Information, "Konfirmasi Data")
+                logging("Repair Database [Failed]")
+                Exit Sub
+            End If
 
             MsgBox("Repair Database Success", MsgBoxStyle.Information, "Konfirmasi Data")
             logging("Repair Database [Success]")

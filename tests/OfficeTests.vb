@@ -249,6 +249,43 @@ Public Class OfficeTests
         Assert.Equal(1L, CLng(Scalar("select count(*) from log_admin where action = 'Repair Database [Success]' and tanggal >= @p0", mulai)))
     End Sub
 
+    ' another mysqlcheck and the repair wait on a table another session holds locked; the repair's connection is
+    ' then ended on the server, so its mysqlcheck exits with an error while the other one keeps waiting
+    <Fact> Public Sub RepairDatabase_AFailedCheckIsReportedAsFailed()
+        Dim menu = AdminMenu()
+        Dim kunci As New MySqlConnection("server=" & TestDb.Host & ";port=" & TestDb.Port & ";user id=" & TestDb.User & ";password=" & TestDb.Pass & ";database=direct_selling")
+        kunci.Open()
+        Call New MySqlCommand("lock tables area write", kunci).ExecuteNonQuery()
+        Dim lain = Diagnostics.Process.Start(ZalneLia.connect.App_Path() & "mysqlcheck.exe", "--user=" & TestDb.User & " --password=" & TestDb.Pass & " --host=" & TestDb.Host & " --port=" & TestDb.Port & " direct_selling area")
+        Dim selesai As New Threading.ManualResetEvent(False)
+        Dim pemutus As New Threading.Thread(Sub()
+                                                Dim id As Object = Nothing
+                                                Do While id Is Nothing
+                                                    Threading.Thread.Sleep(100)
+                                                    id = Scalar("select id from information_schema.processlist where info like 'REPAIR TABLE%'")
+                                                Loop
+                                                Exec("kill " & CStr(id))
+                                                If Not selesai.WaitOne(15000) Then lain.Kill()   ' a repair still waiting on the other one is let go
+                                            End Sub)
+        pemutus.Start()
+        Try
+            Using mb As New MsgBoxCatcher()
+                WhenShown(Function(f) TypeOf f Is ZalneLia.repair_database,
+                          Sub(f)
+                              CType(f, ZalneLia.repair_database).Button3.PerformClick()
+                              If f.Visible Then f.Close()
+                          End Sub)
+                ClickItem(menu.ButtonItem205)
+                Assert.Equal({"Repair Database Failed"}, mb.Seen)
+            End Using
+            Assert.False(lain.HasExited)
+        Finally
+            selesai.Set() : pemutus.Join()
+            If Not lain.HasExited Then lain.Kill()
+            kunci.Close()
+        End Try
+    End Sub
+
     <Fact> Public Sub LoginForm_WithAnUnusableSettingsFile_OpensTheConnectionDialog()
         IO.File.WriteAllText(ZalneLia.connect.App_Path() & "vndlnx.dll", "rusak")
         Dim login As New ZalneLia.LoginForm
