@@ -54,9 +54,12 @@ Public Class gambar_background
             simpan_gambar1.Enabled = False
 
         Else
-            ubah_foto.Enabled = True
-            hapus_foto.Enabled = True
-            simpan_gambar1.Enabled = True
+            ' With rights, they follow whether the user has a stored picture, as foto_active_true
+            ' sets them.
+            Dim ada_foto As Boolean = Val(execute_commandsql("select count(*) from master_background where username = @username", "count", "")) <> 0
+            ubah_foto.Enabled = ada_foto
+            hapus_foto.Enabled = ada_foto
+            simpan_gambar1.Enabled = ada_foto
 
         End If
         ' Nothing converts to False for a Boolean return; no caller here uses the result.

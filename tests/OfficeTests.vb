@@ -123,6 +123,8 @@ Public Class OfficeTests
                 ClickItem(menu.ButtonItem85)
                 Application.DoEvents()
                 Dim page = menu.Panel1.Controls.OfType(Of ZalneLia.gambar_background)().First()
+                Dim ubahHapusEkspor = Function() {page.ubah_foto.Enabled, page.hapus_foto.Enabled, page.simpan_gambar1.Enabled}
+                Assert.Equal({False, False, False}, ubahHapusEkspor())   ' nothing stored yet to replace, delete or export
                 page.tambah_foto.PerformClick()
                 ' the user types the file's name in the open dialog and clicks Open
                 WhenShown(Function(f) f.GetType().FullName = "System.Windows.Forms.CommonDialog+DialogForm",
@@ -135,6 +137,7 @@ Public Class OfficeTests
                 page.simpan_foto.PerformClick()
                 Assert.Equal(New IO.FileInfo(file).Length, CLng(Scalar("select length(background) from master_background where username = 't10'")))
                 Assert.Equal(40, page.PictureBox1.Image.Width)
+                Assert.Equal({True, True, True}, ubahHapusEkspor())
                 SignIn("t10", "t10pass", mb)
                 menu = ZalneLia.My.Forms.Menu_Utama
                 Assert.Equal(40, menu.Panel1.BackgroundImage.Width)
