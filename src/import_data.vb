@@ -303,20 +303,13 @@ Public Class import_data
                     lsCmd = New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                     lsCmd.Parameters.AddWithValue("@cabang", Label3.Text)
                     If lsCmd.ExecuteScalar <> 0 Then
-                        query = "delete from customer where cabang = @cabang"
+                        status_customer = False
+                        ' This runs before the branch's own customers are deleted, so those are
+                        ' left out: a customer row joining here belongs to another branch, or has
+                        ' no cabang, and shares a code with a staged customer of this branch.
+                        query = "select b.customer_code, b.customer_name_mr, b.customer_name_mrs  from customer a, customer_tampung b where a.customer_code = b.customer_code and a.cabang <> @cabang and b.cabang = @cabang"
                         lsCmd = New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                         lsCmd.Parameters.AddWithValue("@cabang", Label3.Text)
-                        m_datareader = lsCmd.ExecuteReader
-                        m_datareader.Close()
-                        lsCmd.Dispose()
-
-                        status_customer = False
-                        ' This runs after the branch's own customers are deleted. Any customer row
-                        ' still joining here belongs to another branch, or has no cabang, and
-                        ' shares a code with some staged customer. customer_tampung is not
-                        ' filtered by branch, so staged rows of every branch are checked.
-                        query = "select b.customer_code, b.customer_name_mr, b.customer_name_mrs  from customer a, customer_tampung b where a.customer_code = b.customer_code"
-                        lsCmd = New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                         m_datareader = lsCmd.ExecuteReader
                         Do While m_datareader.Read
                             ' Each match becomes "code|mr|mrs*". A '|' or '*' inside a name shifts
@@ -326,11 +319,17 @@ Public Class import_data
                         Loop
                         m_datareader.Close()
                         lsCmd.Dispose()
-                        ' When the branch has been reached from here, its customers are already
-                        ' deleted and every table handled above has already been replaced. On the
-                        ' duplicate path nothing from customer_sub onward runs, so the branch is
-                        ' left without customers until a later import succeeds.
+                        ' The branch's customers are replaced only when no code is shared. On the
+                        ' duplicate path the branch keeps its live customers, every table handled
+                        ' above has already been replaced, and nothing from customer_sub onward runs.
                         If status_customer = False Then
+                            query = "delete from customer where cabang = @cabang"
+                            lsCmd = New MySql.Data.MySqlClient.MySqlCommand(query, conn)
+                            lsCmd.Parameters.AddWithValue("@cabang", Label3.Text)
+                            m_datareader = lsCmd.ExecuteReader
+                            m_datareader.Close()
+                            lsCmd.Dispose()
+
                             query = "insert into customer select *from customer_tampung where cabang = @cabang"
                             lsCmd = New MySql.Data.MySqlClient.MySqlCommand(query, conn)
                             lsCmd.Parameters.AddWithValue("@cabang", Label3.Text)

@@ -302,6 +302,33 @@ Public Class BackupTests
         Assert.Equal("T17R-0005", CStr(Scalar("select group_concat(nomor) from entry_sales_order where nomor like 'T17R-%'")))
         Exec("delete from entry_sales_order_tampung where nomor like 'T17R-%'")
     End Sub
+    <Fact> Public Sub Import_ACustomerCodeAnotherBranchHasKeepsTheBranchsCustomers()
+        MakeBranchRows("T17S")
+        Exec("delete from customer where customer_code = 'T17S-C2'")
+        Exec("insert into customer (customer_code, customer_name_mr, cabang) values ('T17S-C2', 'Ani', 'T17SX')")
+        Dim sebelum = IsiCabang("T17S")
+        Dim berkas = IO.Path.Combine(NewFolder(), "T17S.sql")
+        IO.File.WriteAllText(berkas, "delete from customer_tampung;" & vbLf &
+                                     "insert into customer_tampung (customer_code, customer_name_mr, cabang) values ('T17S-C1', 'Budi', 'T17S'), ('T17S-C2', 'Ani', 'T17S');" & vbLf)
+        Using mb As New MsgBoxCatcher()
+            Dim f As ZalneLia.import_data
+            Using PilihCabang("Cabang T17S")
+                f = OpenFromMenu(Of ZalneLia.import_data)(AdminMenu().ButtonItem191)
+            End Using
+            f.OpenFileDialog1.FileName = berkas : f.TextBox1.Text = berkas
+            Using WhenShown(Of ZalneLia.list_data)(Sub(l) l.Close())   ' the list of the shared codes
+                f.Button3.PerformClick()
+            End Using
+            Assert.Equal({"Import can not be continued because there are the same customer code"}, mb.Seen)
+            Assert.Equal(sebelum, IsiCabang("T17S"))
+            ' once the other branch's customer is gone, the branch's customers are replaced
+            Exec("delete from customer where customer_code = 'T17S-C2'")
+            f.Button3.PerformClick()
+            Assert.Contains("Import Database Success", mb.Seen)
+        End Using
+        Assert.Equal("T17S-C1,T17S-C2", CStr(Scalar("select group_concat(customer_code order by customer_code) from customer where cabang = 'T17S'")))
+    End Sub
+
     <Fact> Public Sub Import_AFileAnotherProgramHoldsOpenIsReportedAsFailed()
         MakeBranchRows("T17H")
         Dim sebelum = IsiCabang("T17H")
