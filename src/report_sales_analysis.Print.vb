@@ -65,6 +65,7 @@ Partial Public Class report_sales_analysis
 
         ' PENGECEKAN CUT OF DATE
         If Replace(TextBox3.Text, " ", "") = "" Then
+            form_wait.CloseWaitScreen()
             MsgBox("Please, Fill of Year", vbInformation, "Information")
             Exit Sub
         End If
@@ -76,6 +77,7 @@ Partial Public Class report_sales_analysis
         ' A field 0 of "0" means no cut-off record exists. Every index from 2 to 8 is read below,
         ' so the string must always carry at least nine fields.
         If Split(tempdata_cut_of_date, "|")(0) = "0" Then
+            form_wait.CloseWaitScreen()
             MsgBox("Please check record of cut of date, data not found", vbInformation, "Information")
             Exit Sub
         End If
@@ -267,6 +269,7 @@ Partial Public Class report_sales_analysis
             Case "Week 1"
                 ' Week 1 needs only its end date, field 4. It starts at the period start, field 2.
                 If Split(tempdata_cut_of_date, "|")(4) = "" Then
+                    form_wait.CloseWaitScreen()
                     MsgBox("end date of week 1 not configure yet", vbInformation, "Information")
                     conn.Close()
                     Exit Sub
@@ -354,6 +357,7 @@ Partial Public Class report_sales_analysis
                 ' Week 2 runs from the day after week 1's end up to week 2's end, so both end
                 ' dates are required.
                 If Split(tempdata_cut_of_date, "|")(4) = "" Or Split(tempdata_cut_of_date, "|")(5) = "" Then
+                    form_wait.CloseWaitScreen()
                     MsgBox("end of week 1 or end date of week 2 not configure yet", vbInformation, "Information")
                     conn.Close()
                     Exit Sub
@@ -428,6 +432,7 @@ Partial Public Class report_sales_analysis
                 ' Week 3 starts the day after week 2's end, so both week 2 and week 3 end dates
                 ' must be set.
                 If Split(tempdata_cut_of_date, "|")(5) = "" Or Split(tempdata_cut_of_date, "|")(6) = "" Then
+                    form_wait.CloseWaitScreen()
                     MsgBox("end date of week 2 or end date of week 3 not configure yet", vbInformation, "Information")
                     conn.Close()
                     Exit Sub
@@ -491,6 +496,7 @@ Partial Public Class report_sales_analysis
                 ' Week 4 starts the day after week 3's end, so both week 3 and week 4 end dates
                 ' must be set.
                 If Split(tempdata_cut_of_date, "|")(6) = "" Or Split(tempdata_cut_of_date, "|")(7) = "" Then
+                    form_wait.CloseWaitScreen()
                     MsgBox("end date of week 3 or end date of week 4 not configure yet", vbInformation, "Information")
                     conn.Close()
                     Exit Sub
@@ -552,6 +558,7 @@ Partial Public Class report_sales_analysis
                 ' Week 5 starts the day after week 4's end, so both week 4 and week 5 end dates
                 ' must be set.
                 If Split(tempdata_cut_of_date, "|")(7) = "" Or Split(tempdata_cut_of_date, "|")(8) = "" Then
+                    form_wait.CloseWaitScreen()
                     MsgBox("end date of week 4 or end date of week 5 not configure yet", vbInformation, "Information")
                     conn.Close()
                     Exit Sub

@@ -385,6 +385,23 @@ Public Class ReportTests
         End Using
     End Sub
 
+    ' Report > Sales Analysis, Print refused (no year, no cut-off of the month, a week without its end): the wait
+    ' screen the print showed closes with the refusal.
+    <Fact> Public Sub SalesAnalysis_PrintRefused_ClosesTheWaitScreen()
+        ReportData.SalesFlow()
+        Exec("update cut_off_date_sales set end_of_week1 = '9998-12-31' where year = 2031")
+        Using mb As New MsgBoxCatcher()
+            Dim f = CType(Open(AdminMenu().ButtonItem87), ZalneLia.report_sales_analysis)
+            Dim waiting = Function() Application.OpenForms.Cast(Of Form)().Any(Function(x) x.Controls.OfType(Of Label)().Any(Function(l) l.Text = "Please Wait "))
+            For Each c In {({"", "March"}), ({"2031", "May"}), ({"2031", "March"})}
+                f.TextBox3.Text = c(0) : f.ComboBox2.Text = c(1) : f.ComboBox3.Text = "Week 1"
+                f.Button2.PerformClick()
+                Assert.False(waiting(), c(0) & " " & c(1))
+            Next
+            Assert.Equal({"Please, Fill of Year", "Please check record of cut of date, data not found", "end date of week 1 not configure yet"}, mb.Seen)
+        End Using
+    End Sub
+
     ' Its copy report_sales_analysis_back, printed for one customer typed in: the week's orders of that
     ' customer are listed and the customer report is printed.
     <Fact> Public Sub SalesAnalysisBack_PrintForACustomerCode_ListsItsOrders()
