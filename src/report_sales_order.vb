@@ -793,6 +793,10 @@ Public Class report_sales_order
                                 custom_where_cetak = custom_where_cetak & " or {entry_sales_order.status_sales_order} = '4'"
                             End If
                         End If
+                        If custom_where_cari <> "" Then
+                            custom_where_cari = "(" & custom_where_cari & ")"
+                            custom_where_cetak = "(" & custom_where_cetak & ")"
+                        End If
                     ElseIf cari_combobox_here = "Customer Code" Then
                         ' The SQL side compares against the whole customer code, while the formula
                         ' side matches any code containing the text.
@@ -883,6 +887,10 @@ Public Class report_sales_order
                                 custom_where_cari = custom_where_cari & " or status_sales_order = '4'"
                                 custom_where_cetak = custom_where_cetak & " or {entry_sales_order.status_sales_order} = '4'"
                             End If
+                        End If
+                        If custom_where_cari <> "" Then
+                            custom_where_cari = "(" & custom_where_cari & ")"
+                            custom_where_cetak = "(" & custom_where_cetak & ")"
                         End If
                     ElseIf cari_combobox_here = "Customer Code" Then
                         custom_where_cari = "customer_code like '" & aman_sql(TextBox2.Text) & "'"
