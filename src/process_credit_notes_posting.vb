@@ -380,8 +380,9 @@ Public Class process_credit_notes_posting
                 jumlah = execute_commandsql(commandsql, "count", "")
                 ' Splits the note total (hidden column 14) evenly over the invoice's unpaid
                 ' instalments. kredit is an Integer, so each share is a whole amount. Example: a
-                ' total of 300000 over 3 unpaid instalments gives 100000 per instalment.
-                kredit = Convert.ToDouble(ListView1.Items(i).SubItems(14).Text) / jumlah
+                ' total of 300000 over 3 unpaid instalments gives 100000 per instalment. With none
+                ' unpaid there is nothing to share and the note only returns its goods below.
+                kredit = If(jumlah = 0, 0, Convert.ToDouble(ListView1.Items(i).SubItems(14).Text) / jumlah)
                 ' execute_commandsql closes conn and conn2 when it returns, so both are reopened
                 ' here before the reader and updates below.
                 If conn.State <> ConnectionState.Open Then
@@ -622,8 +623,8 @@ Public Class process_credit_notes_posting
             commandsql = "select count(*) from billing_detail  where invoice_number = '" & aman_sql(ListView1.Items(i).SubItems(9).Text) & "' and customer_code = '" & aman_sql(ListView1.Items(i).SubItems(4).Text) & "' and debet <> kredit "
             jumlah = execute_commandsql(commandsql, "count", "")
             ' Uses the same even split as yes1_Click: the total over the unpaid instalments, made
-            ' a whole amount by the Integer.
-            kredit = Convert.ToDouble(ListView1.Items(i).SubItems(14).Text) / jumlah
+            ' a whole amount by the Integer, and no share when none is unpaid.
+            kredit = If(jumlah = 0, 0, Convert.ToDouble(ListView1.Items(i).SubItems(14).Text) / jumlah)
             If conn.State <> ConnectionState.Open Then
                 conn.Open()
             End If

@@ -300,6 +300,29 @@ Public Class BillingTests
         Assert.Contains("T13-CN-401|1|T13-P1|Kompor|", detail)
     End Sub
 
+    ' a credit note of an invoice with no unpaid instalment left: Yes and Yes To All approve it and return the goods,
+    ' and no instalment takes a share
+    <Fact>
+    Public Sub CreditNote_PostedOnAPaidUpInvoice_ReturnsTheGoodsAndCreditsNoInstalment()
+        For Each tombol In {"yes1", "yestoall1"}
+            Dim nomor = Penjualan("403")
+            Posting(nomor)
+            Exec("update billing_detail set kredit = debet, balance = 0 where nomor_sales_order = @p0", nomor)
+            Exec("insert into entry_credit_notes (nomor, credit_note_number, type_transaction, credit_note_date, received_no, customer_code, warehouse_code, invoice_number, total, status, nomor_sales_order, no_order) values ('JKT-T13-CNP', 'T13-CN-P', 'Retur', curdate(), 'T13-RP', 'T13-C1', 'T13-WH', @p0, 300000, '0', @p1, 'T13-403')", "JKT3171" & Format(Today, "MMyy") & "0403", nomor)
+            Exec("insert into entry_credit_notes_item (nomor, no_urut, product_code, product_name, quantity, unit, unit_price, total, category) values ('JKT-T13-CNP', 1, 'T13-P1', 'Kompor', 1, 'Pcs', 300000, 300000, '1|1|1|Months')")
+            Using mb As New MsgBoxCatcher()
+                Dim p = OpenFromMenu(Of process_credit_notes_posting)(AdminMenu().ButtonItem93)
+                For Each it As ListViewItem In p.ListView1.Items
+                    it.Checked = it.Text = "T13-CN-P"
+                Next
+                CType(If(tombol = "yes1", p.yes1, p.yestoall1), Button).PerformClick()
+            End Using
+            Assert.Equal(tombol & " 1", tombol & " " & CStr(Scalar("select status from entry_credit_notes where nomor = 'JKT-T13-CNP'")))
+            Assert.Equal(tombol & " 10 1", tombol & " " & CStr(Scalar("select concat(qty_total, ' ', qty_cn) from inventory_product where warehouse_code = 'T13-WH' and product_code = 'T13-P1'")))
+            Assert.Equal(tombol & " 0 0", tombol & " " & CStr(Scalar("select concat(sum(balance), ' ', sum(cn_pay)) from billing_detail where nomor_sales_order = @p0", nomor)))
+        Next
+    End Sub
+
     ' Edit of a credit note saved while no line of its grid is selected
     <Fact>
     Public Sub CreditNote_EditSavedWithNoLineSelected_IsSavedAndTheFormCleared()
