@@ -364,16 +364,21 @@ Public Class process_inventory_transactions_posting
         Else
             For i As Integer = 0 To ListView1.Items.Count - 1
                 If ListView1.Items(i).Checked = True Then
-                    ' The status is written through execute_commandsql before any stock change.
-                    ' The two are not wrapped together, so an error in the stock updates below
-                    ' leaves the status already at 1.
+                    ' The status and every stock change of the document are written through conn2 in
+                    ' one transaction: an error in the stock updates below rolls them all back, and the
+                    ' document stays at status 0 to be posted again.
+                    If Not connect.conn2.State = ConnectionState.Open Then
+                        connect.conn2.Open()
+                    End If
+                    Dim trans As MySqlTransaction = connect.conn2.BeginTransaction()
+                    Try
                     commandsql = "update entry_inventory_transactions set status = '1' where no_document= '" & MySqlHelper.EscapeString(ListView1.Items(i).Text) & "' "
-                    execute_commandsql(commandsql, "update", "")
+                    Dim command_status As New MySqlCommand(commandsql, connect.conn2, trans)
+                    command_status.ExecuteNonQuery()
                     data = data & " " & ListView1.Items(i).Text
                     commandsql = "select count(*) from entry_inventory_transactions_item where no_document= '" & MySqlHelper.EscapeString(ListView1.Items(i).Text) & "' "
 
-                    ' execute_commandsql has just closed conn, so it is reopened here to read the
-                    ' items.
+                    ' conn is opened here, when closed, to read the items.
                     If Not connect.conn.State = ConnectionState.Open Then
                         connect.conn.Open()
                     End If
@@ -381,8 +386,8 @@ Public Class process_inventory_transactions_posting
                     ' A document with no item lines changes no stock but keeps status 1.
                     If command.ExecuteScalar() <> 0 Then
                         ' conn is busy with the item reader, and one connection carries only one
-                        ' open reader. Stock updates therefore go through conn2, and bundle
-                        ' components through conn3.
+                        ' open reader. Stock updates therefore go through conn2, and the parts of a
+                        ' bundle are read through conn3.
                         If Not connect.conn2.State = ConnectionState.Open Then
                             connect.conn2.Open()
                         End If
@@ -404,7 +409,7 @@ Public Class process_inventory_transactions_posting
                                         ' inventory_product row exists for that warehouse and
                                         ' product, nothing changes.
                                         commandsql = "update inventory_product set qty_pembelian = qty_pembelian + " & reader.GetString("quantity") & ",qty_total = qty_total + " & reader.GetString("quantity") & " where warehouse_code = '" & MySqlHelper.EscapeString(ListView1.Items(i).SubItems(3).Text) & "' and product_code = '" & MySqlHelper.EscapeString(reader.GetString("product_code")) & "' "
-                                        Dim command_second As New MySqlCommand(commandsql, connect.conn2)
+                                        Dim command_second As New MySqlCommand(commandsql, connect.conn2, trans)
                                         ' The reader is opened only to execute the update and is
                                         ' closed at once.
                                         Dim reader_second As MySqlDataReader = command_second.ExecuteReader
@@ -422,7 +427,7 @@ Public Class process_inventory_transactions_posting
                                                 connect.conn3.Open()
                                             End If
                                             commandsql = "select * from product_set where product_set_code = '" & MySqlHelper.EscapeString(reader.GetString("product_code")) & "' "
-                                            command_second = New MySqlCommand(commandsql, connect.conn2)
+                                            command_second = New MySqlCommand(commandsql, connect.conn3)
                                             reader_second = command_second.ExecuteReader
                                             While reader_second.Read = True
                                                 ' Component quantity is the document quantity times
@@ -431,7 +436,7 @@ Public Class process_inventory_transactions_posting
                                                 ' implicit numeric conversion.
                                                 commandsql_second = "update inventory_product set qty_pembelian = qty_pembelian + " & reader.GetString("quantity") * reader_second.GetString("quantity") & ",qty_total = qty_total + " & reader.GetString("quantity") * reader_second.GetString("quantity") & " where warehouse_code = '" & MySqlHelper.EscapeString(ListView1.Items(i).SubItems(3).Text) & "' and product_code = '" & MySqlHelper.EscapeString(reader_second.GetString("product_code")) & "' "
 
-                                                Dim command_third As New MySqlCommand(commandsql_second, connect.conn3)
+                                                Dim command_third As New MySqlCommand(commandsql_second, connect.conn2, trans)
                                                 Dim reader_third As MySqlDataReader = command_third.ExecuteReader
                                                 reader_third.Close()
                                                 command_third.Dispose()
@@ -450,7 +455,7 @@ Public Class process_inventory_transactions_posting
                                         ' the same amount from qty_total; bundles follow the same
                                         ' rule.
                                         commandsql = "update inventory_product set qty_retur_beli = qty_retur_beli + " & reader.GetString("quantity") & ",qty_total = qty_total - " & reader.GetString("quantity") & " where warehouse_code = '" & MySqlHelper.EscapeString(ListView1.Items(i).SubItems(3).Text) & "' and product_code = '" & MySqlHelper.EscapeString(reader.GetString("product_code")) & "' "
-                                        Dim command_second As New MySqlCommand(commandsql, connect.conn2)
+                                        Dim command_second As New MySqlCommand(commandsql, connect.conn2, trans)
                                         Dim reader_second As MySqlDataReader = command_second.ExecuteReader
                                         reader_second.Close()
                                         command_second.Dispose()
@@ -463,12 +468,12 @@ Public Class process_inventory_transactions_posting
                                                 connect.conn3.Open()
                                             End If
                                             commandsql = "select * from product_set where product_set_code = '" & MySqlHelper.EscapeString(reader.GetString("product_code")) & "' "
-                                            command_second = New MySqlCommand(commandsql, connect.conn2)
+                                            command_second = New MySqlCommand(commandsql, connect.conn3)
                                             reader_second = command_second.ExecuteReader
                                             While reader_second.Read = True
                                                 commandsql_second = "update inventory_product set qty_retur_beli = qty_retur_beli + " & reader.GetString("quantity") * reader_second.GetString("quantity") & ",qty_total = qty_total - " & reader.GetString("quantity") * reader_second.GetString("quantity") & " where warehouse_code = '" & MySqlHelper.EscapeString(ListView1.Items(i).SubItems(3).Text) & "' and product_code = '" & MySqlHelper.EscapeString(reader_second.GetString("product_code")) & "' "
 
-                                                Dim command_third As New MySqlCommand(commandsql_second, connect.conn3)
+                                                Dim command_third As New MySqlCommand(commandsql_second, connect.conn2, trans)
                                                 Dim reader_third As MySqlDataReader = command_third.ExecuteReader
                                                 reader_third.Close()
                                                 command_third.Dispose()
@@ -482,7 +487,7 @@ Public Class process_inventory_transactions_posting
                                     Case "In lain2"
                                         ' "In lain2" adds to both qty_in_lain2 and qty_total.
                                         commandsql = "update inventory_product set qty_in_lain2 = qty_in_lain2 + " & reader.GetString("quantity") & ",qty_total = qty_total + " & reader.GetString("quantity") & " where warehouse_code = '" & MySqlHelper.EscapeString(ListView1.Items(i).SubItems(3).Text) & "' and product_code = '" & MySqlHelper.EscapeString(reader.GetString("product_code")) & "' "
-                                        Dim command_second As New MySqlCommand(commandsql, connect.conn2)
+                                        Dim command_second As New MySqlCommand(commandsql, connect.conn2, trans)
                                         Dim reader_second As MySqlDataReader = command_second.ExecuteReader
                                         reader_second.Close()
                                         command_second.Dispose()
@@ -495,12 +500,12 @@ Public Class process_inventory_transactions_posting
                                                 connect.conn3.Open()
                                             End If
                                             commandsql = "select * from product_set where product_set_code = '" & MySqlHelper.EscapeString(reader.GetString("product_code")) & "' "
-                                            command_second = New MySqlCommand(commandsql, connect.conn2)
+                                            command_second = New MySqlCommand(commandsql, connect.conn3)
                                             reader_second = command_second.ExecuteReader
                                             While reader_second.Read = True
                                                 commandsql_second = "update inventory_product set qty_in_lain2 = qty_in_lain2 + " & reader.GetString("quantity") * reader_second.GetString("quantity") & ",qty_total = qty_total + " & reader.GetString("quantity") * reader_second.GetString("quantity") & " where warehouse_code = '" & MySqlHelper.EscapeString(ListView1.Items(i).SubItems(3).Text) & "' and product_code = '" & MySqlHelper.EscapeString(reader_second.GetString("product_code")) & "' "
 
-                                                Dim command_third As New MySqlCommand(commandsql_second, connect.conn3)
+                                                Dim command_third As New MySqlCommand(commandsql_second, connect.conn2, trans)
                                                 Dim reader_third As MySqlDataReader = command_third.ExecuteReader
                                                 reader_third.Close()
                                                 command_third.Dispose()
@@ -516,7 +521,7 @@ Public Class process_inventory_transactions_posting
                                         ' "Out Lain2" adds to qty_out_lain2 and subtracts from
                                         ' qty_total.
                                         commandsql = "update inventory_product set qty_out_lain2 = qty_out_lain2 + " & reader.GetString("quantity") & ",qty_total = qty_total - " & reader.GetString("quantity") & " where warehouse_code = '" & MySqlHelper.EscapeString(ListView1.Items(i).SubItems(3).Text) & "' and product_code = '" & MySqlHelper.EscapeString(reader.GetString("product_code")) & "' "
-                                        Dim command_second As New MySqlCommand(commandsql, connect.conn2)
+                                        Dim command_second As New MySqlCommand(commandsql, connect.conn2, trans)
                                         Dim reader_second As MySqlDataReader = command_second.ExecuteReader
                                         reader_second.Close()
                                         command_second.Dispose()
@@ -529,12 +534,12 @@ Public Class process_inventory_transactions_posting
                                                 connect.conn3.Open()
                                             End If
                                             commandsql = "select * from product_set where product_set_code = '" & MySqlHelper.EscapeString(reader.GetString("product_code")) & "' "
-                                            command_second = New MySqlCommand(commandsql, connect.conn2)
+                                            command_second = New MySqlCommand(commandsql, connect.conn3)
                                             reader_second = command_second.ExecuteReader
                                             While reader_second.Read = True
                                                 commandsql_second = "update inventory_product set qty_out_lain2 = qty_out_lain2 + " & reader.GetString("quantity") * reader_second.GetString("quantity") & ",qty_total = qty_total - " & reader.GetString("quantity") * reader_second.GetString("quantity") & " where warehouse_code = '" & MySqlHelper.EscapeString(ListView1.Items(i).SubItems(3).Text) & "' and product_code = '" & MySqlHelper.EscapeString(reader_second.GetString("product_code")) & "' "
 
-                                                Dim command_third As New MySqlCommand(commandsql_second, connect.conn3)
+                                                Dim command_third As New MySqlCommand(commandsql_second, connect.conn2, trans)
                                                 Dim reader_third As MySqlDataReader = command_third.ExecuteReader
                                                 reader_third.Close()
                                                 command_third.Dispose()
@@ -553,9 +558,18 @@ Public Class process_inventory_transactions_posting
                         reader.Close()
                         command.Dispose()
                     End If
-
-                    ' conn2 is closed once per document, after all its lines are posted.
+                    trans.Commit()
+                    Catch
+                        ' The readers left open on conn and conn3 are closed with them, so the next
+                        ' Yes can use both again.
+                        connect.conn.Close()
+                        connect.conn3.Close()
+                        trans.Rollback()
+                        Throw
+                    Finally
+                    ' conn2 is closed once per document, after all its lines are posted or rolled back.
                     connect.conn2.Close()
+                    End Try
 
                 End If
             Next
@@ -660,8 +674,15 @@ Public Class process_inventory_transactions_posting
         refreshall()
 
         For i As Integer = 0 To ListView1.Items.Count - 1
+            ' As in yes1_Click, the status and the stock changes of a document are one transaction on conn2.
+            If Not connect.conn2.State = ConnectionState.Open Then
+                connect.conn2.Open()
+            End If
+            Dim trans As MySqlTransaction = connect.conn2.BeginTransaction()
+            Try
             commandsql = "update entry_inventory_transactions set status = '1' where  no_document= '" & MySqlHelper.EscapeString(ListView1.Items(i).Text) & "' "
-            execute_commandsql(commandsql, "update", "")
+            Dim command_status As New MySqlCommand(commandsql, connect.conn2, trans)
+            command_status.ExecuteNonQuery()
             data = data & " " & ListView1.Items(i).Text
             commandsql = "select count(*) from entry_inventory_transactions_item where no_document= '" & MySqlHelper.EscapeString(ListView1.Items(i).Text) & "' "
 
@@ -682,7 +703,7 @@ Public Class process_inventory_transactions_posting
                         Select Case ListView1.Items(i).SubItems(1).Text
                             Case "pembelian"
                                 commandsql = "update inventory_product set qty_pembelian = qty_pembelian + " & reader.GetString("quantity") & ",qty_total = qty_total + " & reader.GetString("quantity") & " where warehouse_code = '" & MySqlHelper.EscapeString(ListView1.Items(i).SubItems(3).Text) & "' and product_code = '" & MySqlHelper.EscapeString(reader.GetString("product_code")) & "' "
-                                Dim command_second As New MySqlCommand(commandsql, connect.conn2)
+                                Dim command_second As New MySqlCommand(commandsql, connect.conn2, trans)
                                 Dim reader_second As MySqlDataReader = command_second.ExecuteReader
                                 reader_second.Close()
                                 command_second.Dispose()
@@ -695,12 +716,12 @@ Public Class process_inventory_transactions_posting
                                         connect.conn3.Open()
                                     End If
                                     commandsql = "select * from product_set where product_set_code = '" & MySqlHelper.EscapeString(reader.GetString("product_code")) & "' "
-                                    command_second = New MySqlCommand(commandsql, connect.conn2)
+                                    command_second = New MySqlCommand(commandsql, connect.conn3)
                                     reader_second = command_second.ExecuteReader
                                     While reader_second.Read = True
                                         commandsql_second = "update inventory_product set qty_pembelian = qty_pembelian + " & reader.GetString("quantity") * reader_second.GetString("quantity") & ",qty_total = qty_total + " & reader.GetString("quantity") * reader_second.GetString("quantity") & " where warehouse_code = '" & MySqlHelper.EscapeString(ListView1.Items(i).SubItems(3).Text) & "' and product_code = '" & MySqlHelper.EscapeString(reader_second.GetString("product_code")) & "' "
 
-                                        Dim command_third As New MySqlCommand(commandsql_second, connect.conn3)
+                                        Dim command_third As New MySqlCommand(commandsql_second, connect.conn2, trans)
                                         Dim reader_third As MySqlDataReader = command_third.ExecuteReader
                                         reader_third.Close()
                                         command_third.Dispose()
@@ -714,7 +735,7 @@ Public Class process_inventory_transactions_posting
 
                             Case "retur beli"
                                 commandsql = "update inventory_product set qty_retur_beli = qty_retur_beli + " & reader.GetString("quantity") & ",qty_total = qty_total - " & reader.GetString("quantity") & " where warehouse_code = '" & MySqlHelper.EscapeString(ListView1.Items(i).SubItems(3).Text) & "' and product_code = '" & MySqlHelper.EscapeString(reader.GetString("product_code")) & "' "
-                                Dim command_second As New MySqlCommand(commandsql, connect.conn2)
+                                Dim command_second As New MySqlCommand(commandsql, connect.conn2, trans)
                                 Dim reader_second As MySqlDataReader = command_second.ExecuteReader
                                 reader_second.Close()
                                 command_second.Dispose()
@@ -727,12 +748,12 @@ Public Class process_inventory_transactions_posting
                                         connect.conn3.Open()
                                     End If
                                     commandsql = "select * from product_set where product_set_code = '" & MySqlHelper.EscapeString(reader.GetString("product_code")) & "' "
-                                    command_second = New MySqlCommand(commandsql, connect.conn2)
+                                    command_second = New MySqlCommand(commandsql, connect.conn3)
                                     reader_second = command_second.ExecuteReader
                                     While reader_second.Read = True
                                         commandsql_second = "update inventory_product set qty_retur_beli = qty_retur_beli + " & reader.GetString("quantity") * reader_second.GetString("quantity") & ",qty_total = qty_total - " & reader.GetString("quantity") * reader_second.GetString("quantity") & " where warehouse_code = '" & MySqlHelper.EscapeString(ListView1.Items(i).SubItems(3).Text) & "' and product_code = '" & MySqlHelper.EscapeString(reader_second.GetString("product_code")) & "' "
 
-                                        Dim command_third As New MySqlCommand(commandsql_second, connect.conn3)
+                                        Dim command_third As New MySqlCommand(commandsql_second, connect.conn2, trans)
                                         Dim reader_third As MySqlDataReader = command_third.ExecuteReader
                                         reader_third.Close()
                                         command_third.Dispose()
@@ -745,7 +766,7 @@ Public Class process_inventory_transactions_posting
                                 End If
                             Case "In lain2"
                                 commandsql = "update inventory_product set qty_in_lain2 = qty_in_lain2 + " & reader.GetString("quantity") & ",qty_total = qty_total + " & reader.GetString("quantity") & " where warehouse_code = '" & MySqlHelper.EscapeString(ListView1.Items(i).SubItems(3).Text) & "' and product_code = '" & MySqlHelper.EscapeString(reader.GetString("product_code")) & "' "
-                                Dim command_second As New MySqlCommand(commandsql, connect.conn2)
+                                Dim command_second As New MySqlCommand(commandsql, connect.conn2, trans)
                                 Dim reader_second As MySqlDataReader = command_second.ExecuteReader
                                 reader_second.Close()
                                 command_second.Dispose()
@@ -758,12 +779,12 @@ Public Class process_inventory_transactions_posting
                                         connect.conn3.Open()
                                     End If
                                     commandsql = "select * from product_set where product_set_code = '" & MySqlHelper.EscapeString(reader.GetString("product_code")) & "' "
-                                    command_second = New MySqlCommand(commandsql, connect.conn2)
+                                    command_second = New MySqlCommand(commandsql, connect.conn3)
                                     reader_second = command_second.ExecuteReader
                                     While reader_second.Read = True
                                         commandsql_second = "update inventory_product set qty_in_lain2 = qty_in_lain2 + " & reader.GetString("quantity") * reader_second.GetString("quantity") & ",qty_total = qty_total + " & reader.GetString("quantity") * reader_second.GetString("quantity") & " where warehouse_code = '" & MySqlHelper.EscapeString(ListView1.Items(i).SubItems(3).Text) & "' and product_code = '" & MySqlHelper.EscapeString(reader_second.GetString("product_code")) & "' "
 
-                                        Dim command_third As New MySqlCommand(commandsql_second, connect.conn3)
+                                        Dim command_third As New MySqlCommand(commandsql_second, connect.conn2, trans)
                                         Dim reader_third As MySqlDataReader = command_third.ExecuteReader
                                         reader_third.Close()
                                         command_third.Dispose()
@@ -776,7 +797,7 @@ Public Class process_inventory_transactions_posting
                                 End If
                             Case "Out Lain2"
                                 commandsql = "update inventory_product set qty_out_lain2 = qty_out_lain2 + " & reader.GetString("quantity") & ",qty_total = qty_total - " & reader.GetString("quantity") & " where warehouse_code = '" & MySqlHelper.EscapeString(ListView1.Items(i).SubItems(3).Text) & "' and product_code = '" & MySqlHelper.EscapeString(reader.GetString("product_code")) & "' "
-                                Dim command_second As New MySqlCommand(commandsql, connect.conn2)
+                                Dim command_second As New MySqlCommand(commandsql, connect.conn2, trans)
                                 Dim reader_second As MySqlDataReader = command_second.ExecuteReader
                                 reader_second.Close()
                                 command_second.Dispose()
@@ -789,12 +810,12 @@ Public Class process_inventory_transactions_posting
                                         connect.conn3.Open()
                                     End If
                                     commandsql = "select * from product_set where product_set_code = '" & MySqlHelper.EscapeString(reader.GetString("product_code")) & "' "
-                                    command_second = New MySqlCommand(commandsql, connect.conn2)
+                                    command_second = New MySqlCommand(commandsql, connect.conn3)
                                     reader_second = command_second.ExecuteReader
                                     While reader_second.Read = True
                                         commandsql_second = "update inventory_product set qty_out_lain2 = qty_out_lain2 + " & reader.GetString("quantity") * reader_second.GetString("quantity") & ",qty_total = qty_total - " & reader.GetString("quantity") * reader_second.GetString("quantity") & " where warehouse_code = '" & MySqlHelper.EscapeString(ListView1.Items(i).SubItems(3).Text) & "' and product_code = '" & MySqlHelper.EscapeString(reader_second.GetString("product_code")) & "' "
 
-                                        Dim command_third As New MySqlCommand(commandsql_second, connect.conn3)
+                                        Dim command_third As New MySqlCommand(commandsql_second, connect.conn2, trans)
                                         Dim reader_third As MySqlDataReader = command_third.ExecuteReader
                                         reader_third.Close()
                                         command_third.Dispose()
@@ -813,7 +834,15 @@ Public Class process_inventory_transactions_posting
                 reader.Close()
                 command.Dispose()
             End If
+            trans.Commit()
+            Catch
+                connect.conn.Close()
+                connect.conn3.Close()
+                trans.Rollback()
+                Throw
+            Finally
             connect.conn2.Close()
+            End Try
 
         Next
         global1.logging("approve yes to all for data process inventory transactions posting [no document = " & data & "]")

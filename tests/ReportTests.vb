@@ -489,6 +489,42 @@ Public Class ReportTests
         End Using
     End Sub
 
+    ' Process > Inventory Transactions, Yes and Yes To All: a document whose stock update fails (a trigger refuses the
+    ' bundle part's row, as a lock or a lost connection would) keeps status 0 and the stock it had, and the next
+    ' Yes posts it; the document before it stays posted.
+    <Fact> Public Sub InventoryPosting_AFailedStockUpdate_LeavesTheDocumentToRepost()
+        For Each tombol In {"yes1", "yestoall1"}
+            ReportData.Inventory("JKT-T15-IT1|pembelian|10", "JKT-T15-IT5|pembelian|1")
+            Exec("update entry_inventory_transactions_item set product_code = 'T15-SET' where no_document = 'JKT-T15-IT5'")
+            Exec("insert into inventory_product (warehouse_code, product_code) values ('T15-WH', 'T15-SET')")
+            Exec("delete from product_set where product_set_code = 'T15-SET'")
+            Exec("insert into product_set (product_set_code, product_code, quantity) values ('T15-SET', 'T15-P2', 2)")
+            Exec("create trigger t15_refused before update on inventory_product for each row if new.product_code = 'T15-P2' then signal sqlstate '45000' set message_text = 'T15-P2 refused'; end if")
+            Try
+                Using mb As New MsgBoxCatcher()
+                    Dim f = CType(Open(AdminMenu().ButtonItem91), ZalneLia.process_inventory_transactions_posting)
+                    For Each i As ListViewItem In f.ListView1.Items
+                        i.Checked = i.Text.StartsWith("JKT-T15-IT")
+                    Next
+                    Dim klik = Sub() CType(If(tombol = "yes1", f.yes1, f.yestoall1), Button).PerformClick()
+                    Assert.ThrowsAny(Of Exception)(klik)
+                    Assert.Equal(tombol & " 1|0", tombol & " " & CStr(Scalar("select group_concat(status order by no_document separator '|') from entry_inventory_transactions where no_document like 'JKT-T15-IT%'")))
+                    Assert.Equal(tombol & " 0|0", tombol & " " & CStr(Scalar("select concat(qty_pembelian, '|', qty_total) from inventory_product where warehouse_code = 'T15-WH' and product_code = 'T15-SET'")))
+                    Exec("drop trigger t15_refused")
+                    f.first1.PerformClick()
+                    For Each i As ListViewItem In f.ListView1.Items
+                        i.Checked = i.Text.StartsWith("JKT-T15-IT")
+                    Next
+                    klik()
+                End Using
+            Finally
+                Exec("drop trigger if exists t15_refused")
+            End Try
+            Assert.Equal(tombol & " 1|1", tombol & " " & CStr(Scalar("select group_concat(status order by no_document separator '|') from entry_inventory_transactions where no_document like 'JKT-T15-IT%'")))
+            Assert.Equal(tombol & " 110|7|1", tombol & " " & CStr(Scalar("select concat_ws('|', (select qty_total from inventory_product where warehouse_code = 'T15-WH' and product_code = 'T15-P1'), (select qty_total from inventory_product where warehouse_code = 'T15-WH' and product_code = 'T15-P2'), (select qty_total from inventory_product where warehouse_code = 'T15-WH' and product_code = 'T15-SET'))")))
+        Next
+    End Sub
+
     ' Process > Inventory Transactions: Reject and Cancel set the status and leave the stock; the list sorts by
     ' a clicked column; Detail shows the document and its lines.
     <Fact> Public Sub InventoryPosting_RejectCancelSortDetail()
