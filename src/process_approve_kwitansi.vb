@@ -857,15 +857,15 @@ Public Class process_approve_kwitansi
         Dim pilihan_cetak As String = "3"
 
         Dim jenis_cetak As String = "kwitansi_cetak1.rpt"
+        ' The branch this approval is for. Local, so the form-level kode_branc of an ADM user
+        ' keeps its all-branch list for refresh, paging, search and print.
+        Dim kode_branc As String
         '############################ Jika Kabag#######################################'
         If Menu_Utama.ToolStripStatusLabel5.Tag = "ADM" Then
             Dim pilihan As New pilihan_cabang
             pilihan.value_branc = ""
             pilihan.ShowDialog()
             If pilihan.value_branc <> "" Then
-                ' This overwrites the form-level kode_branc. After an ADM user approves for one
-                ' branch, later refresh, paging, search and print on this form are limited to that
-                ' branch instead of showing all.
                 kode_branc = pilihan.value_branc
                 pilihan.value_branc = ""
             Else

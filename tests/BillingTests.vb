@@ -116,6 +116,23 @@ Public Class BillingTests
         Assert.Contains("{billing_detail.cetak_kwitansi} = 'false' and {billing_detail.kuitansi_number} <> '' and {billing_detail.nomor_sales_order} like 'JKT-*' and {billing_detail.installment} <> 1", cetak)
     End Sub
 
+    ' the head office approves the kwitansi of branch JKT, then Refresh: the list still counts the billings of every branch
+    <Fact>
+    Public Sub ApproveKwitansi_ForOneBranch_KeepsTheAllBranchList()
+        Try
+            Posting(Penjualan("202"))
+            Exec("insert into billing (nomor_sales_order, no_order, status_billing) values ('PST-T13-ALL', 'T13-ALL', '0')")
+            Exec("insert into entry_sales_order (nomor, no_order, customer_code) values ('PST-T13-ALL', 'T13-ALL', 'T13-C1')")
+            Approve()
+            Dim f = AdminMenu().Panel1.Controls.OfType(Of process_approve_kwitansi)().First()
+            f.refresh1.PerformClick()
+            Assert.EndsWith(" dari " & CStr(Scalar("select count(*) from billing a, entry_sales_order b where a.nomor_sales_order = b.nomor and a.status_billing = '0'")), f.ToolStripLabel4.Text)
+        Finally
+            Exec("delete from billing where nomor_sales_order = 'PST-T13-ALL'")
+            Exec("delete from entry_sales_order where nomor = 'PST-T13-ALL'")
+        End Try
+    End Sub
+
     ' Approve Kwitansi with its orders in Process made a whole number of pages (at least two): Last shows the
     ' last full page, not an empty one past the end
     <Fact>
