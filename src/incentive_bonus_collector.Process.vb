@@ -1374,14 +1374,15 @@ Partial Public Class incentive_bonus_collector
                             item = ListView4.Items.Add(rd.GetString("kode_collector"))
                             item.SubItems.Add(rd.GetString("nama_collector"))
                             item.SubItems.Add(format_currency(rd2.GetString("total_achievement")))
+                            percent_achieve = 0
                             For cc = 0 To ListView3.Items.Count - 1
                                 If ListView3.Items.Item(cc).Text = rd.GetString("kode_collector") Then
                                     ' percent_achieve = achievement ÷ the collector's target total
                                     ' in ListView3 cell 5 × 100. For example, 7,500,000 against
                                     ' 10,000,000 gives 75. The text target is converted to Double,
                                     ' so a "0" target gives Infinity or NaN instead of an error.
-                                    ' percent_achieve is not reset per collector, so a collector
-                                    ' with no target row keeps the previous collector's value.
+                                    ' percent_achieve is set to 0 first, so a collector with no
+                                    ' target row gets 0, not the previous collector's value.
                                     percent_achieve = (rd2.GetDouble("total_achievement") / ListView3.Items.Item(cc).SubItems(5).Text) * 100
                                     Exit For
                                 End If

@@ -1283,6 +1283,7 @@ Partial Public Class incentive_bonus_collector_back
                             item = ListView4.Items.Add(readkol_r.GetString("kode_collector"))
                             item.SubItems.Add(readkol_r.GetString("nama_collector"))
                             item.SubItems.Add(format_currency(rd.GetString("total_achievement")))
+                            total_ach = 0
                             For i = 0 To ListView3.Items.Count - 1
                                 If ListView3.Items(i).Text = readkol_r.GetString("kode_collector") Then
                                     total_ach = rd.GetDouble("total_achievement") / ListView3.Items(i).SubItems(5).Text * 100

@@ -314,17 +314,19 @@ Public Class IncentiveTests
     ' = 4.500 (2 paid, 1 failed); CL2: K4 CA 300.000 paid: 2.000. Other T21-L, 1.000 a kwitansi of 500.000
     ' and more: CL1 2.000, CL2 0. Bonus T21-B on pay against the target: CL1 1.100.000 of 2.000.000 = 55%,
     ' 1.000.000 and more, 50% and more: 50.000; CL2 300.000 of 1.000.000 = 30%, under 1.000.000, 0-50%:
-    ' 20.000. Totals 56.500 and 22.000; each collector's Total All is its own.
+    ' 20.000. Totals 56.500 and 22.000; each collector's Total All is its own. CL3 pays 200.000 and has no
+    ' target: 0%, no bonus (not CL2's 30%, which paid 20.000).
     <Fact> Public Sub IncentiveBonusCollector_Process_SummaryHasEachCollectorsIncentive()
         DataMaret2024()
-        Exec("insert into operation_collector (kode_collector, nama_collector) values ('T21-CL1', 'Kolektor Satu'), ('T21-CL2', 'Kolektor Dua')")
+        Exec("insert into operation_collector (kode_collector, nama_collector) values ('T21-CL1', 'Kolektor Satu'), ('T21-CL2', 'Kolektor Dua'), ('T21-CL3', 'Kolektor Tiga')")
         For Each k In {"C1|CL1|K1|2|500000|CA|1", "C2|CL1|K2|3|400000|CA|0", "C3|CL1|K3|4|600000|CL|1", "C4|CL2|K4|2|300000|CA|1"}
             Dim x = k.Split("|"c)
             Exec("insert into outstanding_collection_lock (customer_code, category, month, year, cabang) values (@p0, @p1, 'March', 2024, 'JKT')", "T21-" & x(0), x(5))
             Exec("insert into outstanding_collection_detail_lock (customer_code, collector_code, invoice_number, kwitansi_number, installment, total, month, year, cabang) values (@p0, @p1, @p2, @p2, @p3, @p4, 'March', 2024, 'JKT')", "T21-" & x(0), "T21-" & x(1), "T21-" & x(2), x(3), x(4))
             If x(6) = "1" Then Exec("insert into entry_collection_item (nomor, invoice_number, kwitansi_number, installment, pay) values (@p0, @p1, @p1, @p2, @p3)", "JKT-T21-" & x(1), "T21-" & x(2), x(3), x(4))
         Next
-        Exec("insert into entry_collection (nomor, collector_code, bank_date, status_LHI) values ('JKT-T21-CL1', 'T21-CL1', '2024-03-15', '1'), ('JKT-T21-CL2', 'T21-CL2', '2024-03-15', '1')")
+        Exec("insert into entry_collection (nomor, collector_code, bank_date, status_LHI) values ('JKT-T21-CL1', 'T21-CL1', '2024-03-15', '1'), ('JKT-T21-CL2', 'T21-CL2', '2024-03-15', '1'), ('JKT-T21-CL3', 'T21-CL3', '2024-03-15', '1')")
+        Exec("insert into entry_collection_item (nomor, invoice_number, kwitansi_number, installment, pay) values ('JKT-T21-CL3', 'T21-K5', 'T21-K5', 2, 200000)")
         Exec("insert into collection_target_key (month, year, collector_code, total, category, cabang) values ('March', 2024, 'T21-CL1', 2000000, 'CA', 'JKT'), ('March', 2024, 'T21-CL2', 1000000, 'CA', 'JKT')")
         Exec("insert into scheme_incentive_collector (incentive_number, category, operator_value_kuitansi, value_kuitansi_bawah, value_kuitansi_atas, mulai_angsuran, sampai_angsuran, incentive, incentive_per, non_target, non_target_per) values " &
              "('T21-I', 'CA', '<=', 0, 1000000, 2, 12, 2000, 'kwitansi', 500, 'kwitansi'), ('T21-I', 'CL', '>', 0, 0, 2, 12, 3000, 'kwitansi', 1000, 'kwitansi')")
@@ -334,6 +336,7 @@ Public Class IncentiveTests
         Dim f = ProsesMaret2024(Of ZalneLia.incentive_bonus_collector)(AdminMenu().ButtonItem160, "ComboBox5=T21-I", "ComboBox6=T21-L", "ComboBox7=T21-B", "CheckBox2=1", "CheckBox3=1")
         Assert.Equal({"T21-CL1", "Kolektor Satu", "4.500", "2.000", "50.000", "0", "0", "0", "0", "56.500"}, Ringkas(f, "T21-CL1"))
         Assert.Equal({"T21-CL2", "Kolektor Dua", "2.000", "0", "20.000", "0", "0", "0", "0", "22.000"}, Ringkas(f, "T21-CL2"))
+        Assert.Equal({"T21-CL3", "Kolektor Tiga", "0", "0", "0", "0", "0", "0", "0", "0"}, Ringkas(f, "T21-CL3"))
         Dim rows = f.ListView4.Items.Cast(Of ListViewItem)().ToList()
         For Each k In {"T21-CL1|2|1|4.500", "T21-CL2|1|0|2.000"}
             Dim x = k.Split("|"c)
