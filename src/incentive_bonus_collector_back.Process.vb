@@ -391,7 +391,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         Exit While
                                                     Case Else
                                                         If rd3.GetString("incentive_per") = "kwitansi" Then
-                                                            sum_incentive += rd3.GetDouble("incentive") * rd.GetDouble("jumlah_kwitansi")
+                                                            sum_incentive += rd3.GetDouble("incentive")
                                                         Else
                                                             per_kwitansi = False
                                                         End If
@@ -729,7 +729,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     Exit While
                                                 Case Else
                                                     If rd3.GetString("incentive_per") = "kwitansi" Then
-                                                        sum_incentive += rd3.GetDouble("incentive") * rd.GetDouble("jumlah_kwitansi")
+                                                        sum_incentive += rd3.GetDouble("incentive")
                                                     Else
                                                         per_kwitansi = False
                                                     End If
