@@ -346,6 +346,9 @@ Public Class IncentiveTests
         ' T21-B2: CL1 (1.100.000, 55%) gets 50.000 as before; CL2's 300.000 is in the second row's
         ' range but its 30% is not in the 90-100% band: no bonus, and the detail print goes on.
         BonusDiLuarPita(f, "ComboBox7=T21-B2", "T21-CL1|50.000|56.500", "T21-CL2|0|2.000")
+        ' CL2 alone, Other Incentive on: the same three-cell bonus row updates its summary row.
+        Isi(f, "ComboBox1=T21-CL2 - Kolektor Dua")
+        BonusDiLuarPita(f, "ComboBox7=T21-B2", "T21-CL2|0|2.000")
         ' Its copy incentive_bonus_collector_back (no menu entry), Incentive T21-I2 whose CA row is '= 500.000':
         ' CL1's paid K1 2.000 + K3 3.000 = 5.000, alone and for all; CL2 and CL3 their own 0, CL3 no bonus.
         Exec("insert into scheme_incentive_collector (incentive_number, category, operator_value_kuitansi, value_kuitansi_bawah, value_kuitansi_atas, mulai_angsuran, sampai_angsuran, incentive, incentive_per, non_target, non_target_per) values " &
