@@ -1890,10 +1890,15 @@ Partial Public Class incentive_bonus_collector
                         item.SubItems.Add(Split(ComboBox1.Text, " - ")(1))
                         item.SubItems.Add(format_currency(rd2.GetString("total_achievement")))
 
-                        ' In single-collector mode the percentage is taken against the fixed
-                        ' divisor 1000000, not the ListView3 target. An achievement of 2,500,000
-                        ' gives 250.
-                        percent_achieve = (rd2.GetString("total_achievement") / 1000000) * 100
+                        ' As in the all-collectors branch, the percentage is taken against the
+                        ' collector's target total in ListView3 cell 5, and is 0 without a target row.
+                        percent_achieve = 0
+                        For cc = 0 To ListView3.Items.Count - 1
+                            If ListView3.Items.Item(cc).Text = Split(ComboBox1.Text, " - ")(0) Then
+                                percent_achieve = (rd2.GetDouble("total_achievement") / ListView3.Items.Item(cc).SubItems(5).Text) * 100
+                                Exit For
+                            End If
+                        Next
 
 
                         If conn2.State <> ConnectionState.Open Then conn2.Open()

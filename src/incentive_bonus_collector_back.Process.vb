@@ -1765,7 +1765,13 @@ Partial Public Class incentive_bonus_collector_back
                         item.SubItems.Add(Split(ComboBox1.Text, " - ")(1))
                         item.SubItems.Add(format_currency(rd.GetString("total_achievement")))
 
-                        total_ach = rd.GetString("total_achievement") / 1000000 * 100
+                        total_ach = 0
+                        For i = 0 To ListView3.Items.Count - 1
+                            If ListView3.Items(i).Text = Split(ComboBox1.Text, " - ")(0) Then
+                                total_ach = rd.GetDouble("total_achievement") / ListView3.Items(i).SubItems(5).Text * 100
+                                Exit For
+                            End If
+                        Next
 
                         If conn2.State <> ConnectionState.Open Then
                             conn2.Open()

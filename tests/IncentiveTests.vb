@@ -349,21 +349,23 @@ Public Class IncentiveTests
         ' CL2 alone, Other Incentive on: the same three-cell bonus row updates its summary row.
         Isi(f, "ComboBox1=T21-CL2 - Kolektor Dua")
         BonusDiLuarPita(f, "ComboBox7=T21-B2", "T21-CL2|0|2.000")
+        ' CL3 alone: its percentage against its (missing) target as for all, 0%, not 200.000 / 1.000.000 = 20%.
+        Isi(f, "ComboBox1=T21-CL3 - Kolektor Tiga")
+        BonusDiLuarPita(f, "ComboBox7=T21-B", "T21-CL3|0|0")
         ' Its copy incentive_bonus_collector_back (no menu entry), Incentive T21-I2 whose CA row is '= 500.000':
-        ' CL1's paid K1 2.000 + K3 3.000 = 5.000, alone and for all; CL2 and CL3 their own 0, CL3 no bonus.
+        ' CL1's paid K1 2.000 + K3 3.000 = 5.000; CL2 and CL3 their own 0, CL3 no bonus; alone as for all.
         Exec("insert into scheme_incentive_collector (incentive_number, category, operator_value_kuitansi, value_kuitansi_bawah, value_kuitansi_atas, mulai_angsuran, sampai_angsuran, incentive, incentive_per, non_target, non_target_per) values " &
              "('T21-I2', 'CA', '=', 500000, 500000, 2, 12, 2000, 'kwitansi', 500, 'kwitansi'), ('T21-I2', 'CL', '>', 0, 0, 2, 12, 3000, 'kwitansi', 1000, 'kwitansi')")
         Using mb As New MsgBoxCatcher()
             Dim b As New ZalneLia.incentive_bonus_collector_back
             b.Show()
             b.ComboBox2.SelectedItem = "Cabang Jakarta"
-            For Each kol In {"T21-CL1 - Kolektor Satu", "all"}
+            Dim soll = {"T21-CL1|Kolektor Satu|5.000|0|50.000|0|0|0|0|55.000", "T21-CL2|Kolektor Dua|0|0|20.000|0|0|0|0|20.000", "T21-CL3|Kolektor Tiga|0|0|0|0|0|0|0|0"}
+            For Each kol In {"T21-CL1 - Kolektor Satu", "T21-CL3 - Kolektor Tiga", "all"}
                 Isi(b, "ComboBox1=" & kol, "ComboBox11=March", "TextBox2=2024", "ComboBox5=T21-I2", "ComboBox7=T21-B", "CheckBox1=1", "CheckBox2=0", "CheckBox3=1")
                 Klik(b, "Button1")
-                Assert.Equal({"T21-CL1", "Kolektor Satu", "5.000", "0", "50.000", "0", "0", "0", "0", "55.000"}, Ringkas(b, "T21-CL1"))
+                Assert.Equal(If(kol = "all", soll, soll.Where(Function(r) kol.StartsWith(Split(r, "|")(0)))), b.ListView2.Items.Cast(Of ListViewItem)().Select(Function(i) String.Join("|", Ringkas(b, i.Text))))
             Next
-            Assert.Equal({"T21-CL2", "Kolektor Dua", "0", "0", "20.000", "0", "0", "0", "0", "20.000"}, Ringkas(b, "T21-CL2"))
-            Assert.Equal({"T21-CL3", "Kolektor Tiga", "0", "0", "0", "0", "0", "0", "0", "0"}, Ringkas(b, "T21-CL3"))
             Assert.Empty(mb.Seen)
             b.Close()
         End Using
