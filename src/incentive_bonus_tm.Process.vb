@@ -2045,12 +2045,10 @@ Partial Public Class incentive_bonus_tm
                                 cmd.Parameters.AddWithValue("@tahun", x2)
                                 cmd.Parameters.AddWithValue("@tm_code", dr7.GetString("kode_tm"))
                                 ' ExecuteScalar returns the first column of the first row, and in
-                                ' this query that column is tm_code, not the sum. When the month
-                                ' has no sales it returns Nothing, which converts to 0. So "> 0"
-                                ' means "this manager has sales this month" only when tm_code
-                                ' converts to a positive whole number. The sum itself is read by
-                                ' running the same command again as a reader.
-                                sesudah_databulan = cmd.ExecuteScalar
+                                ' this query that column is tm_code, not the sum: tm_code when the
+                                ' month has sales, Nothing when it has none: 1 or 0. The sum itself
+                                ' is read by running the same command again as a reader.
+                                sesudah_databulan = If(cmd.ExecuteScalar Is Nothing, 0, 1)
                                 ' The monthly target is added even when the month has no sales, so
                                 ' target_bulan1 becomes months times target_per_bulan. Example:
                                 ' six months at 10,000,000 give 60,000,000.
@@ -2177,10 +2175,9 @@ Partial Public Class incentive_bonus_tm
                                     cmd.Parameters.AddWithValue("@bulan", bulan1)
                                     cmd.Parameters.AddWithValue("@tahun", x2)
                                     cmd.Parameters.AddWithValue("@tm_code", dr7.GetString("kode_tm"))
-                                    sesudah_databulan = cmd.ExecuteScalar
+                                    sesudah_databulan = If(cmd.ExecuteScalar Is Nothing, 0, 1)
                                     target_bulan1 = target_bulan1 + drincent.GetDouble("target_per_bulan")
-                                    ' The same scalar rule as above: "> 0" needs tm_code to
-                                    ' convert to a positive number.
+                                    ' The same scalar rule as above: 1 when the month has sales.
                                     If sesudah_databulan > 0 Then
                                         dr = cmd.ExecuteReader
                                         Do While dr.Read
@@ -2285,7 +2282,7 @@ Partial Public Class incentive_bonus_tm
                                 cmd.Parameters.AddWithValue("@bulan", bulan1)
                                 cmd.Parameters.AddWithValue("@tahun", x2)
                                 cmd.Parameters.AddWithValue("@tm_code", dr7.GetString("kode_tm"))
-                                sesudah_databulan = cmd.ExecuteScalar
+                                sesudah_databulan = If(cmd.ExecuteScalar Is Nothing, 0, 1)
                                 target_bulan1 = target_bulan1 + drincent.GetDouble("target_per_bulan")
 
                                 If sesudah_databulan > 0 Then
@@ -2391,7 +2388,7 @@ Partial Public Class incentive_bonus_tm
                                     cmd.Parameters.AddWithValue("@bulan", bulan1)
                                     cmd.Parameters.AddWithValue("@tahun", x2)
                                     cmd.Parameters.AddWithValue("@tm_code", dr7.GetString("kode_tm"))
-                                    sesudah_databulan = cmd.ExecuteScalar
+                                    sesudah_databulan = If(cmd.ExecuteScalar Is Nothing, 0, 1)
                                     target_bulan1 = target_bulan1 + drincent.GetDouble("target_per_bulan")
 
                                     If sesudah_databulan > 0 Then
@@ -2516,7 +2513,7 @@ Partial Public Class incentive_bonus_tm
                             cmd.Parameters.AddWithValue("@tahun", x2)
                             ' ComboBox1.Text is the tm_code for every month query in this branch.
                             cmd.Parameters.AddWithValue("@tm_code", ComboBox1.Text)
-                            sesudah_databulan = cmd.ExecuteScalar
+                            sesudah_databulan = If(cmd.ExecuteScalar Is Nothing, 0, 1)
                             target_bulan1 = target_bulan1 + drincent.GetDouble("target_per_bulan")
 
                             If sesudah_databulan > 0 Then
@@ -2619,7 +2616,7 @@ Partial Public Class incentive_bonus_tm
                                 cmd.Parameters.AddWithValue("@bulan", bulan1)
                                 cmd.Parameters.AddWithValue("@tahun", x2)
                                 cmd.Parameters.AddWithValue("@tm_code", ComboBox1.Text)
-                                sesudah_databulan = cmd.ExecuteScalar
+                                sesudah_databulan = If(cmd.ExecuteScalar Is Nothing, 0, 1)
                                 target_bulan1 = target_bulan1 + drincent.GetDouble("target_per_bulan")
                                 If sesudah_databulan > 0 Then
                                     dr = cmd.ExecuteReader
@@ -2715,7 +2712,7 @@ Partial Public Class incentive_bonus_tm
                             cmd.Parameters.AddWithValue("@bulan", bulan1)
                             cmd.Parameters.AddWithValue("@tahun", x2)
                             cmd.Parameters.AddWithValue("@tm_code", ComboBox1.Text)
-                            sesudah_databulan = cmd.ExecuteScalar
+                            sesudah_databulan = If(cmd.ExecuteScalar Is Nothing, 0, 1)
                             target_bulan1 = target_bulan1 + drincent.GetDouble("target_per_bulan")
 
                             If sesudah_databulan > 0 Then
@@ -2821,7 +2818,7 @@ Partial Public Class incentive_bonus_tm
                                 cmd.Parameters.AddWithValue("@bulan", bulan1)
                                 cmd.Parameters.AddWithValue("@tahun", x2)
                                 cmd.Parameters.AddWithValue("@tm_code", ComboBox1.Text)
-                                sesudah_databulan = cmd.ExecuteScalar
+                                sesudah_databulan = If(cmd.ExecuteScalar Is Nothing, 0, 1)
                                 target_bulan1 = target_bulan1 + drincent.GetDouble("target_per_bulan")
 
                                 If sesudah_databulan > 0 Then

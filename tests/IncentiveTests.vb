@@ -503,6 +503,31 @@ Public Class IncentiveTests
         Next
     End Sub
 
+    ' Team Manager, Bonus Of Semester for all managers, scheme T23-TMS (Semester I January-March, II
+    ' April-June 2025, 1.000.000 a month, not cumulative, bonus 500.000): T23-TM1 sells 2.000.000 a
+    ' month but 500.000 in February, T23-TM2 2.000.000 every month. The month rows show the sales.
+    <Fact> Public Sub IncentiveBonusTm_SemesterOfAllManagers()
+        Exec("delete from entry_actual_of_sales_item where nomor like 'T23-TM%'")
+        Exec("delete from entry_actual_of_sales where nomor_sales_order like 'T23-TM%'")
+        Exec("delete from sales_tm where kode_tm like 'T23-TM%'")
+        Exec("delete from scheme_bonus_semester_tm where bonus_number = 'T23-TMS'")
+        Exec("insert into scheme_bonus_semester_tm (bonus_number, year_awal_semester1, bulan_awal_semester1, year_akhir_semester1, bulan_akhir_semester1, year_awal_semester2, bulan_awal_semester2, year_akhir_semester2, bulan_akhir_semester2, target_per_bulan, value_cummulative, bonus) values " &
+             "('T23-TMS', 2025, 'January', 2025, 'March', 2025, 'April', 2025, 'June', 1000000, '0', 500000)")
+        For Each tm In {"T23-TM1", "T23-TM2"}
+            Exec("insert into sales_tm (kode_tm, nama_tm) values (@p0, @p0)", tm)
+            For m = 1 To 6
+                Exec("insert into entry_actual_of_sales (nomor_sales_order, deli_date, status_actual_of_sales, tm_code) values (@p0, @p1, '1', @p2)", tm & "-" & m, New Date(2025, m, 10), tm)
+                Exec("insert into entry_actual_of_sales_item (nomor, unit_price) values (@p0, @p1)", tm & "-" & m, If(tm = "T23-TM1" AndAlso m = 2, 500000, 2000000))
+            Next
+        Next
+        Dim f = OpenFromMenu(Of ZalneLia.incentive_bonus_tm)(AdminMenu().ButtonItem128)
+        f.ComboBox9.Items.Add("T23-TMS")        ' the screen's Load lists no semester scheme
+        Isi(f, "ComboBox1=all", "ComboBox9=T23-TMS", "CheckBox1=0", "CheckBox2=0", "CheckBox3=0", "CheckBox4=0", "CheckBox5=1", "CheckBox6=0")
+        Klik(f, "Button1")
+        Dim rows = f.ListView1.Items.Cast(Of ListViewItem)().Where(Function(i) i.Text = "T23-TM1" AndAlso i.SubItems(2).Text = "Semester I")
+        Assert.Equal({"2.000.000|Target", "500.000|No Target", "2.000.000|Target"}, rows.Select(Function(i) i.SubItems(5).Text & "|" & i.SubItems(7).Text).ToArray())
+    End Sub
+
     ' The bonus text of the code's "Total Bonus Of Year [6 Month]" row.
     Private Shared Function BonusEnamBulan(lv As ListView, kode As String) As String
         Dim cells = lv.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = kode AndAlso i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Any(Function(c) c.Text = "Total Bonus Of Year [6 Month]")).SubItems.Cast(Of ListViewItem.ListViewSubItem)()
