@@ -1968,8 +1968,8 @@ Partial Public Class incentive_bonus_tm
         '--------------------------------------------------------'
         If CheckBox5.Checked = True Then
             If ComboBox1.Text <> "" Then
-                ' nilai_cummulative is set True only here, before the first manager, and any month
-                ' below target clears it. This section writes only to ListView1; its bonus text
+                ' nilai_cummulative is set True here and again for each manager and each semester,
+                ' and any month below target clears it. This section writes only to ListView1; its bonus text
                 ' stays in the status column and nothing goes to ListView2.
                 total_semester = 0
                 nilai_cummulative = True
@@ -2012,6 +2012,7 @@ Partial Public Class incentive_bonus_tm
                         ' semester.
                         total_penjualan2 = 0
                         target_bulan1 = 0
+                        nilai_cummulative = True
                         'di mulai --------------------------------------------
 
                         If conn2.State <> ConnectionState.Open Then conn2.Open()
@@ -2274,6 +2275,7 @@ Partial Public Class incentive_bonus_tm
                             ' The totals are reset between semesters, so Semester II is judged on
                             ' its own months.
                             target_bulan1 = 0
+                            nilai_cummulative = True
 
                             If x2 = x1 And bulan1 = bulan2 Then
 
@@ -2704,6 +2706,7 @@ Partial Public Class incentive_bonus_tm
 
                         total_penjualan2 = 0
                         target_bulan1 = 0
+                        nilai_cummulative = True
 
                         If x2 = x1 And bulan1 = bulan2 Then
 

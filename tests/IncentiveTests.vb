@@ -505,7 +505,8 @@ Public Class IncentiveTests
 
     ' Team Manager, Bonus Of Semester for all managers, scheme T23-TMS (Semester I January-March, II
     ' April-June 2025, 1.000.000 a month, not cumulative, bonus 500.000): T23-TM1 sells 2.000.000 a
-    ' month but 500.000 in February, T23-TM2 2.000.000 every month. The month rows show the sales.
+    ' month but 500.000 in February, T23-TM2 2.000.000 every month. The month rows show the sales;
+    ' each manager's semester is judged on its own months: TM1 misses Semester I only, for all as alone.
     <Fact> Public Sub IncentiveBonusTm_SemesterOfAllManagers()
         Exec("delete from entry_actual_of_sales_item where nomor like 'T23-TM%'")
         Exec("delete from entry_actual_of_sales where nomor_sales_order like 'T23-TM%'")
@@ -526,6 +527,12 @@ Public Class IncentiveTests
         Klik(f, "Button1")
         Dim rows = f.ListView1.Items.Cast(Of ListViewItem)().Where(Function(i) i.Text = "T23-TM1" AndAlso i.SubItems(2).Text = "Semester I")
         Assert.Equal({"2.000.000|Target", "500.000|No Target", "2.000.000|Target"}, rows.Select(Function(i) i.SubItems(5).Text & "|" & i.SubItems(7).Text).ToArray())
+        For Each b In {"all|T23-TM1|Bonus : 0|Bonus: 500.000", "all|T23-TM2|Bonus: 500.000|Bonus: 500.000", "T23-TM1|T23-TM1|Bonus : 0|Bonus: 500.000"}
+            Dim x = b.Split("|"c)
+            Isi(f, "ComboBox1=" & x(0))
+            Klik(f, "Button1")
+            Assert.Equal({x(2), x(3)}, f.ListView1.Items.Cast(Of ListViewItem)().Where(Function(i) i.Text = x(1) AndAlso i.SubItems(4).Text.StartsWith("Total Bonus Of Semester")).Select(Function(i) i.SubItems(7).Text).ToArray())
+        Next
     End Sub
 
     ' The bonus text of the code's "Total Bonus Of Year [6 Month]" row.
