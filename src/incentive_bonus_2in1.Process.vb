@@ -1866,7 +1866,9 @@ Partial Public Class incentive_bonus_2in1
                                 cmd.Parameters.AddWithValue("@bulan", d)
                                 cmd.Parameters.AddWithValue("@tahun", b)
                                 cmd.Parameters.AddWithValue("@kode", DR3.GetString("kode_twoinone"))
-                                p = cmd.ExecuteScalar
+                                ' twoinone_code comes back when the month has sales, Nothing when
+                                ' it has none: 1 or 0.
+                                p = If(cmd.ExecuteScalar Is Nothing, 0, 1)
                                 ' The month's target is added whether or not there were sales, so
                                 ' a month without sales still counts toward the semester target.
                                 target6bln = target6bln + DR2.GetDouble("target_per_bulan")

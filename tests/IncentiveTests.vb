@@ -567,6 +567,30 @@ Public Class IncentiveTests
         Assert.Equal("Bonus : 200.000", BonusEnamBulan(f.ListView1, "T21-2B"))
     End Sub
 
+    ' 2 in 1, Bonus Of Semester for all teams, scheme T24-S (Semester I January 2025 alone, II
+    ' February-April 2025, 1.000.000 a month, not cumulative, bonus 500.000): T24-2A sells 2.000.000 a
+    ' month but 500.000 in January, T24-2B 2.000.000 every month. The month rows show the sales.
+    <Fact> Public Sub IncentiveBonus2in1_SemesterOfAllTeams()
+        Exec("delete from entry_actual_of_sales_item where nomor like 'T24-2%'")
+        Exec("delete from entry_actual_of_sales where nomor_sales_order like 'T24-2%'")
+        Exec("delete from sales_twoinone where kode_twoinone like 'T24-2%'")
+        Exec("delete from scheme_bonus_semester_2in1 where bonus_number = 'T24-S'")
+        Exec("insert into scheme_bonus_semester_2in1 (bonus_number, year_awal_semester1, bulan_awal_semester1, year_akhir_semester1, bulan_akhir_semester1, year_awal_semester2, bulan_awal_semester2, year_akhir_semester2, bulan_akhir_semester2, target_per_bulan, value_cummulative, bonus) values " &
+             "('T24-S', 2025, 'January', 2025, 'January', 2025, 'February', 2025, 'April', 1000000, '0', 500000)")
+        For Each t In {"T24-2A", "T24-2B"}
+            Exec("insert into sales_twoinone (kode_twoinone, nama_twoinone) values (@p0, @p0)", t)
+            For m = 1 To 4
+                Exec("insert into entry_actual_of_sales (nomor_sales_order, deli_date, status_actual_of_sales, twoinone_code) values (@p0, @p1, '1', @p2)", t & "-" & m, New Date(2025, m, 10), t)
+                Exec("insert into entry_actual_of_sales_item (nomor, total) values (@p0, @p1)", t & "-" & m, If(t = "T24-2A" AndAlso m = 1, 500000, 2000000))
+            Next
+        Next
+        Dim f = OpenFromMenu(Of ZalneLia.incentive_bonus_2in1)(AdminMenu().ButtonItem105)
+        Isi(f, "ComboBox1=all", "ComboBox9=T24-S", "CheckBox1=0", "CheckBox2=0", "CheckBox3=0", "CheckBox5=1", "CheckBox6=0")
+        Klik(f, "Button1")
+        Dim bulan = f.ListView1.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "T24-2B" AndAlso i.SubItems(3).Text = "Semester I")
+        Assert.Equal({"2.000.000", "Target"}, {bulan.SubItems(6).Text, bulan.SubItems(8).Text})
+    End Sub
+
     ' A S M, March 2025: T21-ASM1 sells 600.000 and T21-ASM2 400.000, each with one TM; the TM
     ' target 500.000 gives 120% (">= 100": 90.000) and 80% ("0 < x < 100": 40.000).
     ' Summary "Bonus " and Total: 90.000 / 40.000 (not the target 500.000).
