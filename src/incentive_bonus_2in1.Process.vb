@@ -1769,8 +1769,9 @@ Partial Public Class incentive_bonus_2in1
                 Dim b, d, f, g, p As Integer
                 Dim isi, isi1, isi2 As Boolean
 
-                ' isi1 is the all-months-hit flag. It is set True here and turned False by any
-                ' month at or under target and by any month without sales.
+                ' isi1 is the all-months-hit flag. It is set True here and again for each team and
+                ' semester, and turned False by any month at or under target and by any month
+                ' without sales.
                 isi1 = True
                 isi = True
                 target6bln = 0
@@ -1824,6 +1825,7 @@ Partial Public Class incentive_bonus_2in1
 
                         semesterI = 0
                         target6bln = 0
+                        isi1 = True
 
                         If conn2.State = ConnectionState.Open Then Else conn2.Open()
                         ' Each scheme row for the bonus number in ComboBox9 produces both
@@ -2111,6 +2113,7 @@ Partial Public Class incentive_bonus_2in1
                             g = bulan(DR2.GetString("bulan_akhir_semester2"), "huruf")
                             semesterI = 0
                             target6bln = 0
+                            isi1 = True
                             t1bulan = 0
                             targetInterval = 0
 
@@ -2668,6 +2671,7 @@ Partial Public Class incentive_bonus_2in1
 
                         semesterI = 0
                         target6bln = 0
+                        isi1 = True
 
                         If b = f And d = g Then
                             targetInterval = 0

@@ -569,7 +569,8 @@ Public Class IncentiveTests
 
     ' 2 in 1, Bonus Of Semester for all teams, scheme T24-S (Semester I January 2025 alone, II
     ' February-April 2025, 1.000.000 a month, not cumulative, bonus 500.000): T24-2A sells 2.000.000 a
-    ' month but 500.000 in January, T24-2B 2.000.000 every month. The month rows show the sales.
+    ' month but 500.000 in January, T24-2B 2.000.000 every month. The month rows show the sales;
+    ' each team's semester is judged on its own months: T24-2A misses Semester I only, for all as alone.
     <Fact> Public Sub IncentiveBonus2in1_SemesterOfAllTeams()
         Exec("delete from entry_actual_of_sales_item where nomor like 'T24-2%'")
         Exec("delete from entry_actual_of_sales where nomor_sales_order like 'T24-2%'")
@@ -589,6 +590,11 @@ Public Class IncentiveTests
         Klik(f, "Button1")
         Dim bulan = f.ListView1.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "T24-2B" AndAlso i.SubItems(3).Text = "Semester I")
         Assert.Equal({"2.000.000", "Target"}, {bulan.SubItems(6).Text, bulan.SubItems(8).Text})
+        Assert.Equal({"0", "500.000"}, Ringkas(f, "T24-2A").Skip(6).Take(2).ToArray())
+        Assert.Equal({"500.000", "500.000"}, Ringkas(f, "T24-2B").Skip(6).Take(2).ToArray())
+        Isi(f, "ComboBox1=T24-2A")
+        Klik(f, "Button1")
+        Assert.Equal({"0", "500.000"}, Ringkas(f, "T24-2A").Skip(6).Take(2).ToArray())
     End Sub
 
     ' A S M, March 2025: T21-ASM1 sells 600.000 and T21-ASM2 400.000, each with one TM; the TM
