@@ -1435,14 +1435,14 @@ Partial Public Class incentive_bonus_asm
                                                 End If
                                             Else
                                                 'cek bonusnya dengan total_achievement dan total_target di year_detail
-                                                If detail_total / detail_target * 100 >= 100 And total_year / total_target * 100 < 125 Then
-                                                    item.SubItems.Add("Bonus : " & format_currency(rowData2.GetString("masa_6bulan_100_bonus")))
+                                                If detail_total / detail_target * 100 >= 100 And detail_total / detail_target * 100 < 125 Then
+                                                    item.SubItems.Add("Bonus : " & format_currency(rowData.GetString("masa_6bulan_100_bonus")))
                                                 Else
-                                                    If detail_total / detail_target * 100 >= 125 And total_year / total_target * 100 < 150 Then
-                                                        item.SubItems.Add("Bonus : " & format_currency(rowData2.GetString("masa_6bulan_125_bonus")))
+                                                    If detail_total / detail_target * 100 >= 125 And detail_total / detail_target * 100 < 150 Then
+                                                        item.SubItems.Add("Bonus : " & format_currency(rowData.GetString("masa_6bulan_125_bonus")))
                                                     Else
                                                         If detail_total / detail_target * 100 >= 150 Then
-                                                            item.SubItems.Add("Bonus : " & format_currency(rowData2.GetString("masa_6bulan_150_bonus")))
+                                                            item.SubItems.Add("Bonus : " & format_currency(rowData.GetString("masa_6bulan_150_bonus")))
                                                         Else
                                                             'tidak dapet bonus 6 bulan
                                                         End If
@@ -2269,14 +2269,14 @@ Partial Public Class incentive_bonus_asm
                                             End If
                                         Else
                                             'cek bonusnya dengan total_achievement dan total_target di year_detail
-                                            If detail_total / detail_target * 100 >= 100 And total_year / total_target * 100 < 125 Then
-                                                item.SubItems.Add("Bonus : " & format_currency(rowData2.GetString("masa_6bulan_100_bonus")))
+                                            If detail_total / detail_target * 100 >= 100 And detail_total / detail_target * 100 < 125 Then
+                                                item.SubItems.Add("Bonus : " & format_currency(rowData.GetString("masa_6bulan_100_bonus")))
                                             Else
-                                                If detail_total / detail_target * 100 >= 125 And total_year / total_target * 100 < 150 Then
-                                                    item.SubItems.Add("Bonus : " & format_currency(rowData2.GetString("masa_6bulan_125_bonus")))
+                                                If detail_total / detail_target * 100 >= 125 And detail_total / detail_target * 100 < 150 Then
+                                                    item.SubItems.Add("Bonus : " & format_currency(rowData.GetString("masa_6bulan_125_bonus")))
                                                 Else
                                                     If detail_total / detail_target * 100 >= 150 Then
-                                                        item.SubItems.Add("Bonus : " & format_currency(rowData2.GetString("masa_6bulan_150_bonus")))
+                                                        item.SubItems.Add("Bonus : " & format_currency(rowData.GetString("masa_6bulan_150_bonus")))
                                                     Else
                                                         'tidak dapet bonus 6 bulan
                                                     End If
