@@ -1377,18 +1377,20 @@ Partial Public Class incentive_bonus_asm
                                         counter_target = 0
 
                                         '--- ngitung 6 bulan----
-                                        For i = row_awal + 1 To row_akhir
+                                        ' The same windows of half the month rows as the cumulative
+                                        ' rule below, the last one ending at row_akhir.
+                                        For i = row_awal + 1 To row_akhir - Int((row_akhir - (row_awal + 1)) / 2)
                                             If Not (i - row_akhir) - Int(row_awal / 2) = 0 Then
 
                                                 ok_loop = True
 
-                                                For repit2 = i To i + row_akhir - Int(row_awal / 2)
-                                                    If ListView1.Items(i).SubItems(8).Text = "No Target" Then
+                                                For repit2 = i To i + Int((row_akhir - (row_awal + 1)) / 2)
+                                                    If ListView1.Items(repit2).SubItems(8).Text = "No Target" Then
                                                         ok_loop = False
                                                         Exit For
                                                     End If
-                                                    counter_total = counter_total + Int(Replace(ListView1.Items(i).SubItems(5).Text, ".", ""))
-                                                    counter_target = counter_target + Int(Replace(ListView1.Items(i).SubItems(6).Text, ".", ""))
+                                                    counter_total = counter_total + Int(Replace(ListView1.Items(repit2).SubItems(5).Text, ".", ""))
+                                                    counter_target = counter_target + Int(Replace(ListView1.Items(repit2).SubItems(6).Text, ".", ""))
                                                 Next
 
                                                 If ok_loop = False Then
@@ -1418,7 +1420,7 @@ Partial Public Class incentive_bonus_asm
                                             End If
                                         Next i
 
-                                        If ok_loop = True Then
+                                        If detail_total <> 0 Then
                                             If detail_target = 0 Then
                                                 If detail_total * 100 >= 100 And detail_total * 100 < 125 Then
                                                     item.SubItems.Add("Bonus : " & format_currency(rowData.GetString("masa_6bulan_100_bonus")))
@@ -1451,8 +1453,8 @@ Partial Public Class incentive_bonus_asm
                                             End If
 
                                         Else
-                                            ' Non-cumulative and a "No Target" month was met: the
-                                            ' six-month bonus is shown as 0.
+                                            ' Non-cumulative and every window held a "No Target"
+                                            ' month: the six-month bonus is shown as 0.
                                             item.SubItems.Add("Bonus : 0")
                                         End If
 
@@ -2215,18 +2217,18 @@ Partial Public Class incentive_bonus_asm
                                     counter_target = 0
 
                                     '--- ngitung 6 bulan----
-                                    For i = row_awal + 1 To row_akhir
+                                    For i = row_awal + 1 To row_akhir - Int((row_akhir - (row_awal + 1)) / 2)
                                         If Not (i - row_akhir) - Int(row_awal / 2) = 0 Then
 
                                             ok_loop = True
 
-                                            For repit2 = i To i + row_akhir - Int(row_awal / 2)
-                                                If ListView1.Items(i).SubItems(8).Text = "No Target" Then
+                                            For repit2 = i To i + Int((row_akhir - (row_awal + 1)) / 2)
+                                                If ListView1.Items(repit2).SubItems(8).Text = "No Target" Then
                                                     ok_loop = False
                                                     Exit For
                                                 End If
-                                                counter_total = counter_total + Int(Replace(ListView1.Items(i).SubItems(5).Text, ".", ""))
-                                                counter_target = counter_target + Int(Replace(ListView1.Items(i).SubItems(6).Text, ".", ""))
+                                                counter_total = counter_total + Int(Replace(ListView1.Items(repit2).SubItems(5).Text, ".", ""))
+                                                counter_target = counter_target + Int(Replace(ListView1.Items(repit2).SubItems(6).Text, ".", ""))
                                             Next
 
                                             If ok_loop = False Then
@@ -2252,7 +2254,7 @@ Partial Public Class incentive_bonus_asm
                                         End If
                                     Next i
 
-                                    If ok_loop = True Then
+                                    If detail_total <> 0 Then
                                         If detail_target = 0 Then
                                             If detail_total * 100 >= 100 And detail_total * 100 < 125 Then
                                                 item.SubItems.Add("Bonus : " & format_currency(rowData.GetString("masa_6bulan_100_bonus")))

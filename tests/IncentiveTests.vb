@@ -640,26 +640,32 @@ Public Class IncentiveTests
 
     ' A S M, Bonus Of Year for all ASMs, scheme T25-ASMY (interval I January-June, II July-December
     ' 2025, 500.000 a month; team tier 1: 6 months 100.000 / 125.000 / 150.000 from 100 / 125 / 150%,
-    ' not cumulative): every month of T25-ASM3 is on target, January-June 700.000, July-December
-    ' 510.000. Its best 6 months, January-June 4.200.000 / 3.000.000 = 140%, give the tier's 125.000.
+    ' not cumulative; sales in thousands): a window of 6 months counts only if every month in it is on
+    ' target. T25-ASM1 misses December only: January-June 120%, 100.000. T25-ASM2 misses March and
+    ' September, so every window holds a miss: 0. Every month of T25-ASM3 is on target, its best 6
+    ' months, January-June 4.200.000 / 3.000.000 = 140%, give the tier's 125.000. For all and for one.
     <Fact> Public Sub IncentiveBonusAsm_YearNotCumulative_BestSixMonthsAllOnTarget()
         For Each t In {"sales_asm where asm_code", "entry_actual_of_sales where nomor_sales_order", "entry_actual_of_sales_item where nomor", "scheme_bonus_year_asm where bonus_number", "scheme_bonus_year_asm_detail where bonus_number"}
             Exec("delete from " & t & " like 'T25-ASM%'")
         Next
         Exec("insert into scheme_bonus_year_asm (bonus_number, year_awal_interval1, bulan_awal_interval1, year_akhir_interval1, bulan_akhir_interval1, target_per_bulan_interval1, year_awal_interval2, bulan_awal_interval2, year_akhir_interval2, bulan_akhir_interval2, target_per_bulan_interval2) values ('T25-ASMY', 2025, 'January', 2025, 'June', 500000, 2025, 'July', 2025, 'December', 500000)")
         Exec("insert into scheme_bonus_year_asm_detail (bonus_number, jumlah_team, masa_6bulan_100_bonus, masa_6bulan_125_bonus, masa_6bulan_150_bonus, masa_6bulan_value_cummulative, masa_12bulan_value_cummulative) values ('T25-ASMY', 1, 100000, 125000, 150000, '0', '1')")
-        For Each a In {"T25-ASM3|700000|510000"}
+        For Each a In {"T25-ASM1|600,600,600,600,600,600,600,600,600,600,600,100", "T25-ASM2|600,600,100,600,600,600,600,600,100,600,600,600", "T25-ASM3|700,700,700,700,700,700,510,510,510,510,510,510"}
             Dim x = a.Split("|"c)
             Exec("insert into sales_asm (asm_code, asm_name) values (@p0, @p0)", x(0))
             For m = 1 To 12
                 Exec("insert into entry_actual_of_sales (nomor_sales_order, deli_date, status_actual_of_sales, asm_code, tm_code) values (@p0, @p1, '1', @p2, @p2)", x(0) & "-" & m, New Date(2025, m, 10), x(0))
-                Exec("insert into entry_actual_of_sales_item (nomor, unit_price) values (@p0, @p1)", x(0) & "-" & m, x(If(m <= 6, 1, 2)))
+                Exec("insert into entry_actual_of_sales_item (nomor, unit_price) values (@p0, @p1)", x(0) & "-" & m, CInt(x(1).Split(","c)(m - 1)) * 1000)
             Next
         Next
         Dim f = OpenFromMenu(Of ZalneLia.incentive_bonus_asm)(AdminMenu().ButtonItem136)
-        Isi(f, "CheckBox3=0", "CheckBox6=1", "ComboBox1=all", "ComboBox10=T25-ASMY")
-        Klik(f, "Button1")
-        Assert.Equal("Bonus : 125.000", BonusEnamBulan(f.ListView1, "T25-ASM3"))
+        Isi(f, "CheckBox3=0", "CheckBox6=1", "ComboBox10=T25-ASMY")
+        For Each a In {"all|T25-ASM1|100.000", "all|T25-ASM2|0", "all|T25-ASM3|125.000", "T25-ASM1|T25-ASM1|100.000"}
+            Dim x = a.Split("|"c)
+            Isi(f, "ComboBox1=" & x(0))
+            Klik(f, "Button1")
+            Assert.Equal("Bonus : " & x(2), BonusEnamBulan(f.ListView1, x(1)))
+        Next
     End Sub
 
     ' A S M, Process by Period for one manager (the list's code is taken as the TM code): T22-TM1
