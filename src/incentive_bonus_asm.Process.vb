@@ -962,6 +962,7 @@ Partial Public Class incentive_bonus_asm
 
                             total_year = 0
                             total_target = 0
+                            counter_tm = 0
 
                             ambil_year = rowData2.GetInt16("year_awal_interval1")
                             akhir_year = rowData2.GetInt16("year_akhir_interval1")

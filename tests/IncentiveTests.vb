@@ -643,13 +643,14 @@ Public Class IncentiveTests
     ' not cumulative; sales in thousands): a window of 6 months counts only if every month in it is on
     ' target. T25-ASM1 misses December only: January-June 120%, 100.000. T25-ASM2 misses March and
     ' September, so every window holds a miss: 0. Every month of T25-ASM3 is on target, its best 6
-    ' months, January-June 4.200.000 / 3.000.000 = 140%, give the tier's 125.000. For all and for one.
+    ' months, January-June 4.200.000 / 3.000.000 = 140%, give the tier's 125.000. For all and for one;
+    ' each ASM's team count is its own (1 TM a month, 12), under the tier of 20 teams.
     <Fact> Public Sub IncentiveBonusAsm_YearNotCumulative_BestSixMonthsAllOnTarget()
         For Each t In {"sales_asm where asm_code", "entry_actual_of_sales where nomor_sales_order", "entry_actual_of_sales_item where nomor", "scheme_bonus_year_asm where bonus_number", "scheme_bonus_year_asm_detail where bonus_number"}
             Exec("delete from " & t & " like 'T25-ASM%'")
         Next
         Exec("insert into scheme_bonus_year_asm (bonus_number, year_awal_interval1, bulan_awal_interval1, year_akhir_interval1, bulan_akhir_interval1, target_per_bulan_interval1, year_awal_interval2, bulan_awal_interval2, year_akhir_interval2, bulan_akhir_interval2, target_per_bulan_interval2) values ('T25-ASMY', 2025, 'January', 2025, 'June', 500000, 2025, 'July', 2025, 'December', 500000)")
-        Exec("insert into scheme_bonus_year_asm_detail (bonus_number, jumlah_team, masa_6bulan_100_bonus, masa_6bulan_125_bonus, masa_6bulan_150_bonus, masa_6bulan_value_cummulative, masa_12bulan_value_cummulative) values ('T25-ASMY', 1, 100000, 125000, 150000, '0', '1')")
+        Exec("insert into scheme_bonus_year_asm_detail (bonus_number, jumlah_team, masa_6bulan_100_bonus, masa_6bulan_125_bonus, masa_6bulan_150_bonus, masa_6bulan_value_cummulative, masa_12bulan_value_cummulative) values ('T25-ASMY', 1, 100000, 125000, 150000, '0', '1'), ('T25-ASMY', 20, 900000, 900000, 900000, '0', '1')")
         For Each a In {"T25-ASM1|600,600,600,600,600,600,600,600,600,600,600,100", "T25-ASM2|600,600,100,600,600,600,600,600,100,600,600,600", "T25-ASM3|700,700,700,700,700,700,510,510,510,510,510,510"}
             Dim x = a.Split("|"c)
             Exec("insert into sales_asm (asm_code, asm_name) values (@p0, @p0)", x(0))
