@@ -364,7 +364,7 @@ Public Class IncentiveTests
             For Each kol In {"T21-CL1 - Kolektor Satu", "T21-CL3 - Kolektor Tiga", "all"}
                 Isi(b, "ComboBox1=" & kol, "ComboBox11=March", "TextBox2=2024", "ComboBox5=T21-I2", "ComboBox7=T21-B", "CheckBox1=1", "CheckBox2=0", "CheckBox3=1")
                 Klik(b, "Button1")
-                Assert.Equal(If(kol = "all", soll, soll.Where(Function(r) kol.StartsWith(Split(r, "|")(0)))), b.ListView2.Items.Cast(Of ListViewItem)().Select(Function(i) String.Join("|", Ringkas(b, i.Text))))
+                Assert.Equal(If(kol = "all", soll, soll.Where(Function(r) kol.StartsWith(Split(r, "|")(0)))), b.ListView2.Items.Cast(Of ListViewItem)().Where(Function(i) i.Text.StartsWith("T21-CL")).Select(Function(i) String.Join("|", Ringkas(b, i.Text))))
             Next
             Assert.Empty(mb.Seen)
             b.Close()
@@ -533,6 +533,7 @@ Public Class IncentiveTests
             Klik(f, "Button1")
             Assert.Equal({x(2), x(3)}, f.ListView1.Items.Cast(Of ListViewItem)().Where(Function(i) i.Text = x(1) AndAlso i.SubItems(4).Text.StartsWith("Total Bonus Of Semester")).Select(Function(i) i.SubItems(7).Text).ToArray())
         Next
+        Exec("delete from entry_actual_of_sales where nomor_sales_order like 'T23-TM%'")   ' the sales-flow reports list one page
     End Sub
 
     ' The bonus text of the code's "Total Bonus Of Year [6 Month]" row.
@@ -595,6 +596,7 @@ Public Class IncentiveTests
         Isi(f, "ComboBox1=T24-2A")
         Klik(f, "Button1")
         Assert.Equal({"0", "500.000"}, Ringkas(f, "T24-2A").Skip(6).Take(2).ToArray())
+        Exec("delete from entry_actual_of_sales where nomor_sales_order like 'T24-2%'")   ' the sales-flow reports list one page
     End Sub
 
     ' A S M, March 2025: T21-ASM1 sells 600.000 and T21-ASM2 400.000, each with one TM; the TM
@@ -667,6 +669,7 @@ Public Class IncentiveTests
             Klik(f, "Button1")
             Assert.Equal("Bonus : " & x(2), BonusEnamBulan(f.ListView1, x(1)))
         Next
+        Exec("delete from entry_actual_of_sales where nomor_sales_order like 'T25-ASM%'")   ' the sales-flow reports list one page
     End Sub
 
     ' A S M, Process by Period for one manager (the list's code is taken as the TM code): T22-TM1

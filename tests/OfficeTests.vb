@@ -285,6 +285,7 @@ Public Class OfficeTests
         Finally
             selesai.Set() : pemutus.Join()
             If Not lain.HasExited Then lain.Kill()
+            Call New MySqlCommand("unlock tables", kunci).ExecuteNonQuery()   ' Close only hands the session back to the pool
             kunci.Close()
         End Try
     End Sub
