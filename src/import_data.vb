@@ -337,6 +337,7 @@ Public Class import_data
                             m_datareader.Close()
                             lsCmd.Dispose()
                         Else
+                            obj_class_import.CloseWaitScreen()
                             MsgBox("Import can not be continued because there are the same customer code", MsgBoxStyle.Information, "Information")
                             Dim i_potong10, i_loop_rincian_potong10 As Integer
                             Dim Proses10 As String

@@ -320,6 +320,7 @@ Public Class BackupTests
                 f.Button3.PerformClick()
             End Using
             Assert.Equal({"Import can not be continued because there are the same customer code"}, mb.Seen)
+            Assert.DoesNotContain(Application.OpenForms.Cast(Of Form)(), Function(x) x.Controls.OfType(Of Label)().Any(Function(l) l.Text = "Please Wait "))
             Assert.Equal(sebelum, IsiCabang("T17S"))
             ' once the other branch's customer is gone, the branch's customers are replaced
             Exec("delete from customer where customer_code = 'T17S-C2'")
