@@ -1433,15 +1433,12 @@ Partial Public Class incentive_bonus_collector
                                                         item.SubItems.Add("")
                                                         jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                     End If
-                                                    ' message_e is set as soon as a scheme row's
-                                                    ' achievement range matches, whether or not its
-                                                    ' percentage test pays a bonus, and the search stops
-                                                    ' there. With two rows sharing the range 0 to
-                                                    ' 10,000,000 and percentage bands 0–50 then 51–100,
-                                                    ' a collector at 80% stops at the first row and gets
-                                                    ' no bonus. The second row is never read.
+                                                    ' The search stops at the first scheme row whose
+                                                    ' range and percentage band both match. When this
+                                                    ' row's band fails, the next row (another band of the
+                                                    ' same range) is tried.
                                                     message_e = True '--> kalo except
-                                                    Exit Do
+                                                    If item.SubItems.Count > 3 Then Exit Do
                                                 Case ">"
                                                     If percent_achieve > rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1453,7 +1450,7 @@ Partial Public Class incentive_bonus_collector
                                                         jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                     End If
                                                     message_e = True '--> kalo except
-                                                    Exit Do
+                                                    If item.SubItems.Count > 3 Then Exit Do
                                                 Case "<="
                                                     If percent_achieve >= rd3.GetDouble("mulai_achievement") And percent_achieve <= rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1465,7 +1462,7 @@ Partial Public Class incentive_bonus_collector
                                                         jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                     End If
                                                     message_e = True '--> kalo except
-                                                    Exit Do
+                                                    If item.SubItems.Count > 3 Then Exit Do
                                                 Case ">="
                                                     If percent_achieve >= rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1477,7 +1474,7 @@ Partial Public Class incentive_bonus_collector
                                                         jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                     End If
                                                     message_e = True '--> kalo except
-                                                    Exit Do
+                                                    If item.SubItems.Count > 3 Then Exit Do
                                                 Case "="
                                                     If percent_achieve = rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1489,7 +1486,7 @@ Partial Public Class incentive_bonus_collector
                                                         jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                     End If
                                                     message_e = True '--> kalo except
-                                                    Exit Do
+                                                    If item.SubItems.Count > 3 Then Exit Do
                                             End Select
                                         End If
                                     Case ">"
@@ -1506,7 +1503,7 @@ Partial Public Class incentive_bonus_collector
                                                         jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                     End If
                                                     message_e = True '--> kalo except
-                                                    Exit Do
+                                                    If item.SubItems.Count > 3 Then Exit Do
                                                 Case ">"
                                                     If percent_achieve > rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1518,7 +1515,7 @@ Partial Public Class incentive_bonus_collector
                                                         jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                     End If
                                                     message_e = True '--> kalo except
-                                                    Exit Do
+                                                    If item.SubItems.Count > 3 Then Exit Do
                                                 Case "<="
                                                     If percent_achieve >= rd3.GetDouble("mulai_achievement") And percent_achieve <= rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1530,7 +1527,7 @@ Partial Public Class incentive_bonus_collector
                                                         jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                     End If
                                                     message_e = True '--> kalo except
-                                                    Exit Do
+                                                    If item.SubItems.Count > 3 Then Exit Do
                                                 Case ">="
                                                     If percent_achieve >= rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1542,7 +1539,7 @@ Partial Public Class incentive_bonus_collector
                                                         jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                     End If
                                                     message_e = True '--> kalo except
-                                                    Exit Do
+                                                    If item.SubItems.Count > 3 Then Exit Do
                                                 Case "="
                                                     If percent_achieve = rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1554,7 +1551,7 @@ Partial Public Class incentive_bonus_collector
                                                         jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                     End If
                                                     message_e = True '--> kalo except
-                                                    Exit Do
+                                                    If item.SubItems.Count > 3 Then Exit Do
                                             End Select
                                         End If
                                     Case "<="
@@ -1571,7 +1568,7 @@ Partial Public Class incentive_bonus_collector
                                                         jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                     End If
                                                     message_e = True '--> kalo except
-                                                    Exit Do
+                                                    If item.SubItems.Count > 3 Then Exit Do
                                                 Case ">"
                                                     If percent_achieve > rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1583,7 +1580,7 @@ Partial Public Class incentive_bonus_collector
                                                         jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                     End If
                                                     message_e = True '--> kalo except
-                                                    Exit Do
+                                                    If item.SubItems.Count > 3 Then Exit Do
                                                 Case "<="
                                                     If percent_achieve >= rd3.GetDouble("mulai_achievement") And percent_achieve <= rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1595,7 +1592,7 @@ Partial Public Class incentive_bonus_collector
                                                         jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                     End If
                                                     message_e = True '--> kalo except
-                                                    Exit Do
+                                                    If item.SubItems.Count > 3 Then Exit Do
                                                 Case ">="
                                                     If percent_achieve >= rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1607,7 +1604,7 @@ Partial Public Class incentive_bonus_collector
                                                         jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                     End If
                                                     message_e = True '--> kalo except
-                                                    Exit Do
+                                                    If item.SubItems.Count > 3 Then Exit Do
                                                 Case "="
                                                     If percent_achieve = rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1619,7 +1616,7 @@ Partial Public Class incentive_bonus_collector
                                                         jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                     End If
                                                     message_e = True '--> kalo except
-                                                    Exit Do
+                                                    If item.SubItems.Count > 3 Then Exit Do
                                             End Select
                                         End If
                                     Case ">="
@@ -1636,7 +1633,7 @@ Partial Public Class incentive_bonus_collector
                                                         jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                     End If
                                                     message_e = True '--> kalo except
-                                                    Exit Do
+                                                    If item.SubItems.Count > 3 Then Exit Do
                                                 Case ">"
                                                     If percent_achieve > rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1648,7 +1645,7 @@ Partial Public Class incentive_bonus_collector
                                                         jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                     End If
                                                     message_e = True '--> kalo except
-                                                    Exit Do
+                                                    If item.SubItems.Count > 3 Then Exit Do
                                                 Case "<="
                                                     If percent_achieve >= rd3.GetDouble("mulai_achievement") And percent_achieve <= rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1660,7 +1657,7 @@ Partial Public Class incentive_bonus_collector
                                                         jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                     End If
                                                     message_e = True '--> kalo except
-                                                    Exit Do
+                                                    If item.SubItems.Count > 3 Then Exit Do
                                                 Case ">="
                                                     If percent_achieve >= rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1672,7 +1669,7 @@ Partial Public Class incentive_bonus_collector
                                                         jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                     End If
                                                     message_e = True '--> kalo except
-                                                    Exit Do
+                                                    If item.SubItems.Count > 3 Then Exit Do
                                                 Case "="
                                                     If percent_achieve = rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1684,7 +1681,7 @@ Partial Public Class incentive_bonus_collector
                                                         jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                     End If
                                                     message_e = True '--> kalo except
-                                                    Exit Do
+                                                    If item.SubItems.Count > 3 Then Exit Do
                                             End Select
 
                                         End If
@@ -1702,7 +1699,7 @@ Partial Public Class incentive_bonus_collector
                                                         jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                     End If
                                                     message_e = True '--> kalo except
-                                                    Exit Do
+                                                    If item.SubItems.Count > 3 Then Exit Do
                                                 Case ">"
                                                     If percent_achieve > rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1714,7 +1711,7 @@ Partial Public Class incentive_bonus_collector
                                                         jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                     End If
                                                     message_e = True '--> kalo except
-                                                    Exit Do
+                                                    If item.SubItems.Count > 3 Then Exit Do
                                                 Case "<="
                                                     If percent_achieve >= rd3.GetDouble("mulai_achievement") And percent_achieve <= rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1726,7 +1723,7 @@ Partial Public Class incentive_bonus_collector
                                                         jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                     End If
                                                     message_e = True '--> kalo except
-                                                    Exit Do
+                                                    If item.SubItems.Count > 3 Then Exit Do
                                                 Case ">="
                                                     If percent_achieve >= rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1738,7 +1735,7 @@ Partial Public Class incentive_bonus_collector
                                                         jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                     End If
                                                     message_e = True '--> kalo except
-                                                    Exit Do
+                                                    If item.SubItems.Count > 3 Then Exit Do
                                                 Case "="
                                                     If percent_achieve = rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1750,7 +1747,7 @@ Partial Public Class incentive_bonus_collector
                                                         jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                     End If
                                                     message_e = True '--> kalo except
-                                                    Exit Do
+                                                    If item.SubItems.Count > 3 Then Exit Do
                                             End Select
 
                                         End If
@@ -1759,8 +1756,8 @@ Partial Public Class incentive_bonus_collector
 
 
                             Loop
-                            ' No scheme row paid a bonus (no range matched, or the matching row's
-                            ' percentage did not), so six blanks pad the row after code, name and
+                            ' No scheme row paid a bonus (no row's range and percentage both
+                            ' matched), so six blanks pad the row after code, name and
                             ' achievement.
                             If item.SubItems.Count = 3 Then
                                 item.SubItems.Add("")
@@ -1811,8 +1808,8 @@ Partial Public Class incentive_bonus_collector
 
                                 item2.SubItems.Add("")
                                 item2.SubItems.Add("")
-                                ' A bonus row has only code, name and achievement when a range
-                                ' matched but its percentage test failed. The bonus cell is read
+                                ' A bonus row has only code, name and achievement when no scheme
+                                ' row's range and percentage both matched. The bonus cell is read
                                 ' only when it exists.
                                 If ListView4.Items(co).SubItems.Count <= 3 Then
                                     item2.SubItems.Add("")
@@ -1913,7 +1910,7 @@ Partial Public Class incentive_bonus_collector
                         rd3 = cmd2.ExecuteReader
 
                         ' Achievement rows are read in server order, and the first one whose range
-                        ' matches ends the search, whether or not its percentage test pays.
+                        ' and percentage both match ends the search.
                         Do While rd3.Read
 
                             message_h = True '--> kalo bonus
@@ -1938,7 +1935,7 @@ Partial Public Class incentive_bonus_collector
                                                     jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                 End If
                                                 message_e = True '--> kalo except
-                                                Exit Do
+                                                If item.SubItems.Count > 3 Then Exit Do
                                             Case ">"
                                                 If percent_achieve > rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1950,7 +1947,7 @@ Partial Public Class incentive_bonus_collector
                                                     jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                 End If
                                                 message_e = True '--> kalo except
-                                                Exit Do
+                                                If item.SubItems.Count > 3 Then Exit Do
                                             Case "<="
                                                 If percent_achieve >= rd3.GetDouble("mulai_achievement") And percent_achieve <= rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1962,7 +1959,7 @@ Partial Public Class incentive_bonus_collector
                                                     jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                 End If
                                                 message_e = True '--> kalo except
-                                                Exit Do
+                                                If item.SubItems.Count > 3 Then Exit Do
                                             Case ">="
                                                 If percent_achieve >= rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1974,7 +1971,7 @@ Partial Public Class incentive_bonus_collector
                                                     jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                 End If
                                                 message_e = True '--> kalo except
-                                                Exit Do
+                                                If item.SubItems.Count > 3 Then Exit Do
                                             Case "="
                                                 If percent_achieve = rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1986,7 +1983,7 @@ Partial Public Class incentive_bonus_collector
                                                     jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                 End If
                                                 message_e = True '--> kalo except
-                                                Exit Do
+                                                If item.SubItems.Count > 3 Then Exit Do
                                         End Select
                                     End If
                                 Case ">"
@@ -2003,7 +2000,7 @@ Partial Public Class incentive_bonus_collector
                                                     jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                 End If
                                                 message_e = True '--> kalo except
-                                                Exit Do
+                                                If item.SubItems.Count > 3 Then Exit Do
                                             Case ">"
                                                 If percent_achieve > rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -2015,7 +2012,7 @@ Partial Public Class incentive_bonus_collector
                                                     jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                 End If
                                                 message_e = True '--> kalo except
-                                                Exit Do
+                                                If item.SubItems.Count > 3 Then Exit Do
                                             Case "<="
                                                 If percent_achieve >= rd3.GetDouble("mulai_achievement") And percent_achieve <= rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -2027,7 +2024,7 @@ Partial Public Class incentive_bonus_collector
                                                     jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                 End If
                                                 message_e = True '--> kalo except
-                                                Exit Do
+                                                If item.SubItems.Count > 3 Then Exit Do
                                             Case ">="
                                                 If percent_achieve >= rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -2039,7 +2036,7 @@ Partial Public Class incentive_bonus_collector
                                                     jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                 End If
                                                 message_e = True '--> kalo except
-                                                Exit Do
+                                                If item.SubItems.Count > 3 Then Exit Do
                                             Case "="
                                                 If percent_achieve = rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -2051,7 +2048,7 @@ Partial Public Class incentive_bonus_collector
                                                     jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                 End If
                                                 message_e = True '--> kalo except
-                                                Exit Do
+                                                If item.SubItems.Count > 3 Then Exit Do
                                         End Select
                                     End If
                                 Case "<="
@@ -2068,7 +2065,7 @@ Partial Public Class incentive_bonus_collector
                                                     jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                 End If
                                                 message_e = True '--> kalo except
-                                                Exit Do
+                                                If item.SubItems.Count > 3 Then Exit Do
                                             Case ">"
                                                 If percent_achieve > rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -2080,7 +2077,7 @@ Partial Public Class incentive_bonus_collector
                                                     jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                 End If
                                                 message_e = True '--> kalo except
-                                                Exit Do
+                                                If item.SubItems.Count > 3 Then Exit Do
                                             Case "<="
                                                 If percent_achieve >= rd3.GetDouble("mulai_achievement") And percent_achieve <= rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -2092,7 +2089,7 @@ Partial Public Class incentive_bonus_collector
                                                     jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                 End If
                                                 message_e = True '--> kalo except
-                                                Exit Do
+                                                If item.SubItems.Count > 3 Then Exit Do
                                             Case ">="
                                                 If percent_achieve >= rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -2104,7 +2101,7 @@ Partial Public Class incentive_bonus_collector
                                                     jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                 End If
                                                 message_e = True '--> kalo except
-                                                Exit Do
+                                                If item.SubItems.Count > 3 Then Exit Do
                                             Case "="
                                                 If percent_achieve = rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -2116,7 +2113,7 @@ Partial Public Class incentive_bonus_collector
                                                     jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                 End If
                                                 message_e = True '--> kalo except
-                                                Exit Do
+                                                If item.SubItems.Count > 3 Then Exit Do
                                         End Select
                                     End If
                                 Case ">="
@@ -2133,7 +2130,7 @@ Partial Public Class incentive_bonus_collector
                                                     jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                 End If
                                                 message_e = True '--> kalo except
-                                                Exit Do
+                                                If item.SubItems.Count > 3 Then Exit Do
                                             Case ">"
                                                 If percent_achieve > rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -2145,7 +2142,7 @@ Partial Public Class incentive_bonus_collector
                                                     jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                 End If
                                                 message_e = True '--> kalo except
-                                                Exit Do
+                                                If item.SubItems.Count > 3 Then Exit Do
                                             Case "<="
                                                 If percent_achieve >= rd3.GetDouble("mulai_achievement") And percent_achieve <= rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -2157,7 +2154,7 @@ Partial Public Class incentive_bonus_collector
                                                     jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                 End If
                                                 message_e = True '--> kalo except
-                                                Exit Do
+                                                If item.SubItems.Count > 3 Then Exit Do
                                             Case ">="
                                                 If percent_achieve >= rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -2169,7 +2166,7 @@ Partial Public Class incentive_bonus_collector
                                                     jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                 End If
                                                 message_e = True '--> kalo except
-                                                Exit Do
+                                                If item.SubItems.Count > 3 Then Exit Do
                                             Case "="
                                                 If percent_achieve = rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -2181,7 +2178,7 @@ Partial Public Class incentive_bonus_collector
                                                     jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                 End If
                                                 message_e = True '--> kalo except
-                                                Exit Do
+                                                If item.SubItems.Count > 3 Then Exit Do
                                         End Select
 
                                     End If
@@ -2199,7 +2196,7 @@ Partial Public Class incentive_bonus_collector
                                                     jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                 End If
                                                 message_e = True '--> kalo except
-                                                Exit Do
+                                                If item.SubItems.Count > 3 Then Exit Do
                                             Case ">"
                                                 If percent_achieve > rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -2211,7 +2208,7 @@ Partial Public Class incentive_bonus_collector
                                                     jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                 End If
                                                 message_e = True '--> kalo except
-                                                Exit Do
+                                                If item.SubItems.Count > 3 Then Exit Do
                                             Case "<="
                                                 If percent_achieve >= rd3.GetDouble("mulai_achievement") And percent_achieve <= rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -2223,7 +2220,7 @@ Partial Public Class incentive_bonus_collector
                                                     jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                 End If
                                                 message_e = True '--> kalo except
-                                                Exit Do
+                                                If item.SubItems.Count > 3 Then Exit Do
                                             Case ">="
                                                 If percent_achieve >= rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -2235,7 +2232,7 @@ Partial Public Class incentive_bonus_collector
                                                     jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                 End If
                                                 message_e = True '--> kalo except
-                                                Exit Do
+                                                If item.SubItems.Count > 3 Then Exit Do
                                             Case "="
                                                 If percent_achieve = rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -2247,7 +2244,7 @@ Partial Public Class incentive_bonus_collector
                                                     jml_ic_pay = jml_ic_pay + rd3.GetDouble("bonus")
                                                 End If
                                                 message_e = True '--> kalo except
-                                                Exit Do
+                                                If item.SubItems.Count > 3 Then Exit Do
                                         End Select
 
                                     End If

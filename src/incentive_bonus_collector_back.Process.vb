@@ -1320,7 +1320,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">"
                                                     If total_ach > rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1332,7 +1332,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "<="
                                                     If total_ach >= rd3.GetDouble("mulai_achievement") And total_ach <= rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1344,7 +1344,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">="
                                                     If total_ach >= rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1356,7 +1356,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "="
                                                     If total_ach = rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1368,7 +1368,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                             End Select
                                         End If
 
@@ -1386,7 +1386,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">"
                                                     If total_ach > rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1398,7 +1398,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "<="
                                                     If total_ach >= rd3.GetDouble("mulai_achievement") And total_ach <= rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1410,7 +1410,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">="
                                                     If total_ach >= rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1422,7 +1422,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "="
                                                     If total_ach = rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1434,7 +1434,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                             End Select
                                         End If
 
@@ -1452,7 +1452,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">"
                                                     If total_ach > rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1464,7 +1464,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "<="
                                                     If total_ach >= rd3.GetDouble("mulai_achievement") And total_ach <= rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1476,7 +1476,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">="
                                                     If total_ach >= rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1488,7 +1488,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "="
                                                     If total_ach = rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1500,7 +1500,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                             End Select
                                         End If
 
@@ -1518,7 +1518,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">"
                                                     If total_ach > rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1530,7 +1530,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "<="
                                                     If total_ach >= rd3.GetDouble("mulai_achievement") And total_ach <= rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1542,7 +1542,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">="
                                                     If total_ach >= rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1554,7 +1554,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "="
                                                     If total_ach = rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1566,7 +1566,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                             End Select
                                         End If
 
@@ -1584,7 +1584,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">"
                                                     If total_ach > rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1596,7 +1596,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "<="
                                                     If total_ach >= rd3.GetDouble("mulai_achievement") And total_ach <= rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1608,7 +1608,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">="
                                                     If total_ach >= rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1620,7 +1620,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "="
                                                     If total_ach = rd3.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1632,7 +1632,7 @@ Partial Public Class incentive_bonus_collector_back
                                                         jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                     End If
                                                     lock_pay_2 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                             End Select
                                         End If
 
@@ -1801,7 +1801,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">"
                                                 If total_ach > rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1813,7 +1813,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "<="
                                                 If total_ach >= rd3.GetDouble("mulai_achievement") And total_ach <= rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1825,7 +1825,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">="
                                                 If total_ach >= rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1837,7 +1837,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "="
                                                 If total_ach = rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1849,7 +1849,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                         End Select
                                     End If
 
@@ -1867,7 +1867,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">"
                                                 If total_ach > rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1879,7 +1879,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "<="
                                                 If total_ach >= rd3.GetDouble("mulai_achievement") And total_ach <= rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1891,7 +1891,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">="
                                                 If total_ach >= rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1903,7 +1903,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "="
                                                 If total_ach = rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1915,7 +1915,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                         End Select
                                     End If
 
@@ -1933,7 +1933,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">"
                                                 If total_ach > rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1945,7 +1945,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "<="
                                                 If total_ach >= rd3.GetDouble("mulai_achievement") And total_ach <= rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1957,7 +1957,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">="
                                                 If total_ach >= rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1969,7 +1969,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "="
                                                 If total_ach = rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -1981,7 +1981,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                         End Select
                                     End If
 
@@ -1999,7 +1999,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">"
                                                 If total_ach > rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -2011,7 +2011,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "<="
                                                 If total_ach >= rd3.GetDouble("mulai_achievement") And total_ach <= rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -2023,7 +2023,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">="
                                                 If total_ach >= rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -2035,7 +2035,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "="
                                                 If total_ach = rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -2047,7 +2047,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                         End Select
                                     End If
 
@@ -2065,7 +2065,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">"
                                                 If total_ach > rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -2077,7 +2077,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "<="
                                                 If total_ach >= rd3.GetDouble("mulai_achievement") And total_ach <= rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -2089,7 +2089,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">="
                                                 If total_ach >= rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -2101,7 +2101,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "="
                                                 If total_ach = rd3.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(rd3.GetString("bonus")))
@@ -2113,7 +2113,7 @@ Partial Public Class incentive_bonus_collector_back
                                                     jml_total_bonus = jml_total_bonus + rd3.GetDouble("bonus")
                                                 End If
                                                 lock_pay_2 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                         End Select
                                     End If
 

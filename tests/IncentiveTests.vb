@@ -332,7 +332,8 @@ Public Class IncentiveTests
              "('T21-I', 'CA', '<=', 0, 1000000, 2, 12, 2000, 'kwitansi', 500, 'kwitansi'), ('T21-I', 'CL', '>', 0, 0, 2, 12, 3000, 'kwitansi', 1000, 'kwitansi')")
         Exec("insert into scheme_incentive_collector_lain (incentive_number, operator, kwitansi_value_up, mulai_angsuran, sampai_angsuran, incentive) values ('T21-L', '>=', '500000', 2, 12, 1000)")
         Exec("insert into scheme_bonus_collector (bonus_number, operator_range, mulai_range_achievement, sampai_range_achievement, operator, mulai_achievement, sampai_achievement, bonus) values " &
-             "('T21-B', '>=', 0, 1000000, '>=', 0, 50, 50000), ('T21-B', '<', 0, 1000000, '<', 0, 50, 20000), ('T21-B2', '>=', 0, 1000000, '>=', 0, 50, 50000), ('T21-B2', '<=', 0, 1000000, '<=', 90, 100, 77000)")
+             "('T21-B', '>=', 0, 1000000, '>=', 0, 50, 50000), ('T21-B', '<', 0, 1000000, '<', 0, 50, 20000), ('T21-B2', '>=', 0, 1000000, '>=', 0, 50, 50000), ('T21-B2', '<=', 0, 1000000, '<=', 90, 100, 77000), " &
+             "('T21-B3', '<=', 0, 1000000, '<=', 0, 20, 11000), ('T21-B3', '<=', 0, 1000000, '<=', 21, 100, 22000)")
         Dim f = ProsesMaret2024(Of ZalneLia.incentive_bonus_collector)(AdminMenu().ButtonItem160, "ComboBox5=T21-I", "ComboBox6=T21-L", "ComboBox7=T21-B", "CheckBox2=1", "CheckBox3=1")
         Assert.Equal({"T21-CL1", "Kolektor Satu", "4.500", "2.000", "50.000", "0", "0", "0", "0", "56.500"}, Ringkas(f, "T21-CL1"))
         Assert.Equal({"T21-CL2", "Kolektor Dua", "2.000", "0", "20.000", "0", "0", "0", "0", "22.000"}, Ringkas(f, "T21-CL2"))
@@ -346,6 +347,8 @@ Public Class IncentiveTests
         ' T21-B2: CL1 (1.100.000, 55%) gets 50.000 as before; CL2's 300.000 is in the second row's
         ' range but its 30% is not in the 90-100% band: no bonus, and the detail print goes on.
         BonusDiLuarPita(f, "ComboBox7=T21-B2", "T21-CL1|50.000|56.500", "T21-CL2|0|2.000")
+        ' T21-B3, two bands of one range: CL2's 30% fails the first (0-20%) and is paid by the second.
+        BonusDiLuarPita(f, "ComboBox7=T21-B3", "T21-CL2|22.000|24.000")
         ' CL2 alone, Other Incentive on: the same three-cell bonus row updates its summary row.
         Isi(f, "ComboBox1=T21-CL2 - Kolektor Dua")
         BonusDiLuarPita(f, "ComboBox7=T21-B2", "T21-CL2|0|2.000")
@@ -366,6 +369,9 @@ Public Class IncentiveTests
                 Klik(b, "Button1")
                 Assert.Equal(If(kol = "all", soll, soll.Where(Function(r) kol.StartsWith(Split(r, "|")(0)))), b.ListView2.Items.Cast(Of ListViewItem)().Where(Function(i) i.Text.StartsWith("T21-CL")).Select(Function(i) String.Join("|", Ringkas(b, i.Text))))
             Next
+            Isi(b, "ComboBox7=T21-B3")
+            Klik(b, "Button1")
+            Assert.Equal("22.000", Ringkas(b, "T21-CL2")(4))
             Assert.Empty(mb.Seen)
             b.Close()
         End Using
