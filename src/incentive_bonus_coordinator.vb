@@ -463,8 +463,8 @@ Public Class incentive_bonus_coordinator
                             End If
                             detil_2 = False
                             ' There is no ORDER BY, so scheme rows are tested in whatever order
-                            ' MySQL returns them. The first row whose range test passes decides
-                            ' the result, so overlapping ranges depend on that order.
+                            ' MySQL returns them. The first row whose range and inner test pass
+                            ' decides the result, so overlapping ranges depend on that order.
                             q2 = "select * from scheme_bonus_coordinator where bonus_number = @bonus "
                             sqlcommand2 = New MySqlCommand(q2, conn2)
                             sqlcommand2.Parameters.AddWithValue("@bonus", ComboBox5.Text)
@@ -489,11 +489,8 @@ Public Class incentive_bonus_coordinator
                                         ' With bounds of 1,000,000 and 5,000,000, '<' accepts a
                                         ' sum of 2,500,000 but not exactly 1,000,000 or 5,000,000.
                                         If (readerku.GetDouble("total_achievement") > readerku2.GetDouble("mulai_range_achievement")) And (readerku.GetDouble("total_achievement") < readerku2.GetDouble("sampai_range_achievement")) Then
-                                            ' Once the range test passes, Exit While ends the
-                                            ' scheme scan whether or not the inner test paid a
-                                            ' bonus, so later rows are never tried for this
-                                            ' coordinator. An operator value outside the five
-                                            ' listed ends no scan, and the next row is tested.
+                                            ' When the inner test pays a bonus, Exit While ends
+                                            ' the scheme scan; otherwise the next row is tested.
                                             operator_inrange = readerku2.GetString("operator")
                                             Select Case operator_inrange
                                                 Case "<"
@@ -509,7 +506,7 @@ Public Class incentive_bonus_coordinator
                                                         total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                     End If
                                                     detil_3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">"
                                                     ' '>' and '>=' ignore mulai_achievement. With
                                                     ' sampai_achievement 100, a percentage of 100 passes
@@ -524,7 +521,7 @@ Public Class incentive_bonus_coordinator
                                                         total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                     End If
                                                     detil_3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "<="
                                                     If (achievement >= readerku2.GetDouble("mulai_achievement")) And (achievement <= readerku2.GetDouble("sampai_achievement")) Then
                                                         item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -536,7 +533,7 @@ Public Class incentive_bonus_coordinator
                                                         total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                     End If
                                                     detil_3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">="
                                                     If (achievement >= readerku2.GetDouble("sampai_achievement")) Then
                                                         item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -548,7 +545,7 @@ Public Class incentive_bonus_coordinator
                                                         total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                     End If
                                                     detil_3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "="
                                                     ' '=' compares Doubles exactly, so a percentage of
                                                     ' 99.9999 does not equal 100.
@@ -562,7 +559,7 @@ Public Class incentive_bonus_coordinator
                                                         total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                     End If
                                                     detil_3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                             End Select
                                         End If
                                         Exit Select
@@ -581,7 +578,7 @@ Public Class incentive_bonus_coordinator
                                                         total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                     End If
                                                     detil_3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">"
                                                     If (achievement > readerku2.GetDouble("sampai_achievement")) Then
                                                         item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -593,7 +590,7 @@ Public Class incentive_bonus_coordinator
                                                         total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                     End If
                                                     detil_3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "<="
                                                     If (achievement >= readerku2.GetDouble("mulai_achievement")) And (achievement <= readerku2.GetDouble("sampai_achievement")) Then
                                                         item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -605,7 +602,7 @@ Public Class incentive_bonus_coordinator
                                                         total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                     End If
                                                     detil_3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">="
                                                     If (achievement >= readerku2.GetDouble("sampai_achievement")) Then
                                                         item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -617,7 +614,7 @@ Public Class incentive_bonus_coordinator
                                                         total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                     End If
                                                     detil_3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "="
                                                     If (achievement = readerku2.GetDouble("sampai_achievement")) Then
                                                         item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -629,7 +626,7 @@ Public Class incentive_bonus_coordinator
                                                         total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                     End If
                                                     detil_3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                             End Select
                                         End If
                                         Exit Select
@@ -648,7 +645,7 @@ Public Class incentive_bonus_coordinator
                                                         total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                     End If
                                                     detil_3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">"
                                                     If (achievement > readerku2.GetDouble("sampai_achievement")) Then
                                                         item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -660,7 +657,7 @@ Public Class incentive_bonus_coordinator
                                                         total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                     End If
                                                     detil_3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "<="
                                                     If (achievement >= readerku2.GetDouble("mulai_achievement")) And (achievement <= readerku2.GetDouble("sampai_achievement")) Then
                                                         item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -672,7 +669,7 @@ Public Class incentive_bonus_coordinator
                                                         total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                     End If
                                                     detil_3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">="
                                                     If (achievement >= readerku2.GetDouble("sampai_achievement")) Then
                                                         item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -684,7 +681,7 @@ Public Class incentive_bonus_coordinator
                                                         total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                     End If
                                                     detil_3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "="
                                                     If (achievement = readerku2.GetDouble("sampai_achievement")) Then
                                                         item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -696,7 +693,7 @@ Public Class incentive_bonus_coordinator
                                                         total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                     End If
                                                     detil_3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                             End Select
                                         End If
                                         Exit Select
@@ -715,7 +712,7 @@ Public Class incentive_bonus_coordinator
                                                         total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                     End If
                                                     detil_3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">"
                                                     If (achievement > readerku2.GetDouble("sampai_achievement")) Then
                                                         item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -727,7 +724,7 @@ Public Class incentive_bonus_coordinator
                                                         total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                     End If
                                                     detil_3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "<="
                                                     If (achievement >= readerku2.GetDouble("mulai_achievement")) And (achievement <= readerku2.GetDouble("sampai_achievement")) Then
                                                         item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -739,7 +736,7 @@ Public Class incentive_bonus_coordinator
                                                         total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                     End If
                                                     detil_3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">="
                                                     If (achievement >= readerku2.GetDouble("sampai_achievement")) Then
                                                         item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -751,7 +748,7 @@ Public Class incentive_bonus_coordinator
                                                         total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                     End If
                                                     detil_3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "="
                                                     If (achievement = readerku2.GetDouble("sampai_achievement")) Then
                                                         item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -763,7 +760,7 @@ Public Class incentive_bonus_coordinator
                                                         total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                     End If
                                                     detil_3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                             End Select
                                         End If
                                         Exit Select
@@ -785,7 +782,7 @@ Public Class incentive_bonus_coordinator
                                                         total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                     End If
                                                     detil_3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">"
                                                     If (achievement > readerku2.GetDouble("sampai_achievement")) Then
                                                         item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -797,7 +794,7 @@ Public Class incentive_bonus_coordinator
                                                         total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                     End If
                                                     detil_3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "<="
                                                     If (achievement >= readerku2.GetDouble("mulai_achievement")) And (achievement <= readerku2.GetDouble("sampai_achievement")) Then
                                                         item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -809,7 +806,7 @@ Public Class incentive_bonus_coordinator
                                                         total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                     End If
                                                     detil_3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">="
                                                     If (achievement >= readerku2.GetDouble("sampai_achievement")) Then
                                                         item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -821,7 +818,7 @@ Public Class incentive_bonus_coordinator
                                                         total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                     End If
                                                     detil_3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "="
                                                     If (achievement = readerku2.GetDouble("sampai_achievement")) Then
                                                         item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -833,7 +830,7 @@ Public Class incentive_bonus_coordinator
                                                         total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                     End If
                                                     detil_3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                             End Select
                                         End If
                                         Exit Select
@@ -993,7 +990,7 @@ Public Class incentive_bonus_coordinator
                                                     total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                 End If
                                                 detil_3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">"
                                                 If (achievement > readerku2.GetDouble("sampai_achievement")) Then
                                                     item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -1005,7 +1002,7 @@ Public Class incentive_bonus_coordinator
                                                     total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                 End If
                                                 detil_3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "<="
                                                 If (achievement >= readerku2.GetDouble("mulai_achievement")) And (achievement <= readerku2.GetDouble("sampai_achievement")) Then
                                                     item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -1017,7 +1014,7 @@ Public Class incentive_bonus_coordinator
                                                     total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                 End If
                                                 detil_3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">="
                                                 If (achievement >= readerku2.GetDouble("sampai_achievement")) Then
                                                     item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -1029,7 +1026,7 @@ Public Class incentive_bonus_coordinator
                                                     total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                 End If
                                                 detil_3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "="
                                                 If (achievement = readerku2.GetDouble("sampai_achievement")) Then
                                                     item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -1041,7 +1038,7 @@ Public Class incentive_bonus_coordinator
                                                     total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                 End If
                                                 detil_3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                         End Select
                                     End If
                                     Exit Select
@@ -1060,7 +1057,7 @@ Public Class incentive_bonus_coordinator
                                                     total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                 End If
                                                 detil_3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">"
                                                 If (achievement > readerku2.GetDouble("sampai_achievement")) Then
                                                     item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -1072,7 +1069,7 @@ Public Class incentive_bonus_coordinator
                                                     total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                 End If
                                                 detil_3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "<="
                                                 If (achievement >= readerku2.GetDouble("mulai_achievement")) And (achievement <= readerku2.GetDouble("sampai_achievement")) Then
                                                     item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -1084,7 +1081,7 @@ Public Class incentive_bonus_coordinator
                                                     total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                 End If
                                                 detil_3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">="
                                                 If (achievement >= readerku2.GetDouble("sampai_achievement")) Then
                                                     item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -1096,7 +1093,7 @@ Public Class incentive_bonus_coordinator
                                                     total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                 End If
                                                 detil_3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "="
                                                 If (achievement = readerku2.GetDouble("sampai_achievement")) Then
                                                     item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -1108,7 +1105,7 @@ Public Class incentive_bonus_coordinator
                                                     total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                 End If
                                                 detil_3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                         End Select
                                     End If
                                     Exit Select
@@ -1127,7 +1124,7 @@ Public Class incentive_bonus_coordinator
                                                     total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                 End If
                                                 detil_3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">"
                                                 If (achievement > readerku2.GetDouble("sampai_achievement")) Then
                                                     item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -1139,7 +1136,7 @@ Public Class incentive_bonus_coordinator
                                                     total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                 End If
                                                 detil_3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "<="
                                                 If (achievement >= readerku2.GetDouble("mulai_achievement")) And (achievement <= readerku2.GetDouble("sampai_achievement")) Then
                                                     item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -1151,7 +1148,7 @@ Public Class incentive_bonus_coordinator
                                                     total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                 End If
                                                 detil_3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">="
                                                 If (achievement >= readerku2.GetDouble("sampai_achievement")) Then
                                                     item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -1163,7 +1160,7 @@ Public Class incentive_bonus_coordinator
                                                     total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                 End If
                                                 detil_3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "="
                                                 If (achievement = readerku2.GetDouble("sampai_achievement")) Then
                                                     item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -1175,7 +1172,7 @@ Public Class incentive_bonus_coordinator
                                                     total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                 End If
                                                 detil_3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                         End Select
                                     End If
                                     Exit Select
@@ -1194,7 +1191,7 @@ Public Class incentive_bonus_coordinator
                                                     total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                 End If
                                                 detil_3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">"
                                                 If (achievement > readerku2.GetDouble("sampai_achievement")) Then
                                                     item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -1206,7 +1203,7 @@ Public Class incentive_bonus_coordinator
                                                     total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                 End If
                                                 detil_3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "<="
                                                 If (achievement >= readerku2.GetDouble("mulai_achievement")) And (achievement <= readerku2.GetDouble("sampai_achievement")) Then
                                                     item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -1218,7 +1215,7 @@ Public Class incentive_bonus_coordinator
                                                     total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                 End If
                                                 detil_3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">="
                                                 If (achievement >= readerku2.GetDouble("sampai_achievement")) Then
                                                     item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -1230,7 +1227,7 @@ Public Class incentive_bonus_coordinator
                                                     total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                 End If
                                                 detil_3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "="
                                                 If (achievement = readerku2.GetDouble("sampai_achievement")) Then
                                                     item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -1242,7 +1239,7 @@ Public Class incentive_bonus_coordinator
                                                     total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                 End If
                                                 detil_3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                         End Select
                                     End If
                                     Exit Select
@@ -1261,7 +1258,7 @@ Public Class incentive_bonus_coordinator
                                                     total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                 End If
                                                 detil_3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">"
                                                 If (achievement > readerku2.GetDouble("sampai_achievement")) Then
                                                     item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -1273,7 +1270,7 @@ Public Class incentive_bonus_coordinator
                                                     total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                 End If
                                                 detil_3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "<="
                                                 If (achievement >= readerku2.GetDouble("mulai_achievement")) And (achievement <= readerku2.GetDouble("sampai_achievement")) Then
                                                     item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -1285,7 +1282,7 @@ Public Class incentive_bonus_coordinator
                                                     total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                 End If
                                                 detil_3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">="
                                                 If (achievement >= readerku2.GetDouble("sampai_achievement")) Then
                                                     item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -1297,7 +1294,7 @@ Public Class incentive_bonus_coordinator
                                                     total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                 End If
                                                 detil_3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "="
                                                 If (achievement = readerku2.GetDouble("sampai_achievement")) Then
                                                     item.SubItems.Add(format_currency(readerku2.GetString("bonus")))
@@ -1309,7 +1306,7 @@ Public Class incentive_bonus_coordinator
                                                     total_incentive = total_incentive + readerku2.GetDouble("bonus")
                                                 End If
                                                 detil_3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                         End Select
                                     End If
                                     Exit Select

@@ -1363,13 +1363,12 @@ Public Class incentive_bonus_verifikator
                                                     End If
                                                     ketemu3 = True
                                                     ' Exit While leaves the reader2 loop, not the outer
-                                                    ' loops. The scan of scheme rows therefore stops at
-                                                    ' the first row whose amount band matches, whether
-                                                    ' or not its percentage test passed. Only one scheme
-                                                    ' row can ever add a bonus, and the order MySQL
-                                                    ' returns the rows in decides which one is tried
-                                                    ' first.
-                                                    Exit While
+                                                    ' loops. The scan of scheme rows stops at the first
+                                                    ' row whose amount band and percentage test both
+                                                    ' match. Only one scheme row can ever add a bonus,
+                                                    ' and the order MySQL returns the rows in decides
+                                                    ' which one is tried first.
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">"
                                                     If total_achievement_presentage > reader2.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1381,7 +1380,7 @@ Public Class incentive_bonus_verifikator
                                                         total = total + reader2.GetDouble("bonus")
                                                     End If
                                                     ketemu3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "<="
                                                     If total_achievement_presentage >= reader2.GetDouble("mulai_achievement") And total_achievement_presentage <= reader2.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1393,7 +1392,7 @@ Public Class incentive_bonus_verifikator
                                                         total = total + reader2.GetDouble("bonus")
                                                     End If
                                                     ketemu3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">="
                                                     If total_achievement_presentage >= reader2.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1405,7 +1404,7 @@ Public Class incentive_bonus_verifikator
                                                         total = total + reader2.GetDouble("bonus")
                                                     End If
                                                     ketemu3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "="
                                                     If total_achievement_presentage = reader2.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1417,7 +1416,7 @@ Public Class incentive_bonus_verifikator
                                                         total = total + reader2.GetDouble("bonus")
                                                     End If
                                                     ketemu3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                             End Select
                                         End If
                                     Case ">"
@@ -1434,7 +1433,7 @@ Public Class incentive_bonus_verifikator
                                                         total = total + reader2.GetDouble("bonus")
                                                     End If
                                                     ketemu3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">"
                                                     If total_achievement_presentage > reader2.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1446,7 +1445,7 @@ Public Class incentive_bonus_verifikator
                                                         total = total + reader2.GetDouble("bonus")
                                                     End If
                                                     ketemu3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "<="
                                                     If total_achievement_presentage >= reader2.GetDouble("mulai_achievement") And total_achievement_presentage <= reader2.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1458,7 +1457,7 @@ Public Class incentive_bonus_verifikator
                                                         total = total + reader2.GetDouble("bonus")
                                                     End If
                                                     ketemu3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">="
                                                     If total_achievement_presentage >= reader2.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1470,7 +1469,7 @@ Public Class incentive_bonus_verifikator
                                                         total = total + reader2.GetDouble("bonus")
                                                     End If
                                                     ketemu3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "="
                                                     If total_achievement_presentage = reader2.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1482,7 +1481,7 @@ Public Class incentive_bonus_verifikator
                                                         total = total + reader2.GetDouble("bonus")
                                                     End If
                                                     ketemu3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                             End Select
                                         End If
                                     Case "<="
@@ -1499,7 +1498,7 @@ Public Class incentive_bonus_verifikator
                                                         total = total + reader2.GetDouble("bonus")
                                                     End If
                                                     ketemu3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">"
                                                     If total_achievement_presentage > reader2.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1511,7 +1510,7 @@ Public Class incentive_bonus_verifikator
                                                         total = total + reader2.GetDouble("bonus")
                                                     End If
                                                     ketemu3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "<="
                                                     If total_achievement_presentage >= reader2.GetDouble("mulai_achievement") And total_achievement_presentage <= reader2.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1523,7 +1522,7 @@ Public Class incentive_bonus_verifikator
                                                         total = total + reader2.GetDouble("bonus")
                                                     End If
                                                     ketemu3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">="
                                                     If total_achievement_presentage >= reader2.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1535,7 +1534,7 @@ Public Class incentive_bonus_verifikator
                                                         total = total + reader2.GetDouble("bonus")
                                                     End If
                                                     ketemu3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "="
                                                     If total_achievement_presentage = reader2.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1547,7 +1546,7 @@ Public Class incentive_bonus_verifikator
                                                         total = total + reader2.GetDouble("bonus")
                                                     End If
                                                     ketemu3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                             End Select
                                         End If
                                     Case ">="
@@ -1564,7 +1563,7 @@ Public Class incentive_bonus_verifikator
                                                         total = total + reader2.GetDouble("bonus")
                                                     End If
                                                     ketemu3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">"
                                                     If total_achievement_presentage > reader2.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1576,7 +1575,7 @@ Public Class incentive_bonus_verifikator
                                                         total = total + reader2.GetDouble("bonus")
                                                     End If
                                                     ketemu3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "<="
                                                     If total_achievement_presentage >= reader2.GetDouble("mulai_achievement") And total_achievement_presentage <= reader2.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1588,7 +1587,7 @@ Public Class incentive_bonus_verifikator
                                                         total = total + reader2.GetDouble("bonus")
                                                     End If
                                                     ketemu3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">="
                                                     If total_achievement_presentage >= reader2.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1600,7 +1599,7 @@ Public Class incentive_bonus_verifikator
                                                         total = total + reader2.GetDouble("bonus")
                                                     End If
                                                     ketemu3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "="
                                                     If total_achievement_presentage = reader2.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1612,7 +1611,7 @@ Public Class incentive_bonus_verifikator
                                                         total = total + reader2.GetDouble("bonus")
                                                     End If
                                                     ketemu3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                             End Select
                                         End If
                                     Case "="
@@ -1631,7 +1630,7 @@ Public Class incentive_bonus_verifikator
                                                         total = total + reader2.GetDouble("bonus")
                                                     End If
                                                     ketemu3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">"
                                                     If total_achievement_presentage > reader2.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1643,7 +1642,7 @@ Public Class incentive_bonus_verifikator
                                                         total = total + reader2.GetDouble("bonus")
                                                     End If
                                                     ketemu3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "<="
                                                     If total_achievement_presentage >= reader2.GetDouble("mulai_achievement") And total_achievement_presentage <= reader2.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1655,7 +1654,7 @@ Public Class incentive_bonus_verifikator
                                                         total = total + reader2.GetDouble("bonus")
                                                     End If
                                                     ketemu3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case ">="
                                                     If total_achievement_presentage >= reader2.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1667,7 +1666,7 @@ Public Class incentive_bonus_verifikator
                                                         total = total + reader2.GetDouble("bonus")
                                                     End If
                                                     ketemu3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                                 Case "="
                                                     If total_achievement_presentage = reader2.GetDouble("sampai_achievement") Then
                                                         item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1679,7 +1678,7 @@ Public Class incentive_bonus_verifikator
                                                         total = total + reader2.GetDouble("bonus")
                                                     End If
                                                     ketemu3 = True
-                                                    Exit While
+                                                    If item.SubItems.Count > 3 Then Exit While
                                             End Select
                                         End If
                                 End Select
@@ -1827,7 +1826,7 @@ Public Class incentive_bonus_verifikator
                                                     total = total + reader2.GetDouble("bonus")
                                                 End If
                                                 ketemu3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">"
                                                 If total_achievement_presentage > reader2.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1839,7 +1838,7 @@ Public Class incentive_bonus_verifikator
                                                     total = total + reader2.GetDouble("bonus")
                                                 End If
                                                 ketemu3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "<="
                                                 If total_achievement_presentage >= reader2.GetDouble("mulai_achievement") And total_achievement_presentage <= reader2.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1851,7 +1850,7 @@ Public Class incentive_bonus_verifikator
                                                     total = total + reader2.GetDouble("bonus")
                                                 End If
                                                 ketemu3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">="
                                                 If total_achievement_presentage >= reader2.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1863,7 +1862,7 @@ Public Class incentive_bonus_verifikator
                                                     total = total + reader2.GetDouble("bonus")
                                                 End If
                                                 ketemu3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "="
                                                 If total_achievement_presentage = reader2.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1875,7 +1874,7 @@ Public Class incentive_bonus_verifikator
                                                     total = total + reader2.GetDouble("bonus")
                                                 End If
                                                 ketemu3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                         End Select
                                     End If
                                 Case ">"
@@ -1892,7 +1891,7 @@ Public Class incentive_bonus_verifikator
                                                     total = total + reader2.GetDouble("bonus")
                                                 End If
                                                 ketemu3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">"
                                                 If total_achievement_presentage > reader2.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1904,7 +1903,7 @@ Public Class incentive_bonus_verifikator
                                                     total = total + reader2.GetDouble("bonus")
                                                 End If
                                                 ketemu3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "<="
                                                 If total_achievement_presentage >= reader2.GetDouble("mulai_achievement") And total_achievement_presentage <= reader2.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1916,7 +1915,7 @@ Public Class incentive_bonus_verifikator
                                                     total = total + reader2.GetDouble("bonus")
                                                 End If
                                                 ketemu3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">="
                                                 If total_achievement_presentage >= reader2.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1928,7 +1927,7 @@ Public Class incentive_bonus_verifikator
                                                     total = total + reader2.GetDouble("bonus")
                                                 End If
                                                 ketemu3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "="
                                                 If total_achievement_presentage = reader2.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1940,7 +1939,7 @@ Public Class incentive_bonus_verifikator
                                                     total = total + reader2.GetDouble("bonus")
                                                 End If
                                                 ketemu3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                         End Select
                                     End If
                                 Case "<="
@@ -1957,7 +1956,7 @@ Public Class incentive_bonus_verifikator
                                                     total = total + reader2.GetDouble("bonus")
                                                 End If
                                                 ketemu3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">"
                                                 If total_achievement_presentage > reader2.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1969,7 +1968,7 @@ Public Class incentive_bonus_verifikator
                                                     total = total + reader2.GetDouble("bonus")
                                                 End If
                                                 ketemu3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "<="
                                                 If total_achievement_presentage >= reader2.GetDouble("mulai_achievement") And total_achievement_presentage <= reader2.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1981,7 +1980,7 @@ Public Class incentive_bonus_verifikator
                                                     total = total + reader2.GetDouble("bonus")
                                                 End If
                                                 ketemu3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">="
                                                 If total_achievement_presentage >= reader2.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -1993,7 +1992,7 @@ Public Class incentive_bonus_verifikator
                                                     total = total + reader2.GetDouble("bonus")
                                                 End If
                                                 ketemu3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "="
                                                 If total_achievement_presentage = reader2.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -2005,7 +2004,7 @@ Public Class incentive_bonus_verifikator
                                                     total = total + reader2.GetDouble("bonus")
                                                 End If
                                                 ketemu3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                         End Select
                                     End If
                                 Case ">="
@@ -2022,7 +2021,7 @@ Public Class incentive_bonus_verifikator
                                                     total = total + reader2.GetDouble("bonus")
                                                 End If
                                                 ketemu3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">"
                                                 If total_achievement_presentage > reader2.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -2034,7 +2033,7 @@ Public Class incentive_bonus_verifikator
                                                     total = total + reader2.GetDouble("bonus")
                                                 End If
                                                 ketemu3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "<="
                                                 If total_achievement_presentage >= reader2.GetDouble("mulai_achievement") And total_achievement_presentage <= reader2.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -2046,7 +2045,7 @@ Public Class incentive_bonus_verifikator
                                                     total = total + reader2.GetDouble("bonus")
                                                 End If
                                                 ketemu3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">="
                                                 If total_achievement_presentage >= reader2.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -2058,7 +2057,7 @@ Public Class incentive_bonus_verifikator
                                                     total = total + reader2.GetDouble("bonus")
                                                 End If
                                                 ketemu3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "="
                                                 If total_achievement_presentage = reader2.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -2070,7 +2069,7 @@ Public Class incentive_bonus_verifikator
                                                     total = total + reader2.GetDouble("bonus")
                                                 End If
                                                 ketemu3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                         End Select
                                     End If
                                 Case "="
@@ -2089,7 +2088,7 @@ Public Class incentive_bonus_verifikator
                                                     total = total + reader2.GetDouble("bonus")
                                                 End If
                                                 ketemu3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">"
                                                 If total_achievement_presentage > reader2.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -2101,7 +2100,7 @@ Public Class incentive_bonus_verifikator
                                                     total = total + reader2.GetDouble("bonus")
                                                 End If
                                                 ketemu3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "<="
                                                 If total_achievement_presentage >= reader2.GetDouble("mulai_achievement") And total_achievement_presentage <= reader2.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -2113,7 +2112,7 @@ Public Class incentive_bonus_verifikator
                                                     total = total + reader2.GetDouble("bonus")
                                                 End If
                                                 ketemu3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case ">="
                                                 If total_achievement_presentage >= reader2.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -2125,7 +2124,7 @@ Public Class incentive_bonus_verifikator
                                                     total = total + reader2.GetDouble("bonus")
                                                 End If
                                                 ketemu3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                             Case "="
                                                 If total_achievement_presentage = reader2.GetDouble("sampai_achievement") Then
                                                     item.SubItems.Add(format_currency(reader2.GetString("bonus")))
@@ -2137,7 +2136,7 @@ Public Class incentive_bonus_verifikator
                                                     total = total + reader2.GetDouble("bonus")
                                                 End If
                                                 ketemu3 = True
-                                                Exit While
+                                                If item.SubItems.Count > 3 Then Exit While
                                         End Select
                                     End If
                             End Select

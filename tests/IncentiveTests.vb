@@ -390,13 +390,16 @@ Public Class IncentiveTests
         Exec("insert into scheme_incentive_verifikator_sp_verifikasi (incentive_number, sp_verifikasi, operator, mulai_value_sp, sampai_value_sp, incentive) values ('T21-SP', 'SP ACC', '>=', 0, '500000', 5000), ('T21-SP', 'SP REJECT', '', 0, '0', 1000)")
         Exec("insert into scheme_incentive_verifikator_collection (incentive_number, mulai_angsuran, sampai_angsuran, incentive) values ('T21-VC', 2, 12, 2000)")
         Exec("insert into scheme_bonus_verifikator (bonus_number, operator_range, mulai_range_achievement, sampai_range_achievement, operator, mulai_achievement, sampai_achievement, bonus) values " &
-             "('T21-VB', '>=', 0, 1000000, '>=', 0, 100, 100000), ('T21-VB', '<', 0, 1000000, '<', 0, 100, 40000), ('T21-VB2', '<=', 0, 1000000, '<=', 90, 100, 33000)")
+             "('T21-VB', '>=', 0, 1000000, '>=', 0, 100, 100000), ('T21-VB', '<', 0, 1000000, '<', 0, 100, 40000), ('T21-VB2', '<=', 0, 1000000, '<=', 90, 100, 33000), " &
+             "('T21-VB3', '<=', 0, 1000000, '<=', 0, 50, 11000), ('T21-VB3', '<=', 0, 1000000, '<=', 51, 100, 22000)")
         Dim f = ProsesMaret2024(Of ZalneLia.incentive_bonus_verifikator)(AdminMenu().ButtonItem161, "ComboBox5=T21-SP", "ComboBox6=T21-VC", "ComboBox7=T21-VB", "CheckBox2=1", "CheckBox3=1")
         Assert.Equal({"T21-VR1", "Vera", "6.000", "2.000", "100.000", "0", "0", "0", "0", "108.000"}, Ringkas(f, "T21-VR1"))
         Assert.Equal({"T21-VR2", "Vino", "5.000", "0", "40.000", "0", "0", "0", "0", "45.000"}, Ringkas(f, "T21-VR2"))
         ' T21-VB2 (up to 1.000.000, 90-100%): VR1 at 100% gets 33.000; VR2's 800.000 is in the range but
         ' its 80% is not in the band: no bonus, and Process and the detail print go on.
         BonusDiLuarPita(f, "ComboBox7=T21-VB2", "T21-VR1|33.000|41.000", "T21-VR2|0|5.000")
+        ' T21-VB3, two bands of one range: VR2's 80% fails the first (0-50%) and is paid by the second.
+        BonusDiLuarPita(f, "ComboBox7=T21-VB3", "T21-VR2|22.000|27.000")
     End Sub
 
     ' Processes again with the bonus scheme given ("ComboBox7=T21-B2"), checks "code|bonus|total" of each summary row, and
@@ -428,11 +431,14 @@ Public Class IncentiveTests
                "coordinator|T21-CO1|T21-O4|4|500000|300000", "coordinator|T21-CO2|T21-O5|2|600000|600000")
         Exec("insert into operation_coordinator (kode_coordinator, nama_coordinator) values ('T21-CO1', 'Cora'), ('T21-CO2', 'Coki')")
         Exec("insert into scheme_bonus_coordinator (bonus_number, operator_range, mulai_range_achievement, sampai_range_achievement, operator, mulai_achievement, sampai_achievement, bonus) values " &
-             "('T21-CB', '>=', 0, 1000000, '>=', 0, 100, 150000), ('T21-CB', '<', 0, 1000000, '<', 0, 100, 60000), ('T21-CB2', '>=', 0, 1000000, '>=', 0, 100, 150000), ('T21-CB2', '<=', 0, 1000000, '<=', 90, 100, 33000)")
+             "('T21-CB', '>=', 0, 1000000, '>=', 0, 100, 150000), ('T21-CB', '<', 0, 1000000, '<', 0, 100, 60000), ('T21-CB2', '>=', 0, 1000000, '>=', 0, 100, 150000), ('T21-CB2', '<=', 0, 1000000, '<=', 90, 100, 33000), " &
+             "('T21-CB3', '<=', 0, 1000000, '<=', 0, 50, 11000), ('T21-CB3', '<=', 0, 1000000, '<=', 51, 100, 22000)")
         Dim f = ProsesMaret2024(Of ZalneLia.incentive_bonus_coordinator)(AdminMenu().ButtonItem162, "ComboBox5=T21-CB")
         Assert.Equal({"T21-CO1", "Cora", "0", "0", "150.000", "0", "0", "0", "0", "150.000"}, Ringkas(f, "T21-CO1"))
         Assert.Equal({"T21-CO2", "Coki", "0", "0", "60.000", "0", "0", "0", "0", "60.000"}, Ringkas(f, "T21-CO2"))
         BonusDiLuarPita(f, "ComboBox5=T21-CB2", "T21-CO1|150.000|150.000", "T21-CO2|0|0")
+        ' T21-CB3, two bands of one range: CO2's 60% fails the first (0-50%) and is paid by the second.
+        BonusDiLuarPita(f, "ComboBox5=T21-CB3", "T21-CO2|22.000|22.000")
     End Sub
 
     ' Answers the print choice (pilihan_cetak, the radio button given) and closes the viewer,
