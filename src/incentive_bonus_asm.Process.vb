@@ -343,7 +343,7 @@ Partial Public Class incentive_bonus_asm
                                         Case "<="
                                             If total_penjualan_tm / (bonus_tm_target * Int(rowData.GetDouble("jumlah_tm"))) * 100 >= rowData2.GetDouble("mulai_achievement") And total_penjualan_tm / (bonus_tm_target * Int(rowData.GetDouble("jumlah_tm"))) * 100 <= rowData2.GetDouble("sampai_achievement") Then
                                                 If rowData2.GetString("nilai_persen") = "1" Then
-                                                    item.SubItems.Add(format_currency(FormatNumber(CDbl(Replace(rowData2.GetString("bonus_persen"), ".", ",")) / 100 * (rowData.GetDouble("total_penjualan")), 0)))
+                                                    item.SubItems.Add(format_currency(FormatNumber(CDbl(Replace(rowData2.GetString("bonus_persen"), ".", ",")) / 100 * (total_penjualan_tm), 0)))
                                                     item.SubItems.Add("")
                                                     item.SubItems.Add("")
 

@@ -613,12 +613,13 @@ Public Class IncentiveTests
 
     ' A S M, March 2025: T21-ASM1 sells 600.000 and T21-ASM2 400.000, each with one TM; the TM
     ' target 500.000 gives 120% (">= 100": 90.000) and 80% ("0 < x < 100": 40.000).
-    ' Summary "Bonus " and Total: 90.000 / 40.000 (not the target 500.000).
+    ' Summary "Bonus " and Total: 90.000 / 40.000 (not the target 500.000). T21-ASM3 sells 1.200.000 with
+    ' two TMs less a credit note of 200.000: 1.000.000 / 1.000.000 = 100% ("<= 100", 10%): 100.000 of net.
     ' Bonus Of Year T21-ASMY (interval I March 2025, II April 2025, 500.000 a month; 1 team, cumulative):
     ' the month rows hold sales, target and status in cells 5, 6 and 8 for all ASMs as for one; ASM1's
     ' best window, March 600.000 / 500.000 = 120%, gives the 6-month 100% bonus 100.000, ASM2 (80%) 0.
     <Fact> Public Sub IncentiveBonusAsm_Process_SummaryTakesTheBonus()
-        For Each t In {"sales_asm where asm_code", "entry_actual_of_sales where nomor_sales_order", "entry_actual_of_sales_item where nomor", "scheme_bonus_tm_target where bonus_number", "scheme_bonus_asm where bonus_number", "scheme_bonus_year_asm where bonus_number", "scheme_bonus_year_asm_detail where bonus_number"}
+        For Each t In {"sales_asm where asm_code", "entry_actual_of_sales where nomor_sales_order", "entry_actual_of_sales_item where nomor", "entry_credit_notes where nomor", "entry_credit_notes_item where nomor", "scheme_bonus_tm_target where bonus_number", "scheme_bonus_asm where bonus_number", "scheme_bonus_year_asm where bonus_number", "scheme_bonus_year_asm_detail where bonus_number"}
             Exec("delete from " & t & " like 'T21-ASM%'")
         Next
         Exec("insert into scheme_bonus_tm_target (bonus_number, bonus) values ('T21-ASMT', 500000)")
@@ -629,6 +630,14 @@ Public Class IncentiveTests
             Exec("insert into entry_actual_of_sales (nomor_sales_order, deli_date, status_actual_of_sales, asm_code, tm_code) values (@p0, '2025-03-10', '1', @p1, @p1)", "T21-ASM" & x(0) & "-SO", "T21-ASM" & x(0))
             Exec("insert into entry_actual_of_sales_item (nomor, unit_price, total) values (@p0, @p1, @p1)", "T21-ASM" & x(0) & "-SO", x(1))
         Next
+        Exec("insert into scheme_bonus_asm (bonus_number, operator, mulai_achievement, sampai_achievement, jumlah_team, nilai_persen, bonus_persen) values ('T21-ASMB', '<=', 0, 100, 2, 1, 10)")
+        Exec("insert into sales_asm (asm_code, asm_name) values ('T21-ASM3', 'T21-ASM3')")
+        For Each tm In {"T21-ASM3-A", "T21-ASM3-B"}
+            Exec("insert into entry_actual_of_sales (nomor_sales_order, deli_date, status_actual_of_sales, asm_code, tm_code) values (@p0, '2025-03-10', '1', 'T21-ASM3', @p0)", tm)
+            Exec("insert into entry_actual_of_sales_item (nomor, total) values (@p0, 600000)", tm)
+        Next
+        Exec("insert into entry_credit_notes (nomor, credit_note_date, asm_code) values ('T21-ASM3-CN', '2025-03-20', 'T21-ASM3')")
+        Exec("insert into entry_credit_notes_item (nomor, total) values ('T21-ASM3-CN', 200000)")
         Exec("insert into scheme_bonus_year_asm (bonus_number, year_awal_interval1, bulan_awal_interval1, year_akhir_interval1, bulan_akhir_interval1, target_per_bulan_interval1, year_awal_interval2, bulan_awal_interval2, year_akhir_interval2, bulan_akhir_interval2, target_per_bulan_interval2) values ('T21-ASMY', 2025, 'March', 2025, 'March', 500000, 2025, 'April', 2025, 'April', 500000)")
         Exec("insert into scheme_bonus_year_asm_detail (bonus_number, jumlah_team, masa_6bulan_100_bonus, masa_6bulan_125_bonus, masa_6bulan_150_bonus, masa_6bulan_value_cummulative, masa_12bulan_value_cummulative) values ('T21-ASMY', 1, 100000, 125000, 150000, '1', '1')")
         Dim f = OpenFromMenu(Of ZalneLia.incentive_bonus_asm)(AdminMenu().ButtonItem136)
@@ -638,6 +647,7 @@ Public Class IncentiveTests
         Klik(f, "Button1")
         Assert.Equal({"T21-ASM1", "T21-ASM1", "0", "0", "90.000", "0", "0", "0", "0", "0", "0", "0", "0", "90.000"}, Ringkas(f, "T21-ASM1"))
         Assert.Equal({"40.000", "40.000"}, Ringkas(f, "T21-ASM2").Where(Function(c, i) i = 4 OrElse i = 13).ToArray())
+        Assert.Equal("100.000", Ringkas(f, "T21-ASM3")(4))
         Isi(f, "CheckBox6=1", "ComboBox10=T21-ASMY")
         Klik(f, "Button1")
         For Each a In {"T21-ASM1|600.000|Target|100.000", "T21-ASM2|400.000|No Target|0", "T21-ASM2|400.000|No Target"}
