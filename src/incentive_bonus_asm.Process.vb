@@ -1691,8 +1691,10 @@ Partial Public Class incentive_bonus_asm
                                 cmd.Dispose()
 
                                 ' No detail tier was found for counter_tm, so both bonus rows are
-                                ' shown with 0.
+                                ' shown with 0 and both amounts are reset.
                                 If ketemu_detail = False Then
+                                    bonus_6bln = 0
+                                    bonus_12bln = 0
                                     j = j + 1
                                     item = ListView1.Items.Add(rowData3.GetString("asm_code"))
                                     item.SubItems.Add(rowData3.GetString("asm_name"))

@@ -668,7 +668,8 @@ Public Class IncentiveTests
     ' target. T25-ASM1 misses December only: January-June 120%, 100.000. T25-ASM2 misses March and
     ' September, so every window holds a miss: 0. Every month of T25-ASM3 is on target, its best 6
     ' months, January-June 4.200.000 / 3.000.000 = 140%, give the tier's 125.000. For all and for one;
-    ' each ASM's team count is its own (1 TM a month, 12), under the tier of 20 teams.
+    ' each ASM's team count is its own (1 TM a month, 12), under the tier of 20 teams. T25-ASM4, after
+    ' them, sells nothing (0 teams, no tier): its yearly bonus in the summary is 0, not T25-ASM3's.
     <Fact> Public Sub IncentiveBonusAsm_YearNotCumulative_BestSixMonthsAllOnTarget()
         For Each t In {"sales_asm where asm_code", "entry_actual_of_sales where nomor_sales_order", "entry_actual_of_sales_item where nomor", "scheme_bonus_year_asm where bonus_number", "scheme_bonus_year_asm_detail where bonus_number"}
             Exec("delete from " & t & " like 'T25-ASM%'")
@@ -683,6 +684,7 @@ Public Class IncentiveTests
                 Exec("insert into entry_actual_of_sales_item (nomor, unit_price) values (@p0, @p1)", x(0) & "-" & m, CInt(x(1).Split(","c)(m - 1)) * 1000)
             Next
         Next
+        Exec("insert into sales_asm (asm_code, asm_name) values ('T25-ASM4', 'T25-ASM4')")
         Dim f = OpenFromMenu(Of ZalneLia.incentive_bonus_asm)(AdminMenu().ButtonItem136)
         Isi(f, "CheckBox3=0", "CheckBox6=1", "ComboBox10=T25-ASMY")
         For Each a In {"all|T25-ASM1|100.000", "all|T25-ASM2|0", "all|T25-ASM3|125.000", "T25-ASM1|T25-ASM1|100.000"}
@@ -690,6 +692,7 @@ Public Class IncentiveTests
             Isi(f, "ComboBox1=" & x(0))
             Klik(f, "Button1")
             Assert.Equal("Bonus : " & x(2), BonusEnamBulan(f.ListView1, x(1)))
+            If x(1) = "T25-ASM3" Then Assert.Equal({"125.000", "0"}, {Ringkas(f, "T25-ASM3")(12), Ringkas(f, "T25-ASM4")(12)})
         Next
         Exec("delete from entry_actual_of_sales where nomor_sales_order like 'T25-ASM%'")   ' the sales-flow reports list one page
     End Sub
