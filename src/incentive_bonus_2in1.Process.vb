@@ -3430,7 +3430,7 @@ Partial Public Class incentive_bonus_2in1
                                     target = 0
                                     kumulasi2 = 0
                                     target2 = 0
-                                    For k = j + 1 To ((j + 1) + (Int((jAkhir - (j + 1)) / 2))) + 1
+                                    For k = j + 1 To jAkhir - Int((jAkhir - (j + 1)) / 2)
                                         If k - jAkhir - Int(j / 2) <> 0 Then
                                             target6b = True
                                             For kmpl = k To (k + Int((jAkhir - (j + 1)) / 2))
@@ -3503,7 +3503,7 @@ Partial Public Class incentive_bonus_2in1
                                     ' jAkhir - (j + 1) = 11 and Int(11 / 2) = 5, so each window
                                     ' spans six rows, and seven start rows from j + 1 to j + 7 are
                                     ' tried.
-                                    For k = j + 1 To ((j + 1) + (Int((jAkhir - (j + 1)) / 2))) + 1
+                                    For k = j + 1 To jAkhir - Int((jAkhir - (j + 1)) / 2)
                                         For kmpl = k To (k + Int((jAkhir - (j + 1)) / 2))
                                             target += Int(Replace(ListView1.Items.Item(kmpl).SubItems(6).Text, ".", ""))
                                             target2 += Int(Replace(ListView1.Items.Item(kmpl).SubItems(7).Text, ".", ""))
@@ -4089,7 +4089,7 @@ Partial Public Class incentive_bonus_2in1
                                 target = 0
                                 kumulasi2 = 0
                                 target2 = 0
-                                For k = j + 1 To ((j + 1) + (Int((jAkhir - (j + 1)) / 2))) + 1
+                                For k = j + 1 To jAkhir - Int((jAkhir - (j + 1)) / 2)
                                     If k - jAkhir - Int(j / 2) <> 0 Then
                                         target6b = True
                                         For kmpl = k To (k + Int((jAkhir - (j + 1)) / 2))
@@ -4152,7 +4152,7 @@ Partial Public Class incentive_bonus_2in1
 
                                 ' With twelve month rows, each window spans six rows and seven
                                 ' start rows are tried, as in the all-teams branch.
-                                For k = j + 1 To ((j + 1) + (Int((jAkhir - (j + 1)) / 2))) + 1
+                                For k = j + 1 To jAkhir - Int((jAkhir - (j + 1)) / 2)
                                     For kmpl = k To (k + Int((jAkhir - (j + 1)) / 2))
                                         target += Int(Replace(ListView1.Items.Item(kmpl).SubItems(6).Text, ".", ""))
                                         target2 += Int(Replace(ListView1.Items.Item(kmpl).SubItems(7).Text, ".", ""))

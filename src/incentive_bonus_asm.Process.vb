@@ -1473,7 +1473,7 @@ Partial Public Class incentive_bonus_asm
                                         ' Int(11 / 2) = 5, so i runs from 3 to 9 and each window
                                         ' covers i to i + 5. That is seven six-row windows, the
                                         ' last being 9 to 14.
-                                        For i = row_awal + 1 To row_awal + 1 + Int((row_akhir - (row_awal + 1)) / 2) + 1
+                                        For i = row_awal + 1 To row_akhir - Int((row_akhir - (row_awal + 1)) / 2)
                                             For repit2 = i To i + Int((row_akhir - (row_awal + 1)) / 2)
                                                 ' Column 5 holds achievement and column 6 holds
                                                 ' target, as written by the month rows in the loops.
@@ -2302,7 +2302,7 @@ Partial Public Class incentive_bonus_asm
 
                                     ' Same sliding six-row windows as in the all-ASM path, reading
                                     ' achievement from column 5 and target from column 6.
-                                    For i = row_awal + 1 To row_awal + 1 + Int((row_akhir - (row_awal + 1)) / 2) + 1
+                                    For i = row_awal + 1 To row_akhir - Int((row_akhir - (row_awal + 1)) / 2)
                                         For repit2 = i To i + Int((row_akhir - (row_awal + 1)) / 2)
                                             counter_total = counter_total + Int(Replace(ListView1.Items(repit2).SubItems(5).Text, ".", ""))
                                             counter_target = counter_target + Int(Replace(ListView1.Items(repit2).SubItems(6).Text, ".", ""))

@@ -578,6 +578,10 @@ Public Class IncentiveTests
         Exec("update scheme_bonus_year_2in1 set masa_6bulan_value_cummulative = '0' where bonus_number = 'T16-Y'")
         f.Button1.PerformClick()
         Assert.Equal("Bonus : 200.000", BonusEnamBulan(f.ListView1, "T21-2B"))
+        ' An 11-month year (II July-November), cumulative: windows of 6, the last June-November; Jan-Jun 200.000.
+        Exec("update scheme_bonus_year_2in1 set masa_6bulan_value_cummulative = '1', bulan_akhir_interval2 = 'November' where bonus_number = 'T16-Y'")
+        f.Button1.PerformClick()
+        Assert.Equal("Bonus : 200.000", BonusEnamBulan(f.ListView1, "T21-2B"))
     End Sub
 
     ' 2 in 1, Bonus Of Semester for all teams, scheme T24-S (Semester I January 2025 alone, II
@@ -659,6 +663,16 @@ Public Class IncentiveTests
             Dim bulan = f.ListView1.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = x(0) AndAlso i.SubItems(2).Text = "Interval I")
             Assert.Equal({x(1), "500.000", x(2)}, {bulan.SubItems(5).Text, bulan.SubItems(6).Text, bulan.SubItems(8).Text})
             If x.Length = 4 Then Assert.Equal("Bonus : " & x(3), BonusEnamBulan(f.ListView1, x(0)))
+        Next
+        ' Interval II April-May (3 months, windows of 2) and 600.000 more of T21-ASM1 in April:
+        ' March-April 1.200.000 / 1.000.000 = 120%, 100.000, for all as for one.
+        Exec("update scheme_bonus_year_asm set bulan_akhir_interval2 = 'May' where bonus_number = 'T21-ASMY'")
+        Exec("insert into entry_actual_of_sales (nomor_sales_order, deli_date, status_actual_of_sales, asm_code, tm_code) values ('T21-ASM1-SO4', '2025-04-10', '1', 'T21-ASM1', 'T21-ASM1')")
+        Exec("insert into entry_actual_of_sales_item (nomor, unit_price, total) values ('T21-ASM1-SO4', 600000, 600000)")
+        For Each k In {"all", "T21-ASM1"}
+            Isi(f, "ComboBox1=" & k)
+            Klik(f, "Button1")
+            Assert.Equal("Bonus : 100.000", BonusEnamBulan(f.ListView1, "T21-ASM1"))
         Next
     End Sub
 
