@@ -233,7 +233,12 @@ Public Class backup_data
 
                             Next
 
-                            UploadFtpFileExists(Split(ftp_ad, "|")(0) & DatabaseName_zip, Split(ftp_ad, "|")(1), Split(ftp_ad, "|")(2))
+                            If UploadFtpFileExists(Split(ftp_ad, "|")(0) & DatabaseName_zip, Split(ftp_ad, "|")(1), Split(ftp_ad, "|")(2)) = False Then
+                                wait.CloseWaitScreen()
+                                MsgBox("Backup Database Success, but cannot send to cloud because server down !!!", MsgBoxStyle.Information, "Konfirmasi Data")
+                                logging("Backup database [Success] , but cannot send to cloud because server down")
+                                Exit Sub
+                            End If
 
 
                             wait.CloseWaitScreen()
@@ -263,7 +268,12 @@ Public Class backup_data
 
                             Next
 
-                            UploadFtpFileExists(Split(ftp_ad, "|")(0) & DatabaseName_zip, Split(ftp_ad, "|")(1), Split(ftp_ad, "|")(2))
+                            If UploadFtpFileExists(Split(ftp_ad, "|")(0) & DatabaseName_zip, Split(ftp_ad, "|")(1), Split(ftp_ad, "|")(2)) = False Then
+                                wait.CloseWaitScreen()
+                                MsgBox("Backup Database Success, but cannot send to cloud because server down !!!", MsgBoxStyle.Information, "Konfirmasi Data")
+                                logging("Backup database [Success] , but cannot send to cloud because server down")
+                                Exit Sub
+                            End If
 
 
                             wait.CloseWaitScreen()
@@ -309,10 +319,9 @@ Public Class backup_data
         Try
             Dim response As FtpWebResponse = request.GetResponse
         Catch ex As WebException
-            Dim response As FtpWebResponse = ex.Response
-            If (FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode) Then
-                Return False
-            End If
+            ' Only a size from the server shows the file is there: "file unavailable", a refused
+            ' login or a server that does not answer (no response at all) leave it not found.
+            Return False
         End Try
 
         Return True
@@ -401,7 +410,12 @@ Public Class backup_data
         Dim fs As Stream
         Dim fileBytes() As Byte = File.ReadAllBytes(FolderBrowserDialog1.SelectedPath & "\" & DatabaseName_zip)
 
-        fs = request.GetRequestStream()
+        ' False when the server does not answer or refuses the login or the file; True once sent.
+        Try
+            fs = request.GetRequestStream()
+        Catch ex As WebException
+            Return False
+        End Try
 
 
         Dim subFileSize As Integer
@@ -417,7 +431,7 @@ Public Class backup_data
             fs.Write(fileBytes, startingPosition, subFileSize)
         Next
         fs.Close()
-
+        Return True
 
     End Function
 End Class

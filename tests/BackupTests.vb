@@ -29,6 +29,17 @@ Public Class BackupTests
             f.Button3.PerformClick()
             Application.DoEvents()
             Assert.Contains("Backup Database Success", mb.Seen)
+            ' "Backup and send to cloud" with a cloud (FTP) server that does not answer
+            Dim ftp = Scalar("select ftp_address from master_login")
+            Exec("update master_login set ftp_address = 'ftp://127.0.0.1:9/|zl|zl'")
+            Try
+                f = OpenFromMenu(Of ZalneLia.backup_data)(AdminMenu().ButtonItem15)
+                f.FolderBrowserDialog1.SelectedPath = dir : f.TextBox1.Text = dir
+                f.Button4.PerformClick()
+            Finally
+                Exec("update master_login set ftp_address = @p0", ftp)
+            End Try
+            Assert.Contains("Backup Database Success, but cannot send to cloud because server down !!!", mb.Seen)
         End Using
         Dim dump = IO.Path.Combine(dir, "BackUpDataBase.sql")
         Assert.Contains("'T17B','T17 backup'", IO.File.ReadAllText(dump))
