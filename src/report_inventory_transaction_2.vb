@@ -147,8 +147,16 @@ Public Class report_inventory_transaction_2
                     reader = query.ExecuteReader
                     nomor = 0
                     While reader.Read
-                        item = ListView1.Items.Add(reader.GetString("product_code"))
+                        ' Each product's cells go under their headers: no warehouse, and the summed quantity
+                        ' of the posted actual of sales under Sold Out Qty.
+                        item = ListView1.Items.Add("")
+                        item.SubItems.Add("")
+                        item.SubItems.Add(reader.GetString("product_code"))
                         item.SubItems.Add(reader.GetString("product_name"))
+                        item.SubItems.Add("")
+                        item.SubItems.Add("")
+                        item.SubItems.Add("")
+                        item.SubItems.Add("")
                         item.SubItems.Add(reader.GetString("count_product"))
                         ' Tag holds column 0 of the select, the product code.
                         item.Tag = reader.GetString(0)

@@ -292,7 +292,7 @@ Public Class ReportTests
             Dim it = CType(Open(menu.ButtonItem95), ZalneLia.report_inventory_transaction)
             it.DateTimePicker1.Checked = False : it.DateTimePicker2.Checked = False
             it.Button2.PerformClick()
-            Assert.Equal("T15-P1|Kompor T15|2", Rows(it.ListView1).Single(Function(r) r.StartsWith("T15-P1")))
+            Assert.Equal("||T15-P1|Kompor T15|||||2", Rows(it.ListView1).Single(Function(r) r.StartsWith("||T15-P1")))
             Assert.Contains("Report file: report_inventory_transaction_cetak.rpt", dl.Printed)
             Assert.Contains("Selection formula:  {entry_actual_of_sales.status_actual_of_sales} = '1' and {entry_actual_of_sales.nomor_sales_order} like 'JKT-*'", dl.Printed)
             Assert.Contains("text100 = ZalneLia Cabang Jakarta", dl.Printed)
@@ -314,7 +314,9 @@ Public Class ReportTests
             it.DateTimePicker1.Checked = True : it.DateTimePicker2.Checked = True
             it.DateTimePicker1.Value = New Date(2031, 3, 12) : it.DateTimePicker2.Value = New Date(2031, 3, 12)
             it.Button1.PerformClick()
-            Assert.Equal({"T15-P1|Kompor T15|2", "T15-P2|Panci T15|1"}, Rows(it.ListView1))
+            ' Product code, name and quantity under Product Code, Product Name and Sold Out Qty.
+            Assert.Equal({"||T15-P1|Kompor T15|||||2", "||T15-P2|Panci T15|||||1"}, Rows(it.ListView1))
+            Assert.Equal({"Product Code", "Product Name", "Sold Out Qty"}, {2, 3, 8}.Select(Function(c) it.ListView1.Columns(c).Text))
             Assert.Equal("1 - 2 dari 2", it.ToolStripLabel1.Text)
             Assert.Empty(mb.Seen)
         End Using
