@@ -244,9 +244,6 @@ Partial Public Class process_actual_of_sales_posting
                         item.SubItems.Add(reader.GetString("nomor_sales_order"))
 
                         item.Tag = reader.GetString("nomor_sales_order")
-                        ' cnt equals the new item's index because the list was cleared before the
-                        ' loop, so this sets the same Tag as the line above.
-                        ListView1.Items(cnt).Tag = reader.GetString("nomor_sales_order")
 
                         ' Rows alternate light blue and white, counted from the top of the current
                         ' page.

@@ -237,7 +237,6 @@ Public Class process_approve_kwitansi
                         ' The sales order number in Tag is what detail and the double-click
                         ' handlers pass to inquiry_statement_of_account_detail.
                         item.Tag = DR.GetString("nomor_sales_order")
-                        ListView1.Items(a).Tag = DR.GetString("nomor_sales_order")
                         ' Even rows get the light blue background. ColumnClick repeats this after
                         ' sorting because the colors follow position.
                         If a Mod 2 = 0 Then

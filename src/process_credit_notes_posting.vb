@@ -169,7 +169,6 @@ Public Class process_credit_notes_posting
                         ' The Tag holds nomor, the key every update uses. The visible text is the
                         ' credit note number.
                         item.Tag = reader.GetString("nomor")
-                        ListView1.Items(num1).Tag = reader.GetString("nomor")
                         ' Even rows get the light blue stripe.
                         If (num1 Mod 2 = 0) Then
                             ListView1.Items(num1).BackColor = Color.FromArgb(223, 237, 254)

@@ -327,8 +327,15 @@ Public Class BillingTests
             Exec("update billing_detail set kredit = debet, balance = 0 where nomor_sales_order = @p0", nomor)
             Exec("insert into entry_credit_notes (nomor, credit_note_number, type_transaction, credit_note_date, received_no, customer_code, warehouse_code, invoice_number, total, status, nomor_sales_order, no_order) values ('JKT-T13-CNP', 'T13-CN-P', 'Retur', curdate(), 'T13-RP', 'T13-C1', 'T13-WH', @p0, 300000, '0', @p1, 'T13-403')", "JKT3171" & Format(Today, "MMyy") & "0403", nomor)
             Exec("insert into entry_credit_notes_item (nomor, no_urut, product_code, product_name, quantity, unit, unit_price, total, category) values ('JKT-T13-CNP', 1, 'T13-P1', 'Kompor', 1, 'Pcs', 300000, 300000, '1|1|1|Months')")
+            ' Yes: a note of the next day beside it, and the list sorted by number, descending, and loaded again (as after each Yes)
+            If tombol = "yes1" Then Exec("insert into entry_credit_notes (nomor, credit_note_number, type_transaction, credit_note_date, received_no, customer_code, warehouse_code, invoice_number, total, status, nomor_sales_order, no_order) values ('JKT-T13-CNQ', 'T13-CN-Q', 'Retur', curdate() + interval 1 day, 'T13-RQ', 'T13-C1', 'T13-WH', @p0, 300000, '0', @p1, 'T13-403')", "JKT3171" & Format(Today, "MMyy") & "0403", nomor)
             Using mb As New MsgBoxCatcher()
                 Dim p = OpenFromMenu(Of process_credit_notes_posting)(AdminMenu().ButtonItem93)
+                If tombol = "yes1" Then
+                    Raise(p.ListView1, "OnColumnClick", New ColumnClickEventArgs(0))
+                    Raise(p.ListView1, "OnColumnClick", New ColumnClickEventArgs(0))
+                    p.refreshall()
+                End If
                 For Each it As ListViewItem In p.ListView1.Items
                     it.Checked = it.Text = "T13-CN-P"
                 Next
@@ -337,6 +344,7 @@ Public Class BillingTests
             Assert.Equal(tombol & " 1", tombol & " " & CStr(Scalar("select status from entry_credit_notes where nomor = 'JKT-T13-CNP'")))
             Assert.Equal(tombol & " 10 1", tombol & " " & CStr(Scalar("select concat(qty_total, ' ', qty_cn) from inventory_product where warehouse_code = 'T13-WH' and product_code = 'T13-P1'")))
             Assert.Equal(tombol & " 0 0", tombol & " " & CStr(Scalar("select concat(sum(balance), ' ', sum(cn_pay)) from billing_detail where nomor_sales_order = @p0", nomor)))
+            If tombol = "yes1" Then Assert.Equal("0", Scalar("select status from entry_credit_notes where nomor = 'JKT-T13-CNQ'"))
         Next
     End Sub
 
