@@ -90,6 +90,8 @@ Partial Public Class process_actual_of_sales_posting
                             sql = "insert into billing_pra (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,veri_date,sp_date,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,dp) values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10,'0','',@p11,@p12,@p13,@p14,@p15,@p16,@p17,@p18,@p19,@p20,@p21,@p22,@p23,@p24,@p25,@p26,@p27,@p28,@p29,@p30,@p31,@p32,@p33)"
                             execute_commandsql(sql, "insert", "", ListView1.Items.Item(i).SubItems(ListView1.Columns.Count - 1).Text, ListView1.Items.Item(i).Text, ListView1.Items.Item(i).SubItems(2).Text, ListView1.Items.Item(i).SubItems(3).Text, ListView1.Items.Item(i).SubItems(4).Text, toSQLDate(d1), toSQLDate(due), ListView1.Items.Item(i).SubItems(5).Text, ListView1.Items.Item(i).SubItems(9).Text, ListView1.Items.Item(i).SubItems(10).Text, ListView1.Items.Item(i).SubItems(11).Text, invoice, kuitansi, CDbl(ListView1.Items.Item(i).SubItems(13).Text), CDbl(Replace(ListView1.Items.Item(i).SubItems(14).Text, ".", "")), cicilan, ListView1.Items.Item(i).SubItems(1).Text, toSQLDate(DateTime.Parse(ListView1.Items.Item(i).SubItems(8).Text)), toSQLDate(DateTime.Parse(ListView1.Items.Item(i).SubItems(30).Text)), ListView1.Items.Item(i).SubItems(16).Text, ListView1.Items.Item(i).SubItems(17).Text, ListView1.Items.Item(i).SubItems(18).Text, ListView1.Items.Item(i).SubItems(19).Text, ListView1.Items.Item(i).SubItems(26).Text, ListView1.Items.Item(i).SubItems(27).Text, ListView1.Items.Item(i).SubItems(28).Text, ListView1.Items.Item(i).SubItems(29).Text, ListView1.Items.Item(i).SubItems(20).Text, ListView1.Items.Item(i).SubItems(21).Text, ListView1.Items.Item(i).SubItems(22).Text, ListView1.Items.Item(i).SubItems(23).Text, ListView1.Items.Item(i).SubItems(24).Text, ListView1.Items.Item(i).SubItems(25).Text, CDbl(ListView1.Items.Item(i).SubItems(31).Text))
                             kodeapproveyes = kodeapproveyes & " " & ListView1.Items.Item(i).Text
+                            sql = "update customer set last_sales_date = '" & toSQLDate(d1) & "' where customer_code = @p0"
+                            execute_commandsql(sql, "update", "", ListView1.Items.Item(i).SubItems(1).Text)
                         End If
 
                     Else
@@ -120,14 +122,13 @@ Partial Public Class process_actual_of_sales_posting
                         sql = "insert into billing_pra (nomor_sales_order,no_order,deliveryman_code,helper_code,warehouse_code,deli_date,due_date,truck_number,no_spb,no_ro,no_rpf,status_billing,note,invoice_number,dp_receipt,diskon,total,total_installment,customer_code,veri_date,sp_date,kode_provinsi,kode_kabupaten,kode_kecamatan,kode_desa,spv_code,coordinator_code,verificator_code,collector_code,asm_code,tm_code,db_code,twoinone_code,pd_code,canvas_code,dp) values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10,'0','',@p11,@p12,@p13,@p14,@p15,@p16,@p17,@p18,@p19,@p20,@p21,@p22,@p23,@p24,@p25,@p26,@p27,@p28,@p29,@p30,@p31,@p32,@p33)"
                         execute_commandsql(sql, "insert", "", ListView1.Items.Item(i).SubItems(ListView1.Columns.Count - 1).Text, ListView1.Items.Item(i).Text, ListView1.Items.Item(i).SubItems(2).Text, ListView1.Items.Item(i).SubItems(3).Text, ListView1.Items.Item(i).SubItems(4).Text, toSQLDate(d1), toSQLDate(due), ListView1.Items.Item(i).SubItems(5).Text, ListView1.Items.Item(i).SubItems(9).Text, ListView1.Items.Item(i).SubItems(10).Text, ListView1.Items.Item(i).SubItems(11).Text, invoice, kuitansi, CDbl(ListView1.Items.Item(i).SubItems(13).Text), CDbl(Replace(ListView1.Items.Item(i).SubItems(14).Text, ".", "")), cicilan, ListView1.Items.Item(i).SubItems(1).Text, toSQLDate(DateTime.Parse(ListView1.Items.Item(i).SubItems(8).Text)), toSQLDate(DateTime.Parse(ListView1.Items.Item(i).SubItems(30).Text)), ListView1.Items.Item(i).SubItems(16).Text, ListView1.Items.Item(i).SubItems(17).Text, ListView1.Items.Item(i).SubItems(18).Text, ListView1.Items.Item(i).SubItems(19).Text, ListView1.Items.Item(i).SubItems(26).Text, ListView1.Items.Item(i).SubItems(27).Text, ListView1.Items.Item(i).SubItems(28).Text, ListView1.Items.Item(i).SubItems(29).Text, ListView1.Items.Item(i).SubItems(20).Text, ListView1.Items.Item(i).SubItems(21).Text, ListView1.Items.Item(i).SubItems(22).Text, ListView1.Items.Item(i).SubItems(23).Text, ListView1.Items.Item(i).SubItems(24).Text, ListView1.Items.Item(i).SubItems(25).Text, CDbl(ListView1.Items.Item(i).SubItems(31).Text))
                         kodeapproveyes = kodeapproveyes & " " & ListView1.Items.Item(i).Text
+                        sql = "update customer set last_sales_date = '" & toSQLDate(d1) & "' where customer_code = @p0"
+                        execute_commandsql(sql, "update", "", ListView1.Items.Item(i).SubItems(1).Text)
 
                     End If
                 Else
                     cek_warehouse = True
                 End If
-
-                sql = "update customer set last_sales_date = '" & toSQLDate(d1) & "' where customer_code = @p0"
-                execute_commandsql(sql, "update", "", ListView1.Items.Item(i).SubItems(1).Text)
 
                 ' update kuitansi n invoice terbaru
                 sql = "update master_cabang set kuitansi = '" & kuitansi_awal & "',invoice  = '" & invoice_awal & "' where kode_cabang = @p0"
@@ -194,6 +195,8 @@ Partial Public Class process_actual_of_sales_posting
 
                             execute_commandsql(sql, "insert", "", ListView1.Items.Item(a3).SubItems(ListView1.Columns.Count - 1).Text, ListView1.Items.Item(a3).Text, ListView1.Items.Item(a3).SubItems(2).Text, ListView1.Items.Item(a3).SubItems(3).Text, ListView1.Items.Item(a3).SubItems(4).Text, toSQLDate(d1), toSQLDate(due), ListView1.Items.Item(a3).SubItems(5).Text, ListView1.Items.Item(a3).SubItems(9).Text, ListView1.Items.Item(a3).SubItems(10).Text, ListView1.Items.Item(a3).SubItems(11).Text, invoice, kuitansi, CDbl(ListView1.Items.Item(a3).SubItems(13).Text), CDbl(Replace(ListView1.Items.Item(a3).SubItems(14).Text, ".", "")), cicilan, ListView1.Items.Item(a3).SubItems(1).Text, toSQLDate(DateTime.Parse(ListView1.Items.Item(a3).SubItems(8).Text)), toSQLDate(DateTime.Parse(ListView1.Items.Item(a3).SubItems(30).Text)), ListView1.Items.Item(a3).SubItems(16).Text, ListView1.Items.Item(a3).SubItems(17).Text, ListView1.Items.Item(a3).SubItems(18).Text, ListView1.Items.Item(a3).SubItems(19).Text, ListView1.Items.Item(a3).SubItems(26).Text, ListView1.Items.Item(a3).SubItems(27).Text, ListView1.Items.Item(a3).SubItems(28).Text, ListView1.Items.Item(a3).SubItems(29).Text, ListView1.Items.Item(a3).SubItems(20).Text, ListView1.Items.Item(a3).SubItems(21).Text, ListView1.Items.Item(a3).SubItems(22).Text, ListView1.Items.Item(a3).SubItems(23).Text, ListView1.Items.Item(a3).SubItems(24).Text, ListView1.Items.Item(a3).SubItems(25).Text, CDbl(ListView1.Items.Item(a3).SubItems(31).Text))
                             kodeapproveyes = kodeapproveyes & " " & ListView1.Items.Item(a3).Text
+                            sql = "update customer set last_sales_date = '" & toSQLDate(d1) & "' where customer_code = @p0"
+                            execute_commandsql(sql, "update", "", ListView1.Items.Item(a3).SubItems(1).Text)
                         End If
 
                     Else
@@ -225,14 +228,13 @@ Partial Public Class process_actual_of_sales_posting
 
                         execute_commandsql(sql, "insert", "", ListView1.Items.Item(a3).SubItems(ListView1.Columns.Count - 1).Text, ListView1.Items.Item(a3).Text, ListView1.Items.Item(a3).SubItems(2).Text, ListView1.Items.Item(a3).SubItems(3).Text, ListView1.Items.Item(a3).SubItems(4).Text, toSQLDate(d1), toSQLDate(due), ListView1.Items.Item(a3).SubItems(5).Text, ListView1.Items.Item(a3).SubItems(9).Text, ListView1.Items.Item(a3).SubItems(10).Text, ListView1.Items.Item(a3).SubItems(11).Text, invoice, kuitansi, CDbl(ListView1.Items.Item(a3).SubItems(13).Text), CDbl(Replace(ListView1.Items.Item(a3).SubItems(14).Text, ".", "")), cicilan, ListView1.Items.Item(a3).SubItems(1).Text, toSQLDate(DateTime.Parse(ListView1.Items.Item(a3).SubItems(8).Text)), toSQLDate(DateTime.Parse(ListView1.Items.Item(a3).SubItems(30).Text)), ListView1.Items.Item(a3).SubItems(16).Text, ListView1.Items.Item(a3).SubItems(17).Text, ListView1.Items.Item(a3).SubItems(18).Text, ListView1.Items.Item(a3).SubItems(19).Text, ListView1.Items.Item(a3).SubItems(26).Text, ListView1.Items.Item(a3).SubItems(27).Text, ListView1.Items.Item(a3).SubItems(28).Text, ListView1.Items.Item(a3).SubItems(29).Text, ListView1.Items.Item(a3).SubItems(20).Text, ListView1.Items.Item(a3).SubItems(21).Text, ListView1.Items.Item(a3).SubItems(22).Text, ListView1.Items.Item(a3).SubItems(23).Text, ListView1.Items.Item(a3).SubItems(24).Text, ListView1.Items.Item(a3).SubItems(25).Text, CDbl(ListView1.Items.Item(a3).SubItems(31).Text))
                         kodeapproveyes = kodeapproveyes & " " & ListView1.Items.Item(a3).Text
+                        sql = "update customer set last_sales_date = '" & toSQLDate(d1) & "' where customer_code = @p0"
+                        execute_commandsql(sql, "update", "", ListView1.Items.Item(a3).SubItems(1).Text)
 
                     End If
                 Else
                     cek_warehouse = True
                 End If
-
-                sql = "update customer set last_sales_date = '" & toSQLDate(d1) & "' where customer_code = @p0"
-                execute_commandsql(sql, "update", "", ListView1.Items.Item(a3).SubItems(1).Text)
 
                 sql = "update master_cabang set kuitansi = '" & kuitansi_awal & "',invoice  = '" & invoice_awal & "' where kode_cabang = @p0"
                 execute_commandsql(sql, "update", "", kode_branc)

@@ -410,6 +410,11 @@ Public Class SalesTests
                      "select nomor_sales_order, no_order, deliveryman_code, helper_code, 'B 1''2', 'T12-W1', no_spb, no_ro, deli_date, due_date, veri_date, veri_date, '0', 'T12-C''1', kode_provinsi, kode_kabupaten, kode_kecamatan, kode_desa, spv_code, coordinator_code, verificator_code, collector_code, 5850000, dp from entry_deliveryman_assignment where nomor_sales_order = @p0", n)
                 Exec("insert into entry_actual_of_sales_item select * from entry_sales_order_item where nomor = @p0", n)
             Next
+            ' Yes To All also meets an order of customer T12-C3 with no warehouse: it is skipped, and T12-C3 keeps its last sales date
+            Exec("delete from customer where customer_code = 'T12-C3'")
+            Exec("insert into customer (customer_code, last_sales_date) values ('T12-C3', '2020-01-31')")
+            Exec("delete from entry_actual_of_sales where nomor_sales_order = 'JKT-T12-Q3'")
+            If posting = "yestoall1" Then Exec("insert into entry_actual_of_sales (nomor_sales_order, no_order, deli_date, due_date, veri_date, status_actual_of_sales, customer_code) values ('JKT-T12-Q3', 'T12-Q3', curdate(), curdate(), curdate(), '0', 'T12-C3')")
             Using mb As New MsgBoxCatcher()
                 Dim p = OpenFromMenu(Of process_actual_of_sales_posting)(AdminMenu().ButtonItem49)
                 For Each n In nomor
@@ -421,7 +426,9 @@ Public Class SalesTests
             End Using
             Assert.Equal(posting & ": 1 1", posting & ": " & CStr(Scalar("select group_concat(status_actual_of_sales order by nomor_sales_order separator ' ') from entry_actual_of_sales where nomor_sales_order in ('JKT-T12-Q1', 'JKT-T12-Q2')")))
             Assert.Equal(posting & ": B 1'2 T12-C'1 5850000 3 3450000|B 1'2 T12-C'1 5850000 3 3450000", posting & ": " & CStr(Scalar("select group_concat(concat_ws(' ', truck_number, customer_code, total, total_installment, dp) order by nomor_sales_order separator '|') from billing_pra where nomor_sales_order in ('JKT-T12-Q1', 'JKT-T12-Q2')")))
+            Assert.Equal(posting & ": 2020-01-31", posting & ": " & CStr(Scalar("select cast(last_sales_date as char) from customer where customer_code = 'T12-C3'")))
         Next
+        Exec("delete from entry_actual_of_sales where nomor_sales_order = 'JKT-T12-Q3'")
     End Sub
 
     ' the head office posts (yes2_Click) an order of JKT and then one of PST: JKT's invoice counter keeps the number it gave
