@@ -277,7 +277,7 @@ Partial Public Class entry_sales_order_item
                 Val(ListView1.Items(i).SubItems(ListView1.Items(i).SubItems.Count - 1).Text) = 0 Then Continue For
             ' TextBox4 is a percentage applied to every line. Each line's discounted share is
             ' rounded on its own.
-            total_discount = Val(TextBox4.Text)
+            total_discount = Val(Replace(TextBox4.Text, ".", ""))
 
 
             subtotal += Val(Replace(ListView1.Items(i).SubItems(ListView1.Items(i).SubItems.Count - 1).Text, ".", ""))

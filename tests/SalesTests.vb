@@ -155,6 +155,10 @@ Public Class SalesTests
                 Dim f = CType(x, entry_sales_order_item)
                 f.ListView1.SelectedItems.Clear()
                 f.TextBox1.Text = "T12-ED3B"
+                ' a discount pasted with a dot: the totals take it without the dot (25), and so does the stored discount
+                f.TextBox4.Text = "2.5"
+                f.jumlah_subtotal()
+                Assert.Equal("2.587.500", f.TextBox6.Text)
                 f.Button3.PerformClick()
                 left = f.TextBox1.Text
                 f.Button5.PerformClick()
@@ -164,6 +168,7 @@ Public Class SalesTests
             Assert.Empty(mb.Seen)
             Assert.Equal("", left)
             Assert.Equal("T12-ED3B", Scalar("select no_order from entry_sales_order where nomor = 'JKT-T12-ED3'"))
+            Assert.Equal("25 4387500 2587500", Scalar("select concat_ws(' ', diskon, total, dp) from entry_sales_order where nomor = 'JKT-T12-ED3'"))
         End Using
     End Sub
 
@@ -217,6 +222,16 @@ Public Class SalesTests
         End Using
         Assert.Equal("T12-P1 2 3600000|T12-P2 3 2250000", Scalar("select group_concat(concat_ws(' ', product_code, quantity, total) order by no_urut separator '|') from entry_sales_order_item where nomor = 'JKT-T12-LV1'"))
         Assert.Equal("T12-LV1 5850000", Scalar("select concat_ws(' ', no_order, total) from entry_sales_order where nomor = 'JKT-T12-LV1'"))
+        ' a discount pasted with a dot: the total takes it without the dot (25), and so does the stored discount
+        Using mb As New MsgBoxCatcher()
+            Dim g As New entry_sales_order_item_lama_vat With {.Tag = "edit|JKT-T12-LV1"}
+            g.Show()
+            g.TextBox4.Text = "2.5"
+            g.jumlah_subtotal()
+            g.Button3.PerformClick()
+            g.Close()
+        End Using
+        Assert.Equal("25 4387500", Scalar("select concat_ws(' ', diskon, total) from entry_sales_order where nomor = 'JKT-T12-LV1'"))
     End Sub
 
     ' a product code typed on a new line that an earlier line holds adds one to that line, at its price
