@@ -2980,9 +2980,10 @@ Partial Public Class incentive_bonus_tm
                         achievement_interval1 = 0
                         target_interval1 = 0
                         If conn2.State <> ConnectionState.Open Then conn2.Open()
-                        ' sebelum_j marks the last row before this manager's month rows. After both
+                        ' sebelum_j marks the last row before the month rows of this manager's
+                        ' scheme row (it is taken again for each scheme row). After both
                         ' intervals, sesudah_j marks the last month row, so rows sebelum_j + 1 to
-                        ' sesudah_j are this manager's months. sebelum_j must be taken before any
+                        ' sesudah_j are that scheme row's months. sebelum_j must be taken before any
                         ' month row is added.
                         sebelum_j = j 'last 1
                         incentive_menu = "select * from scheme_bonus_year_tm where bonus_number = @bonus_number "
@@ -2993,6 +2994,7 @@ Partial Public Class incentive_bonus_tm
 
                             achievement_interval1 = 0
                             target_interval1 = 0
+                            sebelum_j = j
                             ' y2 is the start year and is advanced past December. y1 is the end
                             ' year, used only for the single-month test.
                             y2 = drincent.GetInt16("year_awal_interval1")
@@ -3633,8 +3635,8 @@ Partial Public Class incentive_bonus_tm
                     achievement_interval1 = 0
                     target_interval1 = 0
                     If conn2.State <> ConnectionState.Open Then conn2.Open()
-                    ' sebelum_j is taken before any month row of this manager, so the read-backs below
-                    ' cover exactly the rows this branch adds.
+                    ' sebelum_j is taken before any month row of this manager and again for each
+                    ' scheme row, so the read-backs below cover exactly that scheme row's rows.
                     sebelum_j = j 'last 1
                     incentive_menu = "select * from scheme_bonus_year_tm where bonus_number = @bonus_number "
                     cmdincent = New MySqlCommand(incentive_menu, conn2)
@@ -3646,6 +3648,7 @@ Partial Public Class incentive_bonus_tm
                         ' from that row's two intervals only.
                         achievement_interval1 = 0
                         target_interval1 = 0
+                        sebelum_j = j
                         y2 = drincent.GetInt16("year_awal_interval1")
                         y1 = drincent.GetInt16("year_akhir_interval1")
                         bulan3 = global1.bulan(drincent.GetString("bulan_awal_interval1"), "huruf")

@@ -2035,8 +2035,9 @@ Partial Public Class incentive_bonus_tm
                             conn2.Open()
                         End If
 
-                        ' Rows after index_awal_year, up to index_akhir_year, are this TM's
-                        ' monthly rows. The 6-month and 12-month totals read them back from
+                        ' Rows after index_awal_year, up to index_akhir_year, are the monthly
+                        ' rows of this TM's scheme row (index_awal_year is taken again for each
+                        ' scheme row). The 6-month and 12-month totals read them back from
                         ' ListView1 by index, so no other rows may be added in between.
                         index_awal_year = i
 
@@ -2050,10 +2051,11 @@ Partial Public Class incentive_bonus_tm
                         ' two total rows.
                         Do While dr2.Read
 
-                            ' The 12-month sums restart for every scheme row, so each pair of
-                            ' total rows covers only that row's two intervals.
+                            ' The 12-month sums and the first row index restart for every scheme
+                            ' row, so each pair of total rows covers only that row's two intervals.
                             bonus_year_12_bulan_bersih_pencapaian = 0
                             target_bonus_year_12_bulan_bersih_pencapaian = 0
+                            index_awal_year = i
 
                             tahun_awal_interval = dr2.GetInt16("year_awal_interval1")
                             tahun_akhir_interval = dr2.GetInt16("year_akhir_interval1")
@@ -2849,8 +2851,8 @@ NEXT_BONUS_YEAR_12_BULAN:
                         conn2.Open()
                     End If
 
-                    ' Monthly rows of the selected TM start after this index, and the totals read
-                    ' them back by index.
+                    ' Monthly rows of the selected TM start after this index (taken again for each
+                    ' scheme row), and the totals read them back by index.
                     index_awal_year = i
 
                     Dim str1 As String
@@ -2864,6 +2866,7 @@ NEXT_BONUS_YEAR_12_BULAN:
 
                         bonus_year_12_bulan_bersih_pencapaian = 0
                         target_bonus_year_12_bulan_bersih_pencapaian = 0
+                        index_awal_year = i
 
                         tahun_awal_interval = dr2.GetInt16("year_awal_interval1")
                         tahun_akhir_interval = dr2.GetInt16("year_akhir_interval1")
