@@ -3315,7 +3315,7 @@ Partial Public Class incentive_bonus_tm
                                     interval2 = 0
                                     second1 = 0
 
-                                    For j2 = (sebelum_j + 1) To CInt(sebelum_j + 1 + Int((sesudah_j - (sebelum_j + 1)) / 2) + 1)
+                                    For j2 = (sebelum_j + 1) To CInt(sesudah_j - Int((sesudah_j - (sebelum_j + 1)) / 2))
                                         If j2 - sesudah_j = Int(sebelum_j / 2) Then
                                             Exit For
                                         Else
@@ -3403,11 +3403,12 @@ Partial Public Class incentive_bonus_tm
 
                                     ' These are sliding windows over this manager's month rows.
                                     ' With n = sesudah_j - sebelum_j rows, each window spans Int((n -
-                                    ' 1) / 2) + 1 rows, and the start moves one row at a time.
+                                    ' 1) / 2) + 1 rows, and the start moves one row at a time; the
+                                    ' last window ends at sesudah_j, also for an odd n.
                                     ' Example: 12 month rows at indices 11 to 22 (sebelum_j 10) give
                                     ' Int(11 / 2) + 1 = 6 rows per window. The windows start at 11
                                     ' through 17, seven in all, and the last covers 17 to 22.
-                                    For j2 = (sebelum_j + 1) To CInt(sebelum_j + 1 + Int((sesudah_j - (sebelum_j + 1)) / 2) + 1)
+                                    For j2 = (sebelum_j + 1) To CInt(sesudah_j - Int((sesudah_j - (sebelum_j + 1)) / 2))
                                         'buat nilai cummulative persen_tertinggi
                                         For j3 = j2 To CInt(j2 + Int((sesudah_j - (sebelum_j + 1)) / 2))
                                             ' The window sums use the same text read-back as
@@ -3944,7 +3945,7 @@ Partial Public Class incentive_bonus_tm
                                 interval2 = 0
                                 second1 = 0
 
-                                For j2 = (sebelum_j + 1) To CInt(sebelum_j + 1 + Int((sesudah_j - (sebelum_j + 1)) / 2) + 1)
+                                For j2 = (sebelum_j + 1) To CInt(sesudah_j - Int((sesudah_j - (sebelum_j + 1)) / 2))
                                     If j2 - sesudah_j = Int(sebelum_j / 2) Then
                                         Exit For
                                     Else
@@ -4012,7 +4013,7 @@ Partial Public Class incentive_bonus_tm
                                 second1 = 0
                                 ' The same windows apply: Int((n - 1) / 2) + 1 rows each, where n
                                 ' is the number of month rows.
-                                For j2 = (sebelum_j + 1) To CInt(sebelum_j + 1 + Int((sesudah_j - (sebelum_j + 1)) / 2) + 1)
+                                For j2 = (sebelum_j + 1) To CInt(sesudah_j - Int((sesudah_j - (sebelum_j + 1)) / 2))
                                     'buat nilai cummulative persen_tertinggi
                                     For j3 = j2 To CInt(j2 + Int((sesudah_j - (sebelum_j + 1)) / 2))
                                         first1 = first1 + Int(Replace(ListView1.Items(j3).SubItems(5).Text, ".", ""))

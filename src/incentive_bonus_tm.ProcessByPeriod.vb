@@ -2523,7 +2523,7 @@ Partial Public Class incentive_bonus_tm
                                     sum_buttom_six_month = 0
                                     target_6_bulan = 0
 
-                                    For x As Integer = index_awal_year + 1 To CInt(index_awal_year + 1 + Int((index_akhir_year - (index_awal_year + 1)) / 2) + 1)
+                                    For x As Integer = index_awal_year + 1 To CInt(index_akhir_year - Int((index_akhir_year - (index_awal_year + 1)) / 2))
                                         If x - index_akhir_year - Int(index_awal_year / 2) <> 0 Then
                                             is_all_target = True
                                             For y As Integer = x To CInt(x + Int((index_akhir_year - (index_awal_year + 1)) / 2))
@@ -2598,7 +2598,7 @@ EXIT_SUM_YEAR_6_BLN:
                                     sum_buttom_six_month = 0
                                     target_6_bulan = 0
 
-                                    For x As Integer = index_awal_year + 1 To CInt(index_awal_year + 1 + Int((index_akhir_year - (index_awal_year + 1)) / 2) + 1)
+                                    For x As Integer = index_awal_year + 1 To CInt(index_akhir_year - Int((index_akhir_year - (index_awal_year + 1)) / 2))
                                         For y As Integer = x To CInt(x + Int((index_akhir_year - (index_awal_year + 1)) / 2))
 
                                             bonus_year_6_bulan_kotor_pencapaian += Int(Replace(ListView1.Items(y).SubItems(6).Text, ".", ""))
@@ -3289,7 +3289,7 @@ NEXT_BONUS_YEAR_12_BULAN:
                                 sum_buttom_six_month = 0
                                 target_6_bulan = 0
 
-                                For x As Integer = index_awal_year + 1 To CInt(index_awal_year + 1 + Int((index_akhir_year - (index_awal_year + 1)) / 2) + 1)
+                                For x As Integer = index_awal_year + 1 To CInt(index_akhir_year - Int((index_akhir_year - (index_awal_year + 1)) / 2))
                                     If x - index_akhir_year - Int(index_awal_year / 2) <> 0 Then
                                         is_all_target = True
                                         For y As Integer = x To CInt(x + Int((index_akhir_year - (index_awal_year + 1)) / 2))
@@ -3364,7 +3364,7 @@ EXIT_SUM_YEAR_6_BLN_3:
                                 sum_buttom_six_month = 0
                                 target_6_bulan = 0
 
-                                For x As Integer = index_awal_year + 1 To CInt(index_awal_year + 1 + Int((index_akhir_year - (index_awal_year + 1)) / 2) + 1)
+                                For x As Integer = index_awal_year + 1 To CInt(index_akhir_year - Int((index_akhir_year - (index_awal_year + 1)) / 2))
                                     For y As Integer = x To CInt(x + Int((index_akhir_year - (index_awal_year + 1)) / 2))
 
                                         bonus_year_6_bulan_kotor_pencapaian += Int(Replace(ListView1.Items(y).SubItems(6).Text, ".", ""))

@@ -513,6 +513,15 @@ Public Class IncentiveTests
             b.PerformClick()
             Assert.Equal("Bonus : 200.000", BonusEnamBulan(f.ListView1, "T21-TM1"))
         Next
+        ' Interval II July-November: eleven month rows, the last window ends at November (Jan-Jun best).
+        Exec("update scheme_bonus_year_tm set bulan_akhir_interval2 = 'November' where bonus_number = 'T21-TMY'")
+        For Each k In {"0", "1"}
+            Exec("update scheme_bonus_year_tm set masa_6bulan_value_cummulative = @p0 where bonus_number = 'T21-TMY'", k)
+            For Each b In {f.Button1, f.Button3}
+                b.PerformClick()
+                Assert.Equal("Bonus : 200.000", BonusEnamBulan(f.ListView1, "T21-TM1"))
+            Next
+        Next
         ' A second scheme row of the bonus number (2026, no sales) is judged on its own months only.
         Exec("insert into scheme_bonus_year_tm (bonus_number, year_awal_interval1, bulan_awal_interval1, year_akhir_interval1, bulan_akhir_interval1, target_per_bulan_interval1, year_awal_interval2, bulan_awal_interval2, year_akhir_interval2, bulan_akhir_interval2, target_per_bulan_interval2, masa_6bulan_value_cummulative, masa_12bulan_value_cummulative) " &
              "values ('T21-TMY', 2026, 'January', 2026, 'June', 1000000, 2026, 'July', 2026, 'December', 1000000, '0', '1')")
