@@ -147,7 +147,8 @@ Partial Public Class incentive_bonus_tm
                         ' bucketed by the month and year of deli_date. Grouping by tm_code with
                         ' one tm_code gives at most one row, so the loop only copies it. With no
                         ' sales, totalpenjualan keeps the 0 it had at the start of the manager.
-                        baris = "select sum(b.total) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and  month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and tm_code = @tm_code group by tm_code "
+                        ' It sums unit_price, as the product rows and the one-manager branch do.
+                        baris = "select sum(unit_price) as total_penjualan from entry_actual_of_sales a,entry_actual_of_sales_item b where b.nomor = a.nomor_sales_order and a.status_actual_of_sales = '1' and  month(a.deli_date) = @bulan and year(a.deli_date) = @tahun and tm_code = @tm_code group by tm_code "
                         cmd = New MySqlCommand(baris, conn)
                         ' The month comes from the name in ComboBox11 through bulan; the year is
                         ' passed as the raw text of TextBox2.

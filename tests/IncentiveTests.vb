@@ -468,12 +468,12 @@ Public Class IncentiveTests
     End Class
 
     ' Team Manager T21-TM1, posted sales 2025 (one line each, unit_price): January 5.000.000, February
-    ' 4.000.000, March 1.000.000 + 2.000.000, April-June 1.100.000, July-December 100.000 each, all of
+    ' 4.000.000, March 1.000.000 + 2.000.000 (total 1.800.000), April-June 1.100.000, July-December 100.000 each, all of
     ' T21-P1. Incentive, March: 3.000.000 / target 2.000.000 = 150% >= 100: 10.000 x 2 lines = 20.000.
     ' Year (cumulative, 1.000.000 a month): best 6 months Jan-Jun 15.300.000 / 6.000.000 = 255%:
     ' 200.000; 12 months 15.900.000 / 12.000.000 = 132,5%: 100.000; the larger 200.000. Total 220.000.
     ' The same year bonus by Process by Period. Not cumulative: Jan-Jun is the one run of 6 months all
-    ' on target (later windows hold July): 255%, 200.000 in both processes.
+    ' on target (later windows hold July): 255% (251% on the totals by Period), 200.000 in both processes.
     <Fact> Public Sub IncentiveBonusTm_ProcessAndDetailPrint()
         Exec("delete from entry_actual_of_sales_item where nomor like 'T21-TM1-%'")
         Exec("delete from entry_actual_of_sales where nomor_sales_order like 'T21-TM1-%'")
@@ -486,6 +486,7 @@ Public Class IncentiveTests
         Next
         For Each t In {"scheme_incentive_tm", "scheme_incentive_tm_target"} : Exec("delete from " & t & " where incentive_number = 'T21-TMI'") : Next
         Exec("delete from scheme_bonus_year_tm where bonus_number = 'T21-TMY'")
+        Exec("update entry_actual_of_sales_item set total = 1800000 where nomor = 'T21-TM1-4'")    ' 10% off the line
         Exec("insert into scheme_incentive_tm_target (incentive_number, incentive) values ('T21-TMI', 2000000)")
         Exec("insert into scheme_incentive_tm (incentive_number, product, operator, mulai_achievement, sampai_achievement, incentive) values ('T21-TMI', 'T21-P1', '>=', 0, 100, 10000)")
         Exec("insert into scheme_bonus_year_tm (bonus_number, year_awal_interval1, bulan_awal_interval1, year_akhir_interval1, bulan_akhir_interval1, target_per_bulan_interval1, year_awal_interval2, bulan_awal_interval2, year_akhir_interval2, bulan_akhir_interval2, target_per_bulan_interval2, " &
@@ -499,6 +500,13 @@ Public Class IncentiveTests
             Assert.Empty(mb.Seen)
         End Using
         Assert.Equal({"T21-TM1", "TM T21", "20.000", "0", "0", "0", "0", "0", "200.000", "220.000"}, Ringkas(f, "T21-TM1"))
+        ' All managers: T21-TM1's month total and row are the same as alone (unit_price, 3.000.000).
+        For Each k In {"all", "T21-TM1"}
+            Isi(f, "ComboBox1=" & k)
+            f.Button1.PerformClick()
+            Assert.Equal({"T21-TM1", "TM T21", "20.000", "0", "0", "0", "0", "0", "200.000", "220.000"}, Ringkas(f, "T21-TM1"))
+            Assert.Equal("3.000.000", f.ListView1.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "T21-TM1" AndAlso i.SubItems(3).Text = "Total All").SubItems(5).Text)
+        Next
         ZalneLia.My.Forms.form_cetak.Tag = ""
         Using c As New Cetak(1)
             f.Button2.PerformClick()
