@@ -300,9 +300,6 @@ Public Class scheme_bonus_semester_demo_booker
                         End If
                         item.SubItems.Add(format_currency(dataread.GetString("bonus")))
                         item.Tag = dataread.GetString("nomor")
-                        ' baris matches the item's index only because the list was cleared at the
-                        ' start of this case.
-                        ListView1.Items(baris).Tag = dataread.GetString("nomor")
                         If baris Mod 2 = 0 Then
                             ListView1.Items(baris).BackColor = Color.FromArgb(223, 237, 254)
                         Else

@@ -123,6 +123,17 @@ Public Class IncentiveTests
             "ComboBox3=July", "TextBox6=2025", "ComboBox4=December", "TextBox2=1.000.000", "TextBox3=500.000")
         Assert.Equal(500000.0, Scalar("select bonus from scheme_bonus_semester_demo_booker where bonus_number = 'T16-SDB' and target_per_bulan = 1000000"))
         Assert.Contains(f.ListView1.Items.Cast(Of ListViewItem)(), Function(i) i.Text = "T16-SDB")
+        ' Sorted by number, descending, and loaded again (Refresh): Delete on T16-SDB deletes T16-SDB, not T16-SDC
+        Exec("delete from scheme_bonus_semester_demo_booker where bonus_number = 'T16-SDC'")
+        Exec("insert into scheme_bonus_semester_demo_booker (bonus_number) values ('T16-SDC')")
+        Raise(f.ListView1, "OnColumnClick", New ColumnClickEventArgs(0))
+        Raise(f.ListView1, "OnColumnClick", New ColumnClickEventArgs(0))
+        Using mb As New MsgBoxCatcher()
+            Klik(f, "refresh1")
+            f.ListView1.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "T16-SDB").Selected = True
+            Klik(f, "hapus")
+        End Using
+        Assert.Equal("T16-SDC", Scalar("select group_concat(bonus_number) from scheme_bonus_semester_demo_booker where bonus_number like 'T16-SD%'"))
     End Sub
 
     <Fact> Public Sub SchemeBonusYearTm_SaveListsTheScheme()
