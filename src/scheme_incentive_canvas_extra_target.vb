@@ -309,7 +309,6 @@ Public Function konek_database() As Boolean
                     item = ListView1.Items.Add(rd.GetString("incentive_number"))
                     item.SubItems.Add(format_currency(rd.GetString("target_achievement")))
                     item.Tag = rd.GetString("nomor")
-                    ListView1.Items.Item(a).Tag = rd.GetString("nomor")
 
                     ' Even rows are tinted and odd rows are white.
                     If a Mod 2 = 0 Then

@@ -152,6 +152,17 @@ Public Class IncentiveTests
             "ComboBox2=T16-CV", "TextBox4=7.500.000")
         Assert.Equal(7500000.0, Scalar("select target_achievement from scheme_incentive_canvas_extra_target where incentive_number = 'T16-CV'"))
         Assert.Contains(f.ListView1.Items.Cast(Of ListViewItem)(), Function(i) i.Text = "T16-CV")
+        ' Sorted by number, descending, and loaded again (Refresh): Delete on T16-CV deletes T16-CV, not T16-CW
+        Exec("delete from scheme_incentive_canvas_extra_target where incentive_number = 'T16-CW'")
+        Exec("insert into scheme_incentive_canvas_extra_target (incentive_number) values ('T16-CW')")
+        Raise(f.ListView1, "OnColumnClick", New ColumnClickEventArgs(0))
+        Raise(f.ListView1, "OnColumnClick", New ColumnClickEventArgs(0))
+        Using mb As New MsgBoxCatcher()
+            Klik(f, "refresh1")
+            f.ListView1.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "T16-CV").Selected = True
+            Klik(f, "hapus")
+        End Using
+        Assert.Equal("T16-CW", Scalar("select group_concat(incentive_number) from scheme_incentive_canvas_extra_target where incentive_number like 'T16-C_'"))
     End Sub
     ' Sales of promoter demo T16-PD1 in 2025 (posted unless said): January 2.000.000, February
     ' 1.500.000, March 7.000.000 (P1 10 x, P2 4 x) less a posted credit note of 1.000.000 (P1 2 x),
