@@ -124,7 +124,6 @@ Public Class lhi_list
                         item.Tag = my_reader.GetString("nomor")
 
                         '----------------------
-                        ListView1.Items(counter).Tag = my_reader.GetString("nomor")
                         'berwarna selang seling biru putih
                         If counter Mod 2 = 0 Then
                             ListView1.Items(counter).BackColor = Color.FromArgb(223, 237, 254)

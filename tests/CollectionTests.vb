@@ -104,7 +104,9 @@ Public Class CollectionTests : Implements IDisposable
             Dim nomor = CStr(Scalar("select nomor from entry_lembar_hasil_inkaso where nomor_lhi = 'T14A-LHI'"))
             Assert.StartsWith("JKT-", nomor)
             Assert.Equal(1000000.0, CDbl(Scalar("select sum(outstanding) from entry_lembar_hasil_inkaso_item where nomor = @p0", nomor)))
-            ' Entry > Collection > Add: the sheet from lhi_list, the bank number, 200.000 paid on the first kwitansi
+            ' Entry > Collection > Add: the sheet from lhi_list (sorted by number, descending, and searched, beside sheet T14A-LHJ), the bank number, 200.000 paid on the first kwitansi
+            Exec("delete from entry_lembar_hasil_inkaso where nomor_lhi = 'T14A-LHJ'")
+            Exec("insert into entry_lembar_hasil_inkaso (nomor, nomor_lhi, lhi_date, collector_code, status_LHI) values ('JKT-T14A-X', 'T14A-LHJ', curdate(), 'T14-COLA', '0')")
             Dim col = OpenFromMenu(Of entry_collection)(AdminMenu().ButtonItem55)
             OnShown(Of pilihan_cabang)(Sub(p)
                                            p.ComboBox1.SelectedItem = "Cabang Jakarta"
@@ -116,12 +118,17 @@ Public Class CollectionTests : Implements IDisposable
                                                                                                           Raise(f.TextBox7, "OnValidated", EventArgs.Empty)
                                                                                                           f.simpan.PerformClick()
                                                                                                       End Sub)
+                                                                    Raise(l.ListView1, "OnColumnClick", New ColumnClickEventArgs(0))
+                                                                    Raise(l.ListView1, "OnColumnClick", New ColumnClickEventArgs(0))
+                                                                    l.TextBox33.Text = "T14A-LH"
+                                                                    l.Cari.PerformClick()
                                                                     l.ListView1.Items.Cast(Of ListViewItem).First(Function(it) it.Text = "T14A-LHI").Selected = True
                                                                     Raise(l.ListView1, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 5, 5, 0))
                                                                 End Sub)
                                            p.ok.PerformClick()
                                        End Sub)
             col.tambah.PerformClick()
+            Exec("delete from entry_lembar_hasil_inkaso where nomor_lhi = 'T14A-LHJ'")
             Assert.Equal(200000.0, CDbl(Scalar("select sum(pay) from entry_collection_item where nomor = @p0 and kwitansi_number = 'T14A-KW2'", nomor)))
             Assert.Empty(mb.Seen)
         End Using
