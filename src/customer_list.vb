@@ -160,11 +160,7 @@ Public Class customer_list
                         item.SubItems.Add(reader_customer.GetString("kode_desa"))
                         item.SubItems.Add(reader_customer.GetString("registration_date"))
                         item.SubItems.Add(reader_customer.GetString("cabang"))
-                        ' The same row is tagged twice. Items(count) is always the item just
-                        ' added, because the list was cleared before the loop and rows are only
-                        ' appended.
                         item.Tag = reader_customer.GetString("customer_code")
-                        ListView1.Items.Item(count).Tag = reader_customer.GetString("customer_code")
                         ' Even rows get the light blue, odd rows white. ListView1_ColumnClick
                         ' repeats this after a sort.
                         If count Mod 2 = 0 Then
