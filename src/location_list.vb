@@ -149,9 +149,8 @@ Partial Public Class location_list
                         item.SubItems.Add(reader.GetString("price_list"))
 
                         item.Tag = reader.GetString(0)
-                        ' The Tag ends up holding nomor. prospect_selectitem returns it after the
-                        ' row text.
-                        ListView1.Items(urutan).Tag = reader.GetString("nomor")
+                        ' Column 0 of every select here is prospect.nomor, so the Tag holds nomor.
+                        ' prospect_selectitem returns it after the row text.
                         ' Even rows are Lavender, odd rows White, by read order.
                         If urutan Mod 2 = 0 Then
                             ListView1.Items(urutan).BackColor = Color.Lavender
