@@ -123,17 +123,23 @@ Public Class IncentiveTests
             "ComboBox3=July", "TextBox6=2025", "ComboBox4=December", "TextBox2=1.000.000", "TextBox3=500.000")
         Assert.Equal(500000.0, Scalar("select bonus from scheme_bonus_semester_demo_booker where bonus_number = 'T16-SDB' and target_per_bulan = 1000000"))
         Assert.Contains(f.ListView1.Items.Cast(Of ListViewItem)(), Function(i) i.Text = "T16-SDB")
-        ' Sorted by number, descending, and loaded again (Refresh): Delete on T16-SDB deletes T16-SDB, not T16-SDC
-        Exec("delete from scheme_bonus_semester_demo_booker where bonus_number = 'T16-SDC'")
-        Exec("insert into scheme_bonus_semester_demo_booker (bonus_number) values ('T16-SDC')")
-        Raise(f.ListView1, "OnColumnClick", New ColumnClickEventArgs(0))
-        Raise(f.ListView1, "OnColumnClick", New ColumnClickEventArgs(0))
+        HapusSetelahUrut(f, "scheme_bonus_semester_demo_booker", "bonus_number", "T16-SDB", "T16-SDC")
+    End Sub
+
+    ' Adds the record lain beside pilih, sorts the list by number, descending, loads it again (Refresh) and deletes
+    ' pilih: pilih goes, not lain (the keys stay with their rows).
+    Private Shared Sub HapusSetelahUrut(f As Form, tabel As String, kolom As String, pilih As String, lain As String)
+        Exec("delete from " & tabel & " where " & kolom & " = @p0", lain)
+        Exec("insert into " & tabel & " (" & kolom & ") values (@p0)", lain)
+        Dim lv = CType(f.Controls.Find("ListView1", True)(0), ListView)
+        Raise(lv, "OnColumnClick", New ColumnClickEventArgs(0))
+        Raise(lv, "OnColumnClick", New ColumnClickEventArgs(0))
         Using mb As New MsgBoxCatcher()
             Klik(f, "refresh1")
-            f.ListView1.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "T16-SDB").Selected = True
+            lv.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = pilih).Selected = True
             Klik(f, "hapus")
         End Using
-        Assert.Equal("T16-SDC", Scalar("select group_concat(bonus_number) from scheme_bonus_semester_demo_booker where bonus_number like 'T16-SD%'"))
+        Assert.Equal(lain, Scalar("select group_concat(" & kolom & ") from " & tabel & " where " & kolom & " in (@p0, @p1)", pilih, lain))
     End Sub
 
     <Fact> Public Sub SchemeBonusYearTm_SaveListsTheScheme()
@@ -152,17 +158,7 @@ Public Class IncentiveTests
             "ComboBox2=T16-CV", "TextBox4=7.500.000")
         Assert.Equal(7500000.0, Scalar("select target_achievement from scheme_incentive_canvas_extra_target where incentive_number = 'T16-CV'"))
         Assert.Contains(f.ListView1.Items.Cast(Of ListViewItem)(), Function(i) i.Text = "T16-CV")
-        ' Sorted by number, descending, and loaded again (Refresh): Delete on T16-CV deletes T16-CV, not T16-CW
-        Exec("delete from scheme_incentive_canvas_extra_target where incentive_number = 'T16-CW'")
-        Exec("insert into scheme_incentive_canvas_extra_target (incentive_number) values ('T16-CW')")
-        Raise(f.ListView1, "OnColumnClick", New ColumnClickEventArgs(0))
-        Raise(f.ListView1, "OnColumnClick", New ColumnClickEventArgs(0))
-        Using mb As New MsgBoxCatcher()
-            Klik(f, "refresh1")
-            f.ListView1.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "T16-CV").Selected = True
-            Klik(f, "hapus")
-        End Using
-        Assert.Equal("T16-CW", Scalar("select group_concat(incentive_number) from scheme_incentive_canvas_extra_target where incentive_number like 'T16-C_'"))
+        HapusSetelahUrut(f, "scheme_incentive_canvas_extra_target", "incentive_number", "T16-CV", "T16-CW")
     End Sub
     ' Sales of promoter demo T16-PD1 in 2025 (posted unless said): January 2.000.000, February
     ' 1.500.000, March 7.000.000 (P1 10 x, P2 4 x) less a posted credit note of 1.000.000 (P1 2 x),
