@@ -836,8 +836,8 @@ Public Class incentive_bonus_coordinator
                                         Exit Select
                                 End Select
                             End While
-                            ' When no scheme row paid a bonus (no range matched, or the matching
-                            ' row's percentage test failed), the row still has only code, name
+                            ' When no scheme row paid a bonus (no row's range and percentage test
+                            ' both passed), the row still has only code, name
                             ' and total, and is padded with six blanks to reach nine cells.
                             If item.SubItems.Count = 3 Then
                                 item.SubItems.Add("")
