@@ -65,6 +65,7 @@ Public Class backup_data
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         If TextBox1.Text <> "" Then
+            FolderBrowserDialog1.SelectedPath = TextBox1.Text
             Dim xMsgInfo As String
             Dim di As New IO.DirectoryInfo(FolderBrowserDialog1.SelectedPath)
 
@@ -155,6 +156,7 @@ Public Class backup_data
         Dim ftp_ad As String = cek_ftp_address()
 
         If TextBox1.Text <> "" Then
+            FolderBrowserDialog1.SelectedPath = TextBox1.Text
             Dim xMsgInfo As String
             Dim di As New IO.DirectoryInfo(FolderBrowserDialog1.SelectedPath)
 

@@ -25,7 +25,7 @@ Public Class BackupTests
         Dim dir = NewFolder()
         Using mb As New MsgBoxCatcher()
             Dim f = OpenFromMenu(Of ZalneLia.backup_data)(AdminMenu().ButtonItem15)
-            f.FolderBrowserDialog1.SelectedPath = dir : f.TextBox1.Text = dir
+            f.TextBox1.Text = dir                                      ' typed, not browsed
             f.Button3.PerformClick()
             Application.DoEvents()
             Assert.Contains("Backup Database Success", mb.Seen)
@@ -34,7 +34,7 @@ Public Class BackupTests
             Exec("update master_login set ftp_address = 'ftp://127.0.0.1:9/|zl|zl'")
             Try
                 f = OpenFromMenu(Of ZalneLia.backup_data)(AdminMenu().ButtonItem15)
-                f.FolderBrowserDialog1.SelectedPath = dir : f.TextBox1.Text = dir
+                f.TextBox1.Text = dir
                 f.Button4.PerformClick()
             Finally
                 Exec("update master_login set ftp_address = @p0", ftp)
