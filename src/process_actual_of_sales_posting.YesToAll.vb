@@ -62,6 +62,7 @@ Partial Public Class process_actual_of_sales_posting
                     If ListView1.Items.Item(i).SubItems(7).Text = "" Or ListView1.Items.Item(i).SubItems(7).Text = "00/00/0000" Then
                         If ListView1.Items.Item(i).SubItems(8).Text = "" Or ListView1.Items.Item(i).SubItems(8).Text = "00/00/0000" Then
                             invoiceduluakhir = True
+                            Continue For
                         Else
                             veri = Date.Parse(ListView1.Items.Item(i).SubItems(8).Text)
                             due = veri.AddMonths(1)
@@ -128,6 +129,7 @@ Partial Public Class process_actual_of_sales_posting
                     End If
                 Else
                     cek_warehouse = True
+                    Continue For
                 End If
 
                 ' update kuitansi n invoice terbaru
@@ -166,6 +168,7 @@ Partial Public Class process_actual_of_sales_posting
                     If ListView1.Items.Item(a3).SubItems(7).Text = "" Or ListView1.Items.Item(a3).SubItems(7).Text = "00/00/0000" Then
                         If ListView1.Items.Item(a3).SubItems(8).Text = "" Or ListView1.Items.Item(a3).SubItems(8).Text = "00/00/0000" Then
                             invoiceduluakhir = True
+                            Continue For
                         Else
                             veri = Date.Parse(ListView1.Items.Item(a3).SubItems(8).Text)
                             due = veri.AddMonths(1)
@@ -234,6 +237,7 @@ Partial Public Class process_actual_of_sales_posting
                     End If
                 Else
                     cek_warehouse = True
+                    Continue For
                 End If
 
                 sql = "update master_cabang set kuitansi = '" & kuitansi_awal & "',invoice  = '" & invoice_awal & "' where kode_cabang = @p0"

@@ -413,35 +413,39 @@ Public Class SalesTests
         End Using
     End Sub
 
-    ' Yes with two rows checked, Yes To All and the unwired yes2_Click each post two orders whose stored truck number
-    ' and customer code hold a quote (B 1'2, T12-C'1): both billing_pra rows are written with the values as stored, and
-    ' with the most installments of the order's lines (its 3x line, not the cash line read last)
+    ' Yes with two rows checked, Yes To All (at the head office and by the branch user cabang) and the unwired yes2_Click
+    ' each post two orders whose stored truck number and customer code hold a quote (B 1'2, T12-C'1): both billing_pra
+    ' rows are written with the values as stored, with the most installments of the order's lines (its 3x line, not the
+    ' cash line read last), and with consecutive invoice and DP receipt numbers
     <Fact> Public Sub ActualOfSalesPosting_TwoRowsWithAQuoteInStoredFields_AreBothPosted()
         Dim nomor = {"JKT-T12-Q1", "JKT-T12-Q2"}
-        For Each posting In {"yes1", "yestoall1", "yes2_Click"}
+        For Each posting In {"yes1", "yestoall1", "yes2_Click", "yestoall1 cabang"}
             For Each n In nomor
                 SeedDeliveryAssignment(n)
                 Exec("insert into entry_actual_of_sales (nomor_sales_order, no_order, deliveryman_code, helper_code, truck_number, warehouse_code, no_spb, no_ro, deli_date, due_date, veri_date, sp_date, status_actual_of_sales, customer_code, kode_provinsi, kode_kabupaten, kode_kecamatan, kode_desa, spv_code, coordinator_code, verificator_code, collector_code, total, dp) " &
                      "select nomor_sales_order, no_order, deliveryman_code, helper_code, 'B 1''2', 'T12-W1', no_spb, no_ro, deli_date, due_date, veri_date, veri_date, '0', 'T12-C''1', kode_provinsi, kode_kabupaten, kode_kecamatan, kode_desa, spv_code, coordinator_code, verificator_code, collector_code, 5850000, dp from entry_deliveryman_assignment where nomor_sales_order = @p0", n)
                 Exec("insert into entry_actual_of_sales_item select * from entry_sales_order_item where nomor = @p0", n)
             Next
-            ' Yes To All also meets an order of customer T12-C3 with no warehouse: it is skipped, and T12-C3 keeps its last sales date
+            ' Yes To All also meets, between the two, an order of customer T12-C3 with no warehouse: it is skipped, T12-C3 keeps
+            ' its last sales date and the order after it takes the next invoice and DP receipt numbers
             Exec("delete from customer where customer_code = 'T12-C3'")
             Exec("insert into customer (customer_code, last_sales_date) values ('T12-C3', '2020-01-31')")
             Exec("delete from entry_actual_of_sales where nomor_sales_order = 'JKT-T12-Q3'")
-            If posting = "yestoall1" Then Exec("insert into entry_actual_of_sales (nomor_sales_order, no_order, deli_date, due_date, veri_date, status_actual_of_sales, customer_code) values ('JKT-T12-Q3', 'T12-Q3', curdate(), curdate(), curdate(), '0', 'T12-C3')")
+            If posting.StartsWith("yestoall1") Then Exec("insert into entry_actual_of_sales (nomor_sales_order, no_order, deli_date, due_date, veri_date, status_actual_of_sales, customer_code) values ('JKT-T12-Q3', 'T12-Q1X', curdate(), curdate(), curdate(), '0', 'T12-C3')")
             Using mb As New MsgBoxCatcher()
-                Dim p = OpenFromMenu(Of process_actual_of_sales_posting)(AdminMenu().ButtonItem49)
+                If posting = "yestoall1 cabang" Then SignIn("cabang", "cabang", mb) : ClickItem(ZalneLia.My.Forms.Menu_Utama.ButtonItem49) : Application.DoEvents()
+                Dim p = If(posting = "yestoall1 cabang", ZalneLia.My.Forms.Menu_Utama.Panel1.Controls.OfType(Of process_actual_of_sales_posting)().First(), OpenFromMenu(Of process_actual_of_sales_posting)(AdminMenu().ButtonItem49))
                 For Each n In nomor
                     Row(p.ListView1, n).Checked = True
                 Next
                 If posting = "yes1" Then p.yes1.PerformClick()
-                If posting = "yestoall1" Then p.yestoall1.PerformClick()
+                If posting.StartsWith("yestoall1") Then p.yestoall1.PerformClick()
                 If posting = "yes2_Click" Then GetType(process_actual_of_sales_posting).GetMethod(posting, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(p, {Nothing, EventArgs.Empty})
             End Using
             Assert.Equal(posting & ": 1 1", posting & ": " & CStr(Scalar("select group_concat(status_actual_of_sales order by nomor_sales_order separator ' ') from entry_actual_of_sales where nomor_sales_order in ('JKT-T12-Q1', 'JKT-T12-Q2')")))
             Assert.Equal(posting & ": B 1'2 T12-C'1 5850000 3 3450000|B 1'2 T12-C'1 5850000 3 3450000", posting & ": " & CStr(Scalar("select group_concat(concat_ws(' ', truck_number, customer_code, total, total_installment, dp) order by nomor_sales_order separator '|') from billing_pra where nomor_sales_order in ('JKT-T12-Q1', 'JKT-T12-Q2')")))
             Assert.Equal(posting & ": 2020-01-31", posting & ": " & CStr(Scalar("select cast(last_sales_date as char) from customer where customer_code = 'T12-C3'")))
+            Assert.Equal(posting & ": 1 1", posting & ": " & CStr(Scalar("select concat_ws(' ', max(right(invoice_number, 6)) - min(right(invoice_number, 6)), max(right(dp_receipt, 6)) - min(right(dp_receipt, 6))) from billing_pra where nomor_sales_order in ('JKT-T12-Q1', 'JKT-T12-Q2')")))
         Next
         Exec("delete from entry_actual_of_sales where nomor_sales_order = 'JKT-T12-Q3'")
     End Sub
