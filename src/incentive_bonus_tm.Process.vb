@@ -921,8 +921,12 @@ Partial Public Class incentive_bonus_tm
                             cmdincent = New MySqlCommand(incentive_menu, conn2)
                             cmdincent.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
                             ' The achievement goes in as a Double parameter, so the comparison
-                            ' with sampai_achievement is done by MySQL.
+                            ' with sampai_achievement is done by MySQL. Prepare sends it as a
+                            ' binary Double: as SQL text the Infinity or NaN of a 0 target would
+                            ' be read as a column name. Infinity is at or above every
+                            ' sampai_achievement, NaN at or above none.
                             cmdincent.Parameters.AddWithValue("@achievement", total / target * 100)
+                            cmdincent.Prepare()
                             drincent = cmdincent.ExecuteReader
 
                             If drincent.Read = True Then
@@ -1112,6 +1116,7 @@ Partial Public Class incentive_bonus_tm
                                                 cmd.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
                                                 cmd.Parameters.AddWithValue("@achievement", total / target * 100)
                                                 cmd.Parameters.AddWithValue("@jumlah_promotor", jumlah_promotor)
+                                                cmd.Prepare()
                                                 dr = cmd.ExecuteReader
                                                 Do While dr.Read
                                                     sesudah_bonus = True
@@ -1246,6 +1251,7 @@ Partial Public Class incentive_bonus_tm
                                                 cmd.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
                                                 cmd.Parameters.AddWithValue("@achievement", total / target * 100)
                                                 cmd.Parameters.AddWithValue("@jumlah_promotor", jumlah_promotor)
+                                                cmd.Prepare()
                                                 dr = cmd.ExecuteReader
                                                 Do While dr.Read
                                                     sesudah_bonus = True
@@ -1507,6 +1513,7 @@ Partial Public Class incentive_bonus_tm
                         cmdincent = New MySqlCommand(incentive_menu, conn2)
                         cmdincent.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
                         cmdincent.Parameters.AddWithValue("@achievement", total / target * 100)
+                        cmdincent.Prepare()
                         drincent = cmdincent.ExecuteReader
 
                         If drincent.Read = True Then
@@ -1631,6 +1638,7 @@ Partial Public Class incentive_bonus_tm
                                             cmd.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
                                             cmd.Parameters.AddWithValue("@achievement", total / target * 100)
                                             cmd.Parameters.AddWithValue("@jumlah_promotor", jumlah_promotor)
+                                            cmd.Prepare()
                                             dr = cmd.ExecuteReader
                                             Do While dr.Read
                                                 sesudah_bonus = True
@@ -1761,6 +1769,7 @@ Partial Public Class incentive_bonus_tm
                                             cmd.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
                                             cmd.Parameters.AddWithValue("@achievement", total / target * 100)
                                             cmd.Parameters.AddWithValue("@jumlah_promotor", jumlah_promotor)
+                                            cmd.Prepare()
                                             dr = cmd.ExecuteReader
                                             Do While dr.Read
                                                 sesudah_bonus = True

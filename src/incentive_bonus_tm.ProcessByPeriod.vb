@@ -798,17 +798,20 @@ Partial Public Class incentive_bonus_tm
                             End If
 
                             Dim bonus_per_sales As String
-                            ' The achievement percentage is concatenated into the SQL text.
-                            ' Replace turns a comma decimal separator from the current culture
-                            ' into the dot MySQL expects, so 112,5 becomes 112.5. Rows with
+                            ' The achievement percentage goes in as a prepared Double parameter,
+                            ' so it reaches MySQL as a binary Double: as SQL text the Infinity or
+                            ' NaN of a 0 target would be read as a column name. Infinity is at or
+                            ' above every sampai_achievement, NaN at or above none. Rows with
                             ' acuan_nilai_tertinggi = '1' are tried first, and only their
                             ' sampai_achievement is compared. The first such row at or below the
                             ' percentage wins, and the operator rules are skipped. There is no
                             ' ORDER BY, so when several rows qualify, the first one MySQL returns
                             ' is used.
-                            bonus_per_sales = "select * from scheme_bonus_tm where bonus_number = @bonus_number and acuan_nilai_tertinggi = '1' and sampai_achievement <= " & Replace(((total_achievement_bonus_pencapaian / target) * 100), ",", ".")
+                            bonus_per_sales = "select * from scheme_bonus_tm where bonus_number = @bonus_number and acuan_nilai_tertinggi = '1' and sampai_achievement <= @achievement"
                             cmd2 = New MySqlCommand(bonus_per_sales, conn2)
                             cmd2.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
+                            cmd2.Parameters.AddWithValue("@achievement", (total_achievement_bonus_pencapaian / target) * 100)
+                            cmd2.Prepare()
                             dr2 = cmd2.ExecuteReader
                             ' Only the first row returned from the highest-reference query is
                             ' used.
@@ -997,9 +1000,11 @@ Partial Public Class incentive_bonus_tm
 
                                                 bonus_extra = 0
                                                 Dim scheme_bonus_tm_syarat_prestasi As String
-                                                scheme_bonus_tm_syarat_prestasi = "select * from scheme_bonus_tm_syarat_prestasi where bonus_number = @bonus_number and persen_botton <= " & Replace(((total_achievement_bonus_pencapaian / target) * 100), ",", ".") & " and jumlah_promotor <= " & promotor_target_value & " order by persen_botton desc limit 1"
+                                                scheme_bonus_tm_syarat_prestasi = "select * from scheme_bonus_tm_syarat_prestasi where bonus_number = @bonus_number and persen_botton <= @achievement and jumlah_promotor <= " & promotor_target_value & " order by persen_botton desc limit 1"
                                                 cmd1 = New MySqlCommand(scheme_bonus_tm_syarat_prestasi, conn)
                                                 cmd1.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
+                                                cmd1.Parameters.AddWithValue("@achievement", (total_achievement_bonus_pencapaian / target) * 100)
+                                                cmd1.Prepare()
                                                 dr1 = cmd1.ExecuteReader
                                                 Do While dr1.Read
                                                     is_available_bonus = True
@@ -1135,9 +1140,11 @@ Partial Public Class incentive_bonus_tm
 
                                                 bonus_extra = 0
                                                 Dim scheme_bonus_tm_syarat_prestasi As String
-                                                scheme_bonus_tm_syarat_prestasi = "select * from scheme_bonus_tm_syarat_prestasi where bonus_number = @bonus_number and persen_botton <= " & Replace(((total_achievement_bonus_pencapaian / target) * 100), ",", ".") & " and jumlah_promotor <= " & promotor_target_value & " order by persen_botton desc limit 1"
+                                                scheme_bonus_tm_syarat_prestasi = "select * from scheme_bonus_tm_syarat_prestasi where bonus_number = @bonus_number and persen_botton <= @achievement and jumlah_promotor <= " & promotor_target_value & " order by persen_botton desc limit 1"
                                                 cmd1 = New MySqlCommand(scheme_bonus_tm_syarat_prestasi, conn)
                                                 cmd1.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
+                                                cmd1.Parameters.AddWithValue("@achievement", (total_achievement_bonus_pencapaian / target) * 100)
+                                                cmd1.Prepare()
                                                 dr1 = cmd1.ExecuteReader
                                                 Do While dr1.Read
                                                     is_available_bonus = True
@@ -1444,11 +1451,13 @@ Partial Public Class incentive_bonus_tm
                         End If
 
                         Dim bonus_per_sales As String
-                        ' Same highest-reference lookup as in the all-TM branch. The percentage is
-                        ' written into the SQL with a dot as decimal separator.
-                        bonus_per_sales = "select * from scheme_bonus_tm where bonus_number = @bonus_number and acuan_nilai_tertinggi = '1' and sampai_achievement <= " & Replace(((total_achievement_bonus_pencapaian / target) * 100), ",", ".")
+                        ' Same highest-reference lookup as in the all-TM branch, with the
+                        ' percentage as a prepared Double parameter.
+                        bonus_per_sales = "select * from scheme_bonus_tm where bonus_number = @bonus_number and acuan_nilai_tertinggi = '1' and sampai_achievement <= @achievement"
                         cmd2 = New MySqlCommand(bonus_per_sales, conn2)
                         cmd2.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
+                        cmd2.Parameters.AddWithValue("@achievement", (total_achievement_bonus_pencapaian / target) * 100)
+                        cmd2.Prepare()
                         dr2 = cmd2.ExecuteReader
                         If dr2.Read Then
                             If dr2.GetString("nilai_persen") = "1" Then
@@ -1589,9 +1598,11 @@ Partial Public Class incentive_bonus_tm
 
                                             bonus_extra = 0
                                             Dim scheme_bonus_tm_syarat_prestasi As String
-                                            scheme_bonus_tm_syarat_prestasi = "select * from scheme_bonus_tm_syarat_prestasi where bonus_number = @bonus_number and persen_botton <= " & Replace(((total_achievement_bonus_pencapaian / target) * 100), ",", ".") & " and jumlah_promotor <= " & promotor_target_value & " order by persen_botton desc limit 1"
+                                            scheme_bonus_tm_syarat_prestasi = "select * from scheme_bonus_tm_syarat_prestasi where bonus_number = @bonus_number and persen_botton <= @achievement and jumlah_promotor <= " & promotor_target_value & " order by persen_botton desc limit 1"
                                             cmd1 = New MySqlCommand(scheme_bonus_tm_syarat_prestasi, conn)
                                             cmd1.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
+                                            cmd1.Parameters.AddWithValue("@achievement", (total_achievement_bonus_pencapaian / target) * 100)
+                                            cmd1.Prepare()
                                             dr1 = cmd1.ExecuteReader
                                             Do While dr1.Read
                                                 is_available_bonus = True
@@ -1727,9 +1738,11 @@ Partial Public Class incentive_bonus_tm
 
                                             bonus_extra = 0
                                             Dim scheme_bonus_tm_syarat_prestasi As String
-                                            scheme_bonus_tm_syarat_prestasi = "select * from scheme_bonus_tm_syarat_prestasi where bonus_number = @bonus_number and persen_botton <= " & Replace(((total_achievement_bonus_pencapaian / target) * 100), ",", ".") & " and jumlah_promotor <= " & promotor_target_value & " order by persen_botton desc limit 1"
+                                            scheme_bonus_tm_syarat_prestasi = "select * from scheme_bonus_tm_syarat_prestasi where bonus_number = @bonus_number and persen_botton <= @achievement and jumlah_promotor <= " & promotor_target_value & " order by persen_botton desc limit 1"
                                             cmd1 = New MySqlCommand(scheme_bonus_tm_syarat_prestasi, conn)
                                             cmd1.Parameters.AddWithValue("@bonus_number", ComboBox7.Text)
+                                            cmd1.Parameters.AddWithValue("@achievement", (total_achievement_bonus_pencapaian / target) * 100)
+                                            cmd1.Prepare()
                                             dr1 = cmd1.ExecuteReader
                                             Do While dr1.Read
                                                 is_available_bonus = True

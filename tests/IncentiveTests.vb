@@ -510,6 +510,8 @@ Public Class IncentiveTests
         Exec("insert into scheme_bonus_year_tm (bonus_number, year_awal_interval1, bulan_awal_interval1, year_akhir_interval1, bulan_akhir_interval1, target_per_bulan_interval1, year_awal_interval2, bulan_awal_interval2, year_akhir_interval2, bulan_akhir_interval2, target_per_bulan_interval2, " &
              "masa_6bulan_100_bonus, masa_6bulan_150_bonus, masa_6bulan_200_bonus, masa_6bulan_value_cummulative, masa_12bulan_100_bonus, masa_12bulan_150_bonus, masa_12bulan_200_bonus, masa_12bulan_value_cummulative) values " &
              "('T21-TMY', 2025, 'January', 2025, 'June', 1000000, 2025, 'July', 2025, 'December', 1000000, 100000, 150000, 200000, '1', 100000, 450000, 600000, '1')")
+        Exec("delete from scheme_bonus_tm where bonus_number in ('T21-TMB', 'T21-TMC')")
+        Exec("insert into scheme_bonus_tm (bonus_number, acuan_nilai_tertinggi, operator, sampai_achievement, bonus) values ('T21-TMB', 1, '', 100, 50000), ('T21-TMC', 0, '>', 100, 40000)")
         Dim f = OpenFromMenu(Of ZalneLia.incentive_bonus_tm)(AdminMenu().ButtonItem128)
         Isi(f, "ComboBox1=T21-TM1", "ComboBox5=T21-TMI", "ComboBox10=T21-TMY", "ComboBox11=March", "TextBox2=2025",
             "CheckBox1=1", "CheckBox2=0", "CheckBox3=0", "CheckBox4=0", "CheckBox5=0", "CheckBox6=1")
@@ -557,6 +559,18 @@ Public Class IncentiveTests
             For Each b In {f.Button1, f.Button3}
                 b.PerformClick()
                 Assert.Equal({"Bonus : 200.000", "Bonus : 0"}, enam())
+            Next
+        Next
+        ' Bonus Of Month of T21-TMB and T21-TMC, which have no target row (target 0): the achievement
+        ' is Infinity, above T21-TMB's highest-reference row (100): 50.000, and T21-TMC's "> 100"
+        ' band: 40.000, in both processes.
+        Isi(f, "ComboBox13=March", "TextBox4=2025", "CheckBox3=1", "CheckBox6=0")
+        For Each k In {"all|T21-TMB|50.000", "T21-TM1|T21-TMB|50.000", "all|T21-TMC|40.000", "T21-TM1|T21-TMC|40.000"}
+            Dim x = k.Split("|"c)
+            Isi(f, "ComboBox1=" & x(0), "ComboBox7=" & x(1))
+            For Each b In {f.Button1, f.Button3}
+                b.PerformClick()
+                Assert.Equal(x(2), Ringkas(f, "T21-TM1")(4))
             Next
         Next
     End Sub
