@@ -95,6 +95,7 @@ Partial Public Class incentive_bonus_collector
         splasj = New Class_splash
         ' The wait screen opened here is closed only at the end of the method.
         splasj.ShowWaitScreen("Please Wait ")
+        Try
         If CheckBox1.Checked = True Then
             If ComboBox1.Text <> "" Then
                 Dim total_ic_pay3, tot_ic_pay As Double
@@ -2405,9 +2406,15 @@ Partial Public Class incentive_bonus_collector
             Next
         End If
         logging("process incentive bonus collection ")
-        ' This closes the wait screen after the report and the summary are complete.
-        splasj.CloseWaitScreen()
-        splasj = Nothing
+        ' This closes the wait screen after the report and the summary are complete, and also when
+        ' a query or conversion throws, with the connections whose readers may still be open.
+        Finally
+            splasj.CloseWaitScreen()
+            splasj = Nothing
+            conn.Close()
+            conn2.Close()
+            conn3.Close()
+        End Try
     End Sub
 
 End Class

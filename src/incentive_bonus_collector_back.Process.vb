@@ -85,6 +85,7 @@ Partial Public Class incentive_bonus_collector_back
         Dim splash As Class_splash
         splash = New Class_splash
         splash.ShowWaitScreen("Please Wait ")
+        Try
         If CheckBox1.Checked = True Then
 
             If ComboBox1.Text <> "" Then
@@ -2266,8 +2267,13 @@ Partial Public Class incentive_bonus_collector_back
         End If
 
         logging("process incentive bonus collection ")
-        splash.CloseWaitScreen()
-        splash = Nothing
+        Finally
+            splash.CloseWaitScreen()
+            splash = Nothing
+            conn.Close()
+            conn2.Close()
+            conn3.Close()
+        End Try
     End Sub
 
 End Class
